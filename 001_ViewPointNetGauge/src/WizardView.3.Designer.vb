@@ -1,0 +1,55 @@
+Partial Class WizardView
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ColorScheme As System.Windows.Forms.ComboBox
+    Friend WithEvents ShowGaugeReferenceBar As System.Windows.Forms.CheckBox
+    Friend WithEvents RadialGauge As ChartFX.WinForms.Gauge.RadialGauge
+    Friend WithEvents VerticalGauge As ChartFX.WinForms.Gauge.VerticalGauge
+    Friend WithEvents tabDigital As System.Windows.Forms.TabPage
+    Friend WithEvents UnlitSegmentTransparencyLabel As System.Windows.Forms.Label
+    Friend WithEvents SegmentsLabel As System.Windows.Forms.Label
+    Friend WithEvents NumberOfSegmentsLabel As System.Windows.Forms.Label
+    Friend WithEvents DigitalGauge As ChartFX.WinForms.Gauge.DigitalPanel
+    Friend WithEvents NumberOfSegments As System.Windows.Forms.TextBox
+    Friend WithEvents DigitalColorsGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents SegmentColor As SEQUEL.Common.Controls.ComboBoxColor
+    Friend WithEvents DigitalShowBorder As System.Windows.Forms.CheckBox
+    Friend WithEvents tabCustom As System.Windows.Forms.TabPage
+    Friend WithEvents CustomImageGrid As System.Windows.Forms.DataGridView
+    Friend WithEvents WizardConfigurationBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents RangeColorsBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents PalatteTypeListBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents BorderColorBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents IndicatorColorBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents CapColorBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents RangeColorComboBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents DigitalFormatValue As ViewPointNetGauge.FormatValue
+    Friend WithEvents SegmentColorBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents DigitalInsideColorSelection As ViewPointNetGauge.InsideColorSelection
+    Friend WithEvents UnlitSegmentTransparency As System.Windows.Forms.TrackBar
+    Friend WithEvents CustomImagesDoubleBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents ImageNameDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ShowHelp As System.Windows.Forms.Button
+    Friend WithEvents HorizontalGauge As ChartFX.WinForms.Gauge.HorizontalGauge
+    Friend WithEvents Cancel As System.Windows.Forms.Button
+    Friend WithEvents PreviousButton As System.Windows.Forms.Button
+    Friend WithEvents NextButton As System.Windows.Forms.Button
+    Friend WithEvents FinishButton As System.Windows.Forms.Button
+    Friend WithEvents MainValueTypeBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents MaxValueTypeBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents MinValueTypeBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents LabelsFormatValue As ViewPointNetGauge.FormatValue
+    Friend WithEvents CustomImageListBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents WizardPicture As System.Windows.Forms.PictureBox
+    Friend WithEvents ColorsInsideColorSelection As ViewPointNetGauge.InsideColorSelection
+    Friend WithEvents LabelStepError As System.Windows.Forms.Label
+    Friend WithEvents MainValueInvalid As System.Windows.Forms.PictureBox
+    Friend WithEvents MaxValueInvalid As System.Windows.Forms.PictureBox
+    Friend WithEvents MinValueInvalid As System.Windows.Forms.PictureBox
+    Friend WithEvents MainValueSampleLabel As SEQUEL.Common.Controls.LabelMovable
+    Friend WithEvents tabImages As System.Windows.Forms.ImageList
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents TabFormat As System.Windows.Forms.TabPage
+    Friend WithEvents ShowBorder As System.Windows.Forms.CheckBox
+    Friend WithEvents BackgroundColorLabel As System.Windows.Forms.Label
+End Class

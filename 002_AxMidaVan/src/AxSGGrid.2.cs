@@ -1,0 +1,969 @@
+namespace AxMidaVan
+{
+    public partial class AxSGGrid : System.Windows.Forms.AxHost
+    {
+        /// <summary>
+        /// Partial wrapper over the hosted grid control. Every public method here first checks that
+        /// the control interface has been obtained, then forwards the call to it. Before the
+        /// control is created, or if obtaining its interface failed, each method throws
+        /// InvalidActiveXStateException and names itself.
+        /// </summary>
+        public virtual void LoadLayoutString(System.String layoutString, MidaVan.sgLayoutFormat format)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("LoadLayoutString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.LoadLayoutString(layoutString, format);
+        }
+        /// <summary>
+        /// Short overload of ExportData. It fills in the trailing arguments itself: no export
+        /// flags, "," between cells, and an empty row separator. It calls the interface through
+        /// reflection and not through a direct call, so the defaults are bound by position in the
+        /// argument array.
+        /// </summary>
+        public virtual void ExportData(System.String filePath, MidaVan.sgDataFormat dataFormat)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportData", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            System.Object[] tempObject_16;
+            // The array must match the interface method's parameter list in count and order (path,
+            // format, flags, cell separator, row separator). MethodInfo.Invoke throws
+            // TargetParameterCountException on a count mismatch and ArgumentException on a type
+            // mismatch.
+            object[] tempAux_20 = new object[5];
+            tempAux_20[0] = filePath;
+            tempAux_20[1] = dataFormat;
+            // default(sgExportFlag) is the enum's zero value, so no flag bits are set.
+            tempAux_20[2] = default(MidaVan.sgExportFlag);
+            tempAux_20[3] = ",";
+            tempAux_20[4] = "";
+            tempObject_16 = tempAux_20;
+            System.Type tempType_17 = typeof(MidaVan.IsgGrid);
+            // GetMethod by name throws AmbiguousMatchException if the interface ever declares more
+            // than one method with this name. It returns null if no such method exists, and then
+            // the Invoke below throws NullReferenceException.
+            System.Reflection.MethodInfo myMethod_18 = tempType_17.GetMethod("ExportData");
+            // Exceptions raised by the control arrive wrapped in TargetInvocationException, not
+            // directly as they do from the overload below.
+            myMethod_18.Invoke(ocx, tempObject_16);
+        }
+        /// <summary>
+        /// Full overload. The caller supplies every argument and the call goes straight to the
+        /// interface.
+        /// </summary>
+        public virtual void ExportData(System.String filePath, MidaVan.sgDataFormat dataFormat, MidaVan.sgExportFlag flags, System.String cellSeparator, System.String rowSeparator)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportData", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.ExportData(filePath, dataFormat, flags, cellSeparator, rowSeparator);
+        }
+
+        /// <summary>
+        /// Returns the exported data as a string, with the same defaults as the short ExportData:
+        /// no flags, "," between cells, empty row separator.
+        /// </summary>
+        public virtual System.String ExportDataString(MidaVan.sgDataFormat dataFormat)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportDataString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            System.Object[] tempObject_24;
+            // Four slots, because there is no file path: format, flags, cell separator, row
+            // separator.
+            object[] tempAux_28 = new object[4];
+            tempAux_28[0] = dataFormat;
+            tempAux_28[1] = default(MidaVan.sgExportFlag);
+            tempAux_28[2] = ",";
+            tempAux_28[3] = "";
+            tempObject_24 = tempAux_28;
+            System.Type tempType_25 = typeof(MidaVan.IsgGrid);
+            System.Reflection.MethodInfo myMethod_26 = tempType_25.GetMethod("ExportDataString");
+            // Invoke returns object. The cast assumes the control returns a string or null. Any
+            // other type makes the cast throw InvalidCastException.
+            System.String tempVoidCallTemp_16 = (System.String)myMethod_26.Invoke(ocx, tempObject_24);
+            return tempVoidCallTemp_16;
+        }
+
+        public virtual System.String ExportDataString(MidaVan.sgDataFormat dataFormat, MidaVan.sgExportFlag flags, System.String cellSeparator, System.String rowSeparator)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportDataString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            System.String tempVoidCallTemp_17 = ocx.ExportDataString(dataFormat, flags, cellSeparator, rowSeparator);
+            return tempVoidCallTemp_17;
+        }
+
+        /// <summary>
+        /// Short ImportData overload. It passes "," as the cell separator and an empty row
+        /// separator. Unlike the export methods, there is no flags argument.
+        /// </summary>
+        public virtual void ImportData(System.String filePath, MidaVan.sgDataFormat dataFormat)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ImportData", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            System.Object[] tempObject_32;
+            // Four slots in the order path, format, cell separator, row separator. These must keep
+            // the interface's parameter order.
+            object[] tempAux_36 = new object[4];
+            tempAux_36[0] = filePath;
+            tempAux_36[1] = dataFormat;
+            tempAux_36[2] = ",";
+            tempAux_36[3] = "";
+            tempObject_32 = tempAux_36;
+            System.Type tempType_33 = typeof(MidaVan.IsgGrid);
+            System.Reflection.MethodInfo myMethod_34 = tempType_33.GetMethod("ImportData");
+            myMethod_34.Invoke(ocx, tempObject_32);
+        }
+        public virtual void ImportData(System.String filePath, MidaVan.sgDataFormat dataFormat, System.String cellSeparator, System.String rowSeparator)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ImportData", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.ImportData(filePath, dataFormat, cellSeparator, rowSeparator);
+        }
+
+        /// <summary>
+        /// Same defaults as the short ImportData, but the data comes from the given string and not
+        /// from a file.
+        /// </summary>
+        public virtual void ImportDataString(System.String data, MidaVan.sgDataFormat dataFormat)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ImportDataString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            System.Object[] tempObject_40;
+            object[] tempAux_44 = new object[4];
+            tempAux_44[0] = data;
+            tempAux_44[1] = dataFormat;
+            tempAux_44[2] = ",";
+            tempAux_44[3] = "";
+            tempObject_40 = tempAux_44;
+            System.Type tempType_41 = typeof(MidaVan.IsgGrid);
+            System.Reflection.MethodInfo myMethod_42 = tempType_41.GetMethod("ImportDataString");
+            myMethod_42.Invoke(ocx, tempObject_40);
+        }
+        public virtual void ImportDataString(System.String data, MidaVan.sgDataFormat dataFormat, System.String cellSeparator, System.String rowSeparator)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ImportDataString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.ImportDataString(data, dataFormat, cellSeparator, rowSeparator);
+        }
+
+        /// <summary>
+        /// Short ExportHTML overload. It passes -1 for both the first row position and the row
+        /// count, no flags, and an empty template string. The grid control decides what -1 means;
+        /// this code only forwards it.
+        /// </summary>
+        public virtual void ExportHTML(System.String filePath)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportHTML", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            System.Object[] tempObject_48;
+            // Slot order is path, first row position, row count, flags, template. Reordering these
+            // would silently swap the values passed to the control.
+            object[] tempAux_52 = new object[5];
+            tempAux_52[0] = filePath;
+            // The int literal is boxed as System.Int32, which must match the int parameter type
+            // expected by reflection.
+            tempAux_52[1] = - 1;
+            tempAux_52[2] = - 1;
+            tempAux_52[3] = default(MidaVan.sgExportFlag);
+            tempAux_52[4] = "";
+            tempObject_48 = tempAux_52;
+            System.Type tempType_49 = typeof(MidaVan.IsgGrid);
+            System.Reflection.MethodInfo myMethod_50 = tempType_49.GetMethod("ExportHTML");
+            myMethod_50.Invoke(ocx, tempObject_48);
+        }
+        public virtual void ExportHTML(System.String filePath, int firstRowPos, int rowCount, MidaVan.sgExportFlag flags, System.String hTMLTemplate)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportHTML", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.ExportHTML(filePath, firstRowPos, rowCount, flags, hTMLTemplate);
+        }
+
+        /// <summary>
+        /// HTML string export with the same -1, -1, no-flag, empty-template defaults as the short
+        /// ExportHTML.
+        /// </summary>
+        public virtual System.String ExportHTMLString()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportHTMLString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            System.Object[] tempObject_57;
+            object[] tempAux_60 = new object[4];
+            tempAux_60[0] = - 1;
+            tempAux_60[1] = - 1;
+            tempAux_60[2] = default(MidaVan.sgExportFlag);
+            tempAux_60[3] = "";
+            tempObject_57 = tempAux_60;
+            System.Type tempType_58 = typeof(MidaVan.IsgGrid);
+            System.Reflection.MethodInfo myMethod_59 = tempType_58.GetMethod("ExportHTMLString");
+            // As with ExportDataString, this assumes the reflected call returns a string or null.
+            System.String tempVoidCallTemp_22 = (System.String)myMethod_59.Invoke(ocx, tempObject_57);
+            return tempVoidCallTemp_22;
+        }
+        public virtual System.String ExportHTMLString(int firstRowPos, int rowCount, MidaVan.sgExportFlag flags, System.String hTMLTemplate)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportHTMLString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            System.String tempVoidCallTemp_23 = ocx.ExportHTMLString(firstRowPos, rowCount, flags, hTMLTemplate);
+            return tempVoidCallTemp_23;
+        }
+
+        public virtual MidaVan.sgGridHitTest HitTest(float x, float y)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("HitTest", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            MidaVan.sgGridHitTest tempVoidCallTemp_24 = ocx.HitTest(x, y);
+            return tempVoidCallTemp_24;
+        }
+
+        /// <summary>
+        /// rowKey, colKey and cellKind are passed by reference, so after the call they hold the
+        /// values the control wrote back.
+        /// </summary>
+        public virtual MidaVan.sgGridHitTest HitTestEx(float x, float y, ref int rowKey, ref System.String colKey, ref MidaVan.sgCellKind cellKind)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("HitTestEx", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            MidaVan.sgGridHitTest tempVoidCallTemp_25 = ocx.HitTestEx(x, y, ref rowKey, ref colKey, ref cellKind);
+            return tempVoidCallTemp_25;
+        }
+
+        /// <summary>
+        /// topMostObject is passed by reference and carries back whatever object the control
+        /// reports at the point.
+        /// </summary>
+        public virtual MidaVan.sgGridHitTest HitTestObject(float x, float y, ref System.Object topMostObject)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("HitTestObject", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            MidaVan.sgGridHitTest tempVoidCallTemp_26 = ocx.HitTestObject(x, y, ref topMostObject);
+            return tempVoidCallTemp_26;
+        }
+
+        public virtual void LoadAllRecords()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("LoadAllRecords", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.LoadAllRecords();
+        }
+
+        public virtual void Scroll(int rowCount, int colCount)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("Scroll", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.Scroll(rowCount, colCount);
+        }
+
+        public virtual void MoveFirst()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("MoveFirst", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.MoveFirst();
+        }
+
+        public virtual void MoveLast()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("MoveLast", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.MoveLast();
+        }
+
+        /// <summary>
+        /// The bookmark is passed through untyped. Its expected form is defined by the control.
+        /// </summary>
+        public virtual void MoveRelative(int rows, System.Object bookmark)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("MoveRelative", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.MoveRelative(rows, bookmark);
+        }
+
+        public virtual void MoveNext()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("MoveNext", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.MoveNext();
+        }
+
+        public virtual void MovePrevious()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("MovePrevious", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.MovePrevious();
+        }
+
+        public virtual void MoveToRowKey(int rowKey)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("MoveToRowKey", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.MoveToRowKey(rowKey);
+        }
+
+        public virtual MidaVan.SGRange CreateRange(MidaVan.sgRangeType type, int left, int top, int right, int bottom)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CreateRange", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            MidaVan.SGRange tempVoidCallTemp_27 = ocx.CreateRange(type, left, top, right, bottom);
+            return tempVoidCallTemp_27;
+        }
+
+        public virtual void RefetchRow(int rowKey)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("RefetchRow", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.RefetchRow(rowKey);
+        }
+
+        public virtual void AutoSizeColumns(int firstColPos, int lastColPos)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AutoSizeColumns", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.AutoSizeColumns(firstColPos, lastColPos);
+        }
+
+        public virtual void AutoSizeRows(int firstRowPos, int lastRowPos)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AutoSizeRows", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.AutoSizeRows(firstRowPos, lastRowPos);
+        }
+
+        public virtual void OLEDrag()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("OLEDrag", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.OLEDrag();
+        }
+
+        /// <summary>
+        /// Short LoadArray overload. It fixes rowDim to 1, colDim to 0, pageDim to -1 and currPage
+        /// to 0, which are the values the full overload would otherwise take from the caller.
+        /// </summary>
+        public virtual void LoadArray(System.Object array)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("LoadArray", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.LoadArray(array, 1, 0, - 1, 0);
+        }
+        public virtual void LoadArray(System.Object array, int rowDim, int colDim, int pageDim, int currPage)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("LoadArray", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.LoadArray(array, rowDim, colDim, pageDim, currPage);
+        }
+
+        public virtual void PostMessage(int messageID, System.Object data1, System.Object data2)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("PostMessage", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.PostMessage(messageID, data1, data2);
+        }
+
+        public virtual void CancelEdit()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CancelEdit", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.CancelEdit();
+        }
+
+        public virtual void AboutBox()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AboutBox", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.AboutBox();
+        }
+
+        public virtual void ReBind()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ReBind", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.ReBind();
+        }
+
+        public virtual System.Object RowBookmark(int rowPosition)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("RowBookmark", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            System.Object tempVoidCallTemp_29 = ocx.RowBookmark(rowPosition);
+            return tempVoidCallTemp_29;
+        }
+
+        public virtual void RedrawRow(int rowPosition)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("RedrawRow", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.RedrawRow(rowPosition);
+        }
+
+        public virtual void RedrawCol(int colPosition)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("RedrawCol", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.RedrawCol(colPosition);
+        }
+
+        /// <summary>
+        /// Passes the zero value of sgGridRedrawCode as the section to redraw.
+        /// </summary>
+        public virtual void Redraw()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("Redraw", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.Redraw(default(MidaVan.sgGridRedrawCode));
+        }
+        public virtual void Redraw(MidaVan.sgGridRedrawCode gridSection)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("Redraw", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.Redraw(gridSection);
+        }
+
+        public virtual void Update()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("Update", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.Update();
+        }
+
+        public virtual System.Object KeyBookmark(int rowKey)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("KeyBookmark", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            System.Object tempVoidCallTemp_33 = ocx.KeyBookmark(rowKey);
+            return tempVoidCallTemp_33;
+        }
+
+        public virtual void RedrawCell(int rowPosition, int colPosition)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("RedrawCell", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.RedrawCell(rowPosition, colPosition);
+        }
+
+        public virtual void Delete()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("Delete", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.Delete();
+        }
+
+        /// <summary>
+        /// Passes the enum's zero value plus one, which is the sgExpand member whose underlying
+        /// value is 1, not the default member. Changing this to default(...) would pass 0 instead.
+        /// </summary>
+        public virtual void RefreshGroups()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("RefreshGroups", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.RefreshGroups(default(MidaVan.sgExpand) + 1);
+        }
+        public virtual void RefreshGroups(MidaVan.sgExpand expand)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("RefreshGroups", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.RefreshGroups(expand);
+        }
+
+        /// <summary>
+        /// Passes -1 as the number of levels. The control interprets this value.
+        /// </summary>
+        public virtual void ExpandAll()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExpandAll", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            // The literal -1 fits the short levels parameter. Any constant passed here has to stay
+            // within the short range (-32768 to 32767).
+            ocx.ExpandAll(- 1);
+        }
+        public virtual void ExpandAll(short levels)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExpandAll", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.ExpandAll(levels);
+        }
+
+        /// <summary>
+        /// Like ExpandAll(), this passes -1 as the level count for the given row key.
+        /// </summary>
+        public virtual void ExpandRow(int rowKey)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExpandRow", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.ExpandRow(rowKey, - 1);
+        }
+        public virtual void ExpandRow(int rowKey, short levels)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExpandRow", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.ExpandRow(rowKey, levels);
+        }
+
+        public virtual void CollapseAll()
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CollapseAll", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.CollapseAll();
+        }
+
+        public virtual void CollapseRow(int rowKey)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CollapseRow", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.CollapseRow(rowKey);
+        }
+
+        /// <summary>
+        /// Cell lookup by row key and column key, using the zero value of sgCellKind as the cell
+        /// kind.
+        /// </summary>
+        public virtual MidaVan.SGCell get_Cell(int rowKey, System.String colKey)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_Cell", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            MidaVan.SGCell tempVoidCallTemp_35 = ocx.get_Cell(rowKey, colKey, default(MidaVan.sgCellKind));
+            return tempVoidCallTemp_35;
+        }
+        public virtual MidaVan.SGCell get_Cell(int rowKey, System.String colKey, MidaVan.sgCellKind cellKind)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_Cell", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            MidaVan.SGCell tempVoidCallTemp_36 = ocx.get_Cell(rowKey, colKey, cellKind);
+            return tempVoidCallTemp_36;
+        }
+
+        public virtual MidaVan.SGCell get_CellAt(int rowPosition, int colPosition)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_CellAt", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            MidaVan.SGCell tempVoidCallTemp_37 = ocx.get_CellAt(rowPosition, colPosition);
+            return tempVoidCallTemp_37;
+        }
+
+        /// <summary>
+        /// The control returns a COM IPictureDisp. AxHost.GetPictureFromIPicture converts it to a
+        /// System.Drawing.Image, and a null picture yields null.
+        /// </summary>
+        public virtual System.Drawing.Image get_CellAsPicture(int rowKey, System.String colKey)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_CellAsPicture", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            stdole.IPictureDisp tempVoidCallTemp_38 = ocx.get_CellAsPicture(rowKey, colKey);
+            return GetPictureFromIPicture(tempVoidCallTemp_38);
+        }
+
+        public virtual void set_ValueEx(int rowKey, int colIndex, System.Object res)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("set_ValueEx", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.set_ValueEx(rowKey, colIndex, res);
+        }
+        public virtual System.Object get_ValueEx(int rowKey, int colIndex)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_ValueEx", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            System.Object tempVoidCallTemp_39 = ocx.get_ValueEx(rowKey, colIndex);
+            return tempVoidCallTemp_39;
+        }
+
+        public virtual bool get_IsColVisible(int col)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_IsColVisible", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            bool tempVoidCallTemp_40 = ocx.get_IsColVisible(col);
+            return tempVoidCallTemp_40;
+        }
+
+        public virtual bool get_IsRowVisible(int row)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_IsRowVisible", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            bool tempVoidCallTemp_41 = ocx.get_IsRowVisible(row);
+            return tempVoidCallTemp_41;
+        }
+
+        /// <summary>
+        /// Connects the control's event interface to the multicaster, which forwards events to the
+        /// Raise methods below. Any failure is swallowed. In that case the host gets no grid
+        /// events, and cookie may stay null.
+        /// </summary>
+        protected override void CreateSink()
+        {
+            try
+            {
+                this.eventMulticaster = new AxSGGridEventMulticaster(this);
+                // The cookie keeps the connection point alive. DetachSink uses it to disconnect,
+                // so it must be assigned here for events to be released later.
+                this.cookie = new System.Windows.Forms.AxHost.ConnectionPointCookie(ocx, this.eventMulticaster, typeof(MidaVan.DIsgGridEvents));
+            }
+            catch (System.Exception)
+            {
+            }
+        }
+
+        /// <summary>
+        /// Disconnects the event sink. If CreateSink failed and cookie is null, the
+        /// NullReferenceException is caught, so detaching never throws.
+        /// </summary>
+        protected override void DetachSink()
+        {
+            try
+            {
+                this.cookie.Disconnect();
+            }
+            catch (System.Exception)
+            {
+            }
+        }
+
+        /// <summary>
+        /// Obtains the typed interface. If the control does not implement IsgGrid, the exception is
+        /// swallowed and ocx stays null. After that, every public method throws
+        /// InvalidActiveXStateException.
+        /// </summary>
+        protected override void AttachInterfaces()
+        {
+            try
+            {
+                this.ocx = (MidaVan.IsgGrid)this.GetOcx();
+            }
+            catch (System.Exception)
+            {
+            }
+        }
+
+        /// <summary>
+        /// The Raise methods are called by the event multicaster. Each one does nothing when there
+        /// are no subscribers. Otherwise it forwards sender and arguments unchanged. Checking the
+        /// field and then invoking it is not atomic, so unsubscribing from another thread in
+        /// between could leave the field null when it is called.
+        /// </summary>
+        internal void RaiseOnBeforeGroupChange(object sender, DIsgGridEvents_BeforeGroupChangeEvent e)
+        {
+            if (OnBeforeGroupChange != null)
+                OnBeforeGroupChange(sender, e);
+        }
+
+        internal void RaiseOnAfterGroupChange(object sender, DIsgGridEvents_AfterGroupChangeEvent e)
+        {
+            if (OnAfterGroupChange != null)
+                OnAfterGroupChange(sender, e);
+        }
+
+        internal void RaiseOnPostMessageEvent(object sender, DIsgGridEvents_PostMessageEventEvent e)
+        {
+            if (OnPostMessageEvent != null)
+                OnPostMessageEvent(sender, e);
+        }
+
+        internal void RaiseOnPrintStart(object sender, DIsgGridEvents_PrintStartEvent e)
+        {
+            if (OnPrintStart != null)
+                OnPrintStart(sender, e);
+        }
+
+        internal void RaiseOnPrintEnd(object sender, System.EventArgs e)
+        {
+            if (OnPrintEnd != null)
+                OnPrintEnd(sender, e);
+        }
+
+        internal void RaiseOnPageStart(object sender, DIsgGridEvents_PageStartEvent e)
+        {
+            if (OnPageStart != null)
+                OnPageStart(sender, e);
+        }
+
+        internal void RaiseOnPageEnd(object sender, DIsgGridEvents_PageEndEvent e)
+        {
+            if (OnPageEnd != null)
+                OnPageEnd(sender, e);
+        }
+
+        internal void RaiseOnMouseDownEdit(object sender, DIsgGridEvents_MouseDownEditEvent e)
+        {
+            if (OnMouseDownEdit != null)
+                OnMouseDownEdit(sender, e);
+        }
+
+        internal void RaiseOnMouseUpEdit(object sender, DIsgGridEvents_MouseUpEditEvent e)
+        {
+            if (OnMouseUpEdit != null)
+                OnMouseUpEdit(sender, e);
+        }
+
+        internal void RaiseOnMouseClickEdit(object sender, System.EventArgs e)
+        {
+            if (OnMouseClickEdit != null)
+                OnMouseClickEdit(sender, e);
+        }
+
+        internal void RaiseOnMouseDblClickEdit(object sender, System.EventArgs e)
+        {
+            if (OnMouseDblClickEdit != null)
+                OnMouseDblClickEdit(sender, e);
+        }
+
+        internal void RaiseOnBeforeRowColChange(object sender, DIsgGridEvents_BeforeRowColChangeEvent e)
+        {
+            if (OnBeforeRowColChange != null)
+                OnBeforeRowColChange(sender, e);
+        }
+
+        internal void RaiseOnRowColChange(object sender, DIsgGridEvents_RowColChangeEvent e)
+        {
+            if (OnRowColChange != null)
+                OnRowColChange(sender, e);
+        }
+
+        internal void RaiseOnSelChange(object sender, DIsgGridEvents_SelChangeEvent e)
+        {
+            if (OnSelChange != null)
+                OnSelChange(sender, e);
+        }
+
+        internal void RaiseOnFetchScrollTip(object sender, DIsgGridEvents_FetchScrollTipEvent e)
+        {
+            if (OnFetchScrollTip != null)
+                OnFetchScrollTip(sender, e);
+        }
+
+        internal void RaiseOnFetchCellTip(object sender, DIsgGridEvents_FetchCellTipEvent e)
+        {
+            if (OnFetchCellTip != null)
+                OnFetchCellTip(sender, e);
+        }
+
+        internal void RaiseOnFetchGroupHeaderStyle(object sender, DIsgGridEvents_FetchGroupHeaderStyleEvent e)
+        {
+            if (OnFetchGroupHeaderStyle != null)
+                OnFetchGroupHeaderStyle(sender, e);
+        }
+
+        internal void RaiseOnFetchGroupHeaderData(object sender, DIsgGridEvents_FetchGroupHeaderDataEvent e)
+        {
+            if (OnFetchGroupHeaderData != null)
+                OnFetchGroupHeaderData(sender, e);
+        }
+
+        internal void RaiseOnFetchGroupFooterStyle(object sender, DIsgGridEvents_FetchGroupFooterStyleEvent e)
+        {
+            if (OnFetchGroupFooterStyle != null)
+                OnFetchGroupFooterStyle(sender, e);
+        }
+
+        internal void RaiseOnFetchGroupFooterText(object sender, DIsgGridEvents_FetchGroupFooterTextEvent e)
+        {
+            if (OnFetchGroupFooterText != null)
+                OnFetchGroupFooterText(sender, e);
+        }
+
+        internal void RaiseOnAfterGroupExpand(object sender, DIsgGridEvents_AfterGroupExpandEvent e)
+        {
+            if (OnAfterGroupExpand != null)
+                OnAfterGroupExpand(sender, e);
+        }
+
+        internal void RaiseOnAfterGroupCollapse(object sender, DIsgGridEvents_AfterGroupCollapseEvent e)
+        {
+            if (OnAfterGroupCollapse != null)
+                OnAfterGroupCollapse(sender, e);
+        }
+
+        /// <summary>
+        /// Sort comparison callback. Handlers receive the control's event arguments as they are, so
+        /// whatever they set on e is what the control reads back after the call.
+        /// </summary>
+        internal void RaiseOnCompareCells(object sender, DIsgGridEvents_CompareCellsEvent e)
+        {
+            if (OnCompareCells != null)
+                OnCompareCells(sender, e);
+        }
+
+        internal void RaiseOnBeforeClickSort(object sender, DIsgGridEvents_BeforeClickSortEvent e)
+        {
+            if (OnBeforeClickSort != null)
+                OnBeforeClickSort(sender, e);
+        }
+
+        internal void RaiseOnAfterClickSort(object sender, DIsgGridEvents_AfterClickSortEvent e)
+        {
+            if (OnAfterClickSort != null)
+                OnAfterClickSort(sender, e);
+        }
+
+        internal void RaiseOnFetchColumnData(object sender, DIsgGridEvents_FetchColumnDataEvent e)
+        {
+            if (OnFetchColumnData != null)
+                OnFetchColumnData(sender, e);
+        }
+
+        internal void RaiseOnAfterScroll(object sender, DIsgGridEvents_AfterScrollEvent e)
+        {
+            if (OnAfterScroll != null)
+                OnAfterScroll(sender, e);
+        }
+
+        internal void RaiseOnDataSourceChanged(object sender, System.EventArgs e)
+        {
+            if (OnDataSourceChanged != null)
+                OnDataSourceChanged(sender, e);
+        }
+
+        internal void RaiseOnValueItemError(object sender, DIsgGridEvents_ValueItemErrorEvent e)
+        {
+            if (OnValueItemError != null)
+                OnValueItemError(sender, e);
+        }
+
+        /// <summary>
+        /// The drag and drop events run during OLEDrag and the control's own drag operations. They
+        /// are forwarded only when a handler is attached.
+        /// </summary>
+        internal void RaiseOnOLEStartDrag(object sender, DIsgGridEvents_OLEStartDragEvent e)
+        {
+            if (OnOLEStartDrag != null)
+                OnOLEStartDrag(sender, e);
+        }
+
+        internal void RaiseOnOLEGiveFeedback(object sender, DIsgGridEvents_OLEGiveFeedbackEvent e)
+        {
+            if (OnOLEGiveFeedback != null)
+                OnOLEGiveFeedback(sender, e);
+        }
+
+        internal void RaiseOnOLESetData(object sender, DIsgGridEvents_OLESetDataEvent e)
+        {
+            if (OnOLESetData != null)
+                OnOLESetData(sender, e);
+        }
+
+        internal void RaiseOnOLECompleteDrag(object sender, DIsgGridEvents_OLECompleteDragEvent e)
+        {
+            if (OnOLECompleteDrag != null)
+                OnOLECompleteDrag(sender, e);
+        }
+
+        internal void RaiseOnOLEDragOver(object sender, DIsgGridEvents_OLEDragOverEvent e)
+        {
+            if (OnOLEDragOver != null)
+                OnOLEDragOver(sender, e);
+        }
+    }
+}

@@ -1,0 +1,4 @@
+Partial Public Class SEQUELobject
+  Inherits System.MarshalByRefObject
+
+End Class

@@ -1,0 +1,7 @@
+Public Enum SplitButtonColorPickerType
+    ''' <summary>
+    ''' As the first member it is zero, so an unset value means SystemColors.
+    ''' </summary>
+    SystemColors
+    WebColors
+End Enum

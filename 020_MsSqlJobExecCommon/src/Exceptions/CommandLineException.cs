@@ -1,0 +1,13 @@
+namespace MsSqlJobExec.Common.Exceptions
+{
+    /// <summary>
+    /// Thrown for invalid command line options.
+    /// </summary>
+    public class CommandLineException : BaseSqlJobException
+    {
+        public CommandLineException(string msg)
+            : base(msg)
+        {
+        }
+    }
+}

@@ -1,0 +1,4 @@
+Partial Friend Class frmExplorer
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmExplorer
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Partial Class frmViewer
+    Inherits System.Windows.Forms.Form
+
+End Class
