@@ -1,0 +1,2 @@
+// Stands in for the IBM.Data.DB2.iSeries library.
+namespace IBM.Data.DB2.iSeries { }

@@ -1,0 +1,2 @@
+// Stands in for the PGMRX120Lib library.
+namespace PGMRX120Lib { }

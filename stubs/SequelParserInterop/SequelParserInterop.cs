@@ -1,0 +1,2 @@
+// Stands in for the SequelParserInterop library.
+namespace SequelParserInterop { }
