@@ -6,6 +6,7 @@ Imports System.IO
 Imports System.Runtime.InteropServices
 Imports SYNEZA.Common.Utilities.NativeMethods
 
+Namespace Global.SEQUEL.Common.Utilities
 Public NotInheritable Class Utility
   Private Const WM_SETREDRAW = &HB
   Public Const AppShowNormal As Short = 1
@@ -677,3 +678,4 @@ L0:
   End Function
 
 End Class
+End Namespace

@@ -52,7 +52,7 @@ namespace SEQUEL.WizardFramework
 
 		public event EventHandler WizardCancelled;
 
-		public event EventHandler WizardClosing;
+		public event FormClosingEventHandler WizardClosing;
 
 		public event EventHandler cmdCancelClick;
 

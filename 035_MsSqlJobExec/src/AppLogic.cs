@@ -64,7 +64,7 @@ namespace MsSqlJobExec
                 JobTrace("Finished Job Execution");
 
                 // Job run but failed - Job Server cannot be called
-                if (_jobCommand.JobInfo.LastRunResultValue == JobResult.JobFailed)
+                if (_jobCommand.JobInfo.LastRunResultValue == JobResult.Failed)
                     throw new JobFailedException(AppConsts.ErrInternalFailure);
 
             }

@@ -10,12 +10,10 @@ namespace SEQUEL_Timer
     [ClassInterface((short)ClassInterfaceType.None)]
     [ComSourceInterfaces(typeof(SEQUEL_Timer.__XTimer))]
     [TypeLibType((short)2)]
-    [ComImport]
-    public class XTimerClass : _XTimer, XTimer, __XTimer_Event
+    public partial class XTimerClass : _XTimer, XTimer, __XTimer_Event
     {
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x60030006)]
-        public virtual extern void RaiseTick();
+        public virtual void RaiseTick() { XTimer timer = this; Tick?.Invoke(ref timer); }
     }
 
     [TypeLibType((short)4240)]
@@ -38,7 +36,8 @@ namespace SEQUEL_Timer
         GetLibrariesA,
         GetAS400objectsA,
         GetFileMembersA,
-        RunObjectAction
+        RunObjectAction,
+        xFilter
     }
 
     [ComVisible(false)]
@@ -152,7 +151,7 @@ namespace SEQUEL_Timer
 
         public void Dispose()
         {
-            Finalize();
+            Release();
             System.GC.SuppressFinalize(this);
         }
 
@@ -182,5 +181,15 @@ namespace SEQUEL_Timer
         [DispId(0x60030006)]
         [MethodImpl(MethodImplOptions.InternalCall)]
         void RaiseTick();
+        [DispId(0x68030000)]
+        bool Enabled { get; set; }
+        [DispId(0x68030001)]
+        string Filter { get; set; }
+        [DispId(0x68030002)]
+        int EventTarget { get; set; }
+        [DispId(0x68030003)]
+        int Interval { get; set; }
+        [DispId(0x68030004)]
+        AsyncFunctions AsyncFunction { get; set; }
     }
 }

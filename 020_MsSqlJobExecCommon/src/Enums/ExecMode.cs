@@ -6,6 +6,7 @@ namespace MsSqlJobExec.Common.Enums
     public enum ExecMode
     {
         Run,
-        Cancel
+        Cancel,
+        JobStepCount
     }
 }

@@ -70,7 +70,7 @@ namespace MsSqlJobExec.Util
         {
             switch (firstChar)
             {
-                case CommandFlags.ExitCode:
+                case CommandFlags.eXitCode:
                     cmd.ExitCode = value;
                     break;
 
@@ -90,11 +90,11 @@ namespace MsSqlJobExec.Util
                     cmd.UserName = value;
                     break;
 
-                case CommandFlags.Password:
+                case CommandFlags.Pwd:
                     cmd.Password = value;
                     break;
 
-                case CommandFlags.TrustedConnection:
+                case CommandFlags.Trust:
                     cmd.TrustedConnection = true;
                     break;
 
@@ -102,11 +102,11 @@ namespace MsSqlJobExec.Util
                     cmd.ExecMode = ExecMode.JobStepCount;
                     break;
 
-                case CommandFlags.VerboseLogging:
+                case CommandFlags.Verbose:
                     cmd.VerboseLogging = true;
                     break;
 
-                case CommandFlags.PasswordEncrypted:
+                case CommandFlags.Encrypted:
                     cmd.PwdEncrypted = true;
                     break;
 
