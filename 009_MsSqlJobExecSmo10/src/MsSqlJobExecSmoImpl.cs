@@ -1,5 +1,5 @@
 using System;
-using System.Data.SqlClient;
+using Microsoft.Data.SqlClient;
 using System.Diagnostics;
 using System.Text;
 using System.Threading;
@@ -115,12 +115,12 @@ namespace MsSqlJobExec.Smo10
 				// fails.
 				UpdateJobInfoObject(_smoJob, jc.JobInfo);
 
-				if (jc.ExecMode == ExecMode.Start)
+				if (jc.ExecMode == ExecMode.Run)
 				{
 					Console.WriteLine(Lf + "Running job.");
 					Run(_smoJob);
 				}
-				else if (jc.ExecMode == ExecMode.Stop)
+				else if (jc.ExecMode == ExecMode.Cancel)
 				{
 					Console.WriteLine(Lf + "Stopping job.");
 					_smoJob.Stop(); /* Might be overkill */
@@ -498,22 +498,22 @@ namespace MsSqlJobExec.Smo10
 					return JobStatus.Executing;
 
 				case JobExecutionStatus.WaitingForWorkerThread:
-					return JobStatus.Succeeded;
+					return JobStatus.WaitingForWorkerThread;
 
 				case JobExecutionStatus.BetweenRetries:
-					return JobStatus.Inactive;
+					return JobStatus.BetweenRetries;
 
 				case JobExecutionStatus.Idle:
-					return JobStatus.Failed;
+					return JobStatus.Idle;
 
 				case JobExecutionStatus.Suspended:
 					return JobStatus.Idle;
 
 				case JobExecutionStatus.WaitingForStepToFinish:
-					return JobStatus.RetryingAfterFailure;
+					return JobStatus.WaitingForStepToFinish;
 
 				case JobExecutionStatus.PerformingCompletionAction:
-					return JobStatus.WaitingForThread;
+					return JobStatus.PerformingCompletionActions;
 
 				default:
 					throw new ProgrammingException(AppConsts.ErrUnknownJobExecutionStatus);

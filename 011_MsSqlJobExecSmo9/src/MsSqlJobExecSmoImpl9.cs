@@ -1,5 +1,5 @@
 using System;
-using System.Data.SqlClient;
+using Microsoft.Data.SqlClient;
 using System.Text;
 using Microsoft.SqlServer.Management.Common;
 using Microsoft.SqlServer.Management.Smo;
@@ -134,7 +134,7 @@ namespace MsSqlJobExec.Smo9
 					Console.WriteLine(Lf + "Running job.");
 					Run(_smoJob);
 				}
-				else if (jc.ExecMode == ExecMode.Stop)
+				else if (jc.ExecMode == ExecMode.Cancel)
 				{
 					Console.WriteLine(Lf + "Stopping job.");
 					_smoJob.Stop();
@@ -172,7 +172,7 @@ namespace MsSqlJobExec.Smo9
         private static void UpdateJobInfoObject(Job job, JobInfo ji)
         {
             // Set before the retry loop, so the API type is recorded even if every attempt fails.
-            ji.ApiType = SupportedApi.Sql90;
+            ji.ApiType = SupportedApi.Smo09;
             bool updateJob = false;
             int loopcnt = 0;
             // Makes up to 6 attempts. After each failure it sleeps one polling interval, including
@@ -430,15 +430,15 @@ namespace MsSqlJobExec.Smo9
             switch (lastRunOutcome)
             {
                 case CompletionResult.Cancelled:
-                    return JobResult.Canceled;
+                    return JobResult.Cancelled;
                 case CompletionResult.Failed:
                     return JobResult.Failed;
                 case CompletionResult.Retry:
-                    return JobResult.Inprogress;
+                    return JobResult.Retry;
                 case CompletionResult.Succeeded:
                     return JobResult.Succeeded;
                 case CompletionResult.InProgress:
-                    return JobResult.Suspended;
+                    return JobResult.InProgress;
                 case CompletionResult.Unknown:
                     return JobResult.Unknown;
                 default:
@@ -462,11 +462,11 @@ namespace MsSqlJobExec.Smo9
                 case JobExecutionStatus.Idle:
                     return JobStatus.Idle;
                 case JobExecutionStatus.WaitingForStepToFinish:
-                    return JobStatus.Inactive;
-                case JobExecutionStatus.PerformingCompletionActions:
+                    return JobStatus.WaitingForStepToFinish;
+                case JobExecutionStatus.PerformingCompletionAction:
                     return JobStatus.PerformingCompletionActions;
                 case JobExecutionStatus.BetweenRetries:
-                    return JobStatus.Retrying;
+                    return JobStatus.BetweenRetries;
                 case JobExecutionStatus.Suspended:
                     return JobStatus.Suspended;
                 case JobExecutionStatus.WaitingForWorkerThread:

@@ -97,7 +97,7 @@ namespace MsSqlJobExec.Dmo
                 Run(_dmoJob);
             }
             // Otherwise if we are to stop the job then stop it.
-            else if (jc.ExecMode == ExecMode.Stop)
+            else if (jc.ExecMode == ExecMode.Cancel)
             {
                 Console.WriteLine(Lf + "Stopping job.");
                 // In Stop mode there is no waiting; the completion snapshot is taken right after
@@ -126,7 +126,7 @@ namespace MsSqlJobExec.Dmo
 
         private static void UpdateJobInfoObject(SQLDMO.Job job, JobInfo ji)
         {
-            ji.ApiType = SupportedApi.DataObjectModel;
+            ji.ApiType = SupportedApi.Dmo;
 
             // In cases when we have monitoring apps attached and heavy load, we fail from time to time
             // to retrieve a job refresh. So we retry a few times to get the job refresh since those are now
@@ -376,23 +376,23 @@ namespace MsSqlJobExec.Dmo
         }
 
         /// <summary>
-        /// Maps the server's last-run outcome to the runner's result; an in-progress outcome is
-        /// reported as a warning. Any outcome value not listed throws.
+        /// Maps the server's last-run outcome to the runner's result. Any outcome value not
+        /// listed throws.
         /// </summary>
         private static JobResult GetLastOutcomeStatus(SQLDMO.SQLDMO_JOBOUTCOME_TYPE lastRunOutcome)
         {
             switch (lastRunOutcome)
             {
                 case SQLDMO.SQLDMO_JOBOUTCOME_TYPE.SQLDMOJobOutcome_Failed:
-                    return JobResult.Error;
+                    return JobResult.Failed;
                 case SQLDMO.SQLDMO_JOBOUTCOME_TYPE.SQLDMOJobOutcome_Succeeded:
-                    return JobResult.Good;
+                    return JobResult.Succeeded;
                 case SQLDMO.SQLDMO_JOBOUTCOME_TYPE.SQLDMOJobOutcome_Cancelled:
-                    return JobResult.Canceled;
+                    return JobResult.Cancelled;
                 case SQLDMO.SQLDMO_JOBOUTCOME_TYPE.SQLDMOJobOutcome_InProgress:
-                    return JobResult.Warning;
+                    return JobResult.InProgress;
                 case SQLDMO.SQLDMO_JOBOUTCOME_TYPE.SQLDMOJobOutcome_Unknown:
-                    return JobResult.NoDataAvail;
+                    return JobResult.Unknown;
                 default:
                     throw new ProgrammingException(AppConsts.ErrUnknownJobOutcome);
             }
@@ -407,21 +407,21 @@ namespace MsSqlJobExec.Dmo
             switch (status)
             {
                 case SQLDMO.SQLDMO_JOBEXECUTION_STATUS.SQLDMOJobExecution_Unknown:
-                    return JobStatus.ExecutingStep;
+                    return JobStatus.Unknown;
                 case SQLDMO.SQLDMO_JOBEXECUTION_STATUS.SQLDMOJobExecution_Executing:
-                    return JobStatus.InProgress;
+                    return JobStatus.Executing;
                 case SQLDMO.SQLDMO_JOBEXECUTION_STATUS.SQLDMOJobExecution_WaitingForWorkerThread:
-                    return JobStatus.NotIdle;
+                    return JobStatus.WaitingForWorkerThread;
                 case SQLDMO.SQLDMO_JOBEXECUTION_STATUS.SQLDMOJobExecution_BetweenRetries:
                     return JobStatus.Suspended;
                 case SQLDMO.SQLDMO_JOBEXECUTION_STATUS.SQLDMOJobExecution_Idle:
-                    return JobStatus.FatalError;
+                    return JobStatus.Idle;
                 case SQLDMO.SQLDMO_JOBEXECUTION_STATUS.SQLDMOJobExecution_Suspended:
-                    return JobStatus.PerformingActions;
+                    return JobStatus.Suspended;
                 case SQLDMO.SQLDMO_JOBEXECUTION_STATUS.SQLDMOJobExecution_WaitingForStepToFinish:
-                    return JobStatus.WaitingForStep;
+                    return JobStatus.WaitingForStepToFinish;
                 case SQLDMO.SQLDMO_JOBEXECUTION_STATUS.SQLDMOJobExecution_PerformingCompletionActions:
-                    return JobStatus.WaitingForThread;
+                    return JobStatus.PerformingCompletionActions;
 
                 default:
                     throw new ProgrammingException(AppConsts.ErrUnknownJobExecutionStatus);
