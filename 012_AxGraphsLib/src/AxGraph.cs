@@ -18,7 +18,7 @@ namespace AxGraphsLib
 	[DesignTimeVisible(true)]
 	[DefaultEvent("HotHit")]
 	[AxHost.ClsidAttribute("{827e9f50-96a4-11cf-823e-000021570103}")]
-	public class AxGraph : AxHost
+	public class AxGraph : AxHostStandIn.AxHost
 	{
         /// <summary>
         /// AxHost creates the ActiveX control from this class id string. The string has no braces,
@@ -45,7 +45,7 @@ namespace AxGraphsLib
         /// Holds the connection point subscription so DetachSink can end it. It is null when
         /// CreateSink never ran or its constructor threw.
         /// </summary>
-        private AxHost.ConnectionPointCookie cookie;
+        private ConnectionPointCookie cookie;
 
         #region AxHost Overrides
         
@@ -62,7 +62,7 @@ namespace AxGraphsLib
                 this.eventMulticaster = new AxGraphEventMulticaster(this);
                 // The sink is bound to the _DGraphEvents source interface. The multicaster must
                 // implement that interface, or the connection point refuses it.
-                this.cookie = new AxHost.ConnectionPointCookie(this.ocx, this.eventMulticaster, typeof(GraphsLib._DGraphEvents));
+                this.cookie = new ConnectionPointCookie(this.ocx, this.eventMulticaster, typeof(GraphsLib._DGraphEvents));
             } 
             catch (System.Exception ) 
             {
@@ -616,6 +616,52 @@ namespace AxGraphsLib
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("set_EBarXPosPlus", AxHost.ActiveXInvokeKind.MethodInvoke);
             ocx.set_EBarXPosPlus(index, param0);
+        }
+
+        /// <summary>
+        /// The indexed properties a Visual Basic caller writes as Graph1.Label(i) = x: each returns
+        /// an AxGraphIndexedProperty whose default member goes to the get_/set_ pair above.
+        /// </summary>
+        [Browsable(false)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public AxGraphIndexedProperty<System.Int32> PrintInfo
+        {
+            get { return new AxGraphIndexedProperty<System.Int32>(get_PrintInfo, set_PrintInfo); }
+        }
+
+        [Browsable(false)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public AxGraphIndexedProperty<System.String> Legend
+        {
+            get { return new AxGraphIndexedProperty<System.String>(get_Legend, set_Legend); }
+        }
+
+        [Browsable(false)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public AxGraphIndexedProperty<System.String> Label
+        {
+            get { return new AxGraphIndexedProperty<System.String>(get_Label, set_Label); }
+        }
+
+        [Browsable(false)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public AxGraphIndexedProperty<System.Int16> FSize
+        {
+            get { return new AxGraphIndexedProperty<System.Int16>(get_FSize, set_FSize); }
+        }
+
+        [Browsable(false)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public AxGraphIndexedProperty<System.Single> Data
+        {
+            get { return new AxGraphIndexedProperty<System.Single>(get_Data, set_Data); }
+        }
+
+        [Browsable(false)]
+        [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
+        public AxGraphIndexedProperty<System.Single> OverlayData
+        {
+            get { return new AxGraphIndexedProperty<System.Single>(get_OverlayData, set_OverlayData); }
         }
     
     #region "_DGraph"
@@ -2282,7 +2328,7 @@ namespace AxGraphsLib
 					throw new AxHost.InvalidActiveXStateException("Picture", AxHost.ActiveXInvokeKind.PropertyGet);
 				// GetPictureFromIPicture returns a new Image on each read, so callers own and
 				// should dispose what they get back.
-				return AxHost.GetPictureFromIPicture(ocx.Picture);
+				return GetPictureFromIPicture(ocx.Picture);
 			}
 
 			set
@@ -2291,7 +2337,7 @@ namespace AxGraphsLib
 					throw new AxHost.InvalidActiveXStateException("Picture", AxHost.ActiveXInvokeKind.PropertySet);
 				// The conversion result is cast to IPictureDisp because the control's property is
 				// typed that way. A null Image produces a null picture.
-				ocx.Picture = (stdole.IPictureDisp)AxHost.GetIPictureFromPicture(value);
+				ocx.Picture = (stdole.IPictureDisp)GetIPictureFromPicture(value);
 			}
 		}
 		

@@ -310,6 +310,80 @@ namespace AxGraphsLib
     }
 
     /// <summary>
+    /// The mouse events carry the button and shift state and the pixel position as the control
+    /// reports them; the sink copies nothing back.
+    /// </summary>
+    public class _DGraphEvents_MouseDownEvent
+    {
+        public short button;
+        public short shift;
+        public int x;
+        public int y;
+
+        public _DGraphEvents_MouseDownEvent(short button, short shift, int x, int y)
+        {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+
+    public class _DGraphEvents_MouseMoveEvent
+    {
+        public short button;
+        public short shift;
+        public int x;
+        public int y;
+
+        public _DGraphEvents_MouseMoveEvent(short button, short shift, int x, int y)
+        {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+
+    public class _DGraphEvents_MouseUpEvent
+    {
+        public short button;
+        public short shift;
+        public int x;
+        public int y;
+
+        public _DGraphEvents_MouseUpEvent(short button, short shift, int x, int y)
+        {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+
+    /// <summary>
+    /// One indexed property of the control: its default member Item(index) reads and writes
+    /// through the wrapper, so the control checks the index as it does for get_X and set_X.
+    /// </summary>
+    public class AxGraphIndexedProperty<T>
+    {
+        private readonly Func<short, T> getter;
+        private readonly Action<short, T> setter;
+
+        internal AxGraphIndexedProperty(Func<short, T> getter, Action<short, T> setter)
+        {
+            this.getter = getter;
+            this.setter = setter;
+        }
+
+        public T this[short index]
+        {
+            get { return getter(index); }
+            set { setter(index, value); }
+        }
+    }
+
+    /// <summary>
     /// Each delegate takes the owning AxGraph as sender and the mutable event object as e, so
     /// handlers change the values by assigning to e's fields.
     /// </summary>

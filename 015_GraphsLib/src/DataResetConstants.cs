@@ -36,7 +36,9 @@ public enum DataResetConstants {
 	graphOverlayXPosData = 23,
 	graphOverlayExtraData = 24,
 	graphTrendSets = 25,
-	graphOverlayTrendSets = 26
+	graphOverlayTrendSets = 26,
+	gsrSaveDataImmed = 27,
+	gsrRestoreDataImmed = 28
 
 }
 

@@ -367,6 +367,574 @@ namespace GraphsLib {
         [SpecialName]
         [DispId(205)]
         void set_FSizeEx(short Index, short p1);
+        
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        [SpecialName]
+        [DispId(157)]
+        short get_Color(short Index);
+        
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        [SpecialName]
+        [DispId(157)]
+        void set_Color(short Index, short p1);
+        
+        /// <summary>
+        /// The scalar properties below are reached by DispId alone, like the indexed pairs above;
+        /// the negative ids -514, -515 and -504 are the standard ids for Enabled, hWnd and
+        /// BorderStyle.
+        /// </summary>
+        [DispId(-514)]
+        bool Enabled { get; set; }
+        
+        [DispId(-515)]
+        int hWnd { get; set; }
+        
+        [DispId(-504)]
+        short BorderStyle { get; set; }
+        
+        [DispId(2)]
+        AutoIncConstants AutoInc { get; set; }
+        
+        [DispId(3)]
+        string Backdrop { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(4)]
+        BackdropStyleConstants BackdropStyle { get; set; }
+        
+        [DispId(5)]
+        short Background { get; set; }
+        
+        [DispId(6)]
+        BackgroundStyleConstants BackgroundStyle { get; set; }
+        
+        [DispId(7)]
+        BackgroundUseConstants BackgroundUse { get; set; }
+        
+        [DispId(8)]
+        string BottomTitle { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(9)]
+        short CageEdgeColor { get; set; }
+        
+        [DispId(10)]
+        CageFlipConstants CageFlip { get; set; }
+        
+        [DispId(11)]
+        CageStyleConstants CageStyle { get; set; }
+        
+        [DispId(12)]
+        short CageWallColor { get; set; }
+        
+        [DispId(13)]
+        object ColorData { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(14)]
+        string CtlVersion { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(15)]
+        short CurveOrder { get; set; }
+        
+        [DispId(16)]
+        short CurveSteps { get; set; }
+        
+        [DispId(17)]
+        CurveTypeConstants CurveType { get; set; }
+        
+        [DispId(18)]
+        DataLabelsConstants DataLabels { get; set; }
+        
+        [DispId(19)]
+        object DataLabelText { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(20)]
+        DataResetConstants DataReset { get; set; }
+        
+        [DispId(21)]
+        DrawModeConstants DrawMode { get; set; }
+        
+        [DispId(22)]
+        DrawStyleConstants DrawStyle { get; set; }
+        
+        [DispId(23)]
+        object EBarGraphDataMinus { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(24)]
+        object EBarGraphDataPlus { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(25)]
+        EBarSourceConstants EBarSource { get; set; }
+        
+        [DispId(26)]
+        EBarStyleConstants EBarStyle { get; set; }
+        
+        [DispId(27)]
+        EBarUseConstants EBarUse { get; set; }
+        
+        [DispId(28)]
+        float EBarValue { get; set; }
+        
+        [DispId(29)]
+        object EBarXPosDataMinus { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(30)]
+        object EBarXPosDataPlus { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(31)]
+        short Elevation { get; set; }
+        
+        [DispId(32)]
+        object ExtraData { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(33)]
+        short FontFamily { get; set; }
+        
+        [DispId(34)]
+        string FontName { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(35)]
+        short FontSize { get; set; }
+        
+        [DispId(36)]
+        FontStyleConstants FontStyle { get; set; }
+        
+        [DispId(37)]
+        FontUseConstants FontUse { get; set; }
+        
+        [DispId(38)]
+        short Foreground { get; set; }
+        
+        [DispId(39)]
+        ForegroundUseConstants ForegroundUse { get; set; }
+        
+        [DispId(40)]
+        string GraphCaption { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(41)]
+        object GraphData { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(42)]
+        short GraphStyle { get; set; }
+        
+        [DispId(43)]
+        string GraphTitle { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(44)]
+        GraphTypeConstants GraphType { get; set; }
+        
+        [DispId(45)]
+        GridLineStyleConstants GridLineStyle { get; set; }
+        
+        [DispId(46)]
+        GridStyleConstants GridStyle { get; set; }
+        
+        [DispId(47)]
+        string HelpFile { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(48)]
+        HotConstants Hot { get; set; }
+        
+        [DispId(49)]
+        short HotButton { get; set; }
+        
+        [DispId(50)]
+        int HWin { get; set; }
+        
+        [DispId(51)]
+        string ImageFile { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(52)]
+        IndexStyleConstants IndexStyle { get; set; }
+        
+        [DispId(53)]
+        short LabelEvery { get; set; }
+        
+        [DispId(54)]
+        LabelsConstants Labels { get; set; }
+        
+        [DispId(55)]
+        LabelStyleConstants LabelStyle { get; set; }
+        
+        [DispId(56)]
+        object LabelText { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(57)]
+        string LeftTitle { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(58)]
+        LeftTitleStyleConstants LeftTitleStyle { get; set; }
+        
+        [DispId(59)]
+        LegendPosConstants LegendPos { get; set; }
+        
+        [DispId(60)]
+        short LegendSize { get; set; }
+        
+        [DispId(61)]
+        LegendStyleConstants LegendStyle { get; set; }
+        
+        [DispId(62)]
+        object LegendText { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(63)]
+        LineStatsConstants LineStats { get; set; }
+        
+        [DispId(64)]
+        MousePointerConstants MousePointer { get; set; }
+        
+        [DispId(65)]
+        short NMView { get; set; }
+        
+        [DispId(66)]
+        short NumPoints { get; set; }
+        
+        [DispId(67)]
+        short NumSets { get; set; }
+        
+        [DispId(68)]
+        short NView { get; set; }
+        
+        [DispId(69)]
+        short NWin { get; set; }
+        
+        [DispId(70)]
+        short OverlayColor { get; set; }
+        
+        [DispId(71)]
+        OverlayGraphConstants OverlayGraph { get; set; }
+        
+        [DispId(72)]
+        object OverlayGraphData { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(73)]
+        OverlayGraphStyleConstants OverlayGraphStyle { get; set; }
+        
+        [DispId(74)]
+        OverlayGraphTypeConstants OverlayGraphType { get; set; }
+        
+        [DispId(75)]
+        short OverlayPattern { get; set; }
+        
+        [DispId(76)]
+        OverlayPatternedLinesConstants OverlayPatternedLines { get; set; }
+        
+        [DispId(77)]
+        OverlaySymbolConstants OverlaySymbol { get; set; }
+        
+        [DispId(78)]
+        OverlayThickLinesConstants OverlayThickLines { get; set; }
+        
+        [DispId(79)]
+        PaletteConstants Palette { get; set; }
+        
+        [DispId(80)]
+        object PatternData { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(81)]
+        PatternedLinesConstants PatternedLines { get; set; }
+        
+        [DispId(82)]
+        short Perspective { get; set; }
+        
+        [DispId(83)]
+        stdole.IPictureDisp Picture { get; set; }
+        
+        [DispId(84)]
+        PrintStyleConstants PrintStyle { get; set; }
+        
+        [DispId(85)]
+        string PropertyCaption { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(86)]
+        PropertyPagesConstants PropertyPages { get; set; }
+        
+        [DispId(87)]
+        string QuickData { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(0)]
+        string _QuickData { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(88)]
+        RandomDataConstants RandomData { get; set; }
+        
+        [DispId(89)]
+        string RightTitle { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(90)]
+        RightTitleStyleConstants RightTitleStyle { get; set; }
+        
+        [DispId(91)]
+        short Rotation { get; set; }
+        
+        [DispId(92)]
+        SDKMouseConstants SDKMouse { get; set; }
+        
+        [DispId(93)]
+        SDKPaintConstants SDKPaint { get; set; }
+        
+        [DispId(94)]
+        SeeThruConstants SeeThru { get; set; }
+        
+        [DispId(1)]
+        bool StackedTabs { get; set; }
+        
+        [DispId(95)]
+        short SurfaceColorMax { get; set; }
+        
+        [DispId(96)]
+        short SurfaceColorMin { get; set; }
+        
+        [DispId(97)]
+        short SurfaceWallColor { get; set; }
+        
+        [DispId(98)]
+        object SymbolData { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(99)]
+        short SymbolSize { get; set; }
+        
+        [DispId(100)]
+        ThickLinesConstants ThickLines { get; set; }
+        
+        [DispId(101)]
+        short ThisPoint { get; set; }
+        
+        [DispId(102)]
+        short ThisSet { get; set; }
+        
+        [DispId(103)]
+        short TickEvery { get; set; }
+        
+        [DispId(104)]
+        TicksConstants Ticks { get; set; }
+        
+        [DispId(105)]
+        ToolbarConstants Toolbar { get; set; }
+        
+        [DispId(106)]
+        ToolStatConstants ToolStat { get; set; }
+        
+        [DispId(107)]
+        True3DConstants True3D { get; set; }
+        
+        [DispId(108)]
+        short True3DDepth { get; set; }
+        
+        [DispId(109)]
+        short True3DXGap { get; set; }
+        
+        [DispId(110)]
+        short True3DZGap { get; set; }
+        
+        [DispId(111)]
+        float XAxisMax { get; set; }
+        
+        [DispId(112)]
+        float XAxisMin { get; set; }
+        
+        [DispId(113)]
+        short XAxisMinorTicks { get; set; }
+        
+        [DispId(114)]
+        XAxisPosConstants XAxisPos { get; set; }
+        
+        [DispId(115)]
+        XAxisStyleConstants XAxisStyle { get; set; }
+        
+        [DispId(116)]
+        short XAxisTicks { get; set; }
+        
+        [DispId(117)]
+        object XPosData { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(118)]
+        float YAxisMax { get; set; }
+        
+        [DispId(119)]
+        float YAxisMin { get; set; }
+        
+        [DispId(120)]
+        short YAxisMinorTicks { get; set; }
+        
+        [DispId(121)]
+        YAxisPosConstants YAxisPos { get; set; }
+        
+        [DispId(122)]
+        YAxisStyleConstants YAxisStyle { get; set; }
+        
+        [DispId(123)]
+        short YAxisTicks { get; set; }
+        
+        [DispId(124)]
+        YAxisUseConstants YAxisUse { get; set; }
+        
+        [DispId(125)]
+        object YLabelText { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(126)]
+        float ZAxisMax { get; set; }
+        
+        [DispId(127)]
+        float ZAxisMin { get; set; }
+        
+        [DispId(128)]
+        ZAxisStyleConstants ZAxisStyle { get; set; }
+        
+        [DispId(129)]
+        short ZAxisTicks { get; set; }
+        
+        [DispId(130)]
+        object ZLabelText { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(131)]
+        object ZPosData { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(132)]
+        string DataFields { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(133)]
+        ICursor DataSource { get; set; }
+        
+        [DispId(134)]
+        string GraphFile { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(135)]
+        string GraphName { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(136)]
+        string LabelField { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(137)]
+        string LegendField { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(138)]
+        short Bar2DGap { get; set; }
+        
+        [DispId(139)]
+        ClipGraphConstants ClipGraph { get; set; }
+        
+        [DispId(140)]
+        string DataLabelFormat { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(141)]
+        string LabelXFormat { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(142)]
+        string LabelYFormat { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(143)]
+        string LabelZFormat { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(144)]
+        short LimitFillPattern { get; set; }
+        
+        [DispId(145)]
+        string LimitHighLabel { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(146)]
+        float LimitHighValue { get; set; }
+        
+        [DispId(147)]
+        short LimitLinePattern { get; set; }
+        
+        [DispId(148)]
+        LimitLinesConstants LimitLines { get; set; }
+        
+        [DispId(149)]
+        string LimitLowLabel { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(150)]
+        float LimitLowValue { get; set; }
+        
+        [DispId(151)]
+        short NewLineChar { get; set; }
+        
+        [DispId(152)]
+        short RangeMax { get; set; }
+        
+        [DispId(153)]
+        short RangeMin { get; set; }
+        
+        [DispId(154)]
+        SmartLabelsConstants SmartLabels { get; set; }
+        
+        [DispId(155)]
+        MissingDataConstants MissingData { get; set; }
+        
+        [DispId(156)]
+        object ISVDataSource { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(181)]
+        string LabelXDateInc { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(182)]
+        string LabelXDateStart { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(183)]
+        LabelXTypeConstants LabelXType { get; set; }
+        
+        [DispId(184)]
+        string MapFile { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(185)]
+        MapFormatConstants MapFormat { get; set; }
+        
+        [DispId(186)]
+        string MapName { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(187)]
+        object MapRefStrings { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(188)]
+        MissingLineModeConstants MissingLineMode { get; set; }
+        
+        [DispId(189)]
+        object OverlayExtraData { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(190)]
+        short OverlayTrendSets { get; set; }
+        
+        [DispId(191)]
+        object OverlayXPosData { [return: MarshalAs(UnmanagedType.Struct)] get; [param: MarshalAs(UnmanagedType.Struct)] set; }
+        
+        [DispId(192)]
+        TickStyleConstants TickStyle { get; set; }
+        
+        [DispId(193)]
+        short TrendSets { get; set; }
+        
+        [DispId(194)]
+        string XPosFields { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(201)]
+        short EnhancedFontBehavior { get; set; }
+        
+        [DispId(202)]
+        short FontSizeEx { get; set; }
+        
+        [DispId(203)]
+        short ImageFileCompression { get; set; }
+        
+        [DispId(206)]
+        string ADODataSource { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(207)]
+        string ADODataTable { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(208)]
+        string ADOWhereClause { [return: MarshalAs(UnmanagedType.BStr)] get; [param: MarshalAs(UnmanagedType.BStr)] set; }
+        
+        [DispId(209)]
+        short BarGradients { get; set; }
+        
+        [DispId(210)]
+        short GanttGradients { get; set; }
+    }
+    
+    /// <summary>
+    /// The data cursor a bound graph reads its values from (the DataSource property). No member of
+    /// it is called here.
+    /// </summary>
+    public interface ICursor {
     }
     
     /// <summary>

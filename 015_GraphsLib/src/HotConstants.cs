@@ -9,8 +9,8 @@ namespace GraphsLib {
 
 public enum HotConstants {
 
-	graphOff = 0,
-	graphOn = 1
+	gphNotHot = 0,
+	gphHotHouse = 1
 
 }
 

@@ -12,7 +12,8 @@ public enum LabelsConstants {
 	graphOff = 0,
 	graphOn = 1,
 	graphXLabelsOnly = 2,
-	graphYLabelsOnly = 3
+	graphYLabelsOnly = 3,
+	gslOrthogonal = 4
 
 }
 

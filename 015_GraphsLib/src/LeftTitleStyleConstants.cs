@@ -11,7 +11,8 @@ public enum LeftTitleStyleConstants {
 
 	graphHorizontal = 0,
 	graphVerticalUp = 1,
-	graphVerticalDown = 2
+	graphVerticalDown = 2,
+	gslBottom = 3
 }
 
 } // namespace GraphsLib

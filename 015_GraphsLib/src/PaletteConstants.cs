@@ -22,7 +22,8 @@ public enum PaletteConstants {
 	graphBluescale128 = 9,
 	graphCyanscale128 = 10,
 	graphMagentascale128 = 11,
-	graphYellowscale128 = 12
+	graphYellowscale128 = 12,
+	gscMedium = 13
 
 }
 

@@ -9,8 +9,8 @@ namespace GraphsLib {
 
 public enum PrintStyleConstants {
 
-	graphMonochrome = 0,
-	graphColor = 1,
+	gphMonochrome = 0,
+	gphColor = 1,
 	graphMonochromeWithBorder = 2,
 	graphColorWithBorder = 3
 

@@ -9,7 +9,7 @@ namespace GraphsLib {
 
 public enum RandomDataConstants {
 
-	graphOff = 0,
+	gphOff = 0,
 	graphOn = 1
 
 }

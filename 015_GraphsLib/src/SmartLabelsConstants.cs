@@ -10,7 +10,7 @@ namespace GraphsLib {
 public enum SmartLabelsConstants {
 
 	graphOff = 0,
-	graphOn = 1
+	gsmDrawLabels = 1
 
 }
 

@@ -9,9 +9,9 @@ namespace GraphsLib {
 
 public enum ToolbarConstants {
 
-	graphOff = 0,
+	gspToolbarNone = 0,
 	graphDesignTime = 1,
-	graphRunTime = 2,
+	gspToolbar3D = 2,
 	graphDesignTime_RunTime = 3
 
 }

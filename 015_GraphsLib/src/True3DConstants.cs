@@ -11,7 +11,8 @@ public enum True3DConstants {
 
 	graphOff = 0,
 	graphOn = 1,
-	graphIsometric = 2
+	graphIsometric = 2,
+	gsxRect3D = 3
 
 }
 

@@ -277,6 +277,84 @@ namespace AxDynamiCubeLib
     }
 
     /// <summary>
+    ///IDCubeEvents_ErrorEvent
+    /// </summary>
+    
+    public class IDCubeEvents_ErrorEvent {
+        public short number;
+        public DynamiCubeLib.ReturnString description;
+        public int scode;
+        public string source;
+        public string helpFile;
+        public int helpContext;
+        public DynamiCubeLib.ReturnBool cancelDisplay;
+        public IDCubeEvents_ErrorEvent(short number, DynamiCubeLib.ReturnString description, int scode, string source, string helpFile, int helpContext, DynamiCubeLib.ReturnBool cancelDisplay)
+        {
+            this.number = number;
+            this.description = description;
+            this.scode = scode;
+            this.source = source;
+            this.helpFile = helpFile;
+            this.helpContext = helpContext;
+            this.cancelDisplay = cancelDisplay;
+        }
+    }
+
+    /// <summary>
+    ///IDCubeEvents_MouseDownEvent
+    /// </summary>
+    
+    public class IDCubeEvents_MouseDownEvent {
+        public short button;
+        public short shift;
+        public int x;
+        public int y;
+        public IDCubeEvents_MouseDownEvent(short button, short shift, int x, int y)
+        {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+
+    /// <summary>
+    ///IDCubeEvents_MouseMoveEvent
+    /// </summary>
+    
+    public class IDCubeEvents_MouseMoveEvent {
+        public short button;
+        public short shift;
+        public int x;
+        public int y;
+        public IDCubeEvents_MouseMoveEvent(short button, short shift, int x, int y)
+        {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+
+    /// <summary>
+    ///IDCubeEvents_MouseUpEvent
+    /// </summary>
+    
+    public class IDCubeEvents_MouseUpEvent {
+        public short button;
+        public short shift;
+        public int x;
+        public int y;
+        public IDCubeEvents_MouseUpEvent(short button, short shift, int x, int y)
+        {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+
+    /// <summary>
     ///Represents the method that will handle the BeforeQuery event of a AxDCube.
     /// </summary>
     public delegate void IDCubeEvents_BeforeQueryEventHandler(object sender, IDCubeEvents_BeforeQueryEvent e);
