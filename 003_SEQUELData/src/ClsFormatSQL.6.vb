@@ -10,8 +10,6 @@ Imports System.Math
 Imports Sequel.JSON
 
 Partial Friend Class ClsFormatSQL
-    Dim curnode As Integer
-    Dim parser As ParserTree
 
 #End Region
 
@@ -480,10 +478,6 @@ Partial Friend Class ClsFormatSQL
 
 #Region "Dont Cares"
 
-    Private clauseArr() As clauseDef
-    Private curClause As Short
-    Private curErrorOffset As Short
-    Private expMsg() As String
     ''' <summary>
     ''' Appends one message to expMsg as "E", start, length, text, then two empty tab fields. The
     ''' new slot is always UBound + 1, so slot 0 is never filled here and saveClauseErrors reads

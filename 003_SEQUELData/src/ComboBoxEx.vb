@@ -118,7 +118,7 @@ Friend Class ComboBoxEx
 
 	End Sub
 
-	Default Public ReadOnly Property ItemByKey(ByVal key As String) As ComboBoxExItem
+	Default Public ReadOnly Property Item(ByVal key As String) As ComboBoxExItem
 		Get
 			' *** Retrieves the first item in the ComboBoxEx collection matching
 			'     the key passed.

@@ -8,7 +8,12 @@ Imports System.Windows.Forms
 ''' the functions that used the parser in Common Utilities are replaced with placeholder functions 
 ''' that allow the Sequel Parser to  implement the interface that provides the real functionality.
 Public Interface IFormatSql
-    ReadOnly Property IsClauseEmpty(ByVal i As Short) As Boolean
+    Default ReadOnly Property Item(ByVal i As Short) As Boolean
+    ReadOnly Property GetClause(ByVal i As Short) As String
+    ReadOnly Property GetClauseArray(ByVal i As Short) As String()
+    ReadOnly Property GetRemarksArray(ByVal i As Short) As String()
+    ReadOnly Property GetClauseErrors(ByVal i As Short) As String()
+    WriteOnly Property ObjectNaming() As SEQUELobject.ObjectNamingEnum
 
     ''' <summary>
     ''' sqlStmt, rtb, indent and HideComments are all ByRef, so an implementation may change the

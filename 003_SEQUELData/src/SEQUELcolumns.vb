@@ -63,7 +63,7 @@ Public Class SEQUELcolumns
     ''' Nth visible column. A name ignores IncludeHidden. An empty collection, an out-of-range
     ''' position or a missing name gives Nothing.
     ''' </summary>
-    Public ReadOnly Property Item(ByVal vntIndexKey As Object, Optional ByVal IncludeHidden As Boolean = False) As SEQUELcolumn
+    Default Public ReadOnly Property Item(ByVal vntIndexKey As Object, Optional ByVal IncludeHidden As Boolean = False) As SEQUELcolumn
         Get
             Dim S As Short
             Dim cnt As Integer

@@ -47,17 +47,6 @@ Partial Public Class SEQUELconnection
     End Class
 
 
-    Public Structure HostStruct
-        Public Server As String
-        Public ServerType As String
-        Public ConnectStr As String
-
-        Sub New(ByVal _server As String, ByVal _serverType As String, ByVal _connectStr As String)
-            Me.Server = _server
-            Me.ServerType = _serverType
-            Me.ConnectStr = _connectStr
-        End Sub
-    End Structure
 #End Region
 
 #Region " Functions "

@@ -50,6 +50,14 @@ Partial Public Class SEQUELconnection
         GetFileFieldsBatchA
         GetSchemasBatchA
         GettablesBatchA
+        ' Object functions run by SEQUELobject: the run actions keep their ObjectActionEnum values,
+        ' the others those of its former timer actions.
+        RunObject = SEQUELobject.ObjectActionEnum.RunObject
+        PCSave = SEQUELobject.ObjectActionEnum.PCSave
+        PCSaveExcelAddIn = SEQUELobject.ObjectActionEnum.PCSaveExcelAddIn
+        SetClause = 10
+        LoadReportDB = 11
+        INSRT = 12
     End Enum
 
     ''' <summary>

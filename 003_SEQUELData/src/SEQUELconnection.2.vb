@@ -213,6 +213,7 @@ Partial Public Class SEQUELconnection
     ''' </example>
     Public ReadOnly Property AllowAdmin() As Boolean
         Get
+            Static cr As Boolean
             ' The CHKOBJ check runs once per connection. After that, the stored result is returned
             ' even if authority changes later. A zero result means the user has *CHANGE authority
             ' to the SQ#DFT data area, and any other result means not admin.

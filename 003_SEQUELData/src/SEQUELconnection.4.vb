@@ -190,6 +190,7 @@ Partial Public Class SEQUELconnection
 
     End Sub
     Private Sub addFileField(sField As Object, sFldAttr As Object, sFldText As Object, sFldColH As Object, sFldECode As Object, sFldEWord As Object, sFldAlias As Object, EventTarget As Object)
+        Static ct, cu, cv, cw, cy, cz, da As String
         ct = ct & sField & vbCrLf
         cu = cu & sFldAttr & vbCrLf
         cv = cv & sFldText & vbCrLf
@@ -203,7 +204,7 @@ Partial Public Class SEQUELconnection
         If (sField = "" Or sField = "...More") Then
             DebugPrint("preparing to raise event gotFileFieldS", True)
             DebugPrint("before raising GotFileFieldsEvent", True)
-            Call RaiseEvent_(GotFileFieldSEvent, ct, cu, cv, cw, cy, cz, da, EventTarget)
+            Call RaiseEvent_(GotFileFieldSEvent, New Object() {ct, cu, cv, cw, cy, cz, da, EventTarget})
             DebugPrint("after raising GotFileFieldsEvent", True)
             ct = ""
             cu = ""
@@ -575,7 +576,7 @@ Partial Public Class SEQUELconnection
         ' reset to 0 always happens.
         Connections.COMFormHwnd = COMFormHwnd
         Try
-            Call RaiseEvent_(sqlAppDesignerEventEvent, AppEvent, LibraryName, ObjectName, optionFileName)
+            Call RaiseEvent_(sqlAppDesignerEventEvent, New Object() {AppEvent, LibraryName, ObjectName, optionFileName})
         Catch
         End Try
 

@@ -483,7 +483,7 @@ ErrorExit:
         Dim bufferString As String
 
         bufferString = New String(Chr(32), 100)
-        bufferString = ConvertEBCDICarray(aDataParm, , 100)
+        bufferString = ConvertEBCDICarray(aDataParm, 0, 100)
 
         Try
             dStartTime = Now
@@ -534,11 +534,11 @@ ErrorExit:
             ' success.
             If aReturn(0) > 0 Then
                 sRtnID = Space(7)
-                sRtnID = ConvertEBCDICarray(aReturn, , 7)
+                sRtnID = ConvertEBCDICarray(aReturn, 0, 7)
                 sRtnID = Trim(sRtnID)
                 If sRtnID <> "" And sReturnID = "Missing" Then
                     'Error issued, get the error text now...
-                    bufferString = ConvertEBCDICarray(aDataParm, , 256)
+                    bufferString = ConvertEBCDICarray(aDataParm, 0, 256)
                     bufferString = String.Format("{0} - {1}{2}See System i joblog for details.", sRtnID, Trim(bufferString), vbCr)
                     rc = 9999
                     GoTo ErrorExit1

@@ -148,7 +148,7 @@ lbl2:
                 ' Stored credentials override the ADO user only when both user and password are
                 ' present. No-prompt mode makes signon fail rather than show a dialog.
                 If LenB(mvarUID) > 0 And LenB(mvarPWD) > 0 Then
-                    apiResult = cwbCO_SetPromptMode(hCOSystemHandle, cwbCO_PromptModes.CWBCO_PRM_NO_PROMPT)
+                    apiResult = cwbCO_SetPromptMode(hCOSystemHandle, CWBCO_PROMPT_NEVER)
                     apiResult = cwbCO_SetUserIDEx(hCOSystemHandle, mvarUID)
                     apiResult = cwbCO_SetPassword(hCOSystemHandle, mvarPWD)
                 End If
@@ -161,17 +161,17 @@ lbl2:
             ' Services are connected in a fixed order: remote command, data queue, then DDM. The
             ' first failure stops the rest and adds its own line to errstr.
             If rc = 0 Then
-                rc = cwbCO_Connect(hCOSystemHandle, cwbCO_Service.CWBCO_SERVICE_REMOTECMD, Connections.errorHandle)
+                rc = cwbCO_Connect(hCOSystemHandle, CWBCO_SERVICE_REMOTECMD, Connections.errorHandle)
                 If rc <> 0 Then
                     DebugPrint("cwbCO_Connect(" & hCOSystemHandle & ", CWBCO_SERVICE_REMOTECMD, Connections.errorHandle) - rc = " & rc, True)
                     errstr = errstr & vbCr & "Unable to connect to " & sCurrentSystem & " remote command service."
                 Else
-                    rc = cwbCO_Connect(hCOSystemHandle, cwbCO_Service.CWBCO_SERVICES_DATAQUEUES, Connections.errorHandle)
+                    rc = cwbCO_Connect(hCOSystemHandle, CWBCO_SERVICE_DATAQUEUES, Connections.errorHandle)
                     If rc <> 0 Then
                         DebugPrint("cwbCO_Connect(" & hCOSystemHandle & ", CWBCO_SERVICES_DATAQUEUES, Connections.errorHandle) - rc = " & rc, True)
                         errstr = errstr & vbCr & "Unable to connect to " & sCurrentSystem & " data queue service."
                     Else
-                        rc = cwbCO_Connect(hCOSystemHandle, cwbCO_Service.CWBCO_SERVICE_DDM, Connections.errorHandle)
+                        rc = cwbCO_Connect(hCOSystemHandle, CWBCO_SERVICE_DDM, Connections.errorHandle)
                         If rc <> 0 Then
                             DebugPrint("cwbCO_Connect(" & hCOSystemHandle & ", CWBCO_SERVICE_DDM, Connections.errorHandle) - rc = " & rc, True)
                             errstr = errstr & vbCr & "Unable to connect to " & sCurrentSystem & " DDM/DRDA service."
@@ -233,9 +233,9 @@ lbl3:
             Dim ilen As Integer = 1
             ' One converter turns Unicode bytes into the host CCSID and the other turns the host
             ' CCSID back into Unicode. The second is created only if the first succeeded.
-            rc = cwbNL_CreateConverter(cwbNL_CodePages.cwbNL_UNICODEBYTES, mvarHostCCSID, hNLAtoEConverter, Connections.errorHandle, ilen, 0, 0)
+            rc = cwbNL_CreateConverter(CWBNL_CP_CLIENT_UNICODE, mvarHostCCSID, hNLAtoEConverter, Connections.errorHandle, ilen, 0, 0)
             If rc = 0 Then
-                rc = cwbNL_CreateConverter(mvarHostCCSID, cwbNL_CodePages.cwbNL_UNICODEBYTES, hNLEtoAConverter, Connections.errorHandle, ilen, 0, 0)
+                rc = cwbNL_CreateConverter(mvarHostCCSID, CWBNL_CP_CLIENT_UNICODE, hNLEtoAConverter, Connections.errorHandle, ilen, 0, 0)
             End If
             If rc <> 0 Then
                 errstr = "Connect error: cwbNL_CreateConverter failed. RC=" & rc & "."
@@ -517,7 +517,7 @@ lbl12:
             hRCSystemHandle = 0
         End If
         If hCOSystemHandle <> 0 Then
-            rc = cwbCO_Disconnect(hCOSystemHandle, cwbCO_Service.CWBCO_SERVICE_ALL, Connections.errorHandle)
+            rc = cwbCO_Disconnect(hCOSystemHandle, CWBCO_SERVICE_ALL, Connections.errorHandle)
             rc = cwbCO_DeleteSystem(hCOSystemHandle)
             hCOSystemHandle = 0
         End If

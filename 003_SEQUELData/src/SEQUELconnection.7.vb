@@ -589,7 +589,7 @@ routineExit:
             DebugPrint("SEQUELconnection_RunAS400Command: " & sCmd, True)
             ' Timer counts seconds since midnight, and Int drops the fraction of the start time. A
             ' start at 100.7 and an end at 101.2 log 1.2 seconds, not 0.5.
-            beforeTimer = Int(Timer)
+            beforeTimer = Int(DateAndTime.Timer)
 
             'Get lock on class
             Dim dTimer As DateTime = Now()
@@ -618,7 +618,7 @@ routineExit:
                     Call ConnectRecovery(sCmd)
                 End If
                 RunAS400Command = rcTemp
-                DebugPrint("SEQUELconnection_RunAS400Command: " & Compatibility.VB6.Format(Timer - beforeTimer, "##0.000") & " seconds RC=" & rcTemp, True)
+                DebugPrint("SEQUELconnection_RunAS400Command: " & Compatibility.VB6.Format(DateAndTime.Timer - beforeTimer, "##0.000") & " seconds RC=" & rcTemp, True)
             End If
             DebugPrint("RunAS400Command - before exit", True)
         Catch ex As Exception

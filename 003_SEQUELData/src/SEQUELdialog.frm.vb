@@ -475,6 +475,7 @@ getExtendedObjectInfoErrorHandler:
 
 		Dim objItem As ListViewItem
 		Dim foundit As Boolean
+		Static cc As Boolean
 
 		DebugPrint("frmDialog_GetSubType", True)
 
@@ -760,6 +761,7 @@ getExtendedObjectInfoErrorHandler:
     End Sub
 
     Private Sub chkView_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkView1.CheckedChanged, chkView0.CheckedChanged
+        Static cd As Boolean
 
         ' Unchecking the other box raises this event again; cd stops the recursion. With neither
         ' box checked the view is Details.

@@ -18,42 +18,11 @@ Partial Public Class SEQUELobject
     Inherits MarshalByRefObject
 #Region "Declarations"
 
-    Private mvarDatabase As String
-    Private mvarSyntax As String
-
-    Protected mvarObjectLibrary As String
-    Protected mvarObjectName As String
-    Protected mvarObjectType As SEQUELobject.ObjectTypeEnum
-    Protected mvarObjectRemarks As String
-
-    Protected mvarViewName As String
-    Protected mvarViewLibrary As String
-    Protected mvarViewText As String
-    Protected mvarViewReadOnly As Boolean
-    Protected mvarViewLibL As Boolean
-
-    Protected mvarScriptName As String
-    Private mvarScriptViewTempViewName As String
-
-    Private mvarBaseObjectType As String
-    Protected mvarSEQUELvariables As SEQUELvariables
-    Protected mvarRunUsingSQL As Boolean
-    Protected mvarMrkValue As String
-    Protected mvarSQLstmt As String
-    Protected mvarSQLFRAMESIZE As Short
-    Protected mvarOptFileName As String
-    Protected mvarOptFileLibrary As String
-    Protected mvarOptFileMember As String
-
-    Protected mvarSEQUELcolumns As SEQUELcolumns
-    Protected mvarExecJoinType As SEQUELobject.ExecJoinTypeEnum
-    Protected mvarExecAccessPlan As Boolean
 
 #End Region
 
 #Region "Get Procedures"
 
-    Private SQConnection As SEQUELconnection
     Private Sub GetViewDef(Optional ByVal ForceRefresh As Boolean = False)
         ' Static is kept per instance across calls: after the first call only ForceRefresh lets
         ' the body run again.
@@ -171,7 +140,7 @@ Partial Public Class SEQUELobject
                 ' characters (11-31), so the object type written at position 32 never overlaps the
                 ' name; the 30 trailing blanks give Mid room to write.
                 strCmd = String.Format("GETVDEP   {0}/{1}{2}", mvarObjectLibrary, mvarObjectName, Space(30))
-                Mid(strCmd, 32, 10) = ObjectTypeA(SEQUELobject.ObjectTypeEnum.UNDEFINED)
+                Mid(strCmd, 32, 10) = ObjectTypeA(-1)
                 .PgmParm = strCmd
                 DebugPrint(String.Format("SEQUELobject_GetViewDep before CallPgm {0}", strCmd), True)
                 .CallPgm(strError)
@@ -459,7 +428,7 @@ Partial Public Class SEQUELobject
         And LenB(mvarScriptName) = 0 Then
             ' Timer is seconds since midnight, so 45296.7 gives "SQLE45296"; at most 86399 it is 9
             ' characters, which fits the 10-character name.
-            fixTempView.Value = "SQLE" & CStr(Int(Timer))         ' create temporary view
+            fixTempView.Value = "SQLE" & CStr(Int(DateAndTime.Timer))         ' create temporary view
             fixTempLib.Value = "QTEMP"
             ' Three attempts: the statement as it stands, then again after adding the view library
             ' to the end of the library list, then with only the select, from, join and order

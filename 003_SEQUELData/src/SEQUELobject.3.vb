@@ -1098,7 +1098,7 @@ L0:
                         ' Every token not yet in SEQUELvariables is added as a Name-type variable
                         ' of length 10, so external variables exist before any value is given.
                         If Me.SEQUELvariables.Item(CurrentToken) Is Nothing Then
-                            Me.SEQUELvariables.Add(CurrentToken, SEQUELvariable.ValidVariableTypes.Name, 10, CurrentToken)
+                            Me.SEQUELvariables.Add(CurrentToken, SEQUELvariable.ValidVariableTypes.Name, 10, CurrentToken, "", "", "", "", "")
                         End If
                     Next
                     msg = "SEQUELobject_sqlStmt_Set: after token/variables loop"

@@ -437,7 +437,7 @@ CloseFile:
             If RunUsingSQL = True Then
                 ' Timer is seconds since midnight, so at 10:00:00 the view is QTEMP/SQLE36000; two
                 ' runs in the same second get the same name.
-                sTempViewName = "SQLE" & Int(Timer)
+                sTempViewName = "SQLE" & Int(DateAndTime.Timer)
                 sTempViewLibrary = "QTEMP"
                 If CrtView("QTEMP", sTempViewName, True) = False Then
                     Try

@@ -38,7 +38,7 @@ Partial Public Class SEQUELobject
                 ' A handler failure is swallowed so the remaining queued requests are still read
                 ' and relayed.
                 Try
-                    RaiseRequestCompleteEvent((RequestReturnCodes.ScriptStep), OutData, EventTarget)
+                    RaiseRequestCompleteEvent(New Object() {RequestReturnCodes.ScriptStep, OutData, EventTarget})
                 Catch ex As Exception
 
                 End Try

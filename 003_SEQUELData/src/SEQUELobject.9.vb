@@ -291,7 +291,7 @@ Partial Public Class SEQUELobject
 
         ' CDate parses SchedDate using the current culture settings.
         wkMM.Value = Right("0" & Month(CDate(SchedDate)), 2)
-        wkDD.Value = Right("0" & Day(CDate(SchedDate)), 2)
+        wkDD.Value = Right("0" & DateAndTime.Day(CDate(SchedDate)), 2)
         ' The two-digit year is taken from the last two characters of the SchedDate text, not from
         ' the parsed date. The text must therefore end in the year.
         wkYY.Value = Right(SchedDate, 2)
@@ -364,7 +364,7 @@ Partial Public Class SEQUELobject
 
         If SchedDate <> "*NONE" Then
             wkMM.Value = Right("0" & CStr(Month(CDate(SchedDate))), 2)
-            wkDD.Value = Right("0" & CStr(Day(CDate(SchedDate))), 2)
+            wkDD.Value = Right("0" & CStr(DateAndTime.Day(CDate(SchedDate))), 2)
             wkYYYY.Value = CStr(Year(CDate(SchedDate)))
             Select Case SQConnection.JobDateFormat
                 Case ExecDateFormatEnum.MDY

@@ -636,7 +636,7 @@ Public Class cSwsRepository
             Dim newIdx As Integer = 0
             .Items.Clear()
             .Items.Add("Custom")
-            For Each rc In mvarRepositoryCredentials
+            For Each rc As RepoCredentialStruct In mvarRepositoryCredentials
 
                 newIdx += 1
 

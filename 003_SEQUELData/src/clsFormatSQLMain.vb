@@ -85,7 +85,7 @@ Partial Friend Class ClsFormatSQL
 	End Property
 
 
-	Friend WriteOnly Property ObjectNaming() As SEQUELobject.ObjectNamingEnum
+	Friend WriteOnly Property ObjectNaming() As SEQUELobject.ObjectNamingEnum Implements IFormatSql.ObjectNaming
 		Set(ByVal Value As SEQUELobject.ObjectNamingEnum)
 			mvarObjectNaming = Value
 		End Set
@@ -106,7 +106,7 @@ Partial Friend Class ClsFormatSQL
 	End Property
 
 
-	Friend ReadOnly Property GetClause(ByVal i As Short) As String
+	Friend ReadOnly Property GetClause(ByVal i As Short) As String Implements IFormatSql.GetClause
 		Get
 			Dim qOut As String
 			Dim qSC As ClsFormatSQL
@@ -146,7 +146,7 @@ Partial Friend Class ClsFormatSQL
 
 		End Get
 	End Property
-	Friend ReadOnly Property GetClauseArray(ByVal i As Short) As String()
+	Friend ReadOnly Property GetClauseArray(ByVal i As Short) As String() Implements IFormatSql.GetClauseArray
 		Get
 			If safeUbound(clauseArr(i).ElemArr) > 1 Then
 			Else
@@ -158,7 +158,7 @@ Partial Friend Class ClsFormatSQL
 	End Property
 
 
-	Friend ReadOnly Property GetRemarksArray(ByVal i As Short) As String()
+	Friend ReadOnly Property GetRemarksArray(ByVal i As Short) As String() Implements IFormatSql.GetRemarksArray
 		Get
 			If safeUbound(clauseArr(i).ElemArr) > 1 Then
 			Else
@@ -176,7 +176,7 @@ Partial Friend Class ClsFormatSQL
 			Return clauseArr(i).Errors.Clone()
 		End Get
 	End Property
-	Private ReadOnly Property clEmpty(ByVal i As Short) As Boolean Implements IFormatSql.clEmpty
+	Private ReadOnly Property clEmpty(ByVal i As Short) As Boolean Implements IFormatSql.Item
 		Get
 			clEmpty = clauseArr(i).clEmpty
 		End Get

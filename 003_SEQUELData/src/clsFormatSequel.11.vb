@@ -239,6 +239,17 @@ Public Class clsSubtotals
         mvarSEQUELobject = SEQobj
     End Sub
 
+    ''' <summary>Puts the settings back as a new instance has them, with nothing loaded.</summary>
+    Public Sub reset()
+        mvarGrandTotals = False
+        mvarGroupField = ""
+        mvarTotalsAbove = False
+        mvarTotalsBelow = True
+        mvarSave = False
+        mvarTempJSON = ""
+        Loaded = False
+    End Sub
+
     Public Sub SaveToUserSpace() ' this is not used.  Subtotals save with the column definitions.
 
         'Purpose: Save the subtotals definition as a string in the view .info data area.

@@ -7,13 +7,6 @@ Imports System.Web.HttpUtility
 Imports System.Runtime.InteropServices
 Partial Friend Class clsFormatSequel
     Implements IFormatSql
-    Private tmpBufferPos As Integer
-    Private curnode As Integer
-    Private parser As PGMRX120Lib.Pgmr
-    Private ind As Short
-    Private clauseArr() As clauseDef
-    Private curClause As Short
-    Private curErrorOffset As Short
     Private Function fmtWhereHaving(ByRef cl As String) As Object
         ' Any runtime error moves on to the next statement, so a failing parser call leaves a
         ' partial layout rather than raising.

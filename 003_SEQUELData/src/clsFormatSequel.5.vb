@@ -87,7 +87,7 @@ Partial Friend Class clsFormatSequel
                     orderValue = CStr(tmpArr(0))
                 End If
             ElseIf parser.GetLabel(elmId) = "scalar_exp" Then
-                validatescalar_exp(elmId, , , , bValid)
+                validatescalar_exp(elmId, expType.expunknown, , , bValid)
                 If bValid Then
                     tmpArr = Split(orderValue, ".")
                     If UBound(tmpArr) = 1 Then

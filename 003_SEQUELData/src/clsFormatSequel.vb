@@ -19,7 +19,7 @@ Partial Friend Class clsFormatSequel
     Private mvarTypeCheckingOn As Boolean
     Dim mvarDatabase As String
     Dim mvarSyntax As String
-    Friend WriteOnly Property ObjectNaming() As ObjectNamingEnum
+    Friend WriteOnly Property ObjectNaming() As ObjectNamingEnum Implements IFormatSql.ObjectNaming
         Set(ByVal Value As ObjectNamingEnum)
             mvarObjectNaming = Value
         End Set
@@ -141,7 +141,7 @@ Partial Friend Class clsFormatSequel
         End Get
     End Property
 
-    Friend ReadOnly Property GetClause(ByVal i As Short) As String
+    Friend ReadOnly Property GetClause(ByVal i As Short) As String Implements IFormatSql.GetClause
         Get
             Dim tmp As String
             Dim subFmt As clsFormatSequel
@@ -190,7 +190,7 @@ Partial Friend Class clsFormatSequel
         End Get
     End Property
 
-    Friend ReadOnly Property GetClauseArray(ByVal i As Short) As String()
+    Friend ReadOnly Property GetClauseArray(ByVal i As Short) As String() Implements IFormatSql.GetClauseArray
         Get
             ' With one element or none, the stored array is replaced by a single empty entry. The
             ' caller always gets a copy.
@@ -202,7 +202,7 @@ Partial Friend Class clsFormatSequel
         End Get
     End Property
 
-    Friend ReadOnly Property GetRemarksArray(ByVal i As Short) As String()
+    Friend ReadOnly Property GetRemarksArray(ByVal i As Short) As String() Implements IFormatSql.GetRemarksArray
         Get
             If safeUbound(clauseArr(i).ElemArr) > 1 Then
             Else
@@ -212,7 +212,7 @@ Partial Friend Class clsFormatSequel
         End Get
     End Property
 
-    Friend ReadOnly Property GetClauseErrors(ByVal i As Short) As String()
+    Friend ReadOnly Property GetClauseErrors(ByVal i As Short) As String() Implements IFormatSql.GetClauseErrors
         Get
             If safeUbound(clauseArr(i).Errors) > 1 Then
             Else

@@ -405,25 +405,25 @@ Partial Friend Class frmDialog
         ' every larger bit is already removed, so the checks must stay in descending order.
         lvm = mvarDialog.flags
 
-        If lvm >= SEQUELdialog.enum_dspFlags.flgIncludeScripts Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgIncludeScripts
+        If lvm >= SEQUELdialog.dlgFlags.dlgIncludeScriptViews Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgIncludeScriptViews
             includeScriptViews = True
             ' These versions are compared as strings. This is correct only while versions keep the
             ' same zero-padded layout.
             If tmpConnection.SEQUELVersion < "10.26.000000" Then includeScriptViews = False
         End If
-        If lvm >= SEQUELdialog.enum_dspFlags.flgReadOnlyObject Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgReadOnlyObject
+        If lvm >= SEQUELdialog.dlgFlags.dlgReadOnly Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgReadOnly
             objectIsReadOnly = True
         End If
-        If lvm >= SEQUELdialog.enum_dspFlags.flgSystemSelection Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgSystemSelection
+        If lvm >= SEQUELdialog.dlgFlags.dlgShowSystem Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgShowSystem
             lblSystem.Visible = True
             loadConfiguredSystems(tmpConnection.SystemName)
         End If
 
-        If lvm >= SEQUELdialog.enum_dspFlags.flgSupressFavorites Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgSupressFavorites
+        If lvm >= SEQUELdialog.dlgFlags.dlgShowFavorites Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgShowFavorites
             If tmpConnection.SEQUELVersion <= "08.03.000232" Then
                 showFavorites = False
             Else
@@ -431,27 +431,27 @@ Partial Friend Class frmDialog
             End If
         End If
 
-        If lvm >= SEQUELdialog.enum_dspFlags.flgReturnClicked Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgReturnClicked
+        If lvm >= SEQUELdialog.dlgFlags.dlgPersistData Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgPersistData
             saveData = True
         End If
 
-        If lvm >= SEQUELdialog.enum_dspFlags.flgShowDataFiles Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgShowDataFiles
+        If lvm >= SEQUELdialog.dlgFlags.dlgShowDataFilesOnly Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgShowDataFilesOnly
             showDataFilesOnly = True
         End If
-        If lvm >= SEQUELdialog.enum_dspFlags.flgShowSourceFiles Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgShowSourceFiles
+        If lvm >= SEQUELdialog.dlgFlags.dlgShowSourceFilesOnly Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgShowSourceFilesOnly
             showSourceFilesOnly = True
         End If
-        If lvm >= SEQUELdialog.enum_dspFlags.flgPublicAuthority Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgPublicAuthority
+        If lvm >= SEQUELdialog.dlgFlags.dlgShowPubAuthority Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgShowPubAuthority
             objDetailTop = objDetailTop + 1
             lblPublicAut.Visible = True
             cboPublicAut.Visible = True
         End If
-        If lvm >= SEQUELdialog.enum_dspFlags.flgDescription Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgDescription
+        If lvm >= SEQUELdialog.dlgFlags.dlgShowDescription Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgShowDescription
             objDetailTop = objDetailTop + 1
             lblDescription.Visible = True
             txtDescription.Visible = True
@@ -466,43 +466,43 @@ Partial Friend Class frmDialog
             lvm = lvm - 256
             ckMember = True
         End If
-        If lvm >= SEQUELdialog.enum_dspFlags.flgAllowMultiSelect Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgAllowMultiSelect
+        If lvm >= SEQUELdialog.dlgFlags.dlgMultiSelect Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgMultiSelect
             lvwSaveIn.MultiSelect = True
         End If
 
-        If lvm >= SEQUELdialog.enum_dspFlags.flgWarnIfExists Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgWarnIfExists
+        If lvm >= SEQUELdialog.dlgFlags.dlgWarnIfExists Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgWarnIfExists
             WarnIfExists = True
         End If
 
-        If lvm >= SEQUELdialog.enum_dspFlags.flgNoLibraryChange Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgNoLibraryChange
+        If lvm >= SEQUELdialog.dlgFlags.dlgNoLibraryChange Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgNoLibraryChange
             NoLibraryChange = True
             icboSaveIn.Enabled = False
             cmdUpLevel.Enabled = False
         End If
 
-        If lvm >= SEQUELdialog.enum_dspFlags.flgShowLogicalFiles Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgShowLogicalFiles
+        If lvm >= SEQUELdialog.dlgFlags.dlgShowPhysicalOption Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgShowPhysicalOption
             chkPhysical.Visible = True
         End If
-        If lvm >= SEQUELdialog.enum_dspFlags.flgHidePhysicalFiles Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgHidePhysicalFiles
+        If lvm >= SEQUELdialog.dlgFlags.dlgShowPhysicalFilesOnly Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgShowPhysicalFilesOnly
             chkPhysical.CheckState = CheckState.Unchecked
         End If
-        If lvm >= SEQUELdialog.enum_dspFlags.flgModal Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgModal
+        If lvm >= SEQUELdialog.dlgFlags.dlgCenterDialog Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgCenterDialog
             exact = True
         End If
-        If lvm >= SEQUELdialog.enum_dspFlags.flgFormatName Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgFormatName
+        If lvm >= SEQUELdialog.dlgFlags.dlgShowFormat Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgShowFormat
             objDetailTop = objDetailTop + 1
             lblFormat.Visible = True
             cboFormat.Visible = True
         End If
-        If lvm >= SEQUELdialog.enum_dspFlags.flgMemberName Then
-            lvm = lvm - SEQUELdialog.enum_dspFlags.flgMemberName
+        If lvm >= SEQUELdialog.dlgFlags.dlgShowMember Then
+            lvm = lvm - SEQUELdialog.dlgFlags.dlgShowMember
             objDetailTop = objDetailTop + 1
             lblMember.Visible = True
             cboMember.Visible = True

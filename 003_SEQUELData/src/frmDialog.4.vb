@@ -10,6 +10,7 @@ Partial Friend Class frmDialog
 
     Private Sub cboSystem_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboSystem.SelectedIndexChanged
         Dim newConnection As SEQUELconnection
+        Static bq As Boolean
 
         ' The short pause and DoEvents let pending messages settle before ActiveControl is tested.
         ' Only a change the user made on this combo goes on.
@@ -65,11 +66,11 @@ Partial Friend Class frmDialog
         ' instead of choosing an object.
         If (InStr(txtFileName.Text, "*") Or Len(txtFileName.Text) = 0) Then
             Select Case objListType
-                Case ObjectListType.olOpen
+                Case enum_listType.LibraryList
                     lvwSaveIn_DoubleClick(lvwSaveIn, Nothing)
-                Case ObjectListType.olSave
+                Case enum_listType.libList
                     lvwSaveIn_DoubleClick(lvwSaveIn, Nothing)
-                Case ObjectListType.olDefault
+                Case enum_listType.libObjs
                     If cmdRefresh.Visible Then
                         LoadObjects(txtSaveIn.Text, "")
                     End If
@@ -83,7 +84,7 @@ Partial Friend Class frmDialog
     Private Sub cmdRefresh_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdRefresh.Click
 
         ' Open and save lists reload the library list. The default list reloads objects.
-        If objListType <> ObjectListType.olDefault Then
+        If objListType <> enum_listType.libObjs Then
             LoadLibraries(txtSaveIn.Text)
         Else
             LoadObjects(txtSaveIn.Text, "")
@@ -137,6 +138,7 @@ Partial Friend Class frmDialog
 
 
     Private Sub frmDialog_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+        Static br As Boolean
 
         Control.CheckForIllegalCrossThreadCalls = False
 
@@ -233,7 +235,7 @@ Partial Friend Class frmDialog
         End If
         If saveData Then
             ' Data is saved as true only for a default list with a library that is not filtered.
-            If Len(objLib) > 0 And objListType = ObjectListType.olDefault And (Not dataFiltered) Then
+            If Len(objLib) > 0 And objListType = enum_listType.libObjs And (Not dataFiltered) Then
                 mvarDialog.saveFormData(True)
             Else
                 mvarDialog.saveFormData(False)

@@ -105,4 +105,11 @@ Imports Microsoft.VisualBasic.Compatibility
     Private loadingSavedData As Boolean
     Private loadingObjects As Boolean
     Private loadingObjectType As String
+    Private chkFmt_lib, chkFmt_file, chkFmt_format As String
+    Private formatOK As Boolean
+    Private chkMbr_lib, chkMbr_file, chkMbr_member As String
+    Private memberOK As Boolean
+    Private fileLoad_lib, fileLoad_file As String
+    Private currLib As String
+    Private blnUserfavoritesLoaded As Boolean
 End Class

@@ -549,7 +549,7 @@ Partial Friend Class frmDialog
                     currLib = preparedLibrary
 
                     ' Access CWBOBJ API for UDB
-                    Command = "SCHEMAS   " & Space(11) & Left(objDatabase & Space(18), 18) & currLib & Space(192)
+                    Command = "SCHEMAS   " & Space(11) & Microsoft.VisualBasic.Left(objDatabase & Space(18), 18) & currLib & Space(192)
 
                     ' Must be running as a result of an API callback or event handling
                     ' Invoke a check to process running messages, run again for consequent calls

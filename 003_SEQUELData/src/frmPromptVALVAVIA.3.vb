@@ -242,7 +242,7 @@ Partial Friend Class frmPromptVALVAVIA
                     'Alpha right justified
                     varType = e.VariableType
                     Select Case varType
-                        Case SEQUELvariable.ValidVariableTypes.Packed, SEQUELvariable.ValidVariableTypes.Zoned, SEQUELvariable.ValidVariableTypes.Qstring
+                        Case SEQUELvariable.ValidVariableTypes.Number, SEQUELvariable.ValidVariableTypes.Qstring
                             txtValue.Item(PromptedVarCnt).MaxLength = e.Length
                             ' For example, a length of 3 still allows 5 characters.
                             If txtValue.Item(PromptedVarCnt).MaxLength < 5 Then txtValue.Item(PromptedVarCnt).MaxLength = 5

@@ -261,11 +261,11 @@ Partial Friend Class frmPromptVALVAVIA
         ' Values in numeric, rational and binary columns are unformatted before they are compared
         ' or stored.
         Select Case dblistObj.SEQUELcolumns.Item(fld1Idx + 1, False).ColumnType
-            Case SEQUELcolumn.ColumnDataTypes.COLUMN_NUMERIC, SEQUELcolumn.ColumnDataTypes.COLUMN_RATIONAL, SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY
+            Case SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED, SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT, SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY
                 descIsItem = True
         End Select
         Select Case dblistObj.SEQUELcolumns.Item(fld2Idx + 1, False).ColumnType
-            Case SEQUELcolumn.ColumnDataTypes.COLUMN_NUMERIC, SEQUELcolumn.ColumnDataTypes.COLUMN_RATIONAL, SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY
+            Case SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED, SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT, SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY
                 selIsItem = True
         End Select
 

@@ -1639,11 +1639,11 @@ APIErrorHandler:
     Public Function WaitForBoolean(ByRef Var As Boolean, ByRef timeToWait As Short) As Boolean
         ' Timer is seconds since midnight. Storing the sum in an Integer rounds it to whole
         ' seconds.
-        Dim endTime As Integer = Timer + timeToWait  'add time to wait to current time
+        Dim endTime As Integer = DateAndTime.Timer + timeToWait  'add time to wait to current time
 
         WaitForBoolean = True
         While Var
-            If Timer < endTime Then  'check timer
+            If DateAndTime.Timer < endTime Then  'check timer
                 Thread.Sleep(1)
                 Application.DoEvents()
             Else

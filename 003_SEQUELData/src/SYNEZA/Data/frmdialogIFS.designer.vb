@@ -1,5 +1,5 @@
 Imports SEQUEL.Data
-Namespace Global.SYNEZA.Data
+Namespace Global.SEQUEL.Data
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmdialogIFS
     Inherits System.Windows.Forms.Form
@@ -35,7 +35,7 @@ Partial Class frmdialogIFS
         Me.HelpProvider1 = New System.Windows.Forms.HelpProvider()
         Me.pnlIFS = New System.Windows.Forms.Panel()
         Me.buttonAddNewFolder = New System.Windows.Forms.Button()
-        Me.icboSaveIn = New SYNEZA.Data.ComboBoxEx()
+        Me.icboSaveIn = New SEQUEL.Data.ComboBoxEx()
         Me._chkView_1 = New System.Windows.Forms.CheckBox()
         Me._chkView_0 = New System.Windows.Forms.CheckBox()
         Me.txtFileName = New System.Windows.Forms.TextBox()
@@ -495,7 +495,7 @@ Partial Class frmdialogIFS
     Friend WithEvents StatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
     Friend WithEvents pnlIFS As System.Windows.Forms.Panel
-    Friend WithEvents icboSaveIn As SYNEZA.Data.ComboBoxEx
+    Friend WithEvents icboSaveIn As SEQUEL.Data.ComboBoxEx
     Public WithEvents _chkView_1 As System.Windows.Forms.CheckBox
     Public WithEvents _chkView_0 As System.Windows.Forms.CheckBox
     Public WithEvents txtFileName As System.Windows.Forms.TextBox

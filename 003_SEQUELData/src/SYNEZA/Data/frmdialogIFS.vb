@@ -1,7 +1,7 @@
 Imports SEQUEL.Data
-Imports SYNEZA.Common.Images
+Imports SEQUEL.Common.Images
 
-Namespace Global.SYNEZA.Data
+Namespace Global.SEQUEL.Data
 Friend Class frmdialogIFS
     Inherits System.Windows.Forms.Form
 

@@ -1,0 +1,68 @@
+Option Strict On
+Option Explicit On
+
+Namespace My.Resources
+
+  '''<summary>
+  '''  A strongly-typed resource class, for looking up localized strings, etc.
+  '''</summary>
+  <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+   Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),
+   Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
+  Friend Module Resources
+
+    Private resourceMan As Global.System.Resources.ResourceManager
+
+    Private resourceCulture As Global.System.Globalization.CultureInfo
+
+    <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>
+    Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+      Get
+        If Object.ReferenceEquals(resourceMan, Nothing) Then
+          resourceMan = New Global.System.Resources.ResourceManager("SEQUEL.Data.Resources", GetType(Resources).Assembly)
+        End If
+        Return resourceMan
+      End Get
+    End Property
+
+    <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>
+    Friend Property Culture() As Global.System.Globalization.CultureInfo
+      Get
+        Return resourceCulture
+      End Get
+      Set(ByVal value As Global.System.Globalization.CultureInfo)
+        resourceCulture = value
+      End Set
+    End Property
+
+    Friend ReadOnly Property cmdUpLevel_16() As System.Drawing.Bitmap
+      Get
+        Return CType(ResourceManager.GetObject("cmdUpLevel_16", resourceCulture), System.Drawing.Bitmap)
+      End Get
+    End Property
+
+    Friend ReadOnly Property Folder_16() As System.Drawing.Bitmap
+      Get
+        Return CType(ResourceManager.GetObject("Folder_16", resourceCulture), System.Drawing.Bitmap)
+      End Get
+    End Property
+
+    Friend ReadOnly Property folder_new() As System.Drawing.Bitmap
+      Get
+        Return CType(ResourceManager.GetObject("folder_new", resourceCulture), System.Drawing.Bitmap)
+      End Get
+    End Property
+
+    Friend ReadOnly Property Refresh_16() As System.Drawing.Bitmap
+      Get
+        Return CType(ResourceManager.GetObject("Refresh_16", resourceCulture), System.Drawing.Bitmap)
+      End Get
+    End Property
+
+    Friend ReadOnly Property _picExtHelp_0_16() As System.Drawing.Bitmap
+      Get
+        Return CType(ResourceManager.GetObject("_picExtHelp_0_16", resourceCulture), System.Drawing.Bitmap)
+      End Get
+    End Property
+  End Module
+End Namespace
