@@ -526,7 +526,7 @@ Partial Public Module ParseParameters
                 If Not (UseLegacyDashboards()) Then 'Use Expandable Dashboards
                     Dim dashFile As String = galrinorFile
                     galrinorFile = ""
-                    Dim theDashboard As New SEQUEL.Data.Dashboard.SequelDashboard(ConnectToFirstSystemInGALRINOR(dashFile))
+                    Dim theDashboard As New SequelDashboard(ConnectToFirstSystemInGALRINOR(dashFile))
                     theDashboard.OpenDashboardPcFile(dashFile, designMode)
                     Exit Sub
                 End If

@@ -98,6 +98,7 @@ End Module
 	Public Interface IScheduleForm
 		ReadOnly Property chkSchedule() As System.Windows.Forms.CheckBox 'ViewSelect
 		ReadOnly Property cboOutq() As System.Windows.Forms.ComboBox 'ViewSelect
+		ReadOnly Property _optRun_0() As System.Windows.Forms.RadioButton
 	End Interface
 	
 	Public Interface IGraphDataSource
@@ -108,5 +109,8 @@ End Module
 		Sub drill(ByRef frm As frmGrapher, ByRef intSelRow As Integer) ' Grapher
 		Sub runOption(ByRef optNum As Short, Optional ByRef gph As frmGrapher = Nothing) ' Grapher
 		Sub regroupData(Optional ByRef passRecordValues As Boolean = False, Optional ByRef gph As frmGrapher = Nothing) ' Grapher
+		ReadOnly Property SEQUELobject() As SEQUEL.Data.SEQUELobject
+		Property IsVisible() As Boolean
+		Property HideDataViewInDashboard() As Boolean
 		
 	End Interface

@@ -374,6 +374,12 @@ Friend Class frmASPrint
         End Get
     End Property
 
+    Public ReadOnly Property _optRun_0() As System.Windows.Forms.RadioButton Implements IScheduleForm._optRun_0
+        Get
+            Throw New NotImplementedException("optRun_0 is not part of frmASPrint")
+        End Get
+    End Property
+
     Public ReadOnly Property IScheduleForm_cboOutq() As System.Windows.Forms.ComboBox Implements IScheduleForm.cboOutq
         Get
             Return Me.cboOutQ

@@ -537,7 +537,7 @@ err_Renamed:
         End Get
     End Property
 
-    Public ReadOnly Property _optRun_0() As System.Windows.Forms.RadioButton
+    Public ReadOnly Property _optRun_0() As System.Windows.Forms.RadioButton Implements IScheduleForm._optRun_0
         Get
             ' Callers get an exception rather than a control.
             Throw New NotImplementedException("optRun_0 is not part of frmPCdoc")

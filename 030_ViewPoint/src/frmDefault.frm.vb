@@ -640,10 +640,168 @@ Browse:
     Private Sub cmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCancel.Click
         Me.Close()
     End Sub
-    Private Sub cmdFont_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdFont_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdFont.Click
 
         ChangeFont()
 
     End Sub
 
+    Private Sub frmDefault_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        LoadControlArrays()
+        FillComboBoxes()
+        LoadDefaults()
+        isLoaded = True
+    End Sub
+
+    Private Sub frmDefault_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        isLoaded = False
+    End Sub
+
+    Private Sub cmdHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdHelp.Click
+        ShowHelp(CInt(Me.HelpProvider1.GetHelpKeyword(Me)))
+    End Sub
+
+    ''' <summary>
+    ''' The named queues, job description and option file are checked on the host first. The
+    ''' dialog's values then become the user's defaults on the host (SETDFT), and a changed product
+    ''' library is saved in the registry, as the options dialog does.
+    ''' </summary>
+    Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
+        If Not ValidateDefaults() Then Exit Sub
+        With dftConnection
+            .DftPubAut = cboDefault(0).Text
+            .DftDateFmt = cboDATFMT.Text
+            .DftDateSep = ConvertDateSep(cboDATSEP.Text)
+            .DftTimeFmt = cboTIMFMT.Text
+            .DftTimeSep = ConvertTimeSep(cboTIMSEP.Text)
+            .DftOutQname = cboDefault(1).Text
+            .DftOutQLibrary = cboDefault(5).Text
+            .DftJobQname = cboDefault(2).Text
+            .DftJobQLibrary = cboDefault(6).Text
+            .DftJobDName = cboDefault(3).Text
+            .DftJobDLibrary = cboDefault(7).Text
+            .DftOptFileName = cboDefault(4).Text
+            .DftOptFileLibrary = cboDefault(8).Text
+            .DftOptFileMember = cboDefault(9).Text
+            .DftPrintFormType = cboForm.Text
+            .DftFormLength = CShort(Val(txtPrint(0).Text))
+            .DftFormWidth = CShort(Val(txtPrint(1).Text))
+            .DftFormOverFlow = CShort(Val(txtPrint(2).Text))
+            .DftLPI = CShort(Val(txtPrint(3).Text))
+            .DftCPI = CShort(Val(txtPrint(4).Text))
+            .DftPrintCopies = CShort(Val(txtPrint(5).Text))
+            .DftPrintSummary = chkPrint(0).Checked
+            .DftPrintHold = chkPrint(1).Checked
+            .DftPrintSave = chkPrint(2).Checked
+            .DftJoinType = cboJTYPE.Text
+            .DftJoinOrder = cboJORDER.Text
+            .DftUniqueKey = cboExecute(0).Text
+            .DftNbrRcds = cboExecute(1).Text
+            .DftIgnDecErr = chkIgnoreErrors.Checked
+            .DftMbrReplace = optExecute(1).Checked
+            .DftAuthChk = cboDesign(0).Text
+            .DftFromLib = cboDesign(1).Text
+            .DftViewCrtLib = cboDesign(2).Text
+            .DftOutFileCrtLib = cboDesign(3).Text
+            If .AllowUFI Then .DftTemplateLib = cboDesign(4).Text
+            If .multiPlatformCapable Then
+                .DftDataBase = cboDesign(5).Text
+                If .SyntaxEnabled Then .DftSyntax = cboSyntax.Text
+            End If
+            .SetUserDft()
+        End With
+        If StrComp(curProdLib, cboProdLib.Text, CompareMethod.Text) <> 0 Then
+            SaveProductLibrary((dftConnection.SystemName), (cboProdLib.Text))
+            safeMsgBox("You must restart ViewPoint for this change to take effect.", MsgBoxStyle.Information, "", Nothing, Nothing, Enum_msgType.StatusMsg)
+        End If
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' The print boxes hold numbers (form length, width, overflow, lines and characters per inch,
+    ''' copies), so only digits and Backspace are taken.
+    ''' </summary>
+    Private Sub txtPrint_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+        If Not Char.IsDigit(eventArgs.KeyChar) AndAlso eventArgs.KeyChar <> ChrW(8) Then eventArgs.Handled = True
+    End Sub
+
+    ''' <summary>
+    ''' Lists asked for by the drop-downs arrive here, addressed to this form's handle. An empty
+    ''' name ends a list.
+    ''' </summary>
+    Private Sub dftConnection_GotAS400object(ByRef library As String, ByRef ObjectName As String, ByRef ObjectType As String, ByRef ObjectSubtype As String, ByRef ObjectText As String, ByRef EventTarget As Integer) Handles dftConnection.GotAS400object
+        If EventTarget = Me.Handle.ToInt32 Then
+            If Me.InvokeRequired Then
+                Me.Invoke(New GotListEntryDelegate(AddressOf InnerGotAS400object), New Object() {ObjectName, ObjectType})
+            Else
+                InnerGotAS400object(ObjectName, ObjectType)
+            End If
+        End If
+    End Sub
+
+    Private Sub InnerGotAS400object(ByRef ObjectName As String, ByRef ObjectType As String)
+        If ObjectName = "" Then
+            CursorReset(True)
+            Exit Sub
+        End If
+        Select Case ObjectType
+            Case "*OUTQ" : CheckAndAddToCombo(cboDefault(1), ObjectName)
+            Case "*JOBQ" : CheckAndAddToCombo(cboDefault(2), ObjectName)
+            Case "*JOBD" : CheckAndAddToCombo(cboDefault(3), ObjectName)
+            Case "*DBF", "*FILE" : CheckAndAddToCombo(cboDefault(4), ObjectName)
+            Case "*PRDDFN" : CheckAndAddToCombo(cboProdLib, ObjectName)
+        End Select
+    End Sub
+
+    Private Sub dftConnection_GotLibrary(ByRef LibraryName As String, ByRef EventTarget As Integer) Handles dftConnection.GotLibrary
+        If EventTarget = Me.Handle.ToInt32 Then
+            If Me.InvokeRequired Then
+                Me.Invoke(New GotListEntryDelegate(AddressOf InnerGotLibrary), New Object() {LibraryName, ""})
+            Else
+                InnerGotLibrary(LibraryName, "")
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' One library list serves every library box of the dialog.
+    ''' </summary>
+    Private Sub InnerGotLibrary(ByRef LibraryName As String, ByRef unused As String)
+        If LibraryName = "" Then
+            CursorReset(True)
+            Exit Sub
+        End If
+        For i As Short = 5 To 8
+            CheckAndAddToCombo(cboDefault(i), LibraryName)
+        Next
+        For i As Short = 1 To 4
+            CheckAndAddToCombo(cboDesign(i), LibraryName)
+        Next
+    End Sub
+
+    Private Sub dftConnection_GotFileMember(ByRef library As String, ByRef file As String, ByRef member As String, ByRef MemberText As String, ByRef EventTarget As Integer) Handles dftConnection.GotFileMember
+        If EventTarget = Me.Handle.ToInt32 Then
+            If Me.InvokeRequired Then
+                Me.Invoke(New GotListEntryDelegate(AddressOf InnerGotFileMember), New Object() {member, ""})
+            Else
+                InnerGotFileMember(member, "")
+            End If
+        End If
+    End Sub
+
+    Private Sub InnerGotFileMember(ByRef member As String, ByRef unused As String)
+        If member = "" Then
+            CursorReset(True)
+        Else
+            CheckAndAddToCombo(cboDefault(9), member)
+        End If
+    End Sub
+
+    Private Sub CheckAndAddToCombo(ByVal control As ComboBox, ByVal addValue As String)
+        If Not control.Items.Contains(addValue) Then control.Items.Add(addValue)
+    End Sub
+
+    Private Delegate Sub GotListEntryDelegate(ByRef Name As String, ByRef ObjectType As String)
+
 End Class
+

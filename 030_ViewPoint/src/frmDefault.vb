@@ -72,6 +72,12 @@ Partial Friend Class frmDefault
 	''' Eleven slots, 0 to 10, against the ten controls _cboDefault_0 to _cboDefault_9.
 	''' </summary>
 	Private cboDefault(10) As System.Windows.Forms.ComboBox
+	''' <summary>
+	''' The library (or file) each drop-down list was last filled for, so a list is fetched again
+	''' only when it changed; and flags that stop the upper-casing TextChanged handlers re-entering.
+	''' </summary>
+	Private sPrevOutQLib, sPrevJobQLib, sPrevJobDLib, sPrevOptLib, sPrevDefMbrQ As String
+	Private bInDefaultTextChange, bInExecuteTextChange As Boolean
 #End Region
 
 	''' <summary>

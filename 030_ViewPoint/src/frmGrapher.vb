@@ -110,6 +110,59 @@ Public Class frmGrapher
         Graph1.DrawMode = GraphsLib.DrawModeConstants.gphDraw
     End Sub
     ''' <summary>
+    ''' Type numbers are the graph's own: 1 and 2 pies, 3 and 4 bars, 6 line, 7 logarithmic. A new
+    ''' type starts with its default style, and the axis format and labels are rebuilt for it.
+    ''' </summary>
+    Private Sub ChartType(ByVal iType As Short)
+        Graph1.GraphType = iType
+        Graph1.GraphStyle = 0
+        GraphAxisLabel(GetHighValue())
+        SetLabels()
+        Graph1.DrawMode = GraphsLib.DrawModeConstants.gphDraw
+    End Sub
+
+    ''' <summary>
+    ''' 3-D bars in the given graph style.
+    ''' </summary>
+    Private Sub ChartBarStyle(ByVal iStyle As Short)
+        Graph1.GraphType = GraphsLib.GraphTypeConstants.gphBar3D
+        Graph1.GraphStyle = iStyle
+        GraphAxisLabel(GetHighValue())
+        SetLabels()
+        Graph1.DrawMode = GraphsLib.DrawModeConstants.gphDraw
+    End Sub
+
+    ''' <summary>
+    ''' 2-D bars in the given graph style.
+    ''' </summary>
+    Private Sub ChartBar2Style(ByVal iStyle As Short)
+        Graph1.GraphType = GraphsLib.GraphTypeConstants.gphBar2D
+        Graph1.GraphStyle = iStyle
+        SetLabels()
+        Graph1.DrawMode = GraphsLib.DrawModeConstants.gphDraw
+    End Sub
+
+    ''' <summary>
+    ''' A 2-D or 3-D pie labelled with the values (0), with percentages (1, graph style 4, which the
+    ''' graph labels itself) or with the legend text (2).
+    ''' </summary>
+    Private Sub ChartPieStyle(ByVal iStyle As Short, ByVal b2D As Boolean)
+        If b2D Then
+            Graph1.GraphType = GraphsLib.GraphTypeConstants.graphPie2D
+        Else
+            Graph1.GraphType = GraphsLib.GraphTypeConstants.gphPie3D
+        End If
+        mvarPieLabelWithLegend = (iStyle = 2)
+        If iStyle = 1 Then
+            Graph1.GraphStyle = 4
+        Else
+            Graph1.GraphStyle = 0
+        End If
+        SetLabels()
+        Graph1.DrawMode = GraphsLib.DrawModeConstants.gphDraw
+    End Sub
+
+    ''' <summary>
     ''' The graph is redrawn before gphCopy so the clipboard gets the current picture.
     ''' </summary>
     Private Sub EditCopy()
@@ -344,7 +397,7 @@ ErrorHandler:
     ''' <summary>
     ''' In a dashboard the form is shown from tmrShowMe rather than directly.
     ''' </summary>
-    Public Sub showGraph()
+    Public Sub showGraph() Implements IFrmGrapher.showGraph
         If Not inDashboard Then
             MyBase.Show()
         Else
@@ -527,7 +580,7 @@ ErrorHandler:
         getTitle = Graph1.GraphTitle
     End Function
 
-    Public Property useSavedLegends() As Boolean
+    Public Property useSavedLegends() As Boolean Implements IFrmGrapher.useSavedLegends
         Get
             useSavedLegends = mvaruseSavedLegends
         End Get
@@ -536,7 +589,7 @@ ErrorHandler:
         End Set
     End Property
 
-    Public Property useSavedLabels() As Boolean
+    Public Property useSavedLabels() As Boolean Implements IFrmGrapher.useSavedLabels
         Get
             useSavedLabels = mvaruseSavedLabels
         End Get
@@ -545,7 +598,7 @@ ErrorHandler:
         End Set
     End Property
 
-    Public Property useSavedTitle() As Boolean
+    Public Property useSavedTitle() As Boolean Implements IFrmGrapher.useSavedTitle
         Get
             useSavedTitle = mvaruseSavedTitle
         End Get
@@ -553,7 +606,7 @@ ErrorHandler:
             mvaruseSavedTitle = Value
         End Set
     End Property
-    Public Property PieLabelWithLegend() As Boolean
+    Public Property PieLabelWithLegend() As Boolean Implements IFrmGrapher.PieLabelWithLegend
         Get
             PieLabelWithLegend = mvarPieLabelWithLegend
         End Get
@@ -827,7 +880,7 @@ ErrorHandler:
         End If
     End Sub
 
-    Public Property DataSource() As IGraphDataSource Implements DrillDown.IFrmGrapher.DataSource
+    Public Property DataSource() As IGraphDataSource
         Get
             Return mvarDataSource
         End Get
@@ -848,7 +901,7 @@ ErrorHandler:
     ''' The format is RowStart|ColStart|RowEnd|ColEnd, with RowEnd -1 when all rows are included, as
     ''' in "1|2|-1|4".
     ''' </summary>
-    Public ReadOnly Property DataSourceRangeString() As String Implements IFrmGrapher.DataSourceRangeString
+    Public ReadOnly Property DataSourceRangeString() As String
         Get
             Dim rowEnd As Integer = mvarDataSourceRange.RowEnd
             If mvarDataSourceRange.AllRows Then rowEnd = -1
@@ -856,7 +909,7 @@ ErrorHandler:
         End Get
     End Property
 
-    Public Property GraphData() As String(,,) Implements DrillDown.IFrmGrapher.GraphData
+    Public Property GraphData() As String(,,)
         Get
             Return mvarGraphData
         End Get
@@ -899,6 +952,64 @@ ErrorHandler:
         Graph1.Dock = System.Windows.Forms.DockStyle.Fill
         Graph1.Visible = True
         Graph1.DrawMode = GraphsLib.DrawModeConstants.gphDraw
+    End Sub
+
+    ''' <summary>
+    ''' GraphType, when the caller set it, is the type a new graph opens with; otherwise 3-D bars.
+    ''' </summary>
+    Private Sub SetDefaultGraphType()
+        If GraphType > 0 Then
+            Graph1.GraphType = GraphType
+        Else
+            Graph1.GraphType = GraphsLib.GraphTypeConstants.gphBar3D
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Titles, labels and legends the user changed in the graph's property pages are kept from
+    ''' then on, also when the data is refreshed or the graph is saved.
+    ''' </summary>
+    Private Sub Graph1_PropertiesSet(ByVal sender As Object, ByVal e As EventArgs)
+        If getLabels() <> initialLabels Then mvaruseSavedLabels = True
+        If getLegends() <> initialLegends Then mvaruseSavedLegends = True
+        If getTitle() <> initialTitle Then mvaruseSavedTitle = True
+    End Sub
+
+    ''' <summary>
+    ''' Builds a graph saved in a .galrinor file over the data in GraphData. The caller has read
+    ''' its type and settings from the file (GraphFile, GraphName, gphReadProperties) and set the
+    ''' saved options. initNum 0 shows the graph, 1 prints it, 2 writes its image to sSaveFile when
+    ''' one is named (bmp, jpg and png are blitted first, as in FileSaveImage).
+    ''' </summary>
+    Public Sub CreateGalrinorGraph(ByVal initNum As Short, ByVal sSaveFile As String)
+        SetActualGraphData()
+        If SeriesOrder = SeriesOrderEnum.Column Then flipgraph(0)
+        GraphAxisLabel(GetHighValue())
+        SetLabels()
+        SetLegends()
+        SetTitle()
+        If mvarPieExploded Then
+            For I As Short = 1 To Graph1.NumPoints
+                Graph1.ThisPoint = I
+                Graph1.ExtraData = 1
+            Next
+            miPieData.Checked = True
+            miPie2Data.Checked = True
+        End If
+        Graph1.Dock = System.Windows.Forms.DockStyle.Fill
+        Graph1.Visible = True
+        Graph1.DrawMode = GraphsLib.DrawModeConstants.gphDraw
+        Select Case initNum
+            Case 1
+                FilePrintG()
+            Case 2
+                If Len(sSaveFile) > 0 Then
+                    Graph1.ImageFile = sSaveFile
+                    If UCase(System.IO.Path.GetExtension(sSaveFile)) <> ".WMF" Then Graph1.DrawMode = GraphsLib.DrawModeConstants.gphBlit
+                    Graph1.DrawMode = GraphsLib.DrawModeConstants.gphWrite
+                    Graph1.DrawMode = GraphsLib.DrawModeConstants.gphDraw
+                End If
+        End Select
     End Sub
 
     ''' <summary>
@@ -1194,7 +1305,7 @@ ErrorHandler:
 
 
 #Region "ViewPoint 5 interface"
-    Public Sub ShowProperties() Implements IFrmGrapher.ShowProperties
+    Public Sub ShowProperties()
         Graph1.PropertyPages = 2
     End Sub
 
@@ -1203,7 +1314,7 @@ ErrorHandler:
     ''' after the first. Only the text between the first and second "=" is kept as the value. A line
     ''' without "=" or a repeated key throws. A failed delete of the temporary file is ignored.
     ''' </summary>
-    Public Function GetProperties() As System.Collections.Generic.Dictionary(Of String, String) Implements IFrmGrapher.GetProperties
+    Public Function GetProperties() As System.Collections.Generic.Dictionary(Of String, String)
         Dim tmpGraphFile As String = System.IO.Path.GetTempPath & Guid.NewGuid.ToString & ".GSP"
         Graph1.GraphFile = tmpGraphFile
         Graph1.DrawMode = 10

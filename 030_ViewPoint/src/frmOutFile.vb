@@ -978,7 +978,7 @@ PROC_ERR:
         End Get
     End Property
 
-    Private ReadOnly Property ScheduleForm_optRunImmed As System.Windows.Forms.RadioButton
+    Private ReadOnly Property ScheduleForm_optRunImmed As System.Windows.Forms.RadioButton Implements IScheduleForm._optRun_0
         Get
             Return optRun(0)
         End Get

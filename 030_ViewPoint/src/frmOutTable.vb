@@ -869,6 +869,12 @@ OldError_Renamed:
         End Get
     End Property
 
+    Private ReadOnly Property ScheduleForm_optRun_0() As System.Windows.Forms.RadioButton Implements IScheduleForm._optRun_0
+        Get
+            Return optRun(0)
+        End Get
+    End Property
+
     Public ReadOnly Property cboOutq() As System.Windows.Forms.ComboBox Implements IScheduleForm.cboOutq
         Get
             ' This form has no output queue, so callers must not read this property here.

@@ -541,7 +541,7 @@ errPtr:
     End Property
 
 
-    ReadOnly Property _optRun_0() As RadioButton
+    ReadOnly Property _optRun_0() As RadioButton Implements IScheduleForm._optRun_0
         Get
             Throw New NotImplementedException("optRun_0 is not part of frmPCdoc")
         End Get

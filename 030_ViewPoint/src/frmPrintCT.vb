@@ -2161,7 +2161,7 @@ Sendto_Err:
 
     End Function
 
-    Public Property IsVisible() As Boolean
+    Public Property IsVisible() As Boolean Implements IGraphDataSource.IsVisible
         Get
             Return Me.Visible
         End Get
@@ -2170,7 +2170,7 @@ Sendto_Err:
         End Set
     End Property
 
-    Public Property HideDataViewInDashboard() As Boolean
+    Public Property HideDataViewInDashboard() As Boolean Implements IGraphDataSource.HideDataViewInDashboard
         Get
             Return mvarHideDataViewInDashboard
         End Get
@@ -2179,7 +2179,7 @@ Sendto_Err:
         End Set
     End Property
 
-    Public ReadOnly Property SEQUELobject() As SEQUEL.Data.SEQUELobject
+    Public ReadOnly Property SEQUELobject() As SEQUEL.Data.SEQUELobject Implements IGraphDataSource.SEQUELobject
         Get
             Return ascobject
         End Get

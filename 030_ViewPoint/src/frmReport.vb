@@ -360,7 +360,7 @@ Friend Class frmReport
         End Get
     End Property
 
-    Public ReadOnly Property _optRun_0() As RadioButton
+    Public ReadOnly Property _optRun_0() As RadioButton Implements IScheduleForm._optRun_0
         Get
             Throw New NotImplementedException("optRun_01 is not part of frmASPrint")
 

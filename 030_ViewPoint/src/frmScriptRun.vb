@@ -415,7 +415,7 @@ err_cmdBrowse_1:
         End If
     End Sub
 
-    Private ReadOnly Property ScheduleForm_optRun_0() As RadioButton
+    Private ReadOnly Property ScheduleForm_optRun_0() As RadioButton Implements IScheduleForm._optRun_0
         Get
             Return optRun(0)
         End Get

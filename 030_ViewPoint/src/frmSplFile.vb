@@ -791,6 +791,46 @@ ErrorHandler:
             frmStart.Close()
         End If
     End Sub
+    ''' <summary>
+    ''' Shows a host spooled file. sSpool names it in the layout SEQUELobject.GetRecord reads: the
+    ''' request key in 1-10, the job (name, user, number) in 11-36, the spooled file in 37-46 and
+    ''' its number from 47; an empty sSpool shows the report whose spooled file the run returned.
+    ''' bDeleteOnExit is the starting choice of "Delete Spool File on Exit" for a named file. A
+    ''' report run for printing is printed in full and the window closed.
+    ''' </summary>
+    Public Sub DisplaySpoolFile(ByVal sSpool As String, ByVal bDeleteOnExit As Boolean, ByVal spType As enumSpoolType)
+        spoolType = spType
+        If Len(sSpool) > 0 Then
+            SpoolFile = sSpool
+            mnuDeleteSpool.Checked = bDeleteOnExit
+        End If
+        jobid = Mid(SpoolFile, 11, 26)
+        spoolf = Trim(Mid(SpoolFile, 37, 10))
+        spoolnbr = Trim(Mid(SpoolFile, 47))
+
+        CursorWait()
+        AllPagesRetrieved = getSomeRecords(PrintThisReport)
+        If safeUbound(strReport) < 1 Then
+            ShowProcessing(False, 0, 0)
+            CursorReset(True)
+            Close()
+            Exit Sub
+        End If
+        SetupPreviewControl(True)
+        LoadPreview()
+        ShowProcessing(False, 0, 0)
+        CursorReset(True)
+
+        If PrintThisReport Then
+            If PrinterIsInstalled(True) Then vspSpool.PrintDoc(sPrinterPrompt = "PrintWithDlg")
+            Close()
+        ElseIf inDashboard Then
+            tmrShowMe.Enabled = True
+        Else
+            Show()
+        End If
+    End Sub
+
     Friend Sub loadform()
         DebugPrint("frmSplFile - Form_Load event    ")
         WindowState = FormWindowState.Normal

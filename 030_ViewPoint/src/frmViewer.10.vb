@@ -520,6 +520,20 @@ errHand:
 
   End Sub
 
+  ''' <summary>
+  ''' A saved layout can carry a sorted column. Its key and direction become the view's sort, so the
+  ''' rows are sorted that way once they are all retrieved.
+  ''' </summary>
+  Private Sub SortChecker()
+    For Each col As SGColumn In grdView.Columns
+      If col.SortOrder <> sgSortOrder.sgSortNone Then
+        msSortKey = col.Key
+        miSortDir = col.SortOrder
+        Exit For
+      End If
+    Next
+  End Sub
+
   Private Sub SortSetFromString(ByVal Sorting As String)
     Dim i As Integer
     Dim strSort As String

@@ -149,12 +149,12 @@ Partial Public Class frmViewer    'Form implements IFrmViewer so contains need t
 
 #End Region
 
-    Public ReadOnly Property hWnd As Integer Implements IRegroupGrid.hWnd
+    Public ReadOnly Property hWnd As Integer
         Get
             Return Handle.ToInt32
         End Get
     End Property
-    Public ReadOnly Property Caption As String Implements IRegroupGrid.Caption
+    Public ReadOnly Property Caption As String
         Get
             Return Text
         End Get

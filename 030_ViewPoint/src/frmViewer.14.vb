@@ -72,11 +72,13 @@ Partial Public Class frmViewer
 
 #End Region
 
-    Function get_CellAt(ByVal rowposition As Integer, ByVal columnposition As Integer) As String Implements IRegroupGrid.get_CellAt
-        Dim gCell As MidaVan.SGCell = grdView.CellAt(rowposition, columnposition)
-        get_CellAt = gCell.Text
-        gCell = Nothing
-    End Function
+    ReadOnly Property CellAt(ByVal rowposition As Integer, ByVal columnposition As Integer) As String Implements IRegroupGrid.CellAt
+        Get
+            Dim gCell As MidaVan.SGCell = grdView.CellAt(rowposition, columnposition)
+            CellAt = gCell.Text
+            gCell = Nothing
+        End Get
+    End Property
 
     Private Sub notifyDashboard()
         ' Nothing is built or sent unless a classic or SequelDashboard host is attached.

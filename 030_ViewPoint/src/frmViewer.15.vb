@@ -355,7 +355,7 @@ L3:
         GoTo nextgraph
     End Function
 
-    Public ReadOnly Property SEQUELobject() As SEQUELobject
+    Public ReadOnly Property SEQUELobject() As SEQUELobject Implements IGraphDataSource.SEQUELobject
         Get
             Return Me.tmpViewObj
         End Get
@@ -366,7 +366,7 @@ L3:
 
 #Region "IFrmViewer"
 
-    Public Property IsVisible() As Boolean
+    Public Property IsVisible() As Boolean Implements IGraphDataSource.IsVisible
         Get
             Return MyBase.Visible
         End Get
@@ -377,7 +377,7 @@ L3:
         End Set
     End Property
 
-    Public Property HideDataViewInDashboard As Boolean
+    Public Property HideDataViewInDashboard As Boolean Implements IGraphDataSource.HideDataViewInDashboard
         Get
             Return mvarHideDataViewInDashboard
         End Get

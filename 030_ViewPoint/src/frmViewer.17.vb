@@ -17,7 +17,6 @@ Partial Public Class frmViewer
     Private Delegate Sub ShowToolbarDelegate(ByVal visible As Boolean)
     Private Delegate Sub GetRecordsDelegates(ByRef GetAll As Boolean, ByRef SkipAutoSize As Boolean, ByVal ForceResize As Boolean)
     Private Delegate Sub RequestCompleteDelegate(ByRef ReturnCode As RequestReturnCodes, ByRef ReturnData As String)
-    Private Delegate Sub FireRefreshData()
     Public Delegate Function GetGraphDataDel(ByVal Range As SEQUEL.Data.modCommon.DataRangeStruct) As String(,,)
     Public Delegate Function getSelectedDataXMLDelegate(ByVal iRStart As Short, ByVal iREnd As Short, ByVal iCStart As Short, ByVal iCEnd As Short) As String
 
@@ -244,7 +243,7 @@ L1:
 
 #Region "Rgroup Property"
 
-    Public Property Sorting() As String Implements SEQUEL.Data.DrillDown.IRegroupGrid.Sorting
+    Public Property Sorting() As String
         Get
             Return Me.mvarSorting
         End Get

@@ -165,8 +165,8 @@ Partial Public Class frmViewer
         Next
         toolbarWidth += 40
         'find the height of the titlebar above the form and the width of the frame in pixels
-        formTitleBarY = Me.Height - grdView.Height + modCommon.FrameYwidthPixels / 2
-        formFrameWidth = Me.Width - grdView.Width + modCommon.FrameXwidthPixels 'the actual width of the frame is FrameXwidthPixels * 2
+        formTitleBarY = Me.Height - grdView.Height + SEQUEL.Data.modCommon.FrameYwidthPixels / 2
+        formFrameWidth = Me.Width - grdView.Width + SEQUEL.Data.modCommon.FrameXwidthPixels 'the actual width of the frame is FrameXwidthPixels * 2
         'length of all the columns
         'NOTE: The top row on the grid may be a header row or a blank row
         actualColWidth = grd.Columns.Last.Right
@@ -185,7 +185,7 @@ Partial Public Class frmViewer
         ' Data wider than the cap is clipped to it and a horizontal scroll bar is assumed. Its
         ' height is reserved below.
         If actualColWidth > ScreenWidth Then
-            scrollBarX = modCommon.ScrollBoxYPixels 'width/height of vertical/horizontal scroll bar (WinXP = 17 pixels)
+            scrollBarX = SEQUEL.Data.modCommon.ScrollBoxYPixels 'width/height of vertical/horizontal scroll bar (WinXP = 17 pixels)
             actualColWidth = ScreenWidth
         End If
         If actualColWidth < toolbarWidth Then actualColWidth = toolbarWidth
@@ -236,7 +236,7 @@ Partial Public Class frmViewer
             If actualGridHeight > screenHeightAvailable Then
                 actualGridHeight -= (RowHeight - 1) 'back up to the current row
                 'VB6.0 correction btw vb6.0 & vb.net
-                formFrameWidth += modCommon.ScrollBoxYPixels 'add width of vert. scroll bar
+                formFrameWidth += SEQUEL.Data.modCommon.ScrollBoxYPixels 'add width of vert. scroll bar
                 formTitleBarY -= 1 'grid is Not dataActiveText and impacted by vert. scroll bar
 
                 Exit For 'if scroll box shows up, no sense in calculating the correct width of the grid

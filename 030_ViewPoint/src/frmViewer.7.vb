@@ -328,6 +328,20 @@ ErrHand1:
     End Function
 
     ''' <summary>
+    ''' Saves the grid layout, with its print settings, as the format of the view
+    ''' ViewLibrary/viewName on the host. False saves an empty format, so the view opens with the
+    ''' generic layout again.
+    ''' </summary>
+    Public Sub LayoutSave(Optional ByVal bSaveXML As Boolean = True) Implements IFrmViewer.LayoutSave
+        Dim sLayout As String = ""
+        If bSaveXML Then
+            sLayout = SharpGridXMLCleaner(grdView.GetLayoutString(MidaVan.sgLayoutFormat.sgXML), False, tmpViewObj.ObjectName)
+            sLayout = SharpGridPrintSettings("SET", grdView, sLayout)
+        End If
+        tmpViewObj.SaveDisplayXML(Strings.Left(tmpViewObj.viewName & Space(10), 10) & Strings.Left(tmpViewObj.ViewLibrary & Space(10), 10), sLayout)
+    End Sub
+
+    ''' <summary>
     ''' Reverts the layout to the original layout loaded with the view
     ''' </summary>
     ''' <remarks>reverts to the layout originally loaded for the view.
@@ -481,6 +495,14 @@ OptionFileError:
     ''' text as UNICODE.  This is done to all strings immediately
     ''' upon receipt form the host.
     ''' </remarks>
+    ''' <summary>
+    ''' The first rows of a newly opened view go into the grid one at a time, as they arrive.
+    ''' </summary>
+    Private Sub ProcessHeadings(ByRef ViewRecord As String, ByRef resetRecordCount As Boolean)
+        Dim oneRecord() As String = {Nothing, ViewRecord}
+        ProcessRecords(oneRecord, 1, resetRecordCount)
+    End Sub
+
     Private Sub ProcessRecords(ByRef ViewRecords() As String, ByVal iRecs As Short, Optional ByRef resetRecordCount As Boolean = False)
 
 

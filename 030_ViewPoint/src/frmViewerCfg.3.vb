@@ -167,6 +167,37 @@ Partial Friend Class frmViewerCfg
         dmark = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Fills the view marker tree from the viewer grid: a node for each bound column, named by its
+    ''' key, and under it a node for each cell style condition on that column, named and tagged by
+    ''' the condition's style, which is also the marker's key. The first column is then shown.
+    ''' </summary>
+    Private Sub ColCondLoad()
+        ColCondClean()
+        m_ViewMarkers = New cViewMarkers
+        tvMarkers.Nodes.Clear()
+        With myFrmViewer.grdView
+            For Each c As MidaVan.SGColumn In .Columns
+                If Len(c.DBField) > 0 Then tvMarkers.Nodes.Add(c.Key, GetCaption(c.Caption))
+            Next
+            For iCond As Integer = 1 To .CellStyleConditions.Count
+                Dim sgCond As Object = .CellStyleConditions(iCond)
+                Dim colNodes() As System.Windows.Forms.TreeNode = tvMarkers.Nodes.Find(sgCond.ConditionColKey, False)
+                If colNodes.Length > 0 Then
+                    Dim sMark As String = GetOpEnglish(sgCond.Condition.Operator) & " " & sgCond.Condition.Value1
+                    If sgCond.Condition.Operator = MidaVan.sgConditionEnum.cdBetween Then sMark &= " and " & sgCond.Condition.Value2
+                    colNodes(0).Nodes.Add(sgCond.StyleName, sMark).Tag = sgCond.StyleName
+                    With .Styles(sgCond.StyleName)
+                        m_ViewMarkers.Add(sgCond.ConditionColKey, sgCond.Condition.Operator, sgCond.Condition.Value1, sgCond.Condition.Value2, sgCond.StyleName, sgCond.StyleName,
+                            .BackColor, .ForeColor, .Font.Name, CStr(.Font.Size), .Font.Bold, .Font.Italic, .Font.Underline, .TextAlignment)
+                    End With
+                End If
+            Next
+        End With
+        If tvMarkers.Nodes.Count > 0 Then tvMarkers.SelectedNode = tvMarkers.Nodes(0)
+        ColCondDisplay()
+    End Sub
+
     Private Sub ColCondSave(ByVal sAction As [String])
         Dim k As String
         Dim v1, v2 As Double

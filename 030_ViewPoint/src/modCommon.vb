@@ -101,6 +101,14 @@ Public Module modCommon
         WarningMsg = 2
         ErrorMsg = 3
     End Enum
+    ''' <summary>
+    ''' msgLevel values set by the /Q switch: 0 shows every message, 1 hides warnings, 2 errors.
+    ''' </summary>
+    Public Enum Enum_QuietMode As Short
+        Off = 0
+        Warnings = 1
+        Errors = 2
+    End Enum
     Public appTaskVisible As Boolean
     Public arrPassedVars() As String
     Public arrpassedVals() As String

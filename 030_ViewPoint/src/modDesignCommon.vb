@@ -73,11 +73,6 @@ Public Module modDesignCommon
 		Dim Y As Int32
 	End Structure
 
-	Public Structure Size
-		Dim cx As Int32
-		Dim cy As Int32
-	End Structure
-
 	Public Structure UndoStruct
 		Dim sText As String
 		Dim lSelStart As Int32
@@ -85,7 +80,6 @@ Public Module modDesignCommon
 		Dim StepNumber As Int32
 	End Structure
 
-	Public Declare Function LockWindowUpdate Lib "user32" (ByVal hwndLock As Int32) As Int32
 	Public Declare Function SetWindowLong Lib "user32"  Alias "SetWindowLongA"(ByVal hWnd As Int32, ByVal nIndex As Int32, ByVal dwNewLong As Int32) As Int32
 	Public Declare Function SetWindowPos Lib "user32" (ByVal hWnd As Int32, ByVal hWndInsertAfter As Int32, ByVal x As Int32, ByVal Y As Int32, ByVal cx As Int32, ByVal cy As Int32, ByVal wFlags As Int32) As Int32
 	Public Structure POINTAPI
@@ -97,7 +91,6 @@ Public Module modDesignCommon
 	Public Declare Function GetTextExtentPoint32 Lib "gdi32"  Alias "GetTextExtentPoint32A"(ByVal hdc As Int32, ByVal lpsz As String, ByVal cbstring As Int32, ByRef lpsize As Size) As Int32
 	Public Declare Function SHGetSpecialFolderLocation Lib "shell32" (ByVal hWndOwner As Int32, ByVal nFolder As Int32, ByRef ppidl As Int32) As Int32
 	Public Declare Function SHGetPathFromIDList Lib "shell32"  Alias "SHGetPathFromIDListA"(ByVal pidl As Int32, ByVal szPath As String) As Int32
-	Public Declare Function ShellExecute Lib "shell32.dll"  Alias "ShellExecuteA"(ByVal hWnd As Int32, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Int32) As Int32
 
 	Public Declare Sub mouse_event Lib "user32" (ByVal dwFlags As Int32, ByVal dx As Int32, ByVal dy As Int32, ByVal cButtons As Int32, ByVal dwExtraInfo As Int32)
 	Public Const MOUSEEVENTF_LEFTDOWN As Short = &H2S

@@ -569,7 +569,7 @@ L2:
                                   Optional ByVal sOverrideXML As String = Nothing, _
                                   Optional ByVal displayInAlt As Boolean = False, _
                                   Optional ByRef tmpDashboard As cDashboard = Nothing, _
-                                  Optional ByRef sequelDashboard As SEQUEL.Dashboard.SequelDashboard = Nothing)
+                                  Optional ByRef sequelDashboard As SequelDashboard = Nothing)
 
       Dim NewFrmViewer As ViewPoint.frmViewer
       Dim NewFrmSplFile As ViewPoint.frmSplFile
@@ -848,7 +848,7 @@ L2:
          ' Only the legacy dashboard path adds the dashboard to the recent list.
          Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SQLDashboard
             If UseLegacyDashboards() = False Then
-               Dim newDashboard As New SEQUEL.Dashboard.SequelDashboard(newSEQUELobject.SEQUELconnection)
+               Dim newDashboard As New SequelDashboard(newSEQUELobject.SEQUELconnection)
                newDashboard.OpenDashboardSequelObject(newSEQUELobject, False)
             Else
                Dim newDashboard As New cDashboard
@@ -2621,7 +2621,7 @@ zz:
    Public Const WS_THICKFRAME As Integer = &H40000
    Public Const SWP_FRAMECHANGED As Short = &H20S
 
-   Declare Function GetTextExtentPoint32 Lib "gdi32" Alias _
+   Private Declare Function GetTextExtentPoint32 Lib "gdi32" Alias _
    "GetTextExtentPoint32A" _
    (ByVal hdc As Integer, _
    ByVal lpsz As String, _
@@ -2635,7 +2635,7 @@ zz:
    ''' This Size shadows Drawing.Size inside the module, which is why updateToolbarIcons names
    ''' Drawing.Size in full.
    ''' </summary>
-   Public Structure Size
+   Private Structure Size
       Dim cx As Integer
       Dim cy As Integer
    End Structure
