@@ -7,7 +7,7 @@ namespace AxMidaVan
     /// <summary>
     ///Represents the MidaVan ActiveX control container for use in a Windows Form.
     ///</summary>
-    public partial class AxSGGrid : System.Windows.Forms.AxHost
+    public partial class AxSGGrid : AxHostStandIn.AxHost
     {
 
         /// <summary>
@@ -20,20 +20,20 @@ namespace AxMidaVan
             // The delegate is read twice here, once for the test and once for the call. A handler
             // detached from another thread between those reads would leave a null delegate. Keep
             // these calls on the UI thread, as Windows Forms requires anyway.
-            if ((this.al != null)) {
-                this.al(sender, e);
+            if ((this.OLEDragDrop != null)) {
+                this.OLEDragDrop(sender, e);
             }
         }
 
         internal void RaiseOnDropDownOpen(object sender, EventArgs e) {
-            if ((this.am != null)) {
-                this.am(sender, e);
+            if ((this.DropDownOpen != null)) {
+                this.DropDownOpen(sender, e);
             }
         }
         
         internal void RaiseOnFetchCellStyle(object sender, DIsgGridEvents_FetchCellStyleEvent e) {
-            if ((this.an != null)) {
-                this.an(sender, e);
+            if ((this.FetchCellStyle != null)) {
+                this.FetchCellStyle(sender, e);
             }
         }
         
@@ -42,14 +42,14 @@ namespace AxMidaVan
         /// gets the argument back with its cancel flag and buffer unchanged.
         /// </summary>
         internal void RaiseOnVirtualAddRow(object sender, DIsgGridEvents_VirtualAddRowEvent e) {
-            if ((this.ao != null)) {
-                this.ao(sender, e);
+            if ((this.VirtualAddRow != null)) {
+                this.VirtualAddRow(sender, e);
             }
         }
         
         internal void RaiseOnVirtualDeleteRow(object sender, DIsgGridEvents_VirtualDeleteRowEvent e) {
-            if ((this.ap != null)) {
-                this.ap(sender, e);
+            if ((this.VirtualDeleteRow != null)) {
+                this.VirtualDeleteRow(sender, e);
             }
         }
         
@@ -58,26 +58,26 @@ namespace AxMidaVan
         /// reference given by the control, so what the handler writes lands in that buffer.
         /// </summary>
         internal void RaiseOnVirtualReadData(object sender, DIsgGridEvents_VirtualReadDataEvent e) {
-            if ((this.aq != null)) {
-                this.aq(sender, e);
+            if ((this.VirtualReadData != null)) {
+                this.VirtualReadData(sender, e);
             }
         }
         
         internal void RaiseOnVirtualWriteData(object sender, DIsgGridEvents_VirtualWriteDataEvent e) {
-            if ((this.ar != null)) {
-                this.ar(sender, e);
+            if ((this.VirtualWriteData != null)) {
+                this.VirtualWriteData(sender, e);
             }
         }
         
         internal void RaiseOnFormatText(object sender, DIsgGridEvents_FormatTextEvent e) {
-            if ((this.at != null)) {
-                this.at(sender, e);
+            if ((this.FormatText != null)) {
+                this.FormatText(sender, e);
             }
         }
         
         internal void RaiseOnGroupByBoxHeaderClick(object sender, DIsgGridEvents_GroupByBoxHeaderClickEvent e) {
-            if ((this.au != null)) {
-                this.au(sender, e);
+            if ((this.GroupByBoxHeaderClick != null)) {
+                this.GroupByBoxHeaderClick(sender, e);
             }
         }
         
@@ -86,110 +86,110 @@ namespace AxMidaVan
         /// of their own, so they use plain EventArgs.
         /// </summary>
         internal void RaiseOnClickEvent(object sender, System.EventArgs e) {
-            if ((this.av != null)) {
-                this.av(sender, e);
+            if ((this.ClickEvent != null)) {
+                this.ClickEvent(sender, e);
             }
         }
         
         internal void RaiseOnDblClick(object sender, System.EventArgs e) {
-            if ((this.aw != null)) {
-                this.aw(sender, e);
+            if ((this.DblClick != null)) {
+                this.DblClick(sender, e);
             }
         }
         
         internal void RaiseOnKeyDownEvent(object sender, DIsgGridEvents_KeyDownEvent e) {
-            if ((this.ax != null)) {
-                this.ax(sender, e);
+            if ((this.KeyDownEvent != null)) {
+                this.KeyDownEvent(sender, e);
             }
         }
         
         internal void RaiseOnKeyPressEvent(object sender, DIsgGridEvents_KeyPressEvent e) {
-            if ((this.ay != null)) {
-                this.ay(sender, e);
+            if ((this.KeyPressEvent != null)) {
+                this.KeyPressEvent(sender, e);
             }
         }
         
         internal void RaiseOnKeyUpEvent(object sender, DIsgGridEvents_KeyUpEvent e) {
-            if ((this.az != null)) {
-                this.az(sender, e);
+            if ((this.KeyUpEvent != null)) {
+                this.KeyUpEvent(sender, e);
             }
         }
         
         internal void RaiseOnMouseDownEvent(object sender, DIsgGridEvents_MouseDownEvent e) {
-            if ((this.ba != null)) {
-                this.ba(sender, e);
+            if ((this.MouseDownEvent != null)) {
+                this.MouseDownEvent(sender, e);
             }
         }
         
         internal void RaiseOnMouseMoveEvent(object sender, DIsgGridEvents_MouseMoveEvent e) {
-            if ((this.bb != null)) {
-                this.bb(sender, e);
+            if ((this.MouseMoveEvent != null)) {
+                this.MouseMoveEvent(sender, e);
             }
         }
         
         internal void RaiseOnMouseUpEvent(object sender, DIsgGridEvents_MouseUpEvent e) {
-            if ((this.bc != null)) {
-                this.bc(sender, e);
+            if ((this.MouseUpEvent != null)) {
+                this.MouseUpEvent(sender, e);
             }
         }
         
         internal void RaiseOnBeforeEdit(object sender, DIsgGridEvents_BeforeEditEvent e) {
-            if ((this.bd != null)) {
-                this.bd(sender, e);
+            if ((this.BeforeEdit != null)) {
+                this.BeforeEdit(sender, e);
             }
         }
         
         internal void RaiseOnAfterEdit(object sender, DIsgGridEvents_AfterEditEvent e) {
-            if ((this.be != null)) {
-                this.be(sender, e);
+            if ((this.AfterEdit != null)) {
+                this.AfterEdit(sender, e);
             }
         }
         
         internal void RaiseOnValidateEdit(object sender, DIsgGridEvents_ValidateEditEvent e) {
-            if ((this.bf != null)) {
-                this.bf(sender, e);
+            if ((this.ValidateEdit != null)) {
+                this.ValidateEdit(sender, e);
             }
         }
         
         internal void RaiseOnKeyDownEdit(object sender, DIsgGridEvents_KeyDownEditEvent e) {
-            if ((this.bg != null)) {
-                this.bg(sender, e);
+            if ((this.KeyDownEdit != null)) {
+                this.KeyDownEdit(sender, e);
             }
         }
         
         internal void RaiseOnKeyPressEdit(object sender, DIsgGridEvents_KeyPressEditEvent e) {
-            if ((this.bh != null)) {
-                this.bh(sender, e);
+            if ((this.KeyPressEdit != null)) {
+                this.KeyPressEdit(sender, e);
             }
         }
         
         internal void RaiseOnKeyUpEdit(object sender, DIsgGridEvents_KeyUpEditEvent e) {
-            if ((this.bi != null)) {
-                this.bi(sender, e);
+            if ((this.KeyUpEdit != null)) {
+                this.KeyUpEdit(sender, e);
             }
         }
         
         internal void RaiseOnChange(object sender, System.EventArgs e) {
-            if ((this.bj != null)) {
-                this.bj(sender, e);
+            if ((this.Change != null)) {
+                this.Change(sender, e);
             }
         }
         
         internal void RaiseOnColHeadClick(object sender, DIsgGridEvents_ColHeadClickEvent e) {
-            if ((this.bk != null)) {
-                this.bk(sender, e);
+            if ((this.ColHeadClick != null)) {
+                this.ColHeadClick(sender, e);
             }
         }
         
         internal void RaiseOnRowHeadClick(object sender, DIsgGridEvents_RowHeadClickEvent e) {
-            if ((this.bl != null)) {
-                this.bl(sender, e);
+            if ((this.RowHeadClick != null)) {
+                this.RowHeadClick(sender, e);
             }
         }
         
         internal void RaiseOnOnInit(object sender, System.EventArgs e) {
-            if ((this.bm != null)) {
-                this.bm(sender, e);
+            if ((this.OnInit != null)) {
+                this.OnInit(sender, e);
             }
         }
         
@@ -198,8 +198,8 @@ namespace AxMidaVan
         /// the control reading the field back after the call.
         /// </summary>
         internal void RaiseOnError(object sender, DIsgGridEvents_ErrorEvent e) {
-            if ((this.bn != null)) {
-                this.bn(sender, e);
+            if ((this.Error != null)) {
+                this.Error(sender, e);
             }
         }
         
@@ -208,62 +208,62 @@ namespace AxMidaVan
         /// it to true to ask that the pending change be refused.
         /// </summary>
         internal void RaiseOnBeforeUpdate(object sender, DIsgGridEvents_BeforeUpdateEvent e) {
-            if ((this.bo != null)) {
-                this.bo(sender, e);
+            if ((this.BeforeUpdate != null)) {
+                this.BeforeUpdate(sender, e);
             }
         }
         
         internal void RaiseOnAfterUpdate(object sender, System.EventArgs e) {
-            if ((this.bp != null)) {
-                this.bp(sender, e);
+            if ((this.AfterUpdate != null)) {
+                this.AfterUpdate(sender, e);
             }
         }
         
         internal void RaiseOnBeforeDelete(object sender, DIsgGridEvents_BeforeDeleteEvent e) {
-            if ((this.bq != null)) {
-                this.bq(sender, e);
+            if ((this.BeforeDelete != null)) {
+                this.BeforeDelete(sender, e);
             }
         }
         
         internal void RaiseOnAfterDelete(object sender, System.EventArgs e) {
-            if ((this.br != null)) {
-                this.br(sender, e);
+            if ((this.AfterDelete != null)) {
+                this.AfterDelete(sender, e);
             }
         }
         
         internal void RaiseOnBeforeInsert(object sender, DIsgGridEvents_BeforeInsertEvent e) {
-            if ((this.bs != null)) {
-                this.bs(sender, e);
+            if ((this.BeforeInsert != null)) {
+                this.BeforeInsert(sender, e);
             }
         }
         
         internal void RaiseOnAfterInsert(object sender, System.EventArgs e) {
-            if ((this.bt != null)) {
-                this.bt(sender, e);
+            if ((this.AfterInsert != null)) {
+                this.AfterInsert(sender, e);
             }
         }
         
         internal void RaiseOnButtonClick(object sender, DIsgGridEvents_ButtonClickEvent e) {
-            if ((this.bu != null)) {
-                this.bu(sender, e);
+            if ((this.ButtonClick != null)) {
+                this.ButtonClick(sender, e);
             }
         }
         
         internal void RaiseOnColMove(object sender, DIsgGridEvents_ColMoveEvent e) {
-            if ((this.bv != null)) {
-                this.bv(sender, e);
+            if ((this.ColMove != null)) {
+                this.ColMove(sender, e);
             }
         }
         
         internal void RaiseOnColResize(object sender, DIsgGridEvents_ColResizeEvent e) {
-            if ((this.bw != null)) {
-                this.bw(sender, e);
+            if ((this.ColResize != null)) {
+                this.ColResize(sender, e);
             }
         }
         
         internal void RaiseOnColHide(object sender, DIsgGridEvents_ColHideEvent e) {
-            if ((this.bx != null)) {
-                this.bx(sender, e);
+            if ((this.ColHide != null)) {
+                this.ColHide(sender, e);
             }
         }
 
@@ -272,20 +272,20 @@ namespace AxMidaVan
         /// colIndex.
         /// </summary>
         internal void RaiseOnRowMove(object sender, DIsgGridEvents_RowMoveEvent e) {
-            if ((this.bz != null)) {
-                this.bz(sender, e);
+            if ((this.RowMove != null)) {
+                this.RowMove(sender, e);
             }
         }
         
         internal void RaiseOnRowResize(object sender, DIsgGridEvents_RowResizeEvent e) {
-            if ((this.ca != null)) {
-                this.ca(sender, e);
+            if ((this.RowResize != null)) {
+                this.RowResize(sender, e);
             }
         }
         
         internal void RaiseOnRowHide(object sender, DIsgGridEvents_RowHideEvent e) {
-            if ((this.cb != null)) {
-                this.cb(sender, e);
+            if ((this.RowHide != null)) {
+                this.RowHide(sender, e);
             }
         }
         
@@ -1168,6 +1168,153 @@ namespace AxMidaVan
         public DIsgGridEvents_RowHideEvent(int rowKey, bool cancelHide) {
             this.rowKey = rowKey;
             this.cancelHide = cancelHide;
+        }
+    }
+    
+    /// <summary>
+    /// button and shift are the control's short codes; x and y are the point in the grid.
+    /// </summary>
+    public class DIsgGridEvents_MouseDownEvent {
+        
+        public short button;
+        
+        public short shift;
+        
+        public int x;
+        
+        public int y;
+        
+        public DIsgGridEvents_MouseDownEvent(short button, short shift, int x, int y) {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+    
+    public class DIsgGridEvents_MouseUpEvent {
+        
+        public short button;
+        
+        public short shift;
+        
+        public int x;
+        
+        public int y;
+        
+        public DIsgGridEvents_MouseUpEvent(short button, short shift, int x, int y) {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+    
+    public class DIsgGridEvents_MouseMoveEvent {
+        
+        public short button;
+        
+        public short shift;
+        
+        public int x;
+        
+        public int y;
+        
+        public DIsgGridEvents_MouseMoveEvent(short button, short shift, int x, int y) {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+    
+    public class DIsgGridEvents_MouseDownEditEvent {
+        
+        public short button;
+        
+        public short shift;
+        
+        public int x;
+        
+        public int y;
+        
+        public DIsgGridEvents_MouseDownEditEvent(short button, short shift, int x, int y) {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+    
+    public class DIsgGridEvents_MouseUpEditEvent {
+        
+        public short button;
+        
+        public short shift;
+        
+        public int x;
+        
+        public int y;
+        
+        public DIsgGridEvents_MouseUpEditEvent(short button, short shift, int x, int y) {
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+        }
+    }
+    
+    /// <summary>
+    /// effect and state set by the handlers are returned to the control.
+    /// </summary>
+    public class DIsgGridEvents_OLEDragOverEvent {
+        
+        public MidaVan.SGDataObject data;
+        
+        public int effect;
+        
+        public short button;
+        
+        public short shift;
+        
+        public float x;
+        
+        public float y;
+        
+        public short state;
+        
+        public DIsgGridEvents_OLEDragOverEvent(MidaVan.SGDataObject data, int effect, short button, short shift, float x, float y, short state) {
+            this.data = data;
+            this.effect = effect;
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
+            this.state = state;
+        }
+    }
+    
+    public class DIsgGridEvents_OLEDragDropEvent {
+        
+        public MidaVan.SGDataObject data;
+        
+        public int effect;
+        
+        public short button;
+        
+        public short shift;
+        
+        public float x;
+        
+        public float y;
+        
+        public DIsgGridEvents_OLEDragDropEvent(MidaVan.SGDataObject data, int effect, short button, short shift, float x, float y) {
+            this.data = data;
+            this.effect = effect;
+            this.button = button;
+            this.shift = shift;
+            this.x = x;
+            this.y = y;
         }
     }
 }

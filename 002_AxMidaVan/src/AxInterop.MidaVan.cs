@@ -3,7 +3,7 @@ namespace AxMidaVan
     [System.ComponentModel.DesignTimeVisibleAttribute(true)]
     [System.ComponentModel.DefaultEvent("BeforeEdit")]
     [System.Windows.Forms.AxHost.ClsidAttribute("{32b72621-377c-4bb3-b51e-64310f0d5c01}")]
-    public partial class AxSGGrid : System.Windows.Forms.AxHost
+    public partial class AxSGGrid : AxHostStandIn.AxHost
     {
         /// <summary>
         /// Each event is raised by the control's COM event sink. Handlers that get their own args
@@ -78,6 +78,21 @@ namespace AxMidaVan
         public event DIsgGridEvents_RowMoveEventHandler RowMove;
         public event DIsgGridEvents_RowResizeEventHandler RowResize;
         public event DIsgGridEvents_RowHideEventHandler RowHide;
+        public event DIsgGridEvents_BeforeGroupChangeEventHandler BeforeGroupChange;
+        public event DIsgGridEvents_AfterGroupChangeEventHandler AfterGroupChange;
+        public event DIsgGridEvents_PostMessageEventEventHandler PostMessageEvent;
+        public event DIsgGridEvents_PrintStartEventHandler PrintStart;
+        public event System.EventHandler PrintEnd;
+        public event DIsgGridEvents_PageStartEventHandler PageStart;
+
+        private MidaVan.IsgGrid ocx;
+        private AxSGGridEventMulticaster eventMulticaster;
+        private ConnectionPointCookie cookie;
+        private object axDataSource;
+
+        public AxSGGrid() : base("32b72621-377c-4bb3-b51e-64310f0d5c01")
+        {
+        }
 
         /// <summary>
         /// Returns the style the grid would actually use for the cell, identified by row key and
@@ -109,22 +124,21 @@ namespace AxMidaVan
             // The control expects an OLE picture, so the Windows Forms image is converted with
             // AxHost.GetIPictureFromPicture before the call; the effect value is passed through
             // unchanged and picks which drop icon is being set.
-            stdole.IPictureDisp param0_cast = ((stdole.IPictureDisp)(System.Windows.Forms.AxHost.GetIPictureFromPicture(param0)));
+            stdole.IPictureDisp param0_cast = ((stdole.IPictureDisp)(GetIPictureFromPicture(param0)));
             this.ocx.set_OLEDropIcons(effect, param0_cast);
         }
         
         /// <summary>
         /// Sorts only the rows whose positions fall between rowPosStart and rowPosEnd; these are
-        /// row positions, not row keys.
+        /// row positions, not row keys. The sort keys follow as a parameter array of column key,
+        /// sort order and sort type, one triple per key.
         /// </summary>
-        public virtual void Sort(int rowPosStart, int rowPosEnd, ref object[] parameters)
+        public virtual void Sort(int rowPosStart, int rowPosEnd, params object[] parameters)
         {
             if ((this.ocx == null))
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("Sort", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            // parameters is passed by reference, so the control may replace the array and the
-            // caller sees whatever array comes back after the call.
             this.ocx.Sort(rowPosStart, rowPosEnd, ref parameters);
         }
         

@@ -1,6 +1,6 @@
 namespace AxMidaVan
 {
-    public partial class AxSGGrid : System.Windows.Forms.AxHost
+    public partial class AxSGGrid : AxHostStandIn.AxHost
     {
         /// <summary>
         /// Partial wrapper over the hosted grid control. Every public method here first checks that
@@ -49,6 +49,18 @@ namespace AxMidaVan
             // Exceptions raised by the control arrive wrapped in TargetInvocationException, not
             // directly as they do from the overload below.
             myMethod_18.Invoke(ocx, tempObject_16);
+        }
+        /// <summary>
+        /// Exports as an Excel spreadsheet with the given export flags, which the program passes by
+        /// the name ExportFilter.
+        /// </summary>
+        public virtual void ExportData(System.String filePath, MidaVan.sgExportFlag ExportFilter)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportData", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            ocx.ExportData(filePath, MidaVan.sgDataFormat.sgExportExcelXXSpreadsheet, ExportFilter);
         }
         /// <summary>
         /// Full overload. The caller supplies every argument and the call goes straight to the
@@ -647,6 +659,18 @@ namespace AxMidaVan
         }
 
         /// <summary>
+        /// The cell at a row and column position, as the program reads it: CellAt(row, col).
+        /// </summary>
+        public virtual MidaVan.SGCell CellAt(int rowPosition, int colPosition)
+        {
+            if (ocx == null)
+            {
+                throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CellAt", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
+            }
+            return ocx.get_CellAt(rowPosition, colPosition);
+        }
+
+        /// <summary>
         /// The control returns a COM IPictureDisp. AxHost.GetPictureFromIPicture converts it to a
         /// System.Drawing.Image, and a null picture yields null.
         /// </summary>
@@ -699,6 +723,32 @@ namespace AxMidaVan
         }
 
         /// <summary>
+        /// The data source is kept in axDataSource until the control exists; OnInPlaceActive hands
+        /// it over then.
+        /// </summary>
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(76)]
+        public virtual object DataSource
+        {
+            get
+            {
+                if (ocx == null)
+                {
+                    return axDataSource;
+                }
+                return ocx.DataSource;
+            }
+            set
+            {
+                axDataSource = value;
+                if (ocx != null)
+                {
+                    ocx.DataSource = value;
+                }
+            }
+        }
+
+        /// <summary>
         /// Connects the control's event interface to the multicaster, which forwards events to the
         /// Raise methods below. Any failure is swallowed. In that case the host gets no grid
         /// events, and cookie may stay null.
@@ -710,7 +760,7 @@ namespace AxMidaVan
                 this.eventMulticaster = new AxSGGridEventMulticaster(this);
                 // The cookie keeps the connection point alive. DetachSink uses it to disconnect,
                 // so it must be assigned here for events to be released later.
-                this.cookie = new System.Windows.Forms.AxHost.ConnectionPointCookie(ocx, this.eventMulticaster, typeof(MidaVan.DIsgGridEvents));
+                this.cookie = new ConnectionPointCookie(ocx, this.eventMulticaster, typeof(MidaVan.DIsgGridEvents));
             }
             catch (System.Exception)
             {
@@ -756,134 +806,134 @@ namespace AxMidaVan
         /// </summary>
         internal void RaiseOnBeforeGroupChange(object sender, DIsgGridEvents_BeforeGroupChangeEvent e)
         {
-            if (OnBeforeGroupChange != null)
-                OnBeforeGroupChange(sender, e);
+            if (BeforeGroupChange != null)
+                BeforeGroupChange(sender, e);
         }
 
         internal void RaiseOnAfterGroupChange(object sender, DIsgGridEvents_AfterGroupChangeEvent e)
         {
-            if (OnAfterGroupChange != null)
-                OnAfterGroupChange(sender, e);
+            if (AfterGroupChange != null)
+                AfterGroupChange(sender, e);
         }
 
         internal void RaiseOnPostMessageEvent(object sender, DIsgGridEvents_PostMessageEventEvent e)
         {
-            if (OnPostMessageEvent != null)
-                OnPostMessageEvent(sender, e);
+            if (PostMessageEvent != null)
+                PostMessageEvent(sender, e);
         }
 
         internal void RaiseOnPrintStart(object sender, DIsgGridEvents_PrintStartEvent e)
         {
-            if (OnPrintStart != null)
-                OnPrintStart(sender, e);
+            if (PrintStart != null)
+                PrintStart(sender, e);
         }
 
         internal void RaiseOnPrintEnd(object sender, System.EventArgs e)
         {
-            if (OnPrintEnd != null)
-                OnPrintEnd(sender, e);
+            if (PrintEnd != null)
+                PrintEnd(sender, e);
         }
 
         internal void RaiseOnPageStart(object sender, DIsgGridEvents_PageStartEvent e)
         {
-            if (OnPageStart != null)
-                OnPageStart(sender, e);
+            if (PageStart != null)
+                PageStart(sender, e);
         }
 
         internal void RaiseOnPageEnd(object sender, DIsgGridEvents_PageEndEvent e)
         {
-            if (OnPageEnd != null)
-                OnPageEnd(sender, e);
+            if (PageEnd != null)
+                PageEnd(sender, e);
         }
 
         internal void RaiseOnMouseDownEdit(object sender, DIsgGridEvents_MouseDownEditEvent e)
         {
-            if (OnMouseDownEdit != null)
-                OnMouseDownEdit(sender, e);
+            if (MouseDownEdit != null)
+                MouseDownEdit(sender, e);
         }
 
         internal void RaiseOnMouseUpEdit(object sender, DIsgGridEvents_MouseUpEditEvent e)
         {
-            if (OnMouseUpEdit != null)
-                OnMouseUpEdit(sender, e);
+            if (MouseUpEdit != null)
+                MouseUpEdit(sender, e);
         }
 
         internal void RaiseOnMouseClickEdit(object sender, System.EventArgs e)
         {
-            if (OnMouseClickEdit != null)
-                OnMouseClickEdit(sender, e);
+            if (MouseClickEdit != null)
+                MouseClickEdit(sender, e);
         }
 
         internal void RaiseOnMouseDblClickEdit(object sender, System.EventArgs e)
         {
-            if (OnMouseDblClickEdit != null)
-                OnMouseDblClickEdit(sender, e);
+            if (MouseDblClickEdit != null)
+                MouseDblClickEdit(sender, e);
         }
 
         internal void RaiseOnBeforeRowColChange(object sender, DIsgGridEvents_BeforeRowColChangeEvent e)
         {
-            if (OnBeforeRowColChange != null)
-                OnBeforeRowColChange(sender, e);
+            if (BeforeRowColChange != null)
+                BeforeRowColChange(sender, e);
         }
 
         internal void RaiseOnRowColChange(object sender, DIsgGridEvents_RowColChangeEvent e)
         {
-            if (OnRowColChange != null)
-                OnRowColChange(sender, e);
+            if (RowColChange != null)
+                RowColChange(sender, e);
         }
 
         internal void RaiseOnSelChange(object sender, DIsgGridEvents_SelChangeEvent e)
         {
-            if (OnSelChange != null)
-                OnSelChange(sender, e);
+            if (SelChange != null)
+                SelChange(sender, e);
         }
 
         internal void RaiseOnFetchScrollTip(object sender, DIsgGridEvents_FetchScrollTipEvent e)
         {
-            if (OnFetchScrollTip != null)
-                OnFetchScrollTip(sender, e);
+            if (FetchScrollTip != null)
+                FetchScrollTip(sender, e);
         }
 
         internal void RaiseOnFetchCellTip(object sender, DIsgGridEvents_FetchCellTipEvent e)
         {
-            if (OnFetchCellTip != null)
-                OnFetchCellTip(sender, e);
+            if (FetchCellTip != null)
+                FetchCellTip(sender, e);
         }
 
         internal void RaiseOnFetchGroupHeaderStyle(object sender, DIsgGridEvents_FetchGroupHeaderStyleEvent e)
         {
-            if (OnFetchGroupHeaderStyle != null)
-                OnFetchGroupHeaderStyle(sender, e);
+            if (FetchGroupHeaderStyle != null)
+                FetchGroupHeaderStyle(sender, e);
         }
 
         internal void RaiseOnFetchGroupHeaderData(object sender, DIsgGridEvents_FetchGroupHeaderDataEvent e)
         {
-            if (OnFetchGroupHeaderData != null)
-                OnFetchGroupHeaderData(sender, e);
+            if (FetchGroupHeaderData != null)
+                FetchGroupHeaderData(sender, e);
         }
 
         internal void RaiseOnFetchGroupFooterStyle(object sender, DIsgGridEvents_FetchGroupFooterStyleEvent e)
         {
-            if (OnFetchGroupFooterStyle != null)
-                OnFetchGroupFooterStyle(sender, e);
+            if (FetchGroupFooterStyle != null)
+                FetchGroupFooterStyle(sender, e);
         }
 
         internal void RaiseOnFetchGroupFooterText(object sender, DIsgGridEvents_FetchGroupFooterTextEvent e)
         {
-            if (OnFetchGroupFooterText != null)
-                OnFetchGroupFooterText(sender, e);
+            if (FetchGroupFooterText != null)
+                FetchGroupFooterText(sender, e);
         }
 
         internal void RaiseOnAfterGroupExpand(object sender, DIsgGridEvents_AfterGroupExpandEvent e)
         {
-            if (OnAfterGroupExpand != null)
-                OnAfterGroupExpand(sender, e);
+            if (AfterGroupExpand != null)
+                AfterGroupExpand(sender, e);
         }
 
         internal void RaiseOnAfterGroupCollapse(object sender, DIsgGridEvents_AfterGroupCollapseEvent e)
         {
-            if (OnAfterGroupCollapse != null)
-                OnAfterGroupCollapse(sender, e);
+            if (AfterGroupCollapse != null)
+                AfterGroupCollapse(sender, e);
         }
 
         /// <summary>
@@ -892,44 +942,44 @@ namespace AxMidaVan
         /// </summary>
         internal void RaiseOnCompareCells(object sender, DIsgGridEvents_CompareCellsEvent e)
         {
-            if (OnCompareCells != null)
-                OnCompareCells(sender, e);
+            if (CompareCells != null)
+                CompareCells(sender, e);
         }
 
         internal void RaiseOnBeforeClickSort(object sender, DIsgGridEvents_BeforeClickSortEvent e)
         {
-            if (OnBeforeClickSort != null)
-                OnBeforeClickSort(sender, e);
+            if (BeforeClickSort != null)
+                BeforeClickSort(sender, e);
         }
 
         internal void RaiseOnAfterClickSort(object sender, DIsgGridEvents_AfterClickSortEvent e)
         {
-            if (OnAfterClickSort != null)
-                OnAfterClickSort(sender, e);
+            if (AfterClickSort != null)
+                AfterClickSort(sender, e);
         }
 
         internal void RaiseOnFetchColumnData(object sender, DIsgGridEvents_FetchColumnDataEvent e)
         {
-            if (OnFetchColumnData != null)
-                OnFetchColumnData(sender, e);
+            if (FetchColumnData != null)
+                FetchColumnData(sender, e);
         }
 
         internal void RaiseOnAfterScroll(object sender, DIsgGridEvents_AfterScrollEvent e)
         {
-            if (OnAfterScroll != null)
-                OnAfterScroll(sender, e);
+            if (AfterScroll != null)
+                AfterScroll(sender, e);
         }
 
         internal void RaiseOnDataSourceChanged(object sender, System.EventArgs e)
         {
-            if (OnDataSourceChanged != null)
-                OnDataSourceChanged(sender, e);
+            if (DataSourceChanged != null)
+                DataSourceChanged(sender, e);
         }
 
         internal void RaiseOnValueItemError(object sender, DIsgGridEvents_ValueItemErrorEvent e)
         {
-            if (OnValueItemError != null)
-                OnValueItemError(sender, e);
+            if (ValueItemError != null)
+                ValueItemError(sender, e);
         }
 
         /// <summary>
@@ -938,32 +988,32 @@ namespace AxMidaVan
         /// </summary>
         internal void RaiseOnOLEStartDrag(object sender, DIsgGridEvents_OLEStartDragEvent e)
         {
-            if (OnOLEStartDrag != null)
-                OnOLEStartDrag(sender, e);
+            if (OLEStartDrag != null)
+                OLEStartDrag(sender, e);
         }
 
         internal void RaiseOnOLEGiveFeedback(object sender, DIsgGridEvents_OLEGiveFeedbackEvent e)
         {
-            if (OnOLEGiveFeedback != null)
-                OnOLEGiveFeedback(sender, e);
+            if (OLEGiveFeedback != null)
+                OLEGiveFeedback(sender, e);
         }
 
         internal void RaiseOnOLESetData(object sender, DIsgGridEvents_OLESetDataEvent e)
         {
-            if (OnOLESetData != null)
-                OnOLESetData(sender, e);
+            if (OLESetData != null)
+                OLESetData(sender, e);
         }
 
         internal void RaiseOnOLECompleteDrag(object sender, DIsgGridEvents_OLECompleteDragEvent e)
         {
-            if (OnOLECompleteDrag != null)
-                OnOLECompleteDrag(sender, e);
+            if (OLECompleteDrag != null)
+                OLECompleteDrag(sender, e);
         }
 
         internal void RaiseOnOLEDragOver(object sender, DIsgGridEvents_OLEDragOverEvent e)
         {
-            if (OnOLEDragOver != null)
-                OnOLEDragOver(sender, e);
+            if (OLEDragOver != null)
+                OLEDragOver(sender, e);
         }
     }
 }

@@ -1,7 +1,7 @@
 namespace AxMidaVan
 {
     
-    public partial class AxSGGrid : System.Windows.Forms.AxHost
+    public partial class AxSGGrid : AxHostStandIn.AxHost
     {
         
         /// <summary>
@@ -26,7 +26,7 @@ namespace AxMidaVan
                 // above shows. GetColorFromOleColor maps that to a System.Drawing.Color, so
                 // reading back a value set through the setter yields the converted colour, not
                 // necessarily the same Color instance.
-                return System.Windows.Forms.AxHost.GetColorFromOleColor(this.ocx.ColorEven);
+                return GetColorFromOleColor(this.ocx.ColorEven);
             }
             set {
                 if ((this.ocx == null))
@@ -36,7 +36,7 @@ namespace AxMidaVan
                 // The Color is converted to an OLE_COLOR before it crosses COM. The same pairing
                 // of GetOleColorFromColor and GetColorFromOleColor is used by every colour
                 // property in this class.
-                this.ocx.ColorEven = System.Windows.Forms.AxHost.GetOleColorFromColor(value);
+                this.ocx.ColorEven = GetOleColorFromColor(value);
             }
         }
         
@@ -52,14 +52,14 @@ namespace AxMidaVan
                 {
                     throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ColorOdd", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return System.Windows.Forms.AxHost.GetColorFromOleColor(this.ocx.ColorOdd);
+                return GetColorFromOleColor(this.ocx.ColorOdd);
             }
             set {
                 if ((this.ocx == null))
                 {
                     throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ColorOdd", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.ColorOdd = System.Windows.Forms.AxHost.GetOleColorFromColor(value);
+                this.ocx.ColorOdd = GetOleColorFromColor(value);
             }
         }
         
@@ -338,14 +338,14 @@ namespace AxMidaVan
                 {
                     throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CellBackColor", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return System.Windows.Forms.AxHost.GetColorFromOleColor(this.ocx.CellBackColor);
+                return GetColorFromOleColor(this.ocx.CellBackColor);
             }
             set {
                 if ((this.ocx == null))
                 {
                     throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CellBackColor", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.CellBackColor = System.Windows.Forms.AxHost.GetOleColorFromColor(value);
+                this.ocx.CellBackColor = GetOleColorFromColor(value);
             }
         }
         
@@ -361,14 +361,14 @@ namespace AxMidaVan
                 {
                     throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CellForeColor", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return System.Windows.Forms.AxHost.GetColorFromOleColor(this.ocx.CellForeColor);
+                return GetColorFromOleColor(this.ocx.CellForeColor);
             }
             set {
                 if ((this.ocx == null))
                 {
                     throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CellForeColor", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.CellForeColor = System.Windows.Forms.AxHost.GetOleColorFromColor(value);
+                this.ocx.CellForeColor = GetOleColorFromColor(value);
             }
         }
         
@@ -389,7 +389,7 @@ namespace AxMidaVan
                 // The control's font crosses COM as an stdole.IFontDisp, so it goes through the
                 // AxHost font helpers in both directions. The getter casts the helper's result to
                 // System.Drawing.Font.
-                return ((System.Drawing.Font)(System.Windows.Forms.AxHost.GetFontFromIFont(this.ocx.Font)));
+                return ((System.Drawing.Font)(GetFontFromIFont(this.ocx.Font)));
             }
             set {
                 if ((this.ocx == null))
@@ -399,7 +399,7 @@ namespace AxMidaVan
                 // The Font is turned into an IFontDisp before it reaches the control. The property
                 // is named CtlFont, not Font, because Font already exists on the base Control
                 // class and means the host window's font, not the grid's.
-                this.ocx.Font = ((stdole.IFontDisp)(System.Windows.Forms.AxHost.GetIFontFromFont(value)));
+                this.ocx.Font = ((stdole.IFontDisp)(GetIFontFromFont(value)));
             }
         }
         
@@ -437,14 +437,14 @@ namespace AxMidaVan
                 {
                     throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("FocusRectColor", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return System.Windows.Forms.AxHost.GetColorFromOleColor(this.ocx.FocusRectColor);
+                return GetColorFromOleColor(this.ocx.FocusRectColor);
             }
             set {
                 if ((this.ocx == null))
                 {
                     throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("FocusRectColor", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.FocusRectColor = System.Windows.Forms.AxHost.GetOleColorFromColor(value);
+                this.ocx.FocusRectColor = GetOleColorFromColor(value);
             }
         }
         
@@ -708,14 +708,14 @@ namespace AxMidaVan
                 {
                     throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CellsBorderColor", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return System.Windows.Forms.AxHost.GetColorFromOleColor(this.ocx.CellsBorderColor);
+                return GetColorFromOleColor(this.ocx.CellsBorderColor);
             }
             set {
                 if ((this.ocx == null))
                 {
                     throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CellsBorderColor", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.CellsBorderColor = System.Windows.Forms.AxHost.GetOleColorFromColor(value);
+                this.ocx.CellsBorderColor = GetOleColorFromColor(value);
             }
         }
         
@@ -894,6 +894,647 @@ namespace AxMidaVan
                 }
                 // The returned SGStyles is the live COM object owned by the control.
                 return this.ocx.Styles;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(77)]
+        public virtual MidaVan.SGRows Rows {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("Rows", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.Rows;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(78)]
+        public virtual MidaVan.SGSelection Selection {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("Selection", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.Selection;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(79)]
+        public virtual MidaVan.SGGroups Groups {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("Groups", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.Groups;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(80)]
+        public virtual MidaVan.SGStyleConditions CellStyleConditions {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CellStyleConditions", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.CellStyleConditions;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(81)]
+        public virtual int DataRowCount {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("DataRowCount", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.DataRowCount;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("DataRowCount", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.DataRowCount = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(82)]
+        public virtual bool AutoResizeHeadings {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AutoResizeHeadings", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.AutoResizeHeadings;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AutoResizeHeadings", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.AutoResizeHeadings = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(83)]
+        public virtual bool GroupByBoxVisible {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GroupByBoxVisible", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.GroupByBoxVisible;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GroupByBoxVisible", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.GroupByBoxVisible = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(84)]
+        public virtual string GroupByBoxText {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GroupByBoxText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.GroupByBoxText;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GroupByBoxText", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.GroupByBoxText = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(85)]
+        public virtual int TopRow {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("TopRow", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.TopRow;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("TopRow", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.TopRow = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(86)]
+        public virtual int LeftCol {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("LeftCol", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.LeftCol;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("LeftCol", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.LeftCol = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(87)]
+        public virtual bool ColumnClickSort {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ColumnClickSort", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.ColumnClickSort;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ColumnClickSort", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.ColumnClickSort = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(88)]
+        public virtual bool AllowEdit {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AllowEdit", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.AllowEdit;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AllowEdit", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.AllowEdit = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(89)]
+        public virtual bool AllowDelete {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AllowDelete", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.AllowDelete;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AllowDelete", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.AllowDelete = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(90)]
+        public virtual bool AllowAddNew {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AllowAddNew", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.AllowAddNew;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AllowAddNew", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.AllowAddNew = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(91)]
+        public virtual MidaVan.sgSelectionMode SelectionMode {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("SelectionMode", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.SelectionMode;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("SelectionMode", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.SelectionMode = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(92)]
+        public virtual MidaVan.sgMultiSelect MultiSelect {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("MultiSelect", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.MultiSelect;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("MultiSelect", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.MultiSelect = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(93)]
+        public virtual bool FitLastColumn {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("FitLastColumn", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.FitLastColumn;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("FitLastColumn", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.FitLastColumn = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(94)]
+        public virtual MidaVan.sgEvenOddStyle EvenOddStyle {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("EvenOddStyle", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.EvenOddStyle;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("EvenOddStyle", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.EvenOddStyle = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(95)]
+        public virtual MidaVan.SGPrintSettings PrintSettings {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("PrintSettings", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.PrintSettings;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(96)]
+        public virtual bool HeadingWordWrap {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("HeadingWordWrap", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.HeadingWordWrap;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("HeadingWordWrap", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.HeadingWordWrap = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(97)]
+        public virtual int HeadingColCount {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("HeadingColCount", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.HeadingColCount;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("HeadingColCount", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.HeadingColCount = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(98)]
+        public virtual int HeadingRowCount {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("HeadingRowCount", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.HeadingRowCount;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("HeadingRowCount", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.HeadingRowCount = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(99)]
+        public virtual MidaVan.sgCellTip CellTips {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CellTips", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.CellTips;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CellTips", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.CellTips = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(100)]
+        public virtual int CellTipsDelay {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CellTipsDelay", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.CellTipsDelay;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CellTipsDelay", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.CellTipsDelay = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(101)]
+        public virtual MidaVan.sgPicAlignment BkgPictureAlignment {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("BkgPictureAlignment", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.BkgPictureAlignment;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("BkgPictureAlignment", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.BkgPictureAlignment = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(102)]
+        public virtual MidaVan.sgScrollBar ScrollBars {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ScrollBars", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.ScrollBars;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ScrollBars", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.ScrollBars = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(103)]
+        public virtual MidaVan.sgScrollTip ScrollBarTips {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ScrollBarTips", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.ScrollBarTips;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ScrollBarTips", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.ScrollBarTips = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(104)]
+        public virtual bool ScrollBarTrack {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ScrollBarTrack", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.ScrollBarTrack;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ScrollBarTrack", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.ScrollBarTrack = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(105)]
+        public virtual MidaVan.SGCell CurrentCell {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CurrentCell", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.CurrentCell;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(106)]
+        public virtual MidaVan.sgGridLineStyle GridLines {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GridLines", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.GridLines;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GridLines", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.GridLines = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(107)]
+        [System.Runtime.InteropServices.ComAliasName("System.UInt32")]
+        public virtual System.Drawing.Color GridLinesColor {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GridLinesColor", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return GetColorFromOleColor(this.ocx.GridLinesColor);
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("GridLinesColor", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.GridLinesColor = GetOleColorFromColor(value);
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(108)]
+        public virtual MidaVan.sgAutoResize AutoResize {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AutoResize", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.AutoResize;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("AutoResize", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.AutoResize = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(109)]
+        public virtual int FrozenColCount {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("FrozenColCount", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.FrozenColCount;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("FrozenColCount", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.FrozenColCount = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(111)]
+        public virtual int FrozenRowCount {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("FrozenRowCount", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.FrozenRowCount;
+            }
+            set {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("FrozenRowCount", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertySet);
+                }
+                this.ocx.FrozenRowCount = value;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(112)]
+        public virtual int VisibleRows {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("VisibleRows", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.VisibleRows;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(113)]
+        public virtual MidaVan.SGRange ExportRange {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportRange", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.ExportRange;
+            }
+        }
+        
+        [System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)]
+        [System.Runtime.InteropServices.DispId(114)]
+        public virtual MidaVan.SGArray Array {
+            get {
+                if ((this.ocx == null))
+                {
+                    throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("Array", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
+                }
+                return this.ocx.Array;
             }
         }
     }

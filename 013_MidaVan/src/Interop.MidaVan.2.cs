@@ -322,6 +322,254 @@ namespace MidaVan {
         
         [System.Runtime.InteropServices.DispId(163)]
         void let_GroupCollapseIcon([System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)] object Res);
+
+        [System.Runtime.InteropServices.DispId(29)]
+        [System.Runtime.InteropServices.ComAliasName("System.UInt32")]
+        uint ColorEven { [System.Runtime.InteropServices.DispId(29)] get; [System.Runtime.InteropServices.DispId(29)] set; }
+
+        [System.Runtime.InteropServices.DispId(30)]
+        [System.Runtime.InteropServices.ComAliasName("System.UInt32")]
+        uint ColorOdd { [System.Runtime.InteropServices.DispId(30)] get; [System.Runtime.InteropServices.DispId(30)] set; }
+
+        [System.Runtime.InteropServices.DispId(31)]
+        sgResizeAnimation UserResizeAnimate { [System.Runtime.InteropServices.DispId(31)] get; [System.Runtime.InteropServices.DispId(31)] set; }
+
+        [System.Runtime.InteropServices.DispId(32)]
+        string Version { [System.Runtime.InteropServices.DispId(32)] get; }
+
+        [System.Runtime.InteropServices.DispId(33)]
+        sgUserResizing UserResizing { [System.Runtime.InteropServices.DispId(33)] get; [System.Runtime.InteropServices.DispId(33)] set; }
+
+        [System.Runtime.InteropServices.DispId(34)]
+        float RowHeightMin { [System.Runtime.InteropServices.DispId(34)] get; [System.Runtime.InteropServices.DispId(34)] set; }
+
+        [System.Runtime.InteropServices.DispId(35)]
+        float RowHeightMax { [System.Runtime.InteropServices.DispId(35)] get; [System.Runtime.InteropServices.DispId(35)] set; }
+
+        [System.Runtime.InteropServices.DispId(36)]
+        float ColWidthMin { [System.Runtime.InteropServices.DispId(36)] get; [System.Runtime.InteropServices.DispId(36)] set; }
+
+        [System.Runtime.InteropServices.DispId(37)]
+        float ColWidthMax { [System.Runtime.InteropServices.DispId(37)] get; [System.Runtime.InteropServices.DispId(37)] set; }
+
+        [System.Runtime.InteropServices.DispId(38)]
+        sgUserRowColDrag UserDragging { [System.Runtime.InteropServices.DispId(38)] get; [System.Runtime.InteropServices.DispId(38)] set; }
+
+        [System.Runtime.InteropServices.DispId(39)]
+        sgUserRowColHide UserHiding { [System.Runtime.InteropServices.DispId(39)] get; [System.Runtime.InteropServices.DispId(39)] set; }
+
+        [System.Runtime.InteropServices.DispId(40)]
+        bool RedrawEnabled { [System.Runtime.InteropServices.DispId(40)] get; [System.Runtime.InteropServices.DispId(40)] set; }
+
+        [System.Runtime.InteropServices.DispId(41)]
+        float CellPadding { [System.Runtime.InteropServices.DispId(41)] get; [System.Runtime.InteropServices.DispId(41)] set; }
+
+        [System.Runtime.InteropServices.DispId(44)]
+        sgCellBkgStyle CellBkgStyle { [System.Runtime.InteropServices.DispId(44)] get; [System.Runtime.InteropServices.DispId(44)] set; }
+
+        [System.Runtime.InteropServices.DispId(46)]
+        [System.Runtime.InteropServices.ComAliasName("System.UInt32")]
+        uint CellBackColor { [System.Runtime.InteropServices.DispId(46)] get; [System.Runtime.InteropServices.DispId(46)] set; }
+
+        [System.Runtime.InteropServices.DispId(47)]
+        [System.Runtime.InteropServices.ComAliasName("System.UInt32")]
+        uint CellForeColor { [System.Runtime.InteropServices.DispId(47)] get; [System.Runtime.InteropServices.DispId(47)] set; }
+
+        [System.Runtime.InteropServices.DispId(48)]
+        [System.Runtime.InteropServices.ComAliasName("stdole.IFontDisp")]
+        stdole.IFontDisp Font { [System.Runtime.InteropServices.DispId(48)] get; [System.Runtime.InteropServices.DispId(48)] set; }
+
+        [System.Runtime.InteropServices.DispId(49)]
+        sgFocusRect FocusRect { [System.Runtime.InteropServices.DispId(49)] get; [System.Runtime.InteropServices.DispId(49)] set; }
+
+        [System.Runtime.InteropServices.DispId(50)]
+        [System.Runtime.InteropServices.ComAliasName("System.UInt32")]
+        uint FocusRectColor { [System.Runtime.InteropServices.DispId(50)] get; [System.Runtime.InteropServices.DispId(50)] set; }
+
+        [System.Runtime.InteropServices.DispId(51)]
+        int FocusRectLineWidth { [System.Runtime.InteropServices.DispId(51)] get; [System.Runtime.InteropServices.DispId(51)] set; }
+
+        [System.Runtime.InteropServices.DispId(52)]
+        int RowCount { [System.Runtime.InteropServices.DispId(52)] get; }
+
+        [System.Runtime.InteropServices.DispId(53)]
+        int ColCount { [System.Runtime.InteropServices.DispId(53)] get; }
+
+        [System.Runtime.InteropServices.DispId(54)]
+        sgNavigationWrapMode NavigationWrapMode { [System.Runtime.InteropServices.DispId(54)] get; [System.Runtime.InteropServices.DispId(54)] set; }
+
+        [System.Runtime.InteropServices.DispId(55)]
+        bool SkipReadOnly { [System.Runtime.InteropServices.DispId(55)] get; [System.Runtime.InteropServices.DispId(55)] set; }
+
+        [System.Runtime.InteropServices.DispId(58)]
+        int Row { [System.Runtime.InteropServices.DispId(58)] get; [System.Runtime.InteropServices.DispId(58)] set; }
+
+        [System.Runtime.InteropServices.DispId(59)]
+        int Col { [System.Runtime.InteropServices.DispId(59)] get; [System.Runtime.InteropServices.DispId(59)] set; }
+
+        [System.Runtime.InteropServices.DispId(60)]
+        float DefaultColWidth { [System.Runtime.InteropServices.DispId(60)] get; [System.Runtime.InteropServices.DispId(60)] set; }
+
+        [System.Runtime.InteropServices.DispId(61)]
+        float DefaultRowHeight { [System.Runtime.InteropServices.DispId(61)] get; [System.Runtime.InteropServices.DispId(61)] set; }
+
+        [System.Runtime.InteropServices.DispId(62)]
+        float ClientWidth { [System.Runtime.InteropServices.DispId(62)] get; }
+
+        [System.Runtime.InteropServices.DispId(63)]
+        float ClientHeight { [System.Runtime.InteropServices.DispId(63)] get; }
+
+        [System.Runtime.InteropServices.DispId(66)]
+        int MouseCol { [System.Runtime.InteropServices.DispId(66)] get; }
+
+        [System.Runtime.InteropServices.DispId(67)]
+        int MouseRow { [System.Runtime.InteropServices.DispId(67)] get; }
+
+        [System.Runtime.InteropServices.DispId(68)]
+        [System.Runtime.InteropServices.ComAliasName("System.UInt32")]
+        uint CellsBorderColor { [System.Runtime.InteropServices.DispId(68)] get; [System.Runtime.InteropServices.DispId(68)] set; }
+
+        [System.Runtime.InteropServices.DispId(69)]
+        sgDataMode DataMode { [System.Runtime.InteropServices.DispId(69)] get; [System.Runtime.InteropServices.DispId(69)] set; }
+
+        [System.Runtime.InteropServices.DispId(70)]
+        bool RowNumbering { [System.Runtime.InteropServices.DispId(70)] get; [System.Runtime.InteropServices.DispId(70)] set; }
+
+        [System.Runtime.InteropServices.DispId(71)]
+        object Value { [System.Runtime.InteropServices.DispId(71)] get; [System.Runtime.InteropServices.DispId(71)] set; }
+
+        [System.Runtime.InteropServices.DispId(72)]
+        bool EqualRowHeight { [System.Runtime.InteropServices.DispId(72)] get; [System.Runtime.InteropServices.DispId(72)] set; }
+
+        [System.Runtime.InteropServices.DispId(73)]
+        bool EqualColWidth { [System.Runtime.InteropServices.DispId(73)] get; [System.Runtime.InteropServices.DispId(73)] set; }
+
+        [System.Runtime.InteropServices.DispId(74)]
+        SGColumns Columns { [System.Runtime.InteropServices.DispId(74)] get; }
+
+        [System.Runtime.InteropServices.DispId(75)]
+        SGStyles Styles { [System.Runtime.InteropServices.DispId(75)] get; }
+
+        [System.Runtime.InteropServices.DispId(110)]
+        bool CellsBorderVisible { [System.Runtime.InteropServices.DispId(110)] get; [System.Runtime.InteropServices.DispId(110)] set; }
+
+        [System.Runtime.InteropServices.DispId(76)]
+        object DataSource { [System.Runtime.InteropServices.DispId(76)] get; [System.Runtime.InteropServices.DispId(76)] set; }
+
+        [System.Runtime.InteropServices.DispId(64)]
+        bool get_IsColVisible([System.Runtime.InteropServices.In()] int Col);
+
+        [System.Runtime.InteropServices.DispId(77)]
+        SGRows Rows { [System.Runtime.InteropServices.DispId(77)] get; }
+
+        [System.Runtime.InteropServices.DispId(78)]
+        SGSelection Selection { [System.Runtime.InteropServices.DispId(78)] get; }
+
+        [System.Runtime.InteropServices.DispId(79)]
+        SGGroups Groups { [System.Runtime.InteropServices.DispId(79)] get; }
+
+        [System.Runtime.InteropServices.DispId(80)]
+        SGStyleConditions CellStyleConditions { [System.Runtime.InteropServices.DispId(80)] get; }
+
+        [System.Runtime.InteropServices.DispId(81)]
+        int DataRowCount { [System.Runtime.InteropServices.DispId(81)] get; [System.Runtime.InteropServices.DispId(81)] set; }
+
+        [System.Runtime.InteropServices.DispId(82)]
+        bool AutoResizeHeadings { [System.Runtime.InteropServices.DispId(82)] get; [System.Runtime.InteropServices.DispId(82)] set; }
+
+        [System.Runtime.InteropServices.DispId(83)]
+        bool GroupByBoxVisible { [System.Runtime.InteropServices.DispId(83)] get; [System.Runtime.InteropServices.DispId(83)] set; }
+
+        [System.Runtime.InteropServices.DispId(84)]
+        string GroupByBoxText { [System.Runtime.InteropServices.DispId(84)] get; [System.Runtime.InteropServices.DispId(84)] set; }
+
+        [System.Runtime.InteropServices.DispId(85)]
+        int TopRow { [System.Runtime.InteropServices.DispId(85)] get; [System.Runtime.InteropServices.DispId(85)] set; }
+
+        [System.Runtime.InteropServices.DispId(86)]
+        int LeftCol { [System.Runtime.InteropServices.DispId(86)] get; [System.Runtime.InteropServices.DispId(86)] set; }
+
+        [System.Runtime.InteropServices.DispId(87)]
+        bool ColumnClickSort { [System.Runtime.InteropServices.DispId(87)] get; [System.Runtime.InteropServices.DispId(87)] set; }
+
+        [System.Runtime.InteropServices.DispId(88)]
+        bool AllowEdit { [System.Runtime.InteropServices.DispId(88)] get; [System.Runtime.InteropServices.DispId(88)] set; }
+
+        [System.Runtime.InteropServices.DispId(89)]
+        bool AllowDelete { [System.Runtime.InteropServices.DispId(89)] get; [System.Runtime.InteropServices.DispId(89)] set; }
+
+        [System.Runtime.InteropServices.DispId(90)]
+        bool AllowAddNew { [System.Runtime.InteropServices.DispId(90)] get; [System.Runtime.InteropServices.DispId(90)] set; }
+
+        [System.Runtime.InteropServices.DispId(91)]
+        sgSelectionMode SelectionMode { [System.Runtime.InteropServices.DispId(91)] get; [System.Runtime.InteropServices.DispId(91)] set; }
+
+        [System.Runtime.InteropServices.DispId(92)]
+        sgMultiSelect MultiSelect { [System.Runtime.InteropServices.DispId(92)] get; [System.Runtime.InteropServices.DispId(92)] set; }
+
+        [System.Runtime.InteropServices.DispId(93)]
+        bool FitLastColumn { [System.Runtime.InteropServices.DispId(93)] get; [System.Runtime.InteropServices.DispId(93)] set; }
+
+        [System.Runtime.InteropServices.DispId(94)]
+        sgEvenOddStyle EvenOddStyle { [System.Runtime.InteropServices.DispId(94)] get; [System.Runtime.InteropServices.DispId(94)] set; }
+
+        [System.Runtime.InteropServices.DispId(95)]
+        SGPrintSettings PrintSettings { [System.Runtime.InteropServices.DispId(95)] get; }
+
+        [System.Runtime.InteropServices.DispId(96)]
+        bool HeadingWordWrap { [System.Runtime.InteropServices.DispId(96)] get; [System.Runtime.InteropServices.DispId(96)] set; }
+
+        [System.Runtime.InteropServices.DispId(97)]
+        int HeadingColCount { [System.Runtime.InteropServices.DispId(97)] get; [System.Runtime.InteropServices.DispId(97)] set; }
+
+        [System.Runtime.InteropServices.DispId(98)]
+        int HeadingRowCount { [System.Runtime.InteropServices.DispId(98)] get; [System.Runtime.InteropServices.DispId(98)] set; }
+
+        [System.Runtime.InteropServices.DispId(99)]
+        sgCellTip CellTips { [System.Runtime.InteropServices.DispId(99)] get; [System.Runtime.InteropServices.DispId(99)] set; }
+
+        [System.Runtime.InteropServices.DispId(100)]
+        int CellTipsDelay { [System.Runtime.InteropServices.DispId(100)] get; [System.Runtime.InteropServices.DispId(100)] set; }
+
+        [System.Runtime.InteropServices.DispId(101)]
+        sgPicAlignment BkgPictureAlignment { [System.Runtime.InteropServices.DispId(101)] get; [System.Runtime.InteropServices.DispId(101)] set; }
+
+        [System.Runtime.InteropServices.DispId(102)]
+        sgScrollBar ScrollBars { [System.Runtime.InteropServices.DispId(102)] get; [System.Runtime.InteropServices.DispId(102)] set; }
+
+        [System.Runtime.InteropServices.DispId(103)]
+        sgScrollTip ScrollBarTips { [System.Runtime.InteropServices.DispId(103)] get; [System.Runtime.InteropServices.DispId(103)] set; }
+
+        [System.Runtime.InteropServices.DispId(104)]
+        bool ScrollBarTrack { [System.Runtime.InteropServices.DispId(104)] get; [System.Runtime.InteropServices.DispId(104)] set; }
+
+        [System.Runtime.InteropServices.DispId(105)]
+        SGCell CurrentCell { [System.Runtime.InteropServices.DispId(105)] get; }
+
+        [System.Runtime.InteropServices.DispId(106)]
+        sgGridLineStyle GridLines { [System.Runtime.InteropServices.DispId(106)] get; [System.Runtime.InteropServices.DispId(106)] set; }
+
+        [System.Runtime.InteropServices.DispId(107)]
+        [System.Runtime.InteropServices.ComAliasName("System.UInt32")]
+        uint GridLinesColor { [System.Runtime.InteropServices.DispId(107)] get; [System.Runtime.InteropServices.DispId(107)] set; }
+
+        [System.Runtime.InteropServices.DispId(108)]
+        sgAutoResize AutoResize { [System.Runtime.InteropServices.DispId(108)] get; [System.Runtime.InteropServices.DispId(108)] set; }
+
+        [System.Runtime.InteropServices.DispId(109)]
+        int FrozenColCount { [System.Runtime.InteropServices.DispId(109)] get; [System.Runtime.InteropServices.DispId(109)] set; }
+
+        [System.Runtime.InteropServices.DispId(111)]
+        int FrozenRowCount { [System.Runtime.InteropServices.DispId(111)] get; [System.Runtime.InteropServices.DispId(111)] set; }
+
+        [System.Runtime.InteropServices.DispId(112)]
+        int VisibleRows { [System.Runtime.InteropServices.DispId(112)] get; }
+
+        [System.Runtime.InteropServices.DispId(113)]
+        SGRange ExportRange { [System.Runtime.InteropServices.DispId(113)] get; }
+
+        [System.Runtime.InteropServices.DispId(114)]
+        SGArray Array { [System.Runtime.InteropServices.DispId(114)] get; }
     }
     
     /// <summary>

@@ -160,6 +160,12 @@ namespace MidaVan {
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]
         string GetDefinition();
+
+        [System.Runtime.InteropServices.DispId(0)]
+        SGGroup this[[System.Runtime.InteropServices.In()] object Index] { [System.Runtime.InteropServices.DispId(0)] get; }
+
+        [System.Runtime.InteropServices.DispId(15)]
+        int Count { [System.Runtime.InteropServices.DispId(15)] get; }
     }
     
     /// <summary>
@@ -183,6 +189,36 @@ namespace MidaVan {
         [System.Runtime.InteropServices.TypeLibFuncAttribute(((short)(64)))]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         void ReservedM1();
+
+        [System.Runtime.InteropServices.DispId(52)]
+        bool RepeatFrozenRows { [System.Runtime.InteropServices.DispId(52)] get; [System.Runtime.InteropServices.DispId(52)] set; }
+
+        [System.Runtime.InteropServices.DispId(53)]
+        bool TranslateColors { [System.Runtime.InteropServices.DispId(53)] get; [System.Runtime.InteropServices.DispId(53)] set; }
+
+        [System.Runtime.InteropServices.DispId(54)]
+        float MarginTop { [System.Runtime.InteropServices.DispId(54)] get; [System.Runtime.InteropServices.DispId(54)] set; }
+
+        [System.Runtime.InteropServices.DispId(55)]
+        float MarginBottom { [System.Runtime.InteropServices.DispId(55)] get; [System.Runtime.InteropServices.DispId(55)] set; }
+
+        [System.Runtime.InteropServices.DispId(56)]
+        float MarginLeft { [System.Runtime.InteropServices.DispId(56)] get; [System.Runtime.InteropServices.DispId(56)] set; }
+
+        [System.Runtime.InteropServices.DispId(57)]
+        float MarginRight { [System.Runtime.InteropServices.DispId(57)] get; [System.Runtime.InteropServices.DispId(57)] set; }
+
+        [System.Runtime.InteropServices.DispId(58)]
+        string HeaderText { [System.Runtime.InteropServices.DispId(58)] get; [System.Runtime.InteropServices.DispId(58)] set; }
+
+        [System.Runtime.InteropServices.DispId(59)]
+        string FooterText { [System.Runtime.InteropServices.DispId(59)] get; [System.Runtime.InteropServices.DispId(59)] set; }
+
+        [System.Runtime.InteropServices.DispId(60)]
+        float HeaderHeight { [System.Runtime.InteropServices.DispId(60)] get; [System.Runtime.InteropServices.DispId(60)] set; }
+
+        [System.Runtime.InteropServices.DispId(61)]
+        float FooterHeight { [System.Runtime.InteropServices.DispId(61)] get; [System.Runtime.InteropServices.DispId(61)] set; }
     }
     
     [System.Runtime.InteropServices.ComImportAttribute()]
@@ -222,6 +258,21 @@ namespace MidaVan {
                        [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OptionalAttribute()] [System.Runtime.InteropServices.DefaultParameterValueAttribute(MidaVan.sgExportFlag.sgExportDefault)] MidaVan.sgExportFlag Flags, 
                        [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OptionalAttribute()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] [System.Runtime.InteropServices.DefaultParameterValueAttribute(",")] string CellSeparator, 
                        [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OptionalAttribute()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] [System.Runtime.InteropServices.DefaultParameterValueAttribute("")] string RowSeparator);
+
+        [System.Runtime.InteropServices.DispId(24)]
+        int LeftCol { [System.Runtime.InteropServices.DispId(24)] get; }
+
+        [System.Runtime.InteropServices.DispId(25)]
+        int RightCol { [System.Runtime.InteropServices.DispId(25)] get; }
+
+        [System.Runtime.InteropServices.DispId(26)]
+        int TopRow { [System.Runtime.InteropServices.DispId(26)] get; }
+
+        [System.Runtime.InteropServices.DispId(27)]
+        int BottomRow { [System.Runtime.InteropServices.DispId(27)] get; }
+
+        [System.Runtime.InteropServices.DispId(28)]
+        bool InPrintableFormat { [System.Runtime.InteropServices.DispId(28)] get; [System.Runtime.InteropServices.DispId(28)] set; }
     }
     
     [System.Runtime.InteropServices.ComImportAttribute()]
@@ -262,6 +313,12 @@ namespace MidaVan {
         [System.Runtime.InteropServices.DispIdAttribute(12)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         void RemoveAll();
+
+        [System.Runtime.InteropServices.DispId(0)]
+        SGRange this[[System.Runtime.InteropServices.In()] object Index] { [System.Runtime.InteropServices.DispId(0)] get; }
+
+        [System.Runtime.InteropServices.DispId(13)]
+        int Count { [System.Runtime.InteropServices.DispId(13)] get; }
     }
     
     [System.Runtime.InteropServices.ComImportAttribute()]
@@ -306,6 +363,27 @@ namespace MidaVan {
         [System.Runtime.InteropServices.DispIdAttribute(45)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         void AutoSize();
+
+        [System.Runtime.InteropServices.DispId(46)]
+        sgRowType Type { [System.Runtime.InteropServices.DispId(46)] get; }
+
+        [System.Runtime.InteropServices.DispId(47)]
+        float Height { [System.Runtime.InteropServices.DispId(47)] get; [System.Runtime.InteropServices.DispId(47)] set; }
+
+        [System.Runtime.InteropServices.DispId(48)]
+        object Tag { [System.Runtime.InteropServices.DispId(48)] get; [System.Runtime.InteropServices.DispId(48)] set; }
+
+        [System.Runtime.InteropServices.DispId(49)]
+        SGCells Cells { [System.Runtime.InteropServices.DispId(49)] get; }
+
+        [System.Runtime.InteropServices.DispId(50)]
+        bool Visible { [System.Runtime.InteropServices.DispId(50)] get; [System.Runtime.InteropServices.DispId(50)] set; }
+
+        [System.Runtime.InteropServices.DispId(51)]
+        int Key { [System.Runtime.InteropServices.DispId(51)] get; }
+
+        [System.Runtime.InteropServices.DispId(52)]
+        int Position { [System.Runtime.InteropServices.DispId(52)] get; }
     }
     
     [System.Runtime.InteropServices.ComImportAttribute()]
@@ -412,6 +490,12 @@ namespace MidaVan {
         [System.Runtime.InteropServices.DispIdAttribute(27)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         void RemoveAll([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.OptionalAttribute()] [System.Runtime.InteropServices.DefaultParameterValueAttribute(true)] bool RemoveHeading);
+
+        [System.Runtime.InteropServices.DispId(0)]
+        SGRow this[[System.Runtime.InteropServices.In()] object Index] { [System.Runtime.InteropServices.DispId(0)] get; }
+
+        [System.Runtime.InteropServices.DispId(28)]
+        int Count { [System.Runtime.InteropServices.DispId(28)] get; }
     }
     
     [System.Runtime.InteropServices.ComImportAttribute()]
@@ -447,6 +531,9 @@ namespace MidaVan {
         bool IsCellSelected(
                             [System.Runtime.InteropServices.InAttribute()] int RowPosition, 
                             [System.Runtime.InteropServices.InAttribute()] int ColPosition);
+
+        [System.Runtime.InteropServices.DispId(26)]
+        SGRanges Ranges { [System.Runtime.InteropServices.DispId(26)] get; }
     }
     
     [System.Runtime.InteropServices.ComImportAttribute()]
@@ -483,6 +570,39 @@ namespace MidaVan {
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]
         string GetDefinition();
+
+        [System.Runtime.InteropServices.DispId(42)]
+        [System.Runtime.InteropServices.ComAliasName("System.UInt32")]
+        uint BackColor { [System.Runtime.InteropServices.DispId(42)] get; [System.Runtime.InteropServices.DispId(42)] set; }
+
+        [System.Runtime.InteropServices.DispId(43)]
+        [System.Runtime.InteropServices.ComAliasName("System.UInt32")]
+        uint BackColor2 { [System.Runtime.InteropServices.DispId(43)] get; [System.Runtime.InteropServices.DispId(43)] set; }
+
+        [System.Runtime.InteropServices.DispId(44)]
+        [System.Runtime.InteropServices.ComAliasName("System.UInt32")]
+        uint ForeColor { [System.Runtime.InteropServices.DispId(44)] get; [System.Runtime.InteropServices.DispId(44)] set; }
+
+        [System.Runtime.InteropServices.DispId(45)]
+        stdole.IFontDisp Font { [System.Runtime.InteropServices.DispId(45)] get; [System.Runtime.InteropServices.DispId(45)] set; }
+
+        [System.Runtime.InteropServices.DispId(46)]
+        sgAlignment TextAlignment { [System.Runtime.InteropServices.DispId(46)] get; [System.Runtime.InteropServices.DispId(46)] set; }
+
+        [System.Runtime.InteropServices.DispId(47)]
+        sgMousePointer MousePointer { [System.Runtime.InteropServices.DispId(47)] get; [System.Runtime.InteropServices.DispId(47)] set; }
+
+        [System.Runtime.InteropServices.DispId(48)]
+        string Format { [System.Runtime.InteropServices.DispId(48)] get; [System.Runtime.InteropServices.DispId(48)] set; }
+
+        [System.Runtime.InteropServices.DispId(49)]
+        object Value { [System.Runtime.InteropServices.DispId(49)] get; [System.Runtime.InteropServices.DispId(49)] set; }
+
+        [System.Runtime.InteropServices.DispId(50)]
+        bool WordWrap { [System.Runtime.InteropServices.DispId(50)] get; [System.Runtime.InteropServices.DispId(50)] set; }
+
+        [System.Runtime.InteropServices.DispId(51)]
+        string Name { [System.Runtime.InteropServices.DispId(51)] get; }
     }
     
     [System.Runtime.InteropServices.ComImportAttribute()]
@@ -532,5 +652,11 @@ namespace MidaVan {
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]
         string GetDefinition();
+
+        [System.Runtime.InteropServices.DispId(0)]
+        SGStyleCondition this[[System.Runtime.InteropServices.In()] object Index] { [System.Runtime.InteropServices.DispId(0)] get; }
+
+        [System.Runtime.InteropServices.DispId(22)]
+        int Count { [System.Runtime.InteropServices.DispId(22)] get; }
     }
 }

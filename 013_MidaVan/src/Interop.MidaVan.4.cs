@@ -253,6 +253,255 @@ namespace MidaVan
 		[SpecialName]
 		[DispId(163)]
 		public virtual extern void let_GroupCollapseIcon([In][MarshalAs(UnmanagedType.Struct)] object Res);
+
+		[DispId(29)]
+		[ComAliasName("System.UInt32")]
+		public virtual extern uint ColorEven { [DispId(29)] get; [DispId(29)] set; }
+
+		[DispId(30)]
+		[ComAliasName("System.UInt32")]
+		public virtual extern uint ColorOdd { [DispId(30)] get; [DispId(30)] set; }
+
+		[DispId(31)]
+		public virtual extern sgResizeAnimation UserResizeAnimate { [DispId(31)] get; [DispId(31)] set; }
+
+		[DispId(32)]
+		public virtual extern string Version { [DispId(32)] get; }
+
+		[DispId(33)]
+		public virtual extern sgUserResizing UserResizing { [DispId(33)] get; [DispId(33)] set; }
+
+		[DispId(34)]
+		public virtual extern float RowHeightMin { [DispId(34)] get; [DispId(34)] set; }
+
+		[DispId(35)]
+		public virtual extern float RowHeightMax { [DispId(35)] get; [DispId(35)] set; }
+
+		[DispId(36)]
+		public virtual extern float ColWidthMin { [DispId(36)] get; [DispId(36)] set; }
+
+		[DispId(37)]
+		public virtual extern float ColWidthMax { [DispId(37)] get; [DispId(37)] set; }
+
+		[DispId(38)]
+		public virtual extern sgUserRowColDrag UserDragging { [DispId(38)] get; [DispId(38)] set; }
+
+		[DispId(39)]
+		public virtual extern sgUserRowColHide UserHiding { [DispId(39)] get; [DispId(39)] set; }
+
+		[DispId(40)]
+		public virtual extern bool RedrawEnabled { [DispId(40)] get; [DispId(40)] set; }
+
+		[DispId(41)]
+		public virtual extern float CellPadding { [DispId(41)] get; [DispId(41)] set; }
+
+		[DispId(44)]
+		public virtual extern sgCellBkgStyle CellBkgStyle { [DispId(44)] get; [DispId(44)] set; }
+
+		[DispId(46)]
+		[ComAliasName("System.UInt32")]
+		public virtual extern uint CellBackColor { [DispId(46)] get; [DispId(46)] set; }
+
+		[DispId(47)]
+		[ComAliasName("System.UInt32")]
+		public virtual extern uint CellForeColor { [DispId(47)] get; [DispId(47)] set; }
+
+		[DispId(48)]
+		[ComAliasName("stdole.IFontDisp")]
+		public virtual extern IFontDisp Font { [DispId(48)] get; [DispId(48)] set; }
+
+		[DispId(49)]
+		public virtual extern sgFocusRect FocusRect { [DispId(49)] get; [DispId(49)] set; }
+
+		[DispId(50)]
+		[ComAliasName("System.UInt32")]
+		public virtual extern uint FocusRectColor { [DispId(50)] get; [DispId(50)] set; }
+
+		[DispId(51)]
+		public virtual extern int FocusRectLineWidth { [DispId(51)] get; [DispId(51)] set; }
+
+		[DispId(52)]
+		public virtual extern int RowCount { [DispId(52)] get; }
+
+		[DispId(53)]
+		public virtual extern int ColCount { [DispId(53)] get; }
+
+		[DispId(54)]
+		public virtual extern sgNavigationWrapMode NavigationWrapMode { [DispId(54)] get; [DispId(54)] set; }
+
+		[DispId(55)]
+		public virtual extern bool SkipReadOnly { [DispId(55)] get; [DispId(55)] set; }
+
+		[DispId(58)]
+		public virtual extern int Row { [DispId(58)] get; [DispId(58)] set; }
+
+		[DispId(59)]
+		public virtual extern int Col { [DispId(59)] get; [DispId(59)] set; }
+
+		[DispId(60)]
+		public virtual extern float DefaultColWidth { [DispId(60)] get; [DispId(60)] set; }
+
+		[DispId(61)]
+		public virtual extern float DefaultRowHeight { [DispId(61)] get; [DispId(61)] set; }
+
+		[DispId(62)]
+		public virtual extern float ClientWidth { [DispId(62)] get; }
+
+		[DispId(63)]
+		public virtual extern float ClientHeight { [DispId(63)] get; }
+
+		[DispId(66)]
+		public virtual extern int MouseCol { [DispId(66)] get; }
+
+		[DispId(67)]
+		public virtual extern int MouseRow { [DispId(67)] get; }
+
+		[DispId(68)]
+		[ComAliasName("System.UInt32")]
+		public virtual extern uint CellsBorderColor { [DispId(68)] get; [DispId(68)] set; }
+
+		[DispId(69)]
+		public virtual extern sgDataMode DataMode { [DispId(69)] get; [DispId(69)] set; }
+
+		[DispId(70)]
+		public virtual extern bool RowNumbering { [DispId(70)] get; [DispId(70)] set; }
+
+		[DispId(71)]
+		public virtual extern object Value { [DispId(71)] get; [DispId(71)] set; }
+
+		[DispId(72)]
+		public virtual extern bool EqualRowHeight { [DispId(72)] get; [DispId(72)] set; }
+
+		[DispId(73)]
+		public virtual extern bool EqualColWidth { [DispId(73)] get; [DispId(73)] set; }
+
+		[DispId(74)]
+		public virtual extern SGColumns Columns { [DispId(74)] get; }
+
+		[DispId(75)]
+		public virtual extern SGStyles Styles { [DispId(75)] get; }
+
+		[DispId(110)]
+		public virtual extern bool CellsBorderVisible { [DispId(110)] get; [DispId(110)] set; }
+
+		[DispId(76)]
+		public virtual extern object DataSource { [DispId(76)] get; [DispId(76)] set; }
+
+		[SpecialName]
+		[DispId(64)]
+		public virtual extern bool get_IsColVisible([In] int Col);
+
+		[DispId(77)]
+		public virtual extern SGRows Rows { [DispId(77)] get; }
+
+		[DispId(78)]
+		public virtual extern SGSelection Selection { [DispId(78)] get; }
+
+		[DispId(79)]
+		public virtual extern SGGroups Groups { [DispId(79)] get; }
+
+		[DispId(80)]
+		public virtual extern SGStyleConditions CellStyleConditions { [DispId(80)] get; }
+
+		[DispId(81)]
+		public virtual extern int DataRowCount { [DispId(81)] get; [DispId(81)] set; }
+
+		[DispId(82)]
+		public virtual extern bool AutoResizeHeadings { [DispId(82)] get; [DispId(82)] set; }
+
+		[DispId(83)]
+		public virtual extern bool GroupByBoxVisible { [DispId(83)] get; [DispId(83)] set; }
+
+		[DispId(84)]
+		public virtual extern string GroupByBoxText { [DispId(84)] get; [DispId(84)] set; }
+
+		[DispId(85)]
+		public virtual extern int TopRow { [DispId(85)] get; [DispId(85)] set; }
+
+		[DispId(86)]
+		public virtual extern int LeftCol { [DispId(86)] get; [DispId(86)] set; }
+
+		[DispId(87)]
+		public virtual extern bool ColumnClickSort { [DispId(87)] get; [DispId(87)] set; }
+
+		[DispId(88)]
+		public virtual extern bool AllowEdit { [DispId(88)] get; [DispId(88)] set; }
+
+		[DispId(89)]
+		public virtual extern bool AllowDelete { [DispId(89)] get; [DispId(89)] set; }
+
+		[DispId(90)]
+		public virtual extern bool AllowAddNew { [DispId(90)] get; [DispId(90)] set; }
+
+		[DispId(91)]
+		public virtual extern sgSelectionMode SelectionMode { [DispId(91)] get; [DispId(91)] set; }
+
+		[DispId(92)]
+		public virtual extern sgMultiSelect MultiSelect { [DispId(92)] get; [DispId(92)] set; }
+
+		[DispId(93)]
+		public virtual extern bool FitLastColumn { [DispId(93)] get; [DispId(93)] set; }
+
+		[DispId(94)]
+		public virtual extern sgEvenOddStyle EvenOddStyle { [DispId(94)] get; [DispId(94)] set; }
+
+		[DispId(95)]
+		public virtual extern SGPrintSettings PrintSettings { [DispId(95)] get; }
+
+		[DispId(96)]
+		public virtual extern bool HeadingWordWrap { [DispId(96)] get; [DispId(96)] set; }
+
+		[DispId(97)]
+		public virtual extern int HeadingColCount { [DispId(97)] get; [DispId(97)] set; }
+
+		[DispId(98)]
+		public virtual extern int HeadingRowCount { [DispId(98)] get; [DispId(98)] set; }
+
+		[DispId(99)]
+		public virtual extern sgCellTip CellTips { [DispId(99)] get; [DispId(99)] set; }
+
+		[DispId(100)]
+		public virtual extern int CellTipsDelay { [DispId(100)] get; [DispId(100)] set; }
+
+		[DispId(101)]
+		public virtual extern sgPicAlignment BkgPictureAlignment { [DispId(101)] get; [DispId(101)] set; }
+
+		[DispId(102)]
+		public virtual extern sgScrollBar ScrollBars { [DispId(102)] get; [DispId(102)] set; }
+
+		[DispId(103)]
+		public virtual extern sgScrollTip ScrollBarTips { [DispId(103)] get; [DispId(103)] set; }
+
+		[DispId(104)]
+		public virtual extern bool ScrollBarTrack { [DispId(104)] get; [DispId(104)] set; }
+
+		[DispId(105)]
+		public virtual extern SGCell CurrentCell { [DispId(105)] get; }
+
+		[DispId(106)]
+		public virtual extern sgGridLineStyle GridLines { [DispId(106)] get; [DispId(106)] set; }
+
+		[DispId(107)]
+		[ComAliasName("System.UInt32")]
+		public virtual extern uint GridLinesColor { [DispId(107)] get; [DispId(107)] set; }
+
+		[DispId(108)]
+		public virtual extern sgAutoResize AutoResize { [DispId(108)] get; [DispId(108)] set; }
+
+		[DispId(109)]
+		public virtual extern int FrozenColCount { [DispId(109)] get; [DispId(109)] set; }
+
+		[DispId(111)]
+		public virtual extern int FrozenRowCount { [DispId(111)] get; [DispId(111)] set; }
+
+		[DispId(112)]
+		public virtual extern int VisibleRows { [DispId(112)] get; }
+
+		[DispId(113)]
+		public virtual extern SGRange ExportRange { [DispId(113)] get; }
+
+		[DispId(114)]
+		public virtual extern SGArray Array { [DispId(114)] get; }
 	}
 
 	[Guid("35B30F05-3496-11D3-B734-008048E27A77")]
@@ -328,5 +577,11 @@ namespace MidaVan
 		[DispId(14)]
 		[return: MarshalAs(UnmanagedType.BStr)]
 		public virtual extern string GetDefinition();
+
+		[DispId(0)]
+		public virtual extern SGGroup this[[In()] object Index] { [DispId(0)] get; }
+
+		[DispId(15)]
+		public virtual extern int Count { [DispId(15)] get; }
 	}
 }

@@ -437,6 +437,10 @@ namespace MidaVan
                 [In] int Row, 
                 [In] int Col, 
                 [In, Out, MarshalAs(UnmanagedType.Struct)] ref object Val);
+
+        [DispId(0)]
+        [System.Runtime.CompilerServices.IndexerName("Value")]
+        object this[[In()] int Row, [In()] int Col] { [DispId(0)] get; [DispId(0)] set; }
     }
 
 
@@ -483,6 +487,12 @@ namespace MidaVan
 
         [DispId(22)]
         void RemoveAll();
+
+        [DispId(0)]
+        SGCalculation this[[In()] object Index] { [DispId(0)] get; }
+
+        [DispId(23)]
+        int Count { [DispId(23)] get; }
     }
 
 
@@ -503,6 +513,27 @@ namespace MidaVan
 
         [DispId(41)]
         void Redraw();
+
+        [DispId(42)]
+        string Text { [DispId(42)] get; [DispId(42)] set; }
+
+        [DispId(43)]
+        object Value { [DispId(43)] get; [DispId(43)] set; }
+
+        [DispId(44)]
+        object Tag { [DispId(44)] get; [DispId(44)] set; }
+
+        [DispId(45)]
+        SGStyle Style { [DispId(45)] get; }
+
+        [DispId(46)]
+        float Top { [DispId(46)] get; }
+
+        [DispId(47)]
+        float Height { [DispId(47)] get; }
+
+        [DispId(48)]
+        float Width { [DispId(48)] get; }
     }
 
 
@@ -520,6 +551,9 @@ namespace MidaVan
         [DispId(-4)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         new System.Collections.IEnumerator GetEnumerator();
+
+        [DispId(0)]
+        SGCell this[[In()] object Index] { [DispId(0)] get; }
     }
 
 
@@ -548,6 +582,51 @@ namespace MidaVan
 
         [DispId(53)]
         void AutoSize();
+
+        [DispId(54)]
+        float Width { [DispId(54)] get; [DispId(54)] set; }
+
+        [DispId(55)]
+        SGStyle Style { [DispId(55)] get; }
+
+        [DispId(56)]
+        sgDataType DataType { [DispId(56)] get; [DispId(56)] set; }
+
+        [DispId(57)]
+        string Caption { [DispId(57)] get; [DispId(57)] set; }
+
+        [DispId(58)]
+        bool Hidden { [DispId(58)] get; [DispId(58)] set; }
+
+        [DispId(59)]
+        sgSortOrder SortOrder { [DispId(59)] get; [DispId(59)] set; }
+
+        [DispId(60)]
+        sgSortType SortType { [DispId(60)] get; [DispId(60)] set; }
+
+        [DispId(61)]
+        string DBField { [DispId(61)] get; [DispId(61)] set; }
+
+        [DispId(62)]
+        bool Frozen { [DispId(62)] get; [DispId(62)] set; }
+
+        [DispId(63)]
+        sgCellMerge MergeCells { [DispId(63)] get; [DispId(63)] set; }
+
+        [DispId(64)]
+        string Key { [DispId(64)] get; [DispId(64)] set; }
+
+        [DispId(65)]
+        int ColIndex { [DispId(65)] get; }
+
+        [DispId(66)]
+        float Right { [DispId(66)] get; }
+
+        [DispId(67)]
+        SGStyleConditions StyleConditions { [DispId(67)] get; }
+
+        [DispId(68)]
+        bool Visible { [DispId(68)] get; }
     }
 
 
@@ -623,6 +702,15 @@ namespace MidaVan
         [DispId(30)]
         [return: MarshalAs(UnmanagedType.BStr)]
         string GetDefinition();
+
+        [DispId(0)]
+        SGColumn this[[In()] object Index] { [DispId(0)] get; }
+
+        [DispId(31)]
+        int Count { [DispId(31)] get; }
+
+        [DispId(32)]
+        SGColumn Last { [DispId(32)] get; }
     }
 
 
@@ -651,6 +739,15 @@ namespace MidaVan
         [DispId(22)]
         [return: MarshalAs(UnmanagedType.BStr)]
         string GetDefinition();
+
+        [DispId(23)]
+        sgOperator Operator { [DispId(23)] get; [DispId(23)] set; }
+
+        [DispId(24)]
+        object Value1 { [DispId(24)] get; [DispId(24)] set; }
+
+        [DispId(25)]
+        object Value2 { [DispId(25)] get; [DispId(25)] set; }
     }
 
 

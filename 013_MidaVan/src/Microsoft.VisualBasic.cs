@@ -42,6 +42,9 @@ namespace MidaVan
         [DispId(21)]
         [return: MarshalAs(UnmanagedType.BStr)]
         string GetDefinition();
+
+        [DispId(0)]
+        SGStyle this[[In()] object Index] { [DispId(0)] get; }
     }
 
     [ComImport()]
@@ -109,6 +112,10 @@ namespace MidaVan
         /// </summary>
         [DispId(11)]
         public virtual extern void Set([In()] int Row, [In()] int Col, [In(), Out(), MarshalAs(UnmanagedType.Struct)] ref object Val);
+
+        [DispId(0)]
+        [System.Runtime.CompilerServices.IndexerName("Value")]
+        public virtual extern object this[[In()] int Row, [In()] int Col] { [DispId(0)] get; [DispId(0)] set; }
     }
 
     [ComImport()]
@@ -143,6 +150,12 @@ namespace MidaVan
 
         [DispId(22)]
         public virtual extern void RemoveAll();
+
+        [DispId(0)]
+        public virtual extern SGCalculation this[[In()] object Index] { [DispId(0)] get; }
+
+        [DispId(23)]
+        public virtual extern int Count { [DispId(23)] get; }
     }
 
     /// <summary>
@@ -160,6 +173,27 @@ namespace MidaVan
 
         [DispId(41)]
         public virtual extern void Redraw();
+
+        [DispId(42)]
+        public virtual extern string Text { [DispId(42)] get; [DispId(42)] set; }
+
+        [DispId(43)]
+        public virtual extern object Value { [DispId(43)] get; [DispId(43)] set; }
+
+        [DispId(44)]
+        public virtual extern object Tag { [DispId(44)] get; [DispId(44)] set; }
+
+        [DispId(45)]
+        public virtual extern SGStyle Style { [DispId(45)] get; }
+
+        [DispId(46)]
+        public virtual extern float Top { [DispId(46)] get; }
+
+        [DispId(47)]
+        public virtual extern float Height { [DispId(47)] get; }
+
+        [DispId(48)]
+        public virtual extern float Width { [DispId(48)] get; }
     }
 
     [ComImport()]
@@ -171,6 +205,9 @@ namespace MidaVan
         [TypeLibFunc(TypeLibFuncFlags.FRestricted | TypeLibFuncFlags.FHidden)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType = "System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         public virtual extern System.Collections.IEnumerator GetEnumerator();
+
+        [DispId(0)]
+        public virtual extern SGCell this[[In()] object Index] { [DispId(0)] get; }
     }
     [ComImport()]
     [ClassInterface(ClassInterfaceType.None)]
@@ -189,6 +226,51 @@ namespace MidaVan
 
         [DispId(53)]
         public virtual extern void AutoSize();
+
+        [DispId(54)]
+        public virtual extern float Width { [DispId(54)] get; [DispId(54)] set; }
+
+        [DispId(55)]
+        public virtual extern SGStyle Style { [DispId(55)] get; }
+
+        [DispId(56)]
+        public virtual extern sgDataType DataType { [DispId(56)] get; [DispId(56)] set; }
+
+        [DispId(57)]
+        public virtual extern string Caption { [DispId(57)] get; [DispId(57)] set; }
+
+        [DispId(58)]
+        public virtual extern bool Hidden { [DispId(58)] get; [DispId(58)] set; }
+
+        [DispId(59)]
+        public virtual extern sgSortOrder SortOrder { [DispId(59)] get; [DispId(59)] set; }
+
+        [DispId(60)]
+        public virtual extern sgSortType SortType { [DispId(60)] get; [DispId(60)] set; }
+
+        [DispId(61)]
+        public virtual extern string DBField { [DispId(61)] get; [DispId(61)] set; }
+
+        [DispId(62)]
+        public virtual extern bool Frozen { [DispId(62)] get; [DispId(62)] set; }
+
+        [DispId(63)]
+        public virtual extern sgCellMerge MergeCells { [DispId(63)] get; [DispId(63)] set; }
+
+        [DispId(64)]
+        public virtual extern string Key { [DispId(64)] get; [DispId(64)] set; }
+
+        [DispId(65)]
+        public virtual extern int ColIndex { [DispId(65)] get; }
+
+        [DispId(66)]
+        public virtual extern float Right { [DispId(66)] get; }
+
+        [DispId(67)]
+        public virtual extern SGStyleConditions StyleConditions { [DispId(67)] get; }
+
+        [DispId(68)]
+        public virtual extern bool Visible { [DispId(68)] get; }
     }
 
     [ComImport()]
@@ -241,6 +323,15 @@ namespace MidaVan
         [DispId(30)]
         [return: MarshalAs(UnmanagedType.BStr)]
         public virtual extern string GetDefinition();
+
+        [DispId(0)]
+        public virtual extern SGColumn this[[In()] object Index] { [DispId(0)] get; }
+
+        [DispId(31)]
+        public virtual extern int Count { [DispId(31)] get; }
+
+        [DispId(32)]
+        public virtual extern SGColumn Last { [DispId(32)] get; }
     }
 
     [ComImport()]
@@ -260,6 +351,15 @@ namespace MidaVan
         [DispId(22)]
         [return: MarshalAs(UnmanagedType.BStr)]
         public virtual extern string GetDefinition();
+
+        [DispId(23)]
+        public virtual extern sgOperator Operator { [DispId(23)] get; [DispId(23)] set; }
+
+        [DispId(24)]
+        public virtual extern object Value1 { [DispId(24)] get; [DispId(24)] set; }
+
+        [DispId(25)]
+        public virtual extern object Value2 { [DispId(25)] get; [DispId(25)] set; }
     }
 
     [ComImport()]

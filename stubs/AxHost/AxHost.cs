@@ -134,7 +134,8 @@ namespace AxHostStandIn
 
         /// <summary>
         /// The public, non-ComImport class with a public parameterless constructor carrying [Guid(clsid)], looked
-        /// for in the loaded assemblies, then in the *.dll files beside this assembly.
+        /// for in the loaded assemblies, then in the *.dll files beside this assembly (where it was loaded from, also when
+        /// a test runner runs a shadow copy).
         /// </summary>
         private static Type FindStandIn(Guid clsid)
         {
@@ -149,7 +150,7 @@ namespace AxHostStandIn
                     seen.Add(assembly.GetName().Name);
                     found = found ?? FindIn(assembly, clsid);
                 }
-                string folder = Path.GetDirectoryName(typeof(AxHost).Assembly.Location);
+                string folder = Path.GetDirectoryName(new Uri(typeof(AxHost).Assembly.CodeBase).LocalPath);
                 if (found == null && Directory.Exists(folder))
                 {
                     foreach (string file in Directory.GetFiles(folder, "*.dll"))
@@ -178,7 +179,7 @@ namespace AxHostStandIn
 
         private static Type FindIn(Assembly assembly, Guid clsid)
         {
-            if (assembly.IsDynamic)
+            if (assembly.IsDynamic || assembly.GlobalAssemblyCache)
                 return null;
             Type[] types;
             try
