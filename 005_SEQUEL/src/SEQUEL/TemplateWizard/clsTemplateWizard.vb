@@ -102,7 +102,7 @@ Public Class clsTemplateWizard
                 ' otherwise it stays on Initialize. Cloud mode always moves on. Any other mode
                 ' stays on Initialize.
                 Select Case SequelConnection.SEQUELconnections.Mode
-                    Case SEQUELconnections.enum_mode.localhost
+                    Case SEQUELconnections.enum_mode.host
                         Load_HostTemplateList(wizCls.SequelConnection)
                         If modController.templateList.Count > 0 Then
                             ' Still subject to OkToMoveNext on the Initialize page.
@@ -110,7 +110,7 @@ Public Class clsTemplateWizard
                         End If
 
 
-                    Case SEQUELconnections.enum_mode.Cloud
+                    Case SEQUELconnections.enum_mode.repository
                         Load_RepoTemplateList(wizCls.SequelConnection)
                         WizardStepForward()
 
@@ -178,7 +178,7 @@ Public Class clsTemplateWizard
 
             Select Case CurrentStep
                 Case PageEnum.Initialize
-                    If SequelConnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.localhost Then
+                    If SequelConnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.host Then
                         LoadTemplatePage(modController.PageEnum.SelectTemplateHost)
                     Else
                         LoadTemplatePage(modController.PageEnum.SelectTemplateRepo)
@@ -243,7 +243,7 @@ Public Class clsTemplateWizard
                 Case PageEnum.SelectColumns
 
                     ' Returns to the template page that matches the connection mode.
-                    If SequelConnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.localhost Then
+                    If SequelConnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.host Then
                         LoadTemplatePage(modController.PageEnum.SelectTemplateHost)
                     Else
                         LoadTemplatePage(modController.PageEnum.SelectTemplateRepo)

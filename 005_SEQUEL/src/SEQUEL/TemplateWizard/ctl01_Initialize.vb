@@ -17,9 +17,9 @@ Friend Class ctl01_Initialize
 
     ReadOnly Property OkToMoveNext() As Boolean Implements WizardFramework.IWizardPage.OkToMoveNext
         Get
-            ' Offline, the page moves on only once templateList holds entries. Online it always
-            ' moves on.
-            If wizCls.SequelConnection.SEQUELconnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.offline Then
+            ' In host mode the page moves on only once templateList holds entries. In repository
+            ' mode it always moves on.
+            If wizCls.SequelConnection.SEQUELconnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.host Then
                 If templateList.Count > 0 Then
                     Return True
                 Else

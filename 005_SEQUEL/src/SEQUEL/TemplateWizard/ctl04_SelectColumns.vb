@@ -409,7 +409,7 @@ Public Class ctl04_SelectColumns
 
             Select Case baseViewFieldsList.Item(grdFieldsSelected.Rows(e.RowIndex).Tag).DataType
                 ' Sum and Avg are offered only for these numeric types.
-                Case view_field.enum_dataType.INTEGER, view_field.enum_dataType.FLOAT, view_field.enum_dataType.MONEY, view_field.enum_dataType.PERCENTAGE
+                Case view_field.enum_dataType.COLUMN_BINARY, view_field.enum_dataType.COLUMN_FLOAT, view_field.enum_dataType.COLUMN_PACKED, view_field.enum_dataType.COLUMN_ZONED
                     isNumber = True
 
                 Case Else

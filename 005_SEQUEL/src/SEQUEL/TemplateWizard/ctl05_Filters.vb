@@ -95,7 +95,7 @@ Public Class ctl05_Filters
             Next
         Next
 
-        ExistingWhereClause = (wizCls.BaseSequelObject.SQLclause(SEQUEL.Data.SQLClauseType.Where).Length > 0)
+        ExistingWhereClause = (wizCls.BaseSequelObject.SQLclause(SEQUEL.Data.SQLClauseType.clwhere).Length > 0)
 
         Me.lblInstructions.Text = "Filter view results by selecting fields and test values."
 

@@ -147,21 +147,21 @@ Module modData
             Return False
         End If
 
-        If newSequelObject.SQLclause(SQLClauseType.group).Length > 0 Then
+        If newSequelObject.SQLclause(SQLClauseType.clgroup).Length > 0 Then
             MessageBox.Show("The Wizard is unable to use this View as a template. Grouping Views are not supported.")
             Return False
         End If
 
         ' buildSql only reassembles the select, from, where, group by, others and order by
         ' clauses, so a union clause would be lost.
-        If newSequelObject.SQLclause(SQLClauseType.union).Length > 0 Then
+        If newSequelObject.SQLclause(SQLClauseType.clunion).Length > 0 Then
             MessageBox.Show("The Wizard is unable to use this View as a template. Union Views are not supported.")
             Return False
         End If
 
         'If you made it this far, you can use this object in the wizard.
 
-        wizCls.NewSequelObject = wizCls.SequelConnection.SEQUELobjects.Add(Nothing, Nothing, SEQUELobject.ObjectTypeEnum.TypeRepository)
+        wizCls.NewSequelObject = wizCls.SequelConnection.SEQUELobjects.Add(Nothing, Nothing, SEQUELobject.ObjectTypeEnum.View)
 
         'copy the details from one to the other SO.
         CopyFacade.CopySEQUELObject(wizCls.NewSequelObject, wizCls.BaseSequelObject)
@@ -181,7 +181,7 @@ Module modData
         Dim newSequelObject As SEQUELobject
         ' Always created as a host object. The repository path and name are then overwritten, even
         ' with the empty defaults.
-        newSequelObject = Con.SEQUELobjects.Add(userspaceLibrary, userspaceName, SEQUELobject.ObjectTypeEnum.TypeHost)
+        newSequelObject = Con.SEQUELobjects.Add(userspaceLibrary, userspaceName, SEQUELobject.ObjectTypeEnum.View)
 
         'If a repo file has been passed, assume it's in Repo.
         newSequelObject.RepositoryFilePath = repoFolder
@@ -271,11 +271,11 @@ Module modData
         Dim tmpOthers As String = ""
 
         ' The FROM clause and the "others" clause are copied unchanged from the base view.
-        tmpFrom = wizCls.BaseSequelObject.SQLclause(SQLClauseType._from) & " "
+        tmpFrom = wizCls.BaseSequelObject.SQLclause(SQLClauseType.clfrom) & " "
         tmpSelect = buildSelect() & " "
         tmpWhere = buildWhere() & " "
         tmpGroupBy = buildGroupBy() & " "
-        tmpOthers = wizCls.BaseSequelObject.SQLclause(SQLClauseType._others) & " "
+        tmpOthers = wizCls.BaseSequelObject.SQLclause(SQLClauseType.clhaving) & " "
         tmpOrderBy = buildOrderBy() & " "
 
         newSql = tmpSelect & tmpFrom
@@ -306,7 +306,7 @@ Module modData
         Dim tmpSelStmt As String
         ' Everything before the first field's SQL (for example "SELECT " or "SELECT DISTINCT ") is
         ' kept as the prefix. If that SQL is not found, IndexOf returns -1 and Substring throws.
-        tmpSelStmt = wizCls.BaseSequelObject.SQLclause(SQLClauseType._select)
+        tmpSelStmt = wizCls.BaseSequelObject.SQLclause(SQLClauseType.clselect)
 
         Dim tmpSelStmtParsed As String
         'Remove the original select fields and replace it with the columns
@@ -426,7 +426,7 @@ Module modData
 
         Dim origOrderBy As String
         'Retrieve any existing other phrases from the original SELECT.  We are going to add new ones before this.
-        origOrderBy = wizCls.BaseSequelObject.SQLclause(SQLClauseType._orderby)
+        origOrderBy = wizCls.BaseSequelObject.SQLclause(SQLClauseType.clorder)
 
         'Process all the columns in the order specified by the user.  
         For i As Integer = 1 To (baseViewFieldsList.Count)
@@ -511,7 +511,7 @@ Module modData
         finalWhere = ""
 
         'Get the original where from the sql
-        origWhere = wizCls.BaseSequelObject.SQLclause(SQLClauseType._where)
+        origWhere = wizCls.BaseSequelObject.SQLclause(SQLClauseType.clwhere)
 
         'Get the rest of the where, defined by the user..
         For Each col In baseViewFieldsList
@@ -670,7 +670,7 @@ Module modData
         'selectionCriteria object.
         newColumn = wizCls.BaseSequelObject.SEQUELcolumns.Item(fld.SqColIndex, False)
 
-        Dim varType As SEQUELvariable.ValidVariableTypes = SEQUELvariable.ValidVariableTypes.typeNumber
+        Dim varType As SEQUELvariable.ValidVariableTypes = SEQUELvariable.ValidVariableTypes.Number
         Dim varName As String = fld.Filter.VariableName(0)
         Dim varLength As String = newColumn.ColumnLength
         Dim varPrompt As String = fld.Filter.VariablePrompt(0)
@@ -685,17 +685,17 @@ Module modData
                 view_field.enum_dataType.COLUMN_FLOAT,
                 view_field.enum_dataType.COLUMN_ZONED,
                 view_field.enum_dataType.COLUMN_PACKED
-                varType = SEQUELvariable.ValidVariableTypes.typeNumber
+                varType = SEQUELvariable.ValidVariableTypes.Number
             Case view_field.enum_dataType.COLUMN_DATE
-                varType = SEQUELvariable.ValidVariableTypes.typeDate
+                varType = SEQUELvariable.ValidVariableTypes.DateVar
             Case view_field.enum_dataType.COLUMN_TIME
-                varType = SEQUELvariable.ValidVariableTypes.typeTime
+                varType = SEQUELvariable.ValidVariableTypes.Time
             Case Else
                 ' String plus number adds numerically, so a column length "10" becomes "12". Every
                 ' non-numeric type except date and time falls here, including timestamp and
                 ' graphic types.
                 varLength = varLength + 2
-                varType = SEQUELvariable.ValidVariableTypes.typeCharacter
+                varType = SEQUELvariable.ValidVariableTypes.Qstring
         End Select
 
         ' An existing variable is overwritten in full, so its default, integrity rule, omit
@@ -738,7 +738,7 @@ Module modData
 
         'Get the original group by from the sql
         Dim origGroupBy As String
-        origGroupBy = wizCls.BaseSequelObject.SQLclause(SQLClauseType._groupby)
+        origGroupBy = wizCls.BaseSequelObject.SQLclause(SQLClauseType.clgroup)
 
         Dim subGroupBy As String
         subGroupBy = ""

@@ -1,4 +1,4 @@
-Namespace SYNEZA.TemplateWizard
+Namespace SEQUEL.TemplateWizard
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class ctlFilterTestValuePanel
     Inherits System.Windows.Forms.UserControl

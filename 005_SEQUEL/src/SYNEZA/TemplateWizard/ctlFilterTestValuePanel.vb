@@ -1,4 +1,4 @@
-Namespace SYNEZA.TemplateWizard
+Namespace SEQUEL.TemplateWizard
 Public Class ctlFilterTestValuePanel
 
     Friend Property Field As view_field

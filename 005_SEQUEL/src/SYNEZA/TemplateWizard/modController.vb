@@ -1,4 +1,4 @@
-Namespace SYNEZA.TemplateWizard
+Namespace SEQUEL.TemplateWizard
 Module modController
     Friend WithEvents wizCls As clsTemplateWizard
 
@@ -26,6 +26,13 @@ Module modController
         Filters = 4
         OrderBy = 5
         Finish = 6
+    End Enum
+
+    ''' <summary>
+    ''' SEQUELconnection.AssistanceLevel (the user default AstLvl): 9 offers no Blank View entry.
+    ''' </summary>
+    Friend Enum enum_AssistanceLevel As Integer
+        Level9_NoWizard = 9
     End Enum
 
     Friend Class struct_template
