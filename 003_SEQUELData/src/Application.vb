@@ -173,7 +173,7 @@ Friend Module Services
     ''' of a Byte buffer. Pre-size the string to at least errorTextLength characters, e.g.
     ''' Space(256) for a length of 256.
     ''' </summary>
-    Public Declare Function cwbSV_GetErrTextA Lib "CWBSV" Alias "cwbSV_GetErrText" (ByVal errorHandle As Integer, ByRef errorText As String, ByVal errorTextLength As Integer, ByRef returnLength As Integer) As Integer
+    Public Declare Function cwbSV_GetErrTextA Lib "CWBSV" Alias "cwbSV_GetErrText" (ByVal errorHandle As Integer, ByVal errorText As String, ByVal errorTextLength As Integer, ByRef returnLength As Integer) As Integer
     Public Declare Function cwbSV_GetErrTextIndexed Lib "CWBSV" (ByVal errorHandle As Integer, ByVal errorIndex As Integer, ByRef errorText As Byte, ByVal errorTextLength As Integer, ByRef returnLength As Integer) As Integer
     Public Declare Function cwbSV_GetFailMethod Lib "CWBSV" (ByVal serviceRecHandle As Integer, ByRef failMethod As Byte, ByVal failMethodLength As Integer, ByRef returnLength As Integer) As Integer
     Public Declare Function cwbSV_GetFailModule Lib "CWBSV" (ByVal serviceRecHandle As Integer, ByRef failModule As Byte, ByVal failModuleLength As Integer, ByRef returnLength As Integer) As Integer

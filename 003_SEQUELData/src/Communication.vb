@@ -298,7 +298,7 @@ Module Communication
 	'* Returns the name of the system designated as the default   *
 	'* system.                                                     *
 	'*-------------------------------------------------------------*
-	Declare Function cwbCO_GetDefaultSysName Lib "CWBCO" (ByRef defaultSystemName As String, ByVal bufferSize As Integer, ByRef needed As Integer, ByVal errorHandle As Integer) As Integer
+	Declare Function cwbCO_GetDefaultSysName Lib "CWBCO" (ByVal defaultSystemName As String, ByVal bufferSize As Integer, ByRef needed As Integer, ByVal errorHandle As Integer) As Integer
 	'*-------------------------------------------------------------*
 	'* cwbCO_GetNextSysName                                        *
 	'* getNextSysName                                              *
@@ -368,7 +368,7 @@ Module Communication
 	'* You may wish to set user characteristics with functions    *
 	'* like, cwbCO_SetUserIDEx before connecting.                  *
 	'*-------------------------------------------------------------*
-	Declare Function cwbCO_CreateSystem Lib "cwbco.dll" (ByRef systemName As String, ByRef cwbCO_SysHandle As Integer) As Integer
+	Declare Function cwbCO_CreateSystem Lib "cwbco.dll" (ByVal systemName As String, ByRef cwbCO_SysHandle As Integer) As Integer
 	'*-------------------------------------------------------------*
 	'* cwbCO_DeleteSystem                                          *
 	'* DeleteSystem                                                *
@@ -428,7 +428,7 @@ Module Communication
 	'*       User ID - string containing a valid user ID that is *
 	'*          associated with the current end user.              *
 	'*-------------------------------------------------------------*
-	Declare Function cwbCO_SetUserIDEx Lib "cwbco.dll" (ByVal System_Renamed As Integer, ByRef userID As String) As Integer
+	Declare Function cwbCO_SetUserIDEx Lib "cwbco.dll" (ByVal System_Renamed As Integer, ByVal userID As String) As Integer
 	'*-------------------------------------------------------------*
 	'* cwbCO_GetUserIDEx                                           *
 	'* cwbCO_GetUserIDEx                                           *
@@ -444,7 +444,7 @@ Module Communication
 	'      password -- String parameter containing the new        *
 	'                  password to set.                           *
 	'-------------------------------------------------------------*
-	Declare Function cwbCO_SetPassword Lib "cwbco.dll" (ByVal System_Renamed As Integer, ByRef password As String) As Integer
+	Declare Function cwbCO_SetPassword Lib "cwbco.dll" (ByVal System_Renamed As Integer, ByVal password As String) As Integer
 	'*-------------------------------------------------------------*
 	'* cwbCO_GetDefaultUserMode                                    *
 	'* getDefaultUserMode                                          *
@@ -509,14 +509,14 @@ Module Communication
 	''' pointers, give 20. Adding, removing or widening a parameter changes that count, so the alias
 	''' must change with it or the entry point will not be found.
 	''' </summary>
-	Declare Function DisplayCommandPrompter Lib "cwbunapi.dll" Alias "_cwbUN_DisplayCommandPrompter@20" (ByVal cwbCO_SysHandle As Integer, ByVal cwbUN_promptFlags As Integer, ByRef commandString As String, ByRef cwbUN_dateFormat As Integer, ByRef cwbUN_batchCommand As Integer) As Integer
+	Declare Function DisplayCommandPrompter Lib "cwbunapi.dll" Alias "_cwbUN_DisplayCommandPrompter@20" (ByVal cwbCO_SysHandle As Integer, ByVal cwbUN_promptFlags As Integer, ByVal commandString As String, ByRef cwbUN_dateFormat As Integer, ByRef cwbUN_batchCommand As Integer) As Integer
 	
 	
 	''' <summary>
 	''' Same decoration rule as the prompter call: three by-reference arguments, each a 4-byte
 	''' pointer, give 12.
 	''' </summary>
-	Declare Function GetSystemHandle Lib "cwbunapi.dll" Alias "_cwbUN_GetSystemHandle@12" (ByRef systemName As String, ByRef appName As String, ByRef cwbCO_SysHandle As Integer) As Integer
+	Declare Function GetSystemHandle Lib "cwbunapi.dll" Alias "_cwbUN_GetSystemHandle@12" (ByVal systemName As String, ByVal appName As String, ByRef cwbCO_SysHandle As Integer) As Integer
 	
 	
 End Module

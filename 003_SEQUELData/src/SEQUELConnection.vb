@@ -108,16 +108,14 @@ Partial Public Class SEQUELconnection
     Protected mvarSyntaxEnabled As Boolean
 
     ''' <summary>
-    ''' ThreadStatic gives each thread its own buffer. The field has no initializer, so it is
-    ''' Nothing on every thread until that thread assigns it.
+    ''' The parameter buffer of the host program calls.
     ''' </summary>
-    <ThreadStatic> Private aDataParm() As Byte
+    <ThreadStatic> Private aDataParm(lParmLength) As Byte
     Protected Const lParmLength As Short = 1024
     ''' <summary>
-    ''' This is per-thread like aDataParm and is likewise Nothing on a thread until that thread
-    ''' assigns it.
+    ''' The return buffer of the host program calls.
     ''' </summary>
-    <ThreadStatic> Private aReturn() As Byte
+    <ThreadStatic> Private aReturn(lReturnLength) As Byte
     Protected Const lReturnLength As Short = 19
 
 
@@ -165,8 +163,8 @@ Partial Public Class SEQUELconnection
     Private mvarFunctionNames() As String
     Private mvarSEQUELdialogLIB As SEQUELdialogLIB
     Private mvarConnectedDatabases() As dataBaseInfoType
-    Friend _callPrmLock As Object
-    Private _callPgmLockNew As Object
+    Friend _callPrmLock As New Object
+    Private _callPgmLockNew As New Object
     Private mvarSequelHosts As List(Of HostStruct) 'local copy
 
     Public ReadOnly Property UseExtendedText As Boolean

@@ -7,7 +7,13 @@ namespace cwbx {
     [Guid("86F9DB14-15D5-11D2-849C-0004AC94E175")]
     [TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FDispatchable)]
     [ComImport]
+    [CoClass(typeof(DataQueueClass))]
     public interface DataQueue {
+        string LibraryName { get; set; }
+        string QueueName { get; set; }
+        AS400System system { get; set; }
+        bool Exists { get; }
+
         [DispId(4)]
         void Create([In] [Optional] [MarshalAs(UnmanagedType.Interface)] DataQueueAttributes dqAttributes);
 
@@ -35,39 +41,37 @@ namespace cwbx {
 
     [ClassInterface(ClassInterfaceType.None)]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
-    [ComImport]
     [DefaultMember("QueueName")]
     [Guid("86F9DB16-15D5-11D2-849C-0004AC94E175")]
     public class DataQueueClass : IcwbxDataQueue, DataQueue {
-        [MethodImpl(MethodImplOptions.InternalCall)]
+        readonly HostDataQueue host = new HostDataQueue(false);
+        public virtual string LibraryName { get => host.LibraryName; set => host.LibraryName = value; }
+        public virtual string QueueName { get => host.QueueName; set => host.QueueName = value; }
+        public virtual AS400System system { get => host.system; set => host.system = value; }
+        public virtual bool Exists => host.Exists;
+
         [DispId(4)]
-        public virtual extern void Create([In] [Optional] [MarshalAs(UnmanagedType.Interface)] DataQueueAttributes dqAttributes);
+        public virtual void Create([In] [Optional] [MarshalAs(UnmanagedType.Interface)] DataQueueAttributes dqAttributes) => host.Create(dqAttributes);
 
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
-        public virtual extern void Delete();
+        public virtual void Delete() => host.Delete();
 
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(6)]
         [return: MarshalAs(UnmanagedType.Struct)]
-        public virtual extern object Peek([In] [Optional] [DefaultParameterValue(0)] int waitTime, [Optional] [MarshalAs(UnmanagedType.Struct)] out object senderInfo);
+        public virtual object Peek([In] [Optional] [DefaultParameterValue(0)] int waitTime, [Optional] [MarshalAs(UnmanagedType.Struct)] out object senderInfo) { senderInfo = null; object key = null; return host.Receive(false, ref key, 0, waitTime); }
 
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(7)]
         [return: MarshalAs(UnmanagedType.Struct)]
-        public virtual extern object Read([In] [Optional] [DefaultParameterValue(0)] int waitTime, [Optional] [MarshalAs(UnmanagedType.Struct)] out object senderInfo);
+        public virtual object Read([In] [Optional] [DefaultParameterValue(0)] int waitTime, [Optional] [MarshalAs(UnmanagedType.Struct)] out object senderInfo) { senderInfo = null; object key = null; return host.Receive(true, ref key, 0, waitTime); }
 
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(8)]
-        public virtual extern void Write([In] [MarshalAs(UnmanagedType.Struct)] object dqData, [In] bool commitBeforeReturn = true);
+        public virtual void Write([In] [MarshalAs(UnmanagedType.Struct)] object dqData, [In] bool commitBeforeReturn = true) => host.Write(dqData, null, commitBeforeReturn);
 
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(9)]
-        public virtual extern void Clear();
+        public virtual void Clear() => host.Clear(null);
 
-        [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(10)]
         [return: MarshalAs(UnmanagedType.Interface)]
-        public virtual extern DataQueueAttributes QueryAttributes();
+        public virtual DataQueueAttributes QueryAttributes() => host.QueryAttributes();
     }
 }

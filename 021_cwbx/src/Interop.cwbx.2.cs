@@ -315,6 +315,10 @@ namespace cwbx
             [return: MarshalAs(UnmanagedType.Interface)]
             get;
         }
+        [MethodImpl(MethodImplOptions.InternalCall)] extern void IcwbxDatabaseUploadRequestEvents_Event.add_UploadComplete(IcwbxDatabaseUploadRequestEvents_UploadCompleteEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] extern void IcwbxDatabaseUploadRequestEvents_Event.remove_UploadComplete(IcwbxDatabaseUploadRequestEvents_UploadCompleteEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] extern void IcwbxDatabaseUploadRequestEvents_Event.add_StatusChanged(IcwbxDatabaseUploadRequestEvents_StatusChangedEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] extern void IcwbxDatabaseUploadRequestEvents_Event.remove_StatusChanged(IcwbxDatabaseUploadRequestEvents_StatusChangedEventHandler handler);
     }
     
     /// <summary>

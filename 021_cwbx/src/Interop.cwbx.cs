@@ -124,5 +124,9 @@ namespace cwbx
         extern bool IcwbxDatabaseDownloadRequest.QueryDataTransferSyntax { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] [param: In] set; }
         extern bool IcwbxDatabaseDownloadRequest.UseFieldAlias { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] [param: In] set; }
         extern DatabaseTransferResults IcwbxDatabaseDownloadRequest.TransferResults { [MethodImpl(MethodImplOptions.InternalCall)] [return: MarshalAs(UnmanagedType.Interface)] get; }
+        [MethodImpl(MethodImplOptions.InternalCall)] extern void IcwbxDatabaseDownloadRequestEvents_Event.add_DownloadComplete(IcwbxDatabaseDownloadRequestEvents_DownloadCompleteEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] extern void IcwbxDatabaseDownloadRequestEvents_Event.remove_DownloadComplete(IcwbxDatabaseDownloadRequestEvents_DownloadCompleteEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] extern void IcwbxDatabaseDownloadRequestEvents_Event.add_StatusChanged(IcwbxDatabaseDownloadRequestEvents_StatusChangedEventHandler handler);
+        [MethodImpl(MethodImplOptions.InternalCall)] extern void IcwbxDatabaseDownloadRequestEvents_Event.remove_StatusChanged(IcwbxDatabaseDownloadRequestEvents_StatusChangedEventHandler handler);
     }
 }

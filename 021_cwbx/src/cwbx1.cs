@@ -143,25 +143,24 @@ namespace cwbx
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [Guid("3DEF9941-1673-11D2-849C-0004AC94E175")]
     [DefaultMember("Length")]
-    [ComImport()]
     public class StringConverterClass : IcwbxStringConverter, StringConverter
     {
+        readonly HostStringConverter host = new HostStringConverter();
+
         /// <summary>
         /// The text is passed as a BSTR and the encoded bytes come back as a VARIANT array.
         /// </summary>
         [DispId(4)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [return: MarshalAs(UnmanagedType.Struct)]
-        public virtual extern object ToBytes([MarshalAs(UnmanagedType.BStr), In()] string pcData);
+        public virtual object ToBytes([MarshalAs(UnmanagedType.BStr), In()] string pcData) => host.ToBytes(pcData);
         
         /// <summary>
         /// Decodes host bytes back to a .NET string. DispId 5 comes from this interface's own
         /// numbering.
         /// </summary>
         [DispId(5)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [return: MarshalAs(UnmanagedType.BStr)]
-        public virtual extern string FromBytes([MarshalAs(UnmanagedType.Struct), In()] object byteData);
+        public virtual string FromBytes([MarshalAs(UnmanagedType.Struct), In()] object byteData) => host.FromBytes(byteData);
     }
     
     /// <summary>

@@ -89,9 +89,14 @@ namespace cwbx
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [Guid("86F9DB1A-15D5-11D2-849C-0004AC94E175")]
     [DefaultMember("QueueName")]
-    [ComImport()]
     public class KeyedDataQueueClass : IcwbxKeyedDataQueue, KeyedDataQueue
     {
+        readonly HostDataQueue host = new HostDataQueue(true);
+        public virtual string LibraryName { get => host.LibraryName; set => host.LibraryName = value; }
+        public virtual string QueueName { get => host.QueueName; set => host.QueueName = value; }
+        public virtual AS400System system { get => host.system; set => host.system = value; }
+        public virtual bool Exists => host.Exists;
+
         /// <summary>
         /// Create a new keyed data queue
         /// </summary>
@@ -99,15 +104,13 @@ namespace cwbx
         /// Queue attributes
         /// </param>
         [DispId(4)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void Create([MarshalAs(UnmanagedType.Interface), In()] DataQueueAttributes dqAttributes);
+        public virtual void Create([MarshalAs(UnmanagedType.Interface), In()] DataQueueAttributes dqAttributes) => host.Create(dqAttributes);
         
         /// <summary>
         /// Delete the queue
         /// </summary>
         [DispId(5)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void Delete();
+        public virtual void Delete() => host.Delete();
         
         /// <summary>
         /// Get the data for a queue entry without removing the entry from the queue
@@ -128,9 +131,8 @@ namespace cwbx
         /// Sender information
         /// </param>
         [DispId(6)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [return: MarshalAs(UnmanagedType.Struct)]
-        public virtual extern object Peek([MarshalAs(UnmanagedType.Struct), In(), Out()] ref object keyValue, [Optional()] [DefaultParameterValue(cwbdqSearchOrderEnum.cwbdqEqual)] [In()] cwbdqSearchOrderEnum searchOrder, [Optional()] [DefaultParameterValue((System.Int32)(0))] [In()] int waitTime, [MarshalAs(UnmanagedType.Struct), Optional(), Out()] out object senderInfo);
+        public virtual object Peek([MarshalAs(UnmanagedType.Struct), In(), Out()] ref object keyValue, [Optional()] [DefaultParameterValue(cwbdqSearchOrderEnum.cwbdqEqual)] [In()] cwbdqSearchOrderEnum searchOrder, [Optional()] [DefaultParameterValue((System.Int32)(0))] [In()] int waitTime, [MarshalAs(UnmanagedType.Struct), Optional(), Out()] out object senderInfo) { senderInfo = null; return host.Receive(false, ref keyValue, (int)searchOrder, waitTime); }
         
         /// <summary>
         /// Get the data for a queue entry
@@ -151,9 +153,8 @@ namespace cwbx
         /// Sender information
         /// </param>
         [DispId(7)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [return: MarshalAs(UnmanagedType.Struct)]
-        public virtual extern object Read([MarshalAs(UnmanagedType.Struct), In(), Out()] ref object keyValue, [Optional()] [DefaultParameterValue(cwbdqSearchOrderEnum.cwbdqEqual)] [In()] cwbdqSearchOrderEnum searchOrder, [Optional()] [DefaultParameterValue((System.Int32)(0))] [In()] int waitTime, [MarshalAs(UnmanagedType.Struct), Optional(), Out()] out object senderInfo);
+        public virtual object Read([MarshalAs(UnmanagedType.Struct), In(), Out()] ref object keyValue, [Optional()] [DefaultParameterValue(cwbdqSearchOrderEnum.cwbdqEqual)] [In()] cwbdqSearchOrderEnum searchOrder, [Optional()] [DefaultParameterValue((System.Int32)(0))] [In()] int waitTime, [MarshalAs(UnmanagedType.Struct), Optional(), Out()] out object senderInfo) { senderInfo = null; return host.Receive(true, ref keyValue, (int)searchOrder, waitTime); }
         
         /// <summary>
         /// Write a new entry in the queue
@@ -168,15 +169,13 @@ namespace cwbx
         /// True to commit before return
         /// </param>
         [DispId(8)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void Write([MarshalAs(UnmanagedType.Struct), In()] object dqData, [MarshalAs(UnmanagedType.Struct), In()] object keyValue, [In()] bool commitBeforeReturn = true);
+        public virtual void Write([MarshalAs(UnmanagedType.Struct), In()] object dqData, [MarshalAs(UnmanagedType.Struct), In()] object keyValue, [In()] bool commitBeforeReturn = true) => host.Write(dqData, keyValue, commitBeforeReturn);
         
         /// <summary>
         /// Remove all the queue entries
         /// </summary>
         [DispId(9)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void Clear();
+        public virtual void Clear() => host.Clear(null);
         
         /// <summary>
         /// Remove all the queue entries with a specified key
@@ -185,16 +184,14 @@ namespace cwbx
         /// Queue entry key
         /// </param>
         [DispId(10)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        public virtual extern void ClearKey([MarshalAs(UnmanagedType.Struct), In()] object keyValue);
+        public virtual void ClearKey([MarshalAs(UnmanagedType.Struct), In()] object keyValue) => host.Clear(keyValue);
         
         /// <summary>
         /// Get the queue's attributes
         /// </summary>
         [DispId(11)]
-        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [return: MarshalAs(UnmanagedType.Interface)]
-        public virtual extern DataQueueAttributes QueryAttributes();
+        public virtual DataQueueAttributes QueryAttributes() => host.QueryAttributes();
     }
 }
 #pragma warning restore 1591

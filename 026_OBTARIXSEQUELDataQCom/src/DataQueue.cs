@@ -27,7 +27,7 @@ namespace OBTARIX.SEQUEL.DataQCom
 				if (dq.Exists)
 				{
 					//Read dq; wait until message available.
-					stringCvtr.FromBytes(dq.Read(wait, ref valueOut));
+					stringCvtr.FromBytes(dq.Read(wait, out valueOut));
 
 				}
 			}
