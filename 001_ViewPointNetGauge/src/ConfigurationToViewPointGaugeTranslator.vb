@@ -100,7 +100,7 @@ Friend Class ConfigurationToViewPointGaugeTranslator
         Else
             toGauge.BorderStyle = BorderStyle.None
         End If
-        toGauge.BackgroundColor = fromConfiguration.BackgroundColor
+        toGauge.BackColor = fromConfiguration.BackgroundColor
     End Sub
 
     Private Shared Sub SetupMainValueLabel(ByRef fromConfiguration As GaugeConfiguration, ByRef toGauge As ViewPointGauge)

@@ -1,4 +1,4 @@
-Imports SYNEZA.Common.Controls
+Imports SEQUEL.Common.Controls
 Imports ChartFX.WinForms.Gauge
 
 ''' <summary>

@@ -77,7 +77,7 @@ Class EditLabelsViewController
         ' Each label is rebuilt as a new object, so edits in the dialog never touch the
         ' caller's collection and a cancel needs no undo.
         For Each customLabel As CustomLabel In showCustomLabels
-            _customLabels.Add(New CustomLabel(customLabel.ScaleValue, customLabel.LabelText, customLabel.DisplayScaleValue))
+            _customLabels.Add(New CustomLabel(customLabel.ScaleValue, customLabel.CustomLabel, customLabel.DisplayScaleValue))
         Next
     End Sub
 

@@ -46,7 +46,7 @@ Friend Class GaugeConfiguration
     ''' New configurations start as Radial.
     ''' </summary>
     Private _gaugeType As ViewPointGauge.GaugeType = ViewPointGauge.GaugeType.Radial
-    Property GaugeType() As ViewPointGauge.GaugeType Implements IGaugeConfiguration.GaugeType
+    Property GaugeType() As ViewPointGauge.GaugeType
         Get
             Return _gaugeType
         End Get

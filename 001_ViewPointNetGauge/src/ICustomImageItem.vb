@@ -12,4 +12,7 @@ Public Interface ICustomImageItem(Of T)
     ''' the implementer.
     ''' </summary>
     Function IsInRange(ByVal checkValue As T) As Boolean
+    Property LowValue() As T
+    Property HighValue() As T
+    Property Image() As CustomImage
 End Interface

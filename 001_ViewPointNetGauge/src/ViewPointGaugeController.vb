@@ -716,7 +716,8 @@ Friend Class ViewPointGaugeController
     ''' <summary>
     ''' The wizard gets the result first, for its own preview. The control's value is replaced only
     ''' when the requested key is still the control's current key, so a lookup for a different key
-    ''' never overwrites the live reading.
+    ''' never overwrites the live reading. An invalid result reaches the control as "Invalid", which
+    ''' shows it invalid.
     ''' </summary>
     Public Sub OnRequestValueResults(ByVal keytype As ValueRequestedKeyType, ByVal value As Double, _
                                      ByVal valueKey As String, ByVal cancel As Boolean)
@@ -728,17 +729,17 @@ Friend Class ViewPointGaugeController
             Case ValueRequestedKeyType.MainValue
                 'Sequel.Data/Plant Edge expect that this property is returning requested values.
                 If valueKey = _control.MainValueKey Then
-                    _control.MainValue = value.ToString
+                    _control.MainValue = If(cancel, "Invalid", value.ToString)
                 End If
             Case ValueRequestedKeyType.MaxValue
                 'Sequel.Data/Plant Edge expect that this property is returning requested values.
                 If valueKey = _control.MaxValueKey Then
-                    _control.MaxValue = value.ToString
+                    _control.MaxValue = If(cancel, "Invalid", value.ToString)
                 End If
             Case ValueRequestedKeyType.MinValue
                 'Sequel.Data/Plant Edge expect that this property is returning requested values.
                 If valueKey = _control.MinValueKey Then
-                    _control.MinValue = value.ToString
+                    _control.MinValue = If(cancel, "Invalid", value.ToString)
                 End If
         End Select
     End Sub

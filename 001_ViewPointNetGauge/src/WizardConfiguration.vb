@@ -546,8 +546,8 @@ Public MustInherit Class CustomImageBaseItem(Of T)
 #End Region
 
 #Region " Properties "
-    Public Property HighValue() As T
-    Public Property Image() As CustomImage
+    Public Property HighValue() As T Implements ICustomImageItem(Of T).HighValue
+    Public Property Image() As CustomImage Implements ICustomImageItem(Of T).Image, ICustomImageFileItem.Image
         Get
             ' Verify image is loaded
             If _image IsNot Nothing AndAlso _image.Bitmap Is Nothing Then
@@ -571,7 +571,7 @@ Public MustInherit Class CustomImageBaseItem(Of T)
             End If
         End Get
     End Property
-    Public Property LowValue() As T
+    Public Property LowValue() As T Implements ICustomImageItem(Of T).LowValue
 #End Region
 
 #Region " Abstract Functions and Sub(s) "

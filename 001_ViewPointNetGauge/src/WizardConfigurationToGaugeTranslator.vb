@@ -210,7 +210,7 @@ Friend Class WizardConfigurationToGaugeTranslator
                 ' rather than adding to them. Labels are keyed by ScaleValue.
                 .CustomLabels.Clear()
                 For Each iCld As CustomLabel In configuration.CustomLabels
-                    .CustomLabels(iCld.ScaleValue) = iCld.Text
+                    .CustomLabels(iCld.ScaleValue) = iCld.CustomLabel
                 Next
 
                 With .Sections
@@ -356,7 +356,7 @@ Friend Class WizardConfigurationToGaugeTranslator
 
                 .CustomLabels.Clear()
                 For Each iCld As CustomLabel In configuration.CustomLabels
-                    .CustomLabels(iCld.ScaleValue) = iCld.Text
+                    .CustomLabels(iCld.ScaleValue) = iCld.CustomLabel
                 Next
 
                 With .Sections
@@ -453,7 +453,7 @@ Friend Class WizardConfigurationToGaugeTranslator
 
                 .CustomLabels.Clear()
                 For Each iCld As CustomLabel In configuration.CustomLabels
-                    .CustomLabels(iCld.ScaleValue) = iCld.Text
+                    .CustomLabels(iCld.ScaleValue) = iCld.CustomLabel
                 Next
 
                 With .Sections

@@ -222,7 +222,16 @@ Friend Class WizardFinishedEventArgs
     ''' This is not part of IGaugeConfiguration, so code that holds only the interface cannot
     ''' read it.
     ''' </summary>
-    Friend Property WizardType As WizardType
+    Friend Property WizardType As WizardTypeType
+
+    ''' <summary>
+    ''' Which wizard finished. Gauge comes first, so arguments that never set it count as the
+    ''' gauge wizard's.
+    ''' </summary>
+    Friend Enum WizardTypeType
+        Gauge
+        Mapping
+    End Enum
 #End Region
 
 End Class

@@ -74,7 +74,7 @@ Partial Friend Class WizardView
                 ' The custom image grid is re-read so it shows the images for the newly chosen
                 ' style.
                 If (ConfigurationValues.GaugeType = ViewPointGauge.GaugeType.Custom) Then
-                    CustomImagesDoubleBindingSource.CurrencyManager.Refresh()
+                    RefreshCustomImages()
                 End If
             Else
                 item.ImageIndex = (item.Index * 2)
@@ -87,6 +87,29 @@ Partial Friend Class WizardView
             UpdateSampleGauge()
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' The option checked picks the gauge type; the one unchecked with it changes nothing.
+    ''' </summary>
+    Private Sub optRadial_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optRadial.CheckedChanged
+        If optRadial.Checked Then _controller.GaugeStyleChanged(ViewPointGauge.GaugeType.Radial)
+    End Sub
+
+    Private Sub optHorizontal_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optHorizontal.CheckedChanged
+        If optHorizontal.Checked Then _controller.GaugeStyleChanged(ViewPointGauge.GaugeType.Horizontal)
+    End Sub
+
+    Private Sub optVertical_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optVertical.CheckedChanged
+        If optVertical.Checked Then _controller.GaugeStyleChanged(ViewPointGauge.GaugeType.Vertical)
+    End Sub
+
+    Private Sub optDigital_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optDigital.CheckedChanged
+        If optDigital.Checked Then _controller.GaugeStyleChanged(ViewPointGauge.GaugeType.Digital)
+    End Sub
+
+    Private Sub optCustom_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles optCustom.CheckedChanged
+        If optCustom.Checked Then _controller.GaugeStyleChanged(ViewPointGauge.GaugeType.Custom)
     End Sub
 
 #End Region
@@ -177,7 +200,7 @@ Partial Friend Class WizardView
     ''' <summary>
     ''' Tabs are matched by Name, so each tab page needs a distinct Name.
     ''' </summary>
-    Private Sub Tab_Selected(ByVal sender As Object, ByVal e As TabControlEventArgs)
+    Private Sub Tab_Selected(ByVal sender As Object, ByVal e As TabControlEventArgs) Handles Tab.Selected
         Select Case e.TabPage.Name
             Case tabColors.Name
                 _controller.OnColorsSelected()

@@ -28,7 +28,6 @@ Partial Class WizardView
     Friend WithEvents DigitalInsideColorSelection As ViewPointNetGauge.InsideColorSelection
     Friend WithEvents UnlitSegmentTransparency As System.Windows.Forms.TrackBar
     Friend WithEvents CustomImagesDoubleBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents ImageNameDataGridViewTextBoxColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents ShowHelp As System.Windows.Forms.Button
     Friend WithEvents HorizontalGauge As ChartFX.WinForms.Gauge.HorizontalGauge
     Friend WithEvents Cancel As System.Windows.Forms.Button

@@ -53,7 +53,7 @@ Partial Friend Class WizardView
                     Exit Sub
                 End If
 
-            Case ImageNameDataGridViewTextBoxColumn.Index
+            Case Me.Image.Index
 
                 If RtlAwareMessageBox.Show(Me, My.Resources.ExceptionImageError, My.Resources.TitleCustomImageError, MessageBoxButtons.OKCancel, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, CType(0, MessageBoxOptions)) = Windows.Forms.DialogResult.Cancel Then
                     'clears the error
@@ -126,7 +126,7 @@ Partial Friend Class WizardView
             Dim thisRow As DataGridViewRow = CustomImageGrid.Rows(e.RowIndex)
             ' Only the image column treats the typed text as a file location. Other columns still
             ' reach the sample update below.
-            If CustomImageGrid.Columns(e.ColumnIndex) Is ImageNameDataGridViewTextBoxColumn Then
+            If CustomImageGrid.Columns(e.ColumnIndex) Is Me.Image Then
                 'we need to grab the proper bound object from this row 
                 Dim boundFile As ICustomImageFileItem = TryCast(thisRow.DataBoundItem, ICustomImageFileItem)
 
@@ -182,7 +182,7 @@ Partial Friend Class WizardView
 #End Region
 
 #Region "Common Tab"
-    Private Sub BackgroundColor_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+    Private Sub BackgroundColor_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles BackgroundColor.SelectedIndexChanged
         ' WriteValue pushes the choice to the data source now rather than on validation, so the
         ' sample shows the new colour. With no binding, the sample is not updated.
         If Me.BackgroundColor.DataBindings("SelectedItem") IsNot Nothing Then
@@ -206,11 +206,31 @@ Partial Friend Class WizardView
         ' The topic id is the help keyword that HelpProvider1 holds for the Tab control.
         Help.ShowHelp(Me.Tab, HelpProvider1.HelpNamespace, HelpNavigator.TopicId, HelpProvider1.GetHelpKeyword(Me.Tab))
     End Sub
+
+    Private Sub NextButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextButton.Click
+        _controller.NextStep()
+    End Sub
+
+    Private Sub PreviousButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PreviousButton.Click
+        _controller.PreviousStep()
+    End Sub
+
+    Private Sub FinishButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FinishButton.Click
+        _controller.OnFinishWizard()
+    End Sub
+
+    ''' <summary>
+    ''' Cancel ends the wizard as closing the window does, without the close asking again.
+    ''' </summary>
+    Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel.Click
+        UserClickedCancel = True
+        _controller.OnCancelWizard(True)
+    End Sub
 #End Region
 
     'End button handler region
 
-    Private Sub WizardView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub WizardView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         'Needed to add a form deactivate event for when the control
         'is inserted off of the gui, on a tree view or anywhere but in a form
         'Without this - you first click (where ever) makes the form active again
@@ -241,7 +261,7 @@ Partial Friend Class WizardView
         PreFilterMessage = False
     End Function
 
-    Private Sub WizardView_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub WizardView_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' The first close that isn't OK is always stopped here and handed to the controller. The
         ' flag lets any later close proceed.
         If Not Me.DialogResult = Windows.Forms.DialogResult.OK And UserClickedCancel = False Then

@@ -639,7 +639,7 @@ Partial Class WizardView
         '
         'MainValueTypeBindingSource
         '
-        Me.MainValueTypeBindingSource.DataSource = Me.HorizontalGauge.BeforeDataBinding
+        Me.MainValueTypeBindingSource.DataSource = GetType(ViewPointNetGauge.SummaryTypeList)
         '
         'HorizontalGauge
         '

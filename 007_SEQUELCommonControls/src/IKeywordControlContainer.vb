@@ -4,5 +4,6 @@ Public Interface IKeywordControlContainer
     ''' Each container hands out one default keyword control and reports its own visibility.
     ''' </summary>
     Function GetDefaultKeywordControl() As IKeywordControl
+    Sub SetKeywordList(ByVal keywords As System.Collections.Generic.IList(Of String))
     ReadOnly Property Visible() As Boolean
 End Interface
