@@ -7,7 +7,7 @@ Module modMain
 
     Public Sub Main()
         Dim createdNew As Boolean
-        Dim jobStatus As Mutex = New Mutex(True, "viewpoint2007", createdNew)
+        Dim jobStatus As WinApi.Mutex = New WinApi.Mutex(True, "viewpoint2007", createdNew)
         Dim cmdLine As String
         If createdNew Then
             frmTray.LoadMe()

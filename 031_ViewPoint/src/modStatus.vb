@@ -97,11 +97,11 @@ Module modStatus
         Dim AppDataDir As String = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData
         ' Example: ...\Roaming\<company>\<product>\<version> loses its three trailing segments,
         ' then "\SEQUEL ViewPoint" is added, giving ...\Roaming\SEQUEL ViewPoint\VPjobs.xml.
-        AppDataDir = AppDataDir.Substring(0, InStrRev(AppDataDir, "\") - 1) 'gets rid of version
-        AppDataDir = AppDataDir.Substring(0, InStrRev(AppDataDir, "\") - 1) 'gets rid of product name
+        AppDataDir = AppDataDir.Substring(0, InStrRev(AppDataDir, IO.Path.DirectorySeparatorChar) - 1) 'gets rid of version
+        AppDataDir = AppDataDir.Substring(0, InStrRev(AppDataDir, IO.Path.DirectorySeparatorChar) - 1) 'gets rid of product name
         My.Computer.FileSystem.DeleteDirectory(AppDataDir, FileIO.DeleteDirectoryOption.DeleteAllContents)
-        AppDataDir = AppDataDir.Substring(0, InStrRev(AppDataDir, "\") - 1) 'gets rid of companyName
-        AppDataDir = AppDataDir & "\SEQUEL ViewPoint"
+        AppDataDir = AppDataDir.Substring(0, InStrRev(AppDataDir, IO.Path.DirectorySeparatorChar) - 1) 'gets rid of companyName
+        AppDataDir = AppDataDir & IO.Path.DirectorySeparatorChar & "SEQUEL ViewPoint"
         Call My.Computer.FileSystem.CreateDirectory(AppDataDir)
         mvarFilename = My.Computer.FileSystem.CombinePath(AppDataDir, "VPjobs.xml")
 
