@@ -72,6 +72,7 @@ Partial Public Class SEQUELobject
         ASScript
         ASOutTable
         PCSaveExcelAddIn
+        LoadDataDefinition
     End Enum
 
     Private Enum TimerAction
@@ -83,6 +84,16 @@ Partial Public Class SEQUELobject
     Protected Enum VspecTypeEnum
         CrtViewVspec = 0
         CrtScriptVspec = 1
+    End Enum
+
+    ' Positions in a FROM entry's and a parsed column's field lists.
+    Public Enum FromType
+        file = 1
+        Correlation = 4
+    End Enum
+
+    Public Enum ParseType
+        Column = 3
     End Enum
 
 End Class

@@ -74,7 +74,7 @@
             End Select
         Catch exc As Exception
             'DebugPrint.
-            Common.Utilities.Utility.DebugPrint(exc, Common.Utilities.Utility.NotifyPolicy.Log)
+            Common.Utilities.Utility.DebugPrint(exc, Common.Utilities.Utility.NotifyPolicy.LogOnlyPolicy)
         End Try
     End Function
 

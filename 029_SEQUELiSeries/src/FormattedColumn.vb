@@ -239,19 +239,19 @@ Public Class FormattedColumn
             ret = GetType(String)
             _isRightAlign = True
 
-        ElseIf _SEQUELColumn.ColumnType = Data.SEQUELcolumn.ColumnDataTypes.Spooled OrElse _editWord.Length > 0 Then
+        ElseIf _SEQUELColumn.ColumnType = Data.SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR OrElse _editWord.Length > 0 Then
             ret = GetType(String)
             If _editWord.Length > 0 Then
                 _isRightAlign = True
             End If
 
-        ElseIf _SEQUELColumn.ColumnType = Data.SEQUELcolumn.ColumnDataTypes.Date Then
+        ElseIf _SEQUELColumn.ColumnType = Data.SEQUELcolumn.ColumnDataTypes.COLUMN_DATE Then
             ret = GetDataTypeSEQUELDate()
-        ElseIf _SEQUELColumn.ColumnType = Data.SEQUELcolumn.ColumnDataTypes.ZonedFloat Then
+        ElseIf _SEQUELColumn.ColumnType = Data.SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT Then
             ret = GetType(Double)
-        ElseIf _SEQUELColumn.ColumnType = Data.SEQUELcolumn.ColumnDataTypes.ZonedInteger _
-         OrElse _SEQUELColumn.ColumnType = Data.SEQUELcolumn.ColumnDataTypes.ZonedDecimal _
-        OrElse _SEQUELColumn.ColumnType = Data.SEQUELcolumn.ColumnDataTypes.PackedDecimal Then
+        ElseIf _SEQUELColumn.ColumnType = Data.SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY _
+         OrElse _SEQUELColumn.ColumnType = Data.SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED _
+        OrElse _SEQUELColumn.ColumnType = Data.SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED Then
             ret = GetBinaryDataType()
         Else
             ret = GetType(String)
@@ -321,20 +321,20 @@ Public Class FormattedColumn
     Private Function GetDataTypeOther() As System.Type
         Dim ret As System.Type
         Select Case _SEQUELColumn.ColumnType
-            Case Data.SEQUELcolumn.ColumnDataTypes.Spooled
+            Case Data.SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR
                 ret = GetType(String)
-            Case Data.SEQUELcolumn.ColumnDataTypes.Date
+            Case Data.SEQUELcolumn.ColumnDataTypes.COLUMN_DATE
                 ret = GetDataTypeOtherDate()
 
-            Case Data.SEQUELcolumn.ColumnDataTypes.ZonedFloat
+            Case Data.SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT
                 If _length > 8 Then
                     ret = GetType(Double)
                 Else
                     ret = GetType(Double)
                 End If
-            Case Data.SEQUELcolumn.ColumnDataTypes.ZonedInteger, _
-                Data.SEQUELcolumn.ColumnDataTypes.ZonedDecimal, _
-                 Data.SEQUELcolumn.ColumnDataTypes.PackedDecimal
+            Case Data.SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY, _
+                Data.SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, _
+                 Data.SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED
                 ret = GetBinaryDataType()
 
             Case Else
@@ -354,7 +354,7 @@ Public Class FormattedColumn
         End Select
 
         ' Getting a string back, then format it
-        Dim sCurSysInfo As String = CType(_parentView.SEQUELconnection.DatabaseInfo(_parentView.DataBase, Data.SEQUELconnection.DBinfoEnum.CURSYSINFO), String)
+        Dim sCurSysInfo As String = CType(_parentView.SEQUELconnection.DatabaseInfo(_parentView.DataBase, Data.SEQUELconnection.DBinfoEnum.DB_platformType), String)
 
         ' On these systems the date is always read as ISO text, whatever the job format says.
         Select Case sCurSysInfo
@@ -408,7 +408,7 @@ Public Class FormattedColumn
                     End If
 
                     If isMaskSet = False Then
-                        If .ColumnType <> Data.SEQUELcolumn.ColumnDataTypes.ZonedFloat Then
+                        If .ColumnType <> Data.SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT Then
                             sEdit = .ColumnEditCode
                             Dim sBaseEdit As String = sEdit
                             ' A blank edit code takes the J pattern, but the original blank is

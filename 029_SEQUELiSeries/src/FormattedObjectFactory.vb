@@ -5,9 +5,9 @@ Public Class FormattedObjectFactory
     ''' </summary>
     Public Shared Function GetFormattedObjected(ByVal formatObject As Data.SEQUELobject) As IFormattedObject
         Select Case formatObject.ObjectType
-            Case Data.SEQUELobject.ObjectTypeEnum.viewDB2
+            Case Data.SEQUELobject.ObjectTypeEnum.View
                 Return New FormattedView(formatObject)
-            Case Data.SEQUELobject.ObjectTypeEnum.tableDB2
+            Case Data.SEQUELobject.ObjectTypeEnum.Table
                 Return New FormattedTable(formatObject)
             Case Else
                 Throw New NotImplementedException()

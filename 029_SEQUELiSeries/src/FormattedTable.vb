@@ -26,7 +26,7 @@ Public Class FormattedTable
             Throw New ArgumentNullException("Table cannot be null.")
         End If
 
-        If setView.ObjectType <> Data.SEQUELobject.ObjectTypeEnum.tableDB2 Then
+        If setView.ObjectType <> Data.SEQUELobject.ObjectTypeEnum.Table Then
             Throw New ArgumentException("Object must be a table.")
         End If
     End Sub

@@ -23,7 +23,7 @@ Public Class FormattedView
             Throw New ArgumentNullException("View cannot be null.")
         End If
 
-        If setView.ObjectType <> Data.SEQUELobject.ObjectTypeEnum.viewDB2 Then
+        If setView.ObjectType <> Data.SEQUELobject.ObjectTypeEnum.View Then
             Throw New ArgumentException("View must be a view.")
         End If
     End Sub

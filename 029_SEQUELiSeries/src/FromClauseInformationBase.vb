@@ -100,14 +100,14 @@ Public MustInherit Class FromClauseInformationBase
     ''' <summary>
     ''' Each subclass renders the table name in its own syntax, dotted or slashed.
     ''' </summary>
-    Public MustOverride Overrides Function ToString() As String
+    Public MustOverride Overrides Function ToString() As String Implements IFromClauseInformation.ToString
 
     ''' <summary>
     ''' Two entries are equal when File, Library and Correlation match, ignoring case under the
     ''' current culture. Member, Format, Number, Include and JoinClause are not compared, so the
     ''' same file joined twice needs distinct correlations to count as different.
     ''' </summary>
-    Public Overloads Overrides Function Equals(ByVal obj As Object) As Boolean
+    Public Overloads Overrides Function Equals(ByVal obj As Object) As Boolean Implements IFromClauseInformation.Equals
         Dim fromClause = TryCast(obj, IFromClauseInformation)
         If (fromClause IsNot Nothing) Then
             If fromClause.File.Equals(Me.File, StringComparison.CurrentCultureIgnoreCase) AndAlso _
@@ -123,7 +123,7 @@ Public MustInherit Class FromClauseInformationBase
         End If
     End Function
 
-    Public Overloads Overrides Function GetHashCode() As Integer
+    Public Overloads Overrides Function GetHashCode() As Integer Implements IFromClauseInformation.GetHashCode
         Return MyBase.GetHashCode()
     End Function
 End Class

@@ -10,7 +10,7 @@ Public Class HavingClauseInformation
     ''' <summary>
     ''' Backs ExpressionText, so shared expression handling reads and writes this value.
     ''' </summary>
-    Public Property HavingText() As String Implements IExpressionClause.ExpressionText
+    Public Property HavingText() As String Implements IHavingClauseInformation.HavingText, IExpressionClause.ExpressionText
         Get
             Return _havingText
         End Get

@@ -107,6 +107,7 @@ End Interface
 
 Public Interface IWhereClauseInformation
     Property IsJoin As Boolean
+    Property WhereText As String
 
 #Region " VIEW.DLL Interfaces "
     ''' <summary>
@@ -129,4 +130,16 @@ End Interface
 Public Interface IOrderByClauseInformation
     Property FileName As String
     Property FieldName As String
+    Property OrderByText As String
+End Interface
+
+Public Interface IHavingClauseInformation
+    Property HavingText As String
+End Interface
+
+''' <summary>
+''' The text of a where, having or order-by entry, as the expression helper reads and renumbers it.
+''' </summary>
+Public Interface IExpressionClause
+    Property ExpressionText As String
 End Interface

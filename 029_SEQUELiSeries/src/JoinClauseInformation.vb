@@ -149,7 +149,7 @@ Public Class JoinClauseInformation
     ''' side goes through the formatter, and the right side is kept as written, since it already
     ''' holds "C.".
     ''' </summary>
-    Public Overrides Function ToString() As String
+    Public Overrides Function ToString() As String Implements IJoinClauseInformation.ToString
         Dim joinFormat As StringBuilder = New StringBuilder()
         Dim fileName = GetLeftFileName()
         ' The "name." test matches anywhere in the field, not only at its start. "XO.CUSTNO"
@@ -197,7 +197,7 @@ Public Class JoinClauseInformation
     ''' An IJoinClauseInformation goes to the typed overload. Any other value falls back to
     ''' reference equality.
     ''' </summary>
-    Public Overloads Overrides Function Equals(ByVal obj As Object) As Boolean
+    Public Overloads Overrides Function Equals(ByVal obj As Object) As Boolean Implements IJoinClauseInformation.Equals
 
         Dim joinClause = TryCast(obj, IJoinClauseInformation)
         If (joinClause IsNot Nothing) Then
@@ -224,7 +224,7 @@ Public Class JoinClauseInformation
         End If
     End Function
 
-    Public Overloads Overrides Function GetHashCode() As Integer
+    Public Overloads Overrides Function GetHashCode() As Integer Implements IJoinClauseInformation.GetHashCode
         Return MyBase.GetHashCode()
     End Function
 End Class

@@ -45,7 +45,7 @@ Public Class ObjectAdaptor
             End If
             Return newObject
         Catch ex As Exception
-            Utility.DebugPrint(ex)
+            Utility.DebugPrint(ex, Utility.NotifyPolicy.GlobalPolicy)
             Return Nothing
         End Try
     End Function
@@ -65,7 +65,7 @@ Public Class ObjectAdaptor
             End If
             Return newObject
         Catch ex As Exception
-            Utility.DebugPrint(ex)
+            Utility.DebugPrint(ex, Utility.NotifyPolicy.GlobalPolicy)
             Return Nothing
         End Try
     End Function
@@ -123,12 +123,12 @@ Public Class ObjectAdaptor
         End With
 
 
-        If sourceObject.ObjectType = SEQUELobject.ObjectTypeEnum.SEQUELtable Then
+        If sourceObject.ObjectType = SEQUELobject.ObjectTypeEnum.Table Then
             'SEQUELtable specific properties:
             CopyTableDimensions(targetObject, sourceObject)
         End If
 
-        If sourceObject.ObjectType = SEQUELobject.ObjectTypeEnum.SEQUELreport Then
+        If sourceObject.ObjectType = SEQUELobject.ObjectTypeEnum.ClientReport Then
             targetObject.ReportDataFile = sourceObject.ReportDataFile
             targetObject.ReportDefFile = sourceObject.ReportDefFile
         End If

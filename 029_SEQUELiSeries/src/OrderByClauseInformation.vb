@@ -16,7 +16,7 @@ Public Class OrderByClauseInformation
     ''' <summary>
     ''' Backs ExpressionText, so shared expression handling reads and writes this value.
     ''' </summary>
-    Public Property OrderByText() As String Implements IExpressionClause.ExpressionText
+    Public Property OrderByText() As String Implements IOrderByClauseInformation.OrderByText, IExpressionClause.ExpressionText
         Get
             Return _orderByText
         End Get

@@ -64,7 +64,7 @@ Public Class RunScriptProxy
                 ShowProcessing(True)
             End If
             .ASoutJobDescription = "*NONE"
-            .ObjectAction = SEQUELobject.ObjectActionEnum.Run
+            .ObjectAction = SEQUELobject.ObjectActionEnum.RunObject
             .Run()
         End With
 
@@ -87,7 +87,7 @@ Public Class RunScriptProxy
 
     Private Sub _script_RequestComplete(ByRef ReturnCode As RequestReturnCodes, ByRef ReturnData As String, ByRef EventTarget As Integer) Handles _script.RequestComplete
         Select Case ReturnCode
-            Case RequestReturnCodes.PASOUTrqst
+            Case RequestReturnCodes.ScriptStep
                 If ReturnData.Substring(0, 7) = "VPSHELL" Then
 
                     Try
@@ -97,9 +97,9 @@ Public Class RunScriptProxy
                     End Try
                 End If
 
-            Case RequestReturnCodes.NONErqst
+            Case RequestReturnCodes.Normal
 
-            Case RequestReturnCodes.CMPLTrqst
+            Case RequestReturnCodes.EndOfList
                 ShowProcessing(False)
                 _result.Complete()
 

@@ -80,12 +80,12 @@ Public Class RunViewProxy
     ''' </summary>
     Private Sub OnRequestComplete(ByRef ReturnCode As Data.RequestReturnCodes, ByRef ReturnData As String, ByRef EventTarget As Integer)
         Select Case ReturnCode
-            Case Data.RequestReturnCodes.Success
+            Case Data.RequestReturnCodes.Normal
                 If (ReturnData.Length > 0) Then
                     GetRecords(ReturnData)
                 End If
                 _result.SetCompleteStatus(RunViewProxyResultStatus.Success)
-            Case Data.RequestReturnCodes.NoRecords
+            Case Data.RequestReturnCodes.NoRecordsAvailable
                 _result.SetCompleteStatus(RunViewProxyResultStatus.NoRecords)
                 FinishRun()
             Case Else
@@ -173,11 +173,11 @@ Public Class RunViewProxy
         Dim columnName As String
         ' The table description is loaded only for plain SEQUEL objects, and LoadTable skips
         ' it when dimensions already exist.
-        If (_result.View.ObjectType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELobject) Then
+        If (_result.View.ObjectType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table) Then
             LoadTable()
         End If
         For Each col As SEQUEL.Data.SEQUELcolumn In _result.View.SEQUELcolumns
-            If (col.ColumnIOAttribute <> SEQUEL.Data.SEQUELcolumn.ColumnIOAttributes.IO_Attr_None) Then
+            If (col.ColumnIOAttribute <> SEQUEL.Data.SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN) Then
                 ' Name precedence is alias, then alternate name, then column name.
                 If (Not String.IsNullOrEmpty(col.ColumnAlias)) Then
                     columnName = col.ColumnAlias

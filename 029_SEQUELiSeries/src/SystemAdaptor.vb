@@ -175,7 +175,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
         Try
             systemName = SEQUEL.Common.Utilities.RegistrySettings.GetDefaultSystem()
         Catch exception As Exception
-            Utility.DebugPrint(exception, Utility.NotifyPolicy.LogOnly)
+            Utility.DebugPrint(exception, Utility.NotifyPolicy.LogOnlyPolicy)
             ' Leaving Nothing here lets the fallback below run.
             systemName = Nothing
         End Try
@@ -295,7 +295,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
 
         With connection.SEQUELdialog
             .HelpContextID = helpContextId
-            .flags = SEQUELdialog.dlgFlags.dlgPrompt_IfName
+            .flags = SEQUELdialog.dlgFlags.dlgWarnIfExists
             .objectMustExist = True
 
             ' Set type
@@ -345,7 +345,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
 
         With connection.SEQUELdialog
             .HelpContextID = helpContextId
-            .flags = SEQUELdialog.dlgFlags.dlgPrompt_IfName
+            .flags = SEQUELdialog.dlgFlags.dlgWarnIfExists
 
             ' Saving allows a name that does not exist yet.
             .objectMustExist = False
@@ -397,7 +397,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
 
         With connection.SEQUELdialog
             .HelpContextID = helpContextId
-            .flags = SEQUELdialog.dlgFlags.dlgPrompt_IfName
+            .flags = SEQUELdialog.dlgFlags.dlgWarnIfExists
 
             .objectMustExist = True
 
@@ -443,7 +443,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
 
         With connection.SEQUELdialog
             .HelpContextID = helpContextId
-            .flags = SEQUELdialog.dlgFlags.dlgPrompt_IfName
+            .flags = SEQUELdialog.dlgFlags.dlgWarnIfExists
 
             .objectMustExist = False
 
@@ -513,7 +513,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
             .CancelError = True
 
             'set some flags for the dialog
-            .flags = SEQUELdialogIFS.IFSdlgFlags.dlgEnableSubtree Or SEQUELdialogIFS.IFSdlgFlags.dlgExpandFS
+            .flags = SEQUELdialogIFS.IFSdlgFlags.IFSdlgFileMustExist Or SEQUELdialogIFS.IFSdlgFlags.IFSdlgCenterDialog
             'the parent hwnd is required to get things to work right
             .CallingFormHwnd = parentForm.Handle.ToInt32()
 

@@ -48,7 +48,7 @@ Imports SEQUEL.Common.Utilities
 
     Public Function GetSelectClause() As String Implements IViewFormatAdaptor.GetSelectClause
         CheckFormatObject()
-        Return _formatObject.SQLclause.TrimStart
+        Return _formatObject.SQLclause(SQLClauseType.clselect).TrimStart
     End Function
 
     Private Sub CheckFormatObject()
@@ -63,7 +63,7 @@ Imports SEQUEL.Common.Utilities
 
     Public Function GetSelectFields() As String Implements IViewFormatAdaptor.GetSelectFields
         CheckFormatObject()
-        Dim select_clause As String = _formatObject.SQLclause.TrimStart
+        Dim select_clause As String = _formatObject.SQLclause(SQLClauseType.clselect).TrimStart
         Dim select_fields As String = ""
         ' The first six characters are taken to be the SELECT keyword. Example: "SELECT A, B"
         ' gives "A, B". A clause of six characters or fewer gives "".
@@ -175,7 +175,7 @@ Imports SEQUEL.Common.Utilities
             Dim field_list() As String
             Dim fieldInfo As ISelectClauseInformation
             With _formatObject
-                field_list = .SQLclauseArray(SQLClauseType.SelectFields)
+                field_list = .SQLclauseArray(SQLClauseType.clselect)
                 If field_list IsNot Nothing Then
                     For f As Integer = 1 To field_list.Length - 1
                         fieldInfo = GetFieldInfo(field_list(f))
@@ -274,7 +274,7 @@ Imports SEQUEL.Common.Utilities
             _fromFiles = New List(Of IFromClauseInformation)
             With _formatObject
                 Dim listArray() As String
-                Dim files() As String = .SQLclauseArray(SQLClauseType.FromFields)
+                Dim files() As String = .SQLclauseArray(SQLClauseType.clfrom)
                 If files IsNot Nothing Then
                     For f As Integer = 1 To files.Length - 1
                         Dim fromClause As IFromClauseInformation = ClauseFactory.GetFromClauseInformation(_formatObject)
@@ -325,7 +325,7 @@ Imports SEQUEL.Common.Utilities
         Dim newSelectColumns As New List(Of ISelectClauseInformation)
         For Each column As SEQUELcolumn In _formatObject.SEQUELcolumns
             ' Columns with the Out IO attribute are never paired or added.
-            If column.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.Out Then
+            If column.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then
                 FindNextValidFieldInSelectStatement(existingSelectColumns, existingColumnIndex)
 
                 Dim create As Boolean
@@ -407,7 +407,7 @@ Imports SEQUEL.Common.Utilities
         If _fromFiles Is Nothing Then
             _fromFiles = New List(Of IFromClauseInformation)
             With _formatObject
-                Dim files() As String = .SQLclauseArray(SQLClauseType.FromFields)
+                Dim files() As String = .SQLclauseArray(SQLClauseType.clfrom)
                 If files IsNot Nothing Then
                     For f As Integer = 1 To files.Length - 1
                         Dim fromClause As IFromClauseInformation = ClauseFactory.GetFromClauseInformation(_formatObject.DataBase)
@@ -473,7 +473,7 @@ Imports SEQUEL.Common.Utilities
         _gettingFields = True
         _resultFields = New List(Of ISelectClauseInformation)
         _getFilesConnection = _formatObject.SEQUELconnection
-        _formatObject.SEQUELconnection.GetFileFields(_library, _objectName, _format, SEQUELconnection.GetFieldListType.FileFields, _bogusHandle, False)
+        _formatObject.SEQUELconnection.GetFileFields(_library, _objectName, _format, SEQUELconnection.GetFieldListType.EXTENDED, _bogusHandle, False)
         ' GotFields is set before the wait. GetUnresolvedFieldFile and CountFieldNameInFiles then
         ' fetch each file at most once into _fldList.
         fromClause.GotFields = True
@@ -499,7 +499,7 @@ Imports SEQUEL.Common.Utilities
             ' This marker means the list continues, so the next page is requested with the same
             ' handle and the Clear list type.
             Case "...More"
-                _getFilesConnection.GetFileFields(_library, _objectName, _format, SEQUELconnection.GetFieldListType.Clear, _bogusHandle, False)
+                _getFilesConnection.GetFileFields(_library, _objectName, _format, SEQUELconnection.GetFieldListType.CONTINUE, _bogusHandle, False)
             Case Else
                 Dim firstChar As String
                 firstChar = Field.ToUpper(My.Application.Culture).Substring(0, 1)
@@ -564,7 +564,7 @@ Imports SEQUEL.Common.Utilities
     Private Sub GetJoinClauseFromJoin()
         Dim fromClause As IList(Of IFromClauseInformation) = GetFromClause()
         With _formatObject
-            Dim joinClause() As String = .SQLclauseArray(SQLClauseType.LogicalFiles)
+            Dim joinClause() As String = .SQLclauseArray(SQLClauseType.cljoin)
             If joinClause IsNot Nothing Then
                 For clause As Integer = 1 To joinClause.Length - 1
                     Dim joinInfo As IJoinClauseInformation = New JoinClauseInformation
@@ -704,7 +704,7 @@ Imports SEQUEL.Common.Utilities
     End Function
 
     Public Function GetJoinType() As String Implements IViewFormatAdaptor.GetJoinType
-        Dim join_clause As String = _formatObject.SQLclause(SQLClauseType.LogicalFiles)
+        Dim join_clause As String = _formatObject.SQLclause(SQLClauseType.cljoin)
         If String.IsNullOrEmpty(join_clause) Then Return ""
         Dim index As Integer = join_clause.IndexOf("JOIN BY ", StringComparison.CurrentCultureIgnoreCase)
         If index > -1 Then
@@ -724,7 +724,7 @@ Imports SEQUEL.Common.Utilities
         If _whereConditions Is Nothing Then
             _whereConditions = New List(Of IWhereClauseInformation)
             With _formatObject
-                Dim conditions() As String = .SQLclauseArray(SQLClauseType.Where)
+                Dim conditions() As String = .SQLclauseArray(SQLClauseType.clwhere)
                 If conditions IsNot Nothing Then
                     For c As Integer = 1 To conditions.Length - 1
                         Dim whereInfo As IWhereClauseInformation = New WhereClauseInformation()
@@ -749,7 +749,7 @@ Imports SEQUEL.Common.Utilities
         CheckFormatObject()
         If _groupBy Is Nothing Then
             _groupBy = New List(Of IGroupByInformation)
-            Dim groupByString As String = _formatObject.SQLclause(SQLClauseType.GroupBy).Trim
+            Dim groupByString As String = _formatObject.SQLclause(SQLClauseType.clgroup).Trim
             Dim groupByArray() As String
             ' Strings.Split returns one empty item for an empty clause, so a view without GROUP BY
             ' still yields one entry. Items keep any spaces that followed the commas.
@@ -780,7 +780,7 @@ Imports SEQUEL.Common.Utilities
         If _havingClause Is Nothing Then
             _havingClause = New List(Of IHavingClauseInformation)
             With _formatObject
-                Dim conditions() As String = .SQLclauseArray(SQLClauseType.Having)
+                Dim conditions() As String = .SQLclauseArray(SQLClauseType.clhaving)
                 If conditions IsNot Nothing Then
                     For c As Integer = 1 To conditions.Length - 1
                         'Format: ^HAVING expr comp expr()
@@ -799,7 +799,7 @@ Imports SEQUEL.Common.Utilities
         If _orderBy Is Nothing Then
             _orderBy = New List(Of IOrderByClauseInformation)
             With _formatObject
-                Dim orderByStatements() As String = .SQLclauseArray(SQLClauseType.OrderBy)
+                Dim orderByStatements() As String = .SQLclauseArray(SQLClauseType.clorder)
                 If orderByStatements IsNot Nothing Then
                     For i As Integer = 1 To orderByStatements.Length - 1
                         Dim orderByInfo As IOrderByClauseInformation = New OrderByClauseInformation

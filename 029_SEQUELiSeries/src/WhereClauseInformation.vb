@@ -5,7 +5,7 @@ Public Class WhereClauseInformation : Implements IWhereClauseInformation, IExpre
 	Private _whereText As String
 	Private _isJoin As Boolean
 
-	Public Property WhereText() As String Implements IExpressionClause.ClauseText
+	Public Property WhereText() As String Implements IWhereClauseInformation.WhereText, IExpressionClause.ExpressionText
 		Get
 			Return _whereText
 		End Get
@@ -18,10 +18,7 @@ Public Class WhereClauseInformation : Implements IWhereClauseInformation, IExpre
 		Return _whereText
 	End Function
 
-	''' <summary>
-	''' One flag serves both interfaces, so either view sees the same value.
-	''' </summary>
-	Public Property IsJoin() As Boolean Implements IWhereClauseInformation.IsJoin, IExpressionClause.IsJoin
+	Public Property IsJoin() As Boolean Implements IWhereClauseInformation.IsJoin
 		Get
 			Return _isJoin
 		End Get
@@ -72,7 +69,7 @@ Public Class WhereClauseInformationSeperated : Implements IWhereClauseInformatio
 		End Set
 	End Property
 
-	Public Property WhereText() As String Implements IExpressionClause.ClauseText
+	Public Property WhereText() As String Implements IWhereClauseInformation.WhereText, IExpressionClause.ExpressionText
 		Get
 			Return GetWhereText()
 		End Get
@@ -97,10 +94,7 @@ Public Class WhereClauseInformationSeperated : Implements IWhereClauseInformatio
 		Return GetWhereText()
 	End Function
 
-	''' <summary>
-	''' One flag serves both interfaces, so either view sees the same value.
-	''' </summary>
-	Public Property IsJoin() As Boolean Implements IExpressionClause.IsJoin, IWhereClauseInformation.IsJoin
+	Public Property IsJoin() As Boolean Implements IWhereClauseInformation.IsJoin
 		Get
 			Return _isJoin
 		End Get

@@ -157,15 +157,15 @@ Public Class RegroupFacade
 		' A FROM clause containing "&" is parsed from the merged statement through a temporary
 		' object so the joins appear in the array. The temporary object is removed from the
 		' connection's collection afterwards.
-		If InStr(view.SQLclause(SQLClauseType.from), "&", CompareMethod.Binary) > 0 Then
+		If InStr(view.SQLclause(SQLClauseType.clfrom), "&", CompareMethod.Binary) > 0 Then
 			'This merged version of SQLclauseArray(), to retrieve the JOINS between the files
 			tmpObj = New SEQUELobject
 			tmpObj = view.SEQUELconnection.SEQUELobjects.Add("", "", 0)
 			tmpObj.sqlStmt = view.sqlStmtMerged
-			fromClause = tmpObj.SQLclauseArray(SQLClauseType.from)
+			fromClause = tmpObj.SQLclauseArray(SQLClauseType.clfrom)
 			view.SEQUELconnection.SEQUELobjects.Remove(tmpObj.ObjectID.ToString)
 		Else
-			fromClause = view.SQLclauseArray(SQLClauseType.from)
+			fromClause = view.SQLclauseArray(SQLClauseType.clfrom)
 		End If
 		Return fromClause
 	End Function
@@ -225,7 +225,7 @@ Public Class RegroupFacade
 		' the replies come in.
 		fNumber = fileNumber
 		If tmpViewObj.DataBase.StartsWith("*") Then 'new getFileFields method
-			_watchConnection.GetFileFields(fLibrary, fFile, fFormat, SEQUELconnection.GetFieldListType.getFields, _handle, False)
+			_watchConnection.GetFileFields(fLibrary, fFile, fFormat, SEQUELconnection.GetFieldListType.EXTENDED, _handle, False)
 		Else
 			' Builds a fixed-width request: "COLUMNS" and three spaces, 11 more spaces, the
 			' database padded to 18, then library and file each padded to 64 with "*" changed to
@@ -263,7 +263,7 @@ Public Class RegroupFacade
 			' library, file and format, so those fields must stay unchanged until the end marker
 			' arrives.
 			Case STR_More
-				_watchConnection.GetFileFields(fLibrary, fFile, fFormat, SEQUELconnection.GetFieldListType.getMore, _handle, False)
+				_watchConnection.GetFileFields(fLibrary, fFile, fFormat, SEQUELconnection.GetFieldListType.CONTINUE, _handle, False)
 			Case Else
 				AddField(Field, Text, ColHdg, AliasName)
 		End Select
@@ -342,7 +342,7 @@ Public Class RegroupFacade
 
 	Private Sub CheckWhereClause(ByVal view As SEQUELobject)
 		Dim tmpClause As String
-		tmpClause = view.SQLclause(SQLClauseType.where)
+		tmpClause = view.SQLclause(SQLClauseType.clwhere)
 		If tmpClause.Length() > 0 Then
 			' Substring(5) drops the "WHERE" keyword; the HAVING check drops six characters.
 			checkFieldDependency(view, _selectFieldList, _regroupFieldList, tmpClause.Substring(5), True)
@@ -351,7 +351,7 @@ Public Class RegroupFacade
 
 	Private Sub CheckHavingClause(ByVal view As SEQUELobject)
 		Dim tmpClause As String
-		tmpClause = view.SQLclause(SQLClauseType.having)
+		tmpClause = view.SQLclause(SQLClauseType.clhaving)
 		If tmpClause.Length() > 0 Then
 			checkFieldDependency(view, _selectFieldList, _regroupFieldList, tmpClause.Substring(6), True)
 		End If
@@ -360,7 +360,7 @@ Public Class RegroupFacade
 	Private Sub CheckJoinClause(ByVal tmpViewObj As SEQUELobject)
 		Dim tmpClause As String
 		Dim index As Int32
-		tmpClause = tmpViewObj.SQLclause(SQLClauseType.join)
+		tmpClause = tmpViewObj.SQLclause(SQLClauseType.cljoin)
 		' Passes the text after the first "JOIN", matched case-insensitively.
 		index = tmpClause.IndexOf("JOIN", StringComparison.CurrentCultureIgnoreCase) + 4
 		If tmpClause.Length > 0 Then
@@ -379,7 +379,7 @@ Public Class RegroupFacade
 
 		'Check to see if our object has any SQL variables...
 		'If so, we have to strip those out before doing a SQLclauseArray()...
-		tmpclause = tmpViewObj.SQLclause(SQLClauseType.SELECT)
+		tmpclause = tmpViewObj.SQLclause(SQLClauseType.clselect)
 		' SQL variables in the SELECT must be resolved before splitting, so the merged statement
 		' is parsed through a temporary object. Without a watched connection, that object is not
 		' added to any collection.
@@ -389,10 +389,10 @@ Public Class RegroupFacade
 				tmpObj = _watchConnection.SEQUELobjects.Add("", "", tmpViewObj.ObjectType)
 			End If
 			tmpObj.sqlStmt = tmpViewObj.sqlStmtMerged
-			tmpArray = tmpObj.SQLclauseArray(SQLClauseType.SELECT)
+			tmpArray = tmpObj.SQLclauseArray(SQLClauseType.clselect)
 			tmpObj = Nothing
 		Else
-			tmpArray = tmpViewObj.SQLclauseArray(SQLClauseType.SELECT)
+			tmpArray = tmpViewObj.SQLclauseArray(SQLClauseType.clselect)
 		End If
 		lastField = safeUbound(tmpArray) - 1
 		' A leading DISTINCT entry is removed by shifting later entries down, so entry i lines up
@@ -405,7 +405,7 @@ Public Class RegroupFacade
 			lastField -= 1
 			ReDim Preserve tmpArray(lastField)
 		End If
-		groupArray = tmpViewObj.SQLclauseArray(SQLClauseType.group)
+		groupArray = tmpViewObj.SQLclauseArray(SQLClauseType.clgroup)
 		For group = 1 To groupArray.Length - 1
 			groupClause.Add(GetFieldName(groupArray(group)))
 		Next group
@@ -767,7 +767,7 @@ Public Class RegroupFacade
 		Dim FullyQualifyList() As Boolean
 		Dim oldSELECT() As String
 
-		tmpView = tmpViewObj.SEQUELconnection.SEQUELobjects.Add(Nothing, Nothing, SEQUELobject.ObjectTypeEnum.Regroup)
+		tmpView = tmpViewObj.SEQUELconnection.SEQUELobjects.Add(Nothing, Nothing, SEQUELobject.ObjectTypeEnum.View)
 		CopyFacade.CopySEQUELObject(tmpView, tmpViewObj)
 		tmpSort = tmpViewObj.sqlStmtMerged()
 		' The match ignores case but needs single spaces around Distinct.
@@ -859,11 +859,11 @@ Public Class RegroupFacade
 		' required too before the SELECT is rebuilt.
 		checkAllRequiredFields(tmpViewObj, SelectFieldList, regroupFieldList)
 
-		tmpArray = tmpView.SQLclauseArray(SQLClauseType.group)
+		tmpArray = tmpView.SQLclauseArray(SQLClauseType.clgroup)
 		lastF = safeUbound(tmpArray) - 1
-		oldSELECT = tmpView.SQLclauseArray(SQLClauseType.select)
+		oldSELECT = tmpView.SQLclauseArray(SQLClauseType.clselect)
 		lastSELECT = safeUbound(oldSELECT) - 1
-		fileNotArray = tmpView.SQLclauseArray(SQLClauseType.fieldFiltering)
+		fileNotArray = tmpView.SQLclauseArray(SQLClauseType.clorder)
 		lastG = safeUbound(fileNotArray) - 1
 		ReDim FullyQualifyList(lastG)
 
@@ -1010,22 +1010,22 @@ Public Class RegroupFacade
 				With tmpViewObj.SEQUELcolumns(Cnt, True)
 					tmpColHdg = .ColumnValue
 					tmpHaving = tmpHaving & tmpColHdg
-					If .ColumnType = SEQUELcolumn.ColumnDataTypes.uDateYMD _
-					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.uDateMDY _
-					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.uDateDMY Then
+					If .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE _
+					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE _
+					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE Then
 						tmpColHdg = DataTypeFacade.SetValidDate(tmpViewObj, tmpColHdg)
 					End If
-					If .ColumnType = SEQUELcolumn.ColumnDataTypes.sCharacter _
-					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.csCharacter _
-					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.uDateYMD _
-					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.uDateMDY _
-					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.uDateDMY _
-					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.sDBCScharacter Then
+					If .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR _
+					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_VCHAR _
+					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE _
+					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE _
+					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE _
+					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_OPEN Then
 						tmpColHdg = String.Format("'{0}'", Utility.FixQuotes(tmpColHdg))
-					ElseIf .ColumnType = SEQUELcolumn.ColumnDataTypes.pPacked _
-					 Or .ColumnType = SEQUELcolumn.ColumnDataTypes.bBinary _
-					 Or .ColumnType = SEQUELcolumn.ColumnDataTypes.vVariable _
-					 Or .ColumnType = SEQUELcolumn.ColumnDataTypes.iInteger Then
+					ElseIf .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED _
+					 Or .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY _
+					 Or .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED _
+					 Or .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT Then
 						tmpColHdg = Utility.RemoveEditing(tmpColHdg)
 					End If
 				End With
@@ -1040,7 +1040,7 @@ Public Class RegroupFacade
 
 				' Field-filtering entries that refer to a kept field are marked so they are added
 				' to ORDER BY below.
-				If String.IsNullOrEmpty(tmpView.SQLclause(SQLClauseType.fieldFiltering)) = False Then
+				If String.IsNullOrEmpty(tmpView.SQLclause(SQLClauseType.clorder)) = False Then
 					For cnt2 As Integer = 1 To lastG
 						FieldArray = fileNotArray(cnt2).Split(vbTab)
 						If Len(FieldArray(0)) > 0 Then
@@ -1058,7 +1058,7 @@ Public Class RegroupFacade
 		Next Cnt
 		' Marked field-filtering entries follow the regroup fields in ORDER BY. Without a
 		' field-filtering clause, ORDER BY is left out entirely, regroup fields included.
-		If String.IsNullOrEmpty(tmpView.SQLclause(SQLClauseType.fieldFiltering)) = False Then
+		If String.IsNullOrEmpty(tmpView.SQLclause(SQLClauseType.clorder)) = False Then
 			For Cnt2 As Integer = 1 To lastG
 				FieldArray = fileNotArray(Cnt2).Split(vbTab)
 				If FullyQualifyList(Cnt2) Then
@@ -1081,15 +1081,15 @@ Public Class RegroupFacade
 		End If
 		tmpSort = tmpSort & newSELECT
 
-		tmpSort = String.Format("{0} {1}", tmpSort, tmpView.SQLclause(SQLClauseType.from))
-		tmpSort = String.Format("{0} {1}", tmpSort, tmpView.SQLclause(SQLClauseType.join))
-		If tmpView.SQLclause(SQLClauseType.where).Length > 0 Then
+		tmpSort = String.Format("{0} {1}", tmpSort, tmpView.SQLclause(SQLClauseType.clfrom))
+		tmpSort = String.Format("{0} {1}", tmpSort, tmpView.SQLclause(SQLClauseType.cljoin))
+		If tmpView.SQLclause(SQLClauseType.clwhere).Length > 0 Then
 			' Wrapping the original condition stops the appended AND from binding only to its last
 			' term: "WHERE A OR B" becomes "WHERE (A OR B) AND CUSNO=1042".
-			tmpSort = String.Format("{0} {1}", tmpSort, Replace(tmpView.SQLclause(SQLClauseType.where), "WHERE ", "WHERE (", 1, 1, CompareMethod.Text) & ")")
+			tmpSort = String.Format("{0} {1}", tmpSort, Replace(tmpView.SQLclause(SQLClauseType.clwhere), "WHERE ", "WHERE (", 1, 1, CompareMethod.Text) & ")")
 		End If
 		If Len(passWhere) > 0 Then
-			If Len(tmpView.SQLclause(SQLClauseType.where)) > 0 Then
+			If Len(tmpView.SQLclause(SQLClauseType.clwhere)) > 0 Then
 				tmpSort = String.Format("{0} AND {1}", tmpSort, passWhere)
 				tmpHaving = String.Format("Where... AND {0}", tmpHaving)
 			Else
@@ -1101,7 +1101,7 @@ Public Class RegroupFacade
 		tmpSort = String.Format("{0} GROUP BY {1}", tmpSort, regroupG)
 		' Detail runs leave out the original HAVING; regroups keep it.
 		If passRecordValues = False Then
-			tmpSort = String.Format("{0} {1}", tmpSort, tmpView.SQLclause(SQLClauseType.having))
+			tmpSort = String.Format("{0} {1}", tmpSort, tmpView.SQLclause(SQLClauseType.clhaving))
 		End If
 		If Len(regroupOrder) > 0 Then
 			tmpSort = String.Format("{0} ORDER BY {1}", tmpSort, regroupOrder)
@@ -1156,7 +1156,7 @@ Public Class RegroupFacade
 		Dim FromClause() As String
 		Dim fileList() As String
 
-		FromClause = tmpObj.SQLclauseArray(SQLClauseType.from)
+		FromClause = tmpObj.SQLclauseArray(SQLClauseType.clfrom)
 		Dim safeU As Integer = safeUbound(FromClause) - 1
 		ReDim fileList(safeU)
 		For Cnt1 As Integer = 1 To safeU
@@ -1237,7 +1237,7 @@ Public Class RegroupFacade
 		Dim tmpField2 As String
 
 		tmpKeepArray = keepList.Split(","c)
-		tmpSelect = tmpViewObj.SQLclause(SQLClauseType.select).TrimStart.Substring(6).Trim
+		tmpSelect = tmpViewObj.SQLclause(SQLClauseType.clselect).TrimStart.Substring(6).Trim
 		' Commas are found in a copy with quoted strings cleared, then each piece is cut from the
 		' original text by position. This relies on ClearQuotedStrings keeping the text length
 		' unchanged.

@@ -138,26 +138,26 @@ Public Class RunOptionFacade
         RaiseCursorReset(EventArgs.Empty)
 
         Select Case ReturnCode
-            Case Is = RequestReturnCodes.ExitOption
+            Case Is = RequestReturnCodes.ExitInvocation
                 RaiseClose(EventArgs.Empty)
 
-            Case Is = RequestReturnCodes.ShellRequest
+            Case Is = RequestReturnCodes.ClientRequest
                 PerformShellRequestInWindows(ReturnData)
 
             Case Is = RequestReturnCodes.HostRequest
                 Dim tRtnData As String = ReturnData.Substring(16)
                 ProcessHostRequest(tRtnData)
 
-            Case Is = RequestReturnCodes.OptionComplete
+            Case Is = RequestReturnCodes.EndOfList
                 RaiseUpdateStatus(New UpdateStatusEventArgs(1, "Ready..."))
                 RaiseFinished(EventArgs.Empty)
                 _optionToRun = Nothing
 
-            Case Is = RequestReturnCodes.ScriptEditRequest
+            Case Is = RequestReturnCodes.ScriptStep
                 Dim tRtnData As String = ReturnData.Substring(16)
                 ProcessScriptStep(ReturnData, tRtnData)
 
-            Case Is = RequestReturnCodes.OptionError
+            Case Is = RequestReturnCodes.UnIdentified
                 RaiseUpdateStatus(New UpdateStatusEventArgs(1, "Error running option"))
                 RaiseShowErrorMessage(New ShowErrorMessageEventArgs(ReturnData, tmpViewObj.ObjectSystem))
                 RaiseFinished(EventArgs.Empty)
@@ -174,7 +174,7 @@ Public Class RunOptionFacade
             'When there is a request that can be serviced by the OS rather than
             'further processing in VPTO Script, for example Url's, Config files, specific app data files
 
-            Utility.RunAppRequest(_handle, ReturnData)
+            Utility.RunAppRequest(_handle, ReturnData, 1)
 
         Catch oError As Runtime.InteropServices.ExternalException
             modCommon.safeMsgBox(String.Format("{0}{1}{1}Error occurred processing request:{1}{2}", oError.Message, vbNewLine, ReturnData))

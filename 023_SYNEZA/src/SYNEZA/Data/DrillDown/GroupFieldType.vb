@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Namespace SYNEZA.Data.DrillDown
+Namespace SEQUEL.Data.DrillDown
 ''' <summary>
 ''' Public fields with no checks; each keeps its default until assigned.
 ''' </summary>

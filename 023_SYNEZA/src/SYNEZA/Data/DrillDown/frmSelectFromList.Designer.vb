@@ -1,4 +1,4 @@
-Namespace SYNEZA.Data.DrillDown
+Namespace SEQUEL.Data.DrillDown
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmSelectFromList
 #Region "Windows Form Designer generated code "

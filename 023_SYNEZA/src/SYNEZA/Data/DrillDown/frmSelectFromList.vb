@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
-Namespace SYNEZA.Data.DrillDown
+Namespace SEQUEL.Data.DrillDown
 Friend Class frmSelectFromList
 	Inherits System.Windows.Forms.Form
 	

@@ -1,0 +1,31 @@
+' The rules RunViewProxy rests on when it turns a view's rows into the DataTable it hands on: the column
+' type each host column gets, and the wait for a run that is not its own.
+Public Class RunViewProxyTests
+
+    ' A column as the host describes it for a view (DSNVIEW): type, length, decimals and edit code.
+    Private Shared Function HostColumn(type As SEQUELcolumn.ColumnDataTypes, length As Short, decimals As Short, editCode As String) As SEQUELcolumn
+        Dim column As New SEQUELcolumn() With {.ColumnName = "FLD", .ColumnType = type, .ColumnDataLength = length,
+            .ColumnDataPrecision = decimals, .ColumnEditCode = editCode, .ColumnEditWord = "", .ColumnEditCurSym = "",
+            .ColumnHeading1 = "", .ColumnHeading2 = "", .ColumnHeading3 = ""}
+        Return column
+    End Function
+
+    <Theory>
+    <InlineData(SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED, 9, 2, "J", GetType(Double))>
+    <InlineData(SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, 31, 0, "", GetType(Decimal))>
+    <InlineData(SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY, 4, 0, "", GetType(Short))>
+    <InlineData(SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT, 8, 0, "", GetType(Double))>
+    <InlineData(SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED, 8, 0, "Y", GetType(String))>
+    Public Sub ResultColumn_TakesTheTypeOfTheHostColumn(type As SEQUELcolumn.ColumnDataTypes, length As Short, decimals As Short, editCode As String, expected As Type)
+        Dim view As New SEQUELobject() With {.ObjectType = SEQUELobject.ObjectTypeEnum.View}
+        Assert.Equal(expected, New FormattedColumn(view, HostColumn(type, length, decimals, editCode)).DataType)
+    End Sub
+
+    <Fact>
+    Public Sub EndInvoke_OfAnotherRun_IsRefused()
+        Dim other As IAsyncResult = Task.FromResult(0)
+        Dim refused = Assert.Throws(Of ArgumentException)(Sub() RunViewProxy.EndInvoke(other))
+        Assert.Equal("Invalid type specified.", refused.Message)
+    End Sub
+
+End Class
