@@ -542,8 +542,9 @@ namespace SEQUEL.Dashboard
                                 sequelObject = (SequelObjectUi)comp;
                                 // A zero-by-zero panel means the component was just added and has
                                 // no saved size, so it takes the window's size. The sequel object
-                                // panel is made 24 pixels taller than the window.
-                                if (sequelObject.UiComponent.Height == 0 && sequelObject.UiComponent.Width == 0)
+                                // panel is made 24 pixels taller than the window. (Mono gives
+                                // a zero-sized control 1 by 1 when it creates its window.)
+                                if (sequelObject.UiComponent.Height <= 1 && sequelObject.UiComponent.Width <= 1)
                                 {
                                     // new object has been added
                                     sequelObject.UiComponent.Height = Window.Height + 24;

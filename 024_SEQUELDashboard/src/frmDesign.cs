@@ -29,6 +29,9 @@ namespace SEQUEL.Dashboard
 		/// </summary>
 		public frmDesign(DashboardController Controller)
 		{
+			// Kept before InitializeComponent: the layout it performs can already resize the work
+			// surface, whose handlers read the controller.
+			this.Controller = Controller;
 			if (Controller.DesignMode)
 			{
 				// hook the mouse so components can be moved and resized on the work surface

@@ -152,9 +152,9 @@ namespace SEQUEL.Dashboard.Components
             string valF = "";
             string valA = "";
 
-            Value_Requested(ValueRequestedKeyType.Main, _UiComponent.MainValueKey, val);
-            Value_Requested(ValueRequestedKeyType.Min, _UiComponent.MinValueKey, valF);
-            Value_Requested(ValueRequestedKeyType.Max, _UiComponent.MaxValueKey, valA);
+            Value_Requested(ValueRequestedKeyType.MainValue, _UiComponent.MainValueKey, val);
+            Value_Requested(ValueRequestedKeyType.MinValue, _UiComponent.MinValueKey, valF);
+            Value_Requested(ValueRequestedKeyType.MaxValue, _UiComponent.MaxValueKey, valA);
         }
 
         private void Component_Enter(object sender, EventArgs e)

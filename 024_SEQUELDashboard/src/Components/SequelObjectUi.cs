@@ -271,7 +271,9 @@ namespace SEQUEL.Dashboard.Components
         public void SetBrowsableAttributeValue(string attribute, object value)
         {
             BrowsableAttribute att = (BrowsableAttribute)TypeDescriptor.GetProperties(GetType())[attribute].Attributes[typeof(BrowsableAttribute)];
-            att.GetType().GetField("browsable", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(att, value);
+            // Mono keeps the flag in the Browsable property's backing field.
+            FieldInfo browsable = att.GetType().GetField("browsable", BindingFlags.NonPublic | BindingFlags.Instance) ?? att.GetType().GetField("<Browsable>k__BackingField", BindingFlags.NonPublic | BindingFlags.Instance);
+            browsable.SetValue(att, value);
         }
 
         internal List<string> ConfiguredSystems()
