@@ -71,8 +71,8 @@ Public Class FromTemplateGroupByBuilder
         Dim result As Boolean = True
         For Each SEQUELcolumn In viewInfo.TemplateView.SEQUELcolumns
 
-            ' Columns with the ColumnAddRpg attribute never decide the outcome.
-            If SEQUELcolumn.ColumnIOAttribute <> Data.SEQUELcolumn.ColumnIOAttributes.ColumnAddRpg Then
+            ' Hidden columns (the WDATA columns added for sorting) never decide the outcome.
+            If SEQUELcolumn.ColumnIOAttribute <> Data.SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then
 
                 If _viewFormatter.ColumnMatches(groupByColumn, SEQUELcolumn) Then
 

@@ -177,6 +177,9 @@ Public Class RegroupSelectBuilder : Implements IViewSelectBuilder
 
             If String.IsNullOrEmpty(fieldInfo.FileName) Then
                 found = False
+            Else
+                selectInfo = fieldInfo
+                found = True
             End If
         Else
             selectInfo = fieldInfo

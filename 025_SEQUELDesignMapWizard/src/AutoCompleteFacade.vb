@@ -116,7 +116,7 @@ Public NotInheritable Class AutoCompleteFacade
             .TemplateView = result.TemplateView
             .UseTemplate = True
             .ViewColumns.Add(result.Field)
-            .SelectModifiers.Add(SelectModifier.None)
+            .SelectModifiers.Add(SelectModifier.Distinct)
         End With
         Return viewInfo
     End Function
@@ -136,7 +136,7 @@ Public NotInheritable Class AutoCompleteFacade
         sourceConnection = systemAdaptor.FindConnection(result.SystemInfo)
 
         With sourceConnection.SEQUELobjects
-            Dim tempRunView As SEQUELobject = .Add
+            Dim tempRunView As SEQUELobject = .Add("", "")
             tempRunView.sqlStmt = result.Query.QueryText
             tempRunView.DataBase = result.TemplateView.DataBase
             tempRunView.RunUsingSQL = True

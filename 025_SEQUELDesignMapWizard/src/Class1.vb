@@ -218,7 +218,7 @@ Public Class SEQUELColumnListAdaptor
 
 #Region " GetDropData "
 
-    Public Sub GetDropData(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs, ByVal foundData As SEQUEL.Common.Controls.IDragAndDropAdaptor.FoundDataCallback)
+    Public Sub GetDropData(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs, ByVal foundData As SEQUEL.Common.Controls.IDragAndDropAdaptor.FoundDataCallback) Implements SEQUEL.Common.Controls.IDragAndDropAdaptor.GetDropData
 
         Dim data As IList(Of SEQUELcolumn) = GetDropList(e)
 
@@ -226,7 +226,7 @@ Public Class SEQUELColumnListAdaptor
 
     End Sub
 
-    Public Sub GetDropData(ByVal sender As Object, ByVal columns As System.Collections.Generic.IList(Of SEQUEL.Data.SEQUELcolumn), ByVal foundData As SEQUEL.Common.Controls.IDragAndDropAdaptor.FoundDataCallback)
+    Public Sub GetDropData(ByVal sender As Object, ByVal columns As System.Collections.Generic.IList(Of SEQUEL.Data.SEQUELcolumn), ByVal foundData As SEQUEL.Common.Controls.IDragAndDropAdaptor.FoundDataCallback) Implements SEQUEL.Common.Controls.IDragAndDropAdaptor.GetDropData
 
         If columns IsNot Nothing Then
 
@@ -379,7 +379,7 @@ Public Class SEQUELColumnListHtmlAdaptor
 
 #Region " GetDropData "
 
-    Public Sub GetDropData(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs, ByVal foundData As SEQUEL.Common.Controls.IDragAndDropAdaptor.FoundDataCallback)
+    Public Sub GetDropData(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs, ByVal foundData As SEQUEL.Common.Controls.IDragAndDropAdaptor.FoundDataCallback) Implements SEQUEL.Common.Controls.IDragAndDropAdaptor.GetDropData
 
         Dim columns As IList(Of SEQUELcolumn) = GetDropList(e)
 
@@ -387,7 +387,7 @@ Public Class SEQUELColumnListHtmlAdaptor
 
     End Sub
 
-    Public Sub GetDropData(ByVal sender As Object, ByVal columns As System.Collections.Generic.IList(Of SEQUEL.Data.SEQUELcolumn), ByVal foundData As SEQUEL.Common.Controls.IDragAndDropAdaptor.FoundDataCallback)
+    Public Sub GetDropData(ByVal sender As Object, ByVal columns As System.Collections.Generic.IList(Of SEQUEL.Data.SEQUELcolumn), ByVal foundData As SEQUEL.Common.Controls.IDragAndDropAdaptor.FoundDataCallback) Implements SEQUEL.Common.Controls.IDragAndDropAdaptor.GetDropData
 
         If columns IsNot Nothing Then
 
@@ -560,8 +560,8 @@ Public Class CaseBuilder
         Select Case field.FieldType
 
             Case  _
-                SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.Character, _
-                SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.DCC
+                SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR, _
+                SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.COLUMN_VCHAR
 
                 Return "'"
 
@@ -738,7 +738,7 @@ Public NotInheritable Class FieldTextParser
             ByVal mergeColumn As SEQUEL.iSeries.ISelectClauseInformation, _
             ByVal remainingText As String)
 
-        If (mergeColumn.FieldType <> SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.Character) AndAlso (mergeColumn.FieldType <> SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.DCC) Then
+        If (mergeColumn.FieldType <> SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR) AndAlso (mergeColumn.FieldType <> SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.COLUMN_VCHAR) Then
             resultText = String.Format(My.Application.Culture, "CHAR({0})", resultText)
             mergeInfo.HasFunction = True
         End If
@@ -786,11 +786,11 @@ Public NotInheritable Class FieldTextParser
             ByVal mergeColumn As SEQUEL.iSeries.ISelectClauseInformation, _
             ByVal remainingText As String)
 
-        If (mergeColumn.FieldType <> SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.Character) AndAlso (mergeColumn.FieldType <> SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.DCC) Then
+        If (mergeColumn.FieldType <> SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR) AndAlso (mergeColumn.FieldType <> SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.COLUMN_VCHAR) Then
 
             Select Case mergeColumn.FieldType
 
-                Case SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.Date, SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.UDate
+                Case SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.COLUMN_DATE, SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.COLUMN_TIMESTAMP
 
                     ' Style 101 gives mm/dd/yyyy, which is 10 characters, so varchar(12) holds it.
                     resultText = String.Format(My.Application.Culture, "CONVERT(varchar({0}), {1}, 101)", 12, resultText)
@@ -982,11 +982,11 @@ Friend Class WizardDataToScriptInfoTranslator
 
                 ' Always starts as a SequelScript. The SWI and ViewPoint flags are ORed onto it,
                 ' so several script types can be set at once.
-                .ScriptType = ScriptBuilderScriptTypes.SequelScript
+                .ScriptType = ScriptBuilderScriptTypes.Standard
 
                 If fromWizard.CreateSwiScript Then
 
-                    .ScriptType = .ScriptType Or ScriptBuilderScriptTypes.SWI
+                    .ScriptType = .ScriptType Or ScriptBuilderScriptTypes.WebInterface
 
                 End If
 

@@ -7,12 +7,12 @@ Public Structure Condition
 
     Private _name As String
 
-    Public Shared ReadOnly Equality As Condition
-    Public Shared ReadOnly LessThen As Condition
-    Public Shared ReadOnly GreaterThan As Condition
-    Public Shared ReadOnly NotEqual As Condition
-    Public Shared ReadOnly LessThanEqualTo As Condition
-    Public Shared ReadOnly GreaterThanEqualTo As Condition
+    Public Shared ReadOnly Equality As Condition = New Condition("=")
+    Public Shared ReadOnly LessThen As Condition = New Condition("<")
+    Public Shared ReadOnly GreaterThan As Condition = New Condition(">")
+    Public Shared ReadOnly NotEqual As Condition = New Condition("<>")
+    Public Shared ReadOnly LessThanEqualTo As Condition = New Condition("<=")
+    Public Shared ReadOnly GreaterThanEqualTo As Condition = New Condition(">=")
     Public Shared ReadOnly Any As Condition
 
 #End Region

@@ -139,7 +139,7 @@ Friend Class FinishProcess
         Catch ex As Exception
             ' An abort caught here is raised again by the runtime at the end of this block, so
             ' the outer handler then marks the run Canceled instead of Failure.
-            Utility.DebugPrint(ex)
+            Utility.DebugPrint(ex, Utility.NotifyPolicy.LogOnlyPolicy)
             ShowMessage(result, String.Format(My.Application.Culture, "SEQUEL View {0}/{1} creation failed: {2}.", libraryName, viewName, ex.Message), Color.Red)
             result.FinishState.FinishResult = FinishProcessResultType.Failure
             retVal = False
@@ -213,13 +213,13 @@ Friend Class FinishProcess
         scriptToSave = New ScriptInformation
         ' Script is always set, and SWI and VP are ORed in as flags. With both options on, the
         ' type is Script Or SWI Or VP.
-        scriptInfo.ScriptType = ScriptBuilderScriptTypes.Script
+        scriptInfo.ScriptType = ScriptBuilderScriptTypes.Standard
         If result._wizardData.CreateSwiScript Then
-            scriptInfo.ScriptType = scriptInfo.ScriptType Or ScriptBuilderScriptTypes.SWI
+            scriptInfo.ScriptType = scriptInfo.ScriptType Or ScriptBuilderScriptTypes.WebInterface
         End If
 
         If result._wizardData.CreateVPScript Then
-            scriptInfo.ScriptType = scriptInfo.ScriptType Or ScriptBuilderScriptTypes.VP
+            scriptInfo.ScriptType = scriptInfo.ScriptType Or ScriptBuilderScriptTypes.ViewPoint
         End If
 
         scriptDirector.Buildup(scriptBuilder, scriptInfo, scriptToSave)

@@ -96,7 +96,7 @@ Public Class SelectStandardId
         ' New rows start as an equality condition with marker "A".
         Dim newCondition As New MarkerIdCondition
         With newCondition
-            .Condition = Data.Condition.Equality
+            .Condition = Condition.Equality
             .Id = "A"
         End With
         e.NewObject = newCondition

@@ -158,7 +158,7 @@ Public Class SelectStandardSize
         Dim val As New MarkerSizeCondition
 
         With val
-            .Condition = Data.Condition.Equality
+            .Condition = Condition.Equality
             .Size = "small"
         End With
 

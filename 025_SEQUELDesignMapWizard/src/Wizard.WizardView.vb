@@ -87,9 +87,9 @@ Public Class WizardView
     Private Sub HideAllSteps()
         SelectSystem.Visible = False
         FieldStepSplitter.Visible = False
-        SelectAddress.Visible = False
-        SelectBalloonText.Visible = False
-        SelectMoreText.Visible = False
+        CType(SelectAddress, Control).Visible = False
+        CType(SelectBalloonText, Control).Visible = False
+        CType(SelectMoreText, Control).Visible = False
         SelectStandardMarkerSize.Visible = False
         SelectStandardMarkerID.Visible = False
         SelectColorMarker.Visible = False
@@ -147,7 +147,7 @@ Public Class WizardView
         HideAllSteps()
 
         FieldStepSplitter.Visible = True
-        SelectAddress.Visible = True
+        CType(SelectAddress, Control).Visible = True
 
         BannerTextMajor.Text = My.Resources.BannerMajorSelectAddress
         BannerTextMinor.Text = My.Resources.BannerMinorSelectAddress
@@ -190,7 +190,7 @@ Public Class WizardView
         HideAllSteps()
 
         FieldStepSplitter.Visible = True
-        SelectBalloonText.Visible = True
+        CType(SelectBalloonText, Control).Visible = True
 
         BannerTextMajor.Text = My.Resources.BannerMajorSelectBalloonText
         BannerTextMinor.Text = My.Resources.BannerMinorSelectBallonText
@@ -212,7 +212,7 @@ Public Class WizardView
         HideAllSteps()
 
         FieldStepSplitter.Visible = True
-        SelectMoreText.Visible = True
+        CType(SelectMoreText, Control).Visible = True
 
         BannerTextMajor.Text = My.Resources.BannerMajorMoreOptions
         BannerTextMinor.Text = My.Resources.BannerMinorMoreOptions

@@ -9,13 +9,13 @@ Public Class WizardDataToViewInfoTranslator
 
     Private Shared _translator As WizardDataToViewInfoTranslator
     Private _columnFormatAdaptor As iSeries.IColumnFormatAdaptor
-    Private _caseBuilder As Builders.ICaseBuilder
+    Private _caseBuilder As ICaseBuilder
 
     ''' <summary>
     ''' Private, so instances come only through GetObject.
     ''' </summary>
     Private Sub New()
-        _caseBuilder = New Builders.CaseBuilder
+        _caseBuilder = New CaseBuilder
     End Sub
 
     Public Shared Function GetObject() As WizardDataToViewInfoTranslator
@@ -54,34 +54,34 @@ Public Class WizardDataToViewInfoTranslator
     End Sub
 
     Private Sub CreateAddressFields(ByVal fromWizard As WizardData, ByVal toViewInfo As Builders.IViewInformation)
-        AddMergedColumn(fromWizard, toViewInfo, fromWizard.Address, "Addr", Common.Controls.SEQUELColumnListAdaptor.GetObject)
+        AddMergedColumn(fromWizard, toViewInfo, fromWizard.Address, "Addr", SEQUELColumnListAdaptor.GetObject)
     End Sub
 
     Private Sub CreateLatitudeFields(ByVal fromWizard As WizardData, ByVal toViewInfo As Builders.IViewInformation)
-        AddMergedColumn(fromWizard, toViewInfo, fromWizard.Latitude, "Lat", Common.Controls.SEQUELColumnListAdaptor.GetObject)
+        AddMergedColumn(fromWizard, toViewInfo, fromWizard.Latitude, "Lat", SEQUELColumnListAdaptor.GetObject)
     End Sub
 
     Private Sub CreateLongitudeFields(ByVal fromWizard As WizardData, ByVal toViewInfo As Builders.IViewInformation)
-        AddMergedColumn(fromWizard, toViewInfo, fromWizard.Longitude, "Lng", Common.Controls.SEQUELColumnListAdaptor.GetObject)
+        AddMergedColumn(fromWizard, toViewInfo, fromWizard.Longitude, "Lng", SEQUELColumnListAdaptor.GetObject)
     End Sub
 
     Private Sub CreateHtmlFields(ByVal fromWizard As WizardData, ByVal toViewInfo As Builders.IViewInformation)
         ' The balloon text uses the HTML column-list adaptor; the other merged texts use the
         ' plain one.
-        AddMergedColumn(fromWizard, toViewInfo, fromWizard.BalloonHtml, "Text", Common.Controls.SEQUELColumnListHtmlAdaptor.GetObject)
+        AddMergedColumn(fromWizard, toViewInfo, fromWizard.BalloonHtml, "Text", SEQUELColumnListHtmlAdaptor.GetObject)
     End Sub
 
     Private Sub CreateFlyoverFields(ByVal fromWizard As WizardData, ByVal toViewInfo As Builders.IViewInformation)
-        AddMergedColumn(fromWizard, toViewInfo, fromWizard.FlyoverText, "Label", Common.Controls.SEQUELColumnListAdaptor.GetObject)
+        AddMergedColumn(fromWizard, toViewInfo, fromWizard.FlyoverText, "Label", SEQUELColumnListAdaptor.GetObject)
     End Sub
 
     Private Sub CreateTabTextFields(ByVal fromWizard As WizardData, ByVal toViewInfo As Builders.IViewInformation)
-        AddMergedColumn(fromWizard, toViewInfo, fromWizard.TabText, "Tab", Common.Controls.SEQUELColumnListAdaptor.GetObject)
+        AddMergedColumn(fromWizard, toViewInfo, fromWizard.TabText, "Tab", SEQUELColumnListAdaptor.GetObject)
     End Sub
 
     Private Sub CreateMarkerSizeFields(ByVal fromWizard As WizardData, ByVal toViewInfo As Builders.IViewInformation)
         Dim brokenSelectColumn As ISelectClauseInformation
-        Dim caseList As IList(Of Builders.ICaseCondition)
+        Dim caseList As IList(Of ICaseCondition)
 
         brokenSelectColumn = FieldTextParser.FindField(fromWizard.OriginalView, fromWizard.MarkerSizeField)
         caseList = fromWizard.MarkerSizeList.GetConditionList
@@ -94,7 +94,7 @@ Public Class WizardDataToViewInfoTranslator
 
     Private Sub CreateMarkerIdFields(ByVal fromWizard As WizardData, ByVal toViewInfo As Builders.IViewInformation)
         Dim brokenSelectColumn As ISelectClauseInformation
-        Dim caseList As IList(Of Builders.ICaseCondition)
+        Dim caseList As IList(Of ICaseCondition)
 
         brokenSelectColumn = FieldTextParser.FindField(fromWizard.OriginalView, fromWizard.MarkerIdField)
         caseList = fromWizard.MarkerIdList.GetConditionList
@@ -105,7 +105,7 @@ Public Class WizardDataToViewInfoTranslator
 
     Private Sub CreateMarkerColorFields(ByVal fromWizard As WizardData, ByVal toViewInfo As Builders.IViewInformation)
         Dim brokenSelectColumn As ISelectClauseInformation
-        Dim caseList As IList(Of Builders.ICaseCondition)
+        Dim caseList As IList(Of ICaseCondition)
 
         brokenSelectColumn = FieldTextParser.FindField(fromWizard.OriginalView, fromWizard.MarkerColorField)
         caseList = fromWizard.MarkerColorList.GetConditionList
@@ -116,7 +116,7 @@ Public Class WizardDataToViewInfoTranslator
 
     Private Sub CreateMarkerCustomFields(ByVal fromWizard As WizardData, ByVal toViewInfo As Builders.IViewInformation)
         Dim brokenSelectColumn As ISelectClauseInformation
-        Dim caseList As IList(Of Builders.ICaseCondition)
+        Dim caseList As IList(Of ICaseCondition)
 
         brokenSelectColumn = FieldTextParser.FindField(fromWizard.OriginalView, fromWizard.MarkerCustomField)
         caseList = fromWizard.MarkerCustomList.GetConditionList
@@ -129,7 +129,7 @@ Public Class WizardDataToViewInfoTranslator
     ''' Adds a derived column whose expression is the case statement built from the conditions,
     ''' aliased to fieldName.
     ''' </summary>
-    Private Sub CreateCaseField(ByVal fromWizard As WizardData, ByVal toViewInfo As Builders.IViewInformation, ByVal selectColumn As ISelectClauseInformation, ByVal caseList As IList(Of Builders.ICaseCondition), ByVal fieldName As String)
+    Private Sub CreateCaseField(ByVal fromWizard As WizardData, ByVal toViewInfo As Builders.IViewInformation, ByVal selectColumn As ISelectClauseInformation, ByVal caseList As IList(Of ICaseCondition), ByVal fieldName As String)
         Dim derivedText As String
         Dim columnInfo As ISelectClauseInformation
 

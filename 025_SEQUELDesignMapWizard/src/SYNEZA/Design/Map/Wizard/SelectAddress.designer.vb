@@ -1,5 +1,5 @@
 Imports SEQUEL.Design.Map.Wizard
-Namespace Global.SYNEZA.Design.Map.Wizard
+Namespace Global.SEQUEL.Design.Map.Wizard
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class SelectAddress
     Inherits System.Windows.Forms.UserControl
@@ -21,10 +21,10 @@ Partial Class SelectAddress
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.AddressFields = New SYNEZA.Common.Controls.TextBoxShowKeywords()
+        Me.AddressFields = New SEQUEL.Common.Controls.TextBoxShowKeywords()
         Me.AddressFieldsLabel = New System.Windows.Forms.Label()
-        Me.LongitudeField = New SYNEZA.Common.Controls.TextBoxShowKeywords()
-        Me.LatitudeField = New SYNEZA.Common.Controls.TextBoxShowKeywords()
+        Me.LongitudeField = New SEQUEL.Common.Controls.TextBoxShowKeywords()
+        Me.LatitudeField = New SEQUEL.Common.Controls.TextBoxShowKeywords()
         Me.LongitudeLabel = New System.Windows.Forms.Label()
         Me.LatitudeLabel = New System.Windows.Forms.Label()
         Me.SuspendLayout()
@@ -32,7 +32,6 @@ Partial Class SelectAddress
         'AddressFields
         '
         Me.AddressFields.AllowDrop = True
-        Me.AddressFields.AllowDropKeywordExtenderItem = False
         Me.AddressFields.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -41,11 +40,8 @@ Partial Class SelectAddress
         Me.AddressFields.Location = New System.Drawing.Point(0, 16)
         Me.AddressFields.Multiline = True
         Me.AddressFields.Name = "AddressFields"
-        Me.AddressFields.SelectedTextKeywordExtenderItem = My.Resources.Resources.MessageFree
-        Me.AddressFields.SelectionStartKeywordExtenderItem = 0
         Me.AddressFields.Size = New System.Drawing.Size(425, 61)
         Me.AddressFields.TabIndex = 1
-        Me.AddressFields.TextKeywordExtenderItem = ""
         '
         'AddressFieldsLabel
         '
@@ -59,34 +55,26 @@ Partial Class SelectAddress
         'LongitudeField
         '
         Me.LongitudeField.AllowDrop = True
-        Me.LongitudeField.AllowDropKeywordExtenderItem = False
         Me.LongitudeField.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.LongitudeField.ControlHideSelection = False
         Me.LongitudeField.Keywords = Nothing
         Me.LongitudeField.Location = New System.Drawing.Point(0, 135)
         Me.LongitudeField.Name = "LongitudeField"
-        Me.LongitudeField.SelectedTextKeywordExtenderItem = My.Resources.Resources.MessageFree
-        Me.LongitudeField.SelectionStartKeywordExtenderItem = 0
         Me.LongitudeField.Size = New System.Drawing.Size(422, 20)
         Me.LongitudeField.TabIndex = 5
-        Me.LongitudeField.TextKeywordExtenderItem = ""
         '
         'LatitudeField
         '
         Me.LatitudeField.AllowDrop = True
-        Me.LatitudeField.AllowDropKeywordExtenderItem = False
         Me.LatitudeField.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.LatitudeField.ControlHideSelection = False
         Me.LatitudeField.Keywords = Nothing
         Me.LatitudeField.Location = New System.Drawing.Point(0, 96)
         Me.LatitudeField.Name = "LatitudeField"
-        Me.LatitudeField.SelectedTextKeywordExtenderItem = My.Resources.Resources.MessageFree
-        Me.LatitudeField.SelectionStartKeywordExtenderItem = 0
         Me.LatitudeField.Size = New System.Drawing.Size(422, 20)
         Me.LatitudeField.TabIndex = 3
-        Me.LatitudeField.TextKeywordExtenderItem = ""
         '
         'LongitudeLabel
         '
@@ -124,10 +112,10 @@ Partial Class SelectAddress
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents AddressFields As SYNEZA.Common.Controls.TextBoxShowKeywords
+    Friend WithEvents AddressFields As SEQUEL.Common.Controls.TextBoxShowKeywords
     Friend WithEvents AddressFieldsLabel As System.Windows.Forms.Label
-    Friend WithEvents LongitudeField As SYNEZA.Common.Controls.TextBoxShowKeywords
-    Friend WithEvents LatitudeField As SYNEZA.Common.Controls.TextBoxShowKeywords
+    Friend WithEvents LongitudeField As SEQUEL.Common.Controls.TextBoxShowKeywords
+    Friend WithEvents LatitudeField As SEQUEL.Common.Controls.TextBoxShowKeywords
     Friend WithEvents LongitudeLabel As System.Windows.Forms.Label
     Friend WithEvents LatitudeLabel As System.Windows.Forms.Label
 

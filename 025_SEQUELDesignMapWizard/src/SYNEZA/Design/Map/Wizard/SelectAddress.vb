@@ -1,5 +1,5 @@
 Imports SEQUEL.Design.Map.Wizard
-Namespace Global.SYNEZA.Design.Map.Wizard
+Namespace Global.SEQUEL.Design.Map.Wizard
 ''' <summary>
 ''' Wizard page for the map address, latitude and longitude; each field accepts dragged columns and
 ''' keywords.
@@ -36,7 +36,7 @@ Public Class SelectAddress
 
     Private Sub InitializeAddress()
         Me.AddressFieldsLabel.Text = My.Resources.LabelAddress
-        Dim dragAndDropAdapter As Common.Controls.IDragAndDropAdaptor = SYNEZAColumnListAdaptor.GetObject()
+        Dim dragAndDropAdapter As Common.Controls.IDragAndDropAdaptor = SEQUELColumnListAdaptor.GetObject()
         Me.AddressFields.DragAndDropAdaptor = dragAndDropAdapter
     End Sub
 
@@ -83,7 +83,7 @@ Public Class SelectAddress
 
     Private Sub InitializeLongitude()
         Me.LongitudeLabel.Text = My.Resources.LabelLongitude
-        Dim dragAndDropAdapter As Common.Controls.IDragAndDropAdaptor = SYNEZAColumnListAdaptor.GetObject()
+        Dim dragAndDropAdapter As Common.Controls.IDragAndDropAdaptor = SEQUELColumnListAdaptor.GetObject()
         Me.LongitudeField.DragAndDropAdaptor = dragAndDropAdapter
     End Sub
 
@@ -124,7 +124,7 @@ Public Class SelectAddress
 
     Private Sub InitializeLatitude()
         Me.LatitudeLabel.Text = My.Resources.LabelLatitude
-        Dim dragAndDropAdapter As Common.Controls.IDragAndDropAdaptor = SYNEZAColumnListAdaptor.GetObject()
+        Dim dragAndDropAdapter As Common.Controls.IDragAndDropAdaptor = SEQUELColumnListAdaptor.GetObject()
         Me.LatitudeField.DragAndDropAdaptor = dragAndDropAdapter
     End Sub
 
@@ -177,7 +177,7 @@ Public Class SelectAddress
     ''' Shadows hides the setter only from callers typed as SelectAddress; code holding a Control
     ''' reference can still set Visible.
     ''' </summary>
-    Public Shadows ReadOnly Property Visible() As Boolean
+    Public Shadows ReadOnly Property Visible() As Boolean Implements Common.Controls.IKeywordControlContainer.Visible
         Get
             Return MyBase.Visible
         End Get

@@ -1,5 +1,5 @@
 Imports SEQUEL.Design.Map.Wizard
-Namespace Global.SYNEZA.Design.Map.Wizard
+Namespace Global.SEQUEL.Design.Map.Wizard
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class SelectBalloonText
     Inherits System.Windows.Forms.UserControl
@@ -21,7 +21,7 @@ Partial Class SelectBalloonText
     'Do not modify it using the code editor.
     Private Sub InitializeComponent()
         Me.BalloonLabel = New System.Windows.Forms.Label()
-        Me.HtmlEditor = New SYNEZA.Common.Controls.Html.HtmlEditor()
+        Me.HtmlEditor = New SEQUEL.Common.Controls.Html.HtmlEditor()
         Me.SuspendLayout()
         '
         'BalloonLabel
@@ -64,7 +64,7 @@ Partial Class SelectBalloonText
 
     End Sub
     Friend WithEvents BalloonLabel As System.Windows.Forms.Label
-    Friend WithEvents HtmlEditor As SYNEZA.Common.Controls.Html.HtmlEditor
+    Friend WithEvents HtmlEditor As SEQUEL.Common.Controls.Html.HtmlEditor
 
 End Class
 End Namespace

@@ -1,5 +1,5 @@
 Imports SEQUEL.Design.Map.Wizard
-Namespace Global.SYNEZA.Design.Map.Wizard
+Namespace Global.SEQUEL.Design.Map.Wizard
 Public Class SelectBalloonText
     Implements Common.Controls.IKeywordControlContainer
 
@@ -10,7 +10,7 @@ Public Class SelectBalloonText
 
         Me.BalloonLabel.Text = My.Resources.LabelBalloonText
 
-        Dim dragAndDropAdapter As Common.Controls.IDragAndDropAdaptor = SYNEZAColumnListAdaptor.GetObject()
+        Dim dragAndDropAdapter As Common.Controls.IDragAndDropAdaptor = SEQUELColumnListAdaptor.GetObject()
         Me.HtmlEditor.DragAndDropAdaptor = dragAndDropAdapter
     End Sub
 
@@ -55,11 +55,11 @@ Public Class SelectBalloonText
         OnBalloonHtmlChanged(e)
     End Sub
 
-    Public Function GetDefaultKeywordControl() As SYNEZA.Common.Controls.IKeywordControl Implements SYNEZA.Common.Controls.IKeywordControlContainer.GetDefaultKeywordControl
+    Public Function GetDefaultKeywordControl() As SEQUEL.Common.Controls.IKeywordControl Implements SEQUEL.Common.Controls.IKeywordControlContainer.GetDefaultKeywordControl
         Return Me.HtmlEditor
     End Function
 
-    Public Shadows ReadOnly Property Visible() As Boolean
+    Public Shadows ReadOnly Property Visible() As Boolean Implements Common.Controls.IKeywordControlContainer.Visible
         Get
             Return MyBase.Visible
         End Get
