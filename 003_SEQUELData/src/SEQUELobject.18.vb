@@ -51,6 +51,7 @@ Partial Public Class SEQUELobject
         Application
         ClientTable
         Dashboard
+        Template
     End Enum
 
     Public Enum ObjectNamingEnum

@@ -136,10 +136,10 @@ err_Change:
         ' width rule. Otherwise the header and record lengths will not match the descriptors
         ' actually written.
         For Each sqlCol In sqlObj.SEQUELcolumns
-            If sqlCol.ColumnIOAttribute <> SEQUEL.Data.SEQUELcolumn.ColumnIOAttributes.SEQUELio_SortandOmit Then
+            If sqlCol.ColumnIOAttribute <> SEQUEL.Data.SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then
                 RC = CShort(RC + 1)
                 Select Case sqlCol.ColumnType
-                    Case SEQUELcolumn.ColumnDataTypes.SEQUELip_Numeric, SEQUELcolumn.ColumnDataTypes.SEQUELip_Packed, SEQUELcolumn.ColumnDataTypes.SEQUELip_Binary, SEQUELcolumn.ColumnDataTypes.SEQUELip_Float
+                    Case SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED, SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY, SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT
                         ' A numeric column is one byte wider than its data length, with room for a
                         ' sign. A positive precision adds one more byte for the decimal point. For
                         ' example, length 7 with precision 2 is stored 9 wide.
@@ -165,7 +165,7 @@ err_Change:
         FilePut(dbfile, CByte(3))
         FilePut(dbfile, CByte(CShort(Now.ToString("yy"))))
         FilePut(dbfile, CByte(Month(Now)))
-        FilePut(dbfile, CByte(Day(Now)))
+        FilePut(dbfile, CByte(DateAndTime.Day(Now)))
         ' Bytes 4-7 hold the record count. Zero means the table is created empty.
         For BY = 4 To 7
             FilePut(dbfile, CByte(0))
@@ -193,7 +193,7 @@ err_Change:
         Next BY
 
         For Each sqlCol In sqlObj.SEQUELcolumns
-            If sqlCol.ColumnIOAttribute <> SEQUEL.Data.SEQUELcolumn.ColumnIOAttributes.SEQUELio_SortandOmit Then
+            If sqlCol.ColumnIOAttribute <> SEQUEL.Data.SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then
                 FilePut(dbfile, sqlCol.ColumnName, , False) ' Name of the Column.
                 ' The name slot is 11 bytes: up to 10 characters, zero padding, and the zero byte
                 ' that follows.
@@ -205,9 +205,9 @@ err_Change:
                 End If
                 FilePut(dbfile, CByte(0))
                 Select Case sqlCol.ColumnType
-                    Case SEQUELcolumn.ColumnDataTypes.SEQUELip_Numeric, SEQUELcolumn.ColumnDataTypes.SEQUELip_Packed, SEQUELcolumn.ColumnDataTypes.SEQUELip_Binary, SEQUELcolumn.ColumnDataTypes.SEQUELip_Float
+                    Case SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED, SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY, SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT
                         FilePut(dbfile, "N", , False)
-                    Case SEQUELcolumn.ColumnDataTypes.SEQUELip_Date
+                    Case SEQUELcolumn.ColumnDataTypes.COLUMN_DATE
                         FilePut(dbfile, "D", , False)
                     Case Else
                         FilePut(dbfile, "C", , False)
@@ -219,7 +219,7 @@ err_Change:
                 FilePut(dbfile, CByte(0))
                 FilePut(dbfile, CByte(0))
                 Select Case sqlCol.ColumnType
-                    Case SEQUELcolumn.ColumnDataTypes.SEQUELip_Numeric, SEQUELcolumn.ColumnDataTypes.SEQUELip_Packed, SEQUELcolumn.ColumnDataTypes.SEQUELip_Binary, SEQUELcolumn.ColumnDataTypes.SEQUELip_Float
+                    Case SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED, SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY, SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT
                         LR = CShort(sqlCol.ColumnDataLength + 1)
                     Case Else
                         LR = sqlCol.ColumnDataLength
@@ -912,11 +912,11 @@ reqdFieldNotFound:
                 ' one wins.
                 If .ColumnName = sName Then
                     Select Case .ColumnType
-                        Case SEQUELcolumn.ColumnDataTypes.SEQUELip_Numeric, SEQUELcolumn.ColumnDataTypes.SEQUELip_Packed, SEQUELcolumn.ColumnDataTypes.SEQUELip_Binary, SEQUELcolumn.ColumnDataTypes.SEQUELip_Float
+                        Case SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED, SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY, SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT
                             t = "f.DataType = 2"
                             DebugPrint(t)
                             f.DataType = DynamiCubeLib.DataTypeConstants.ctNumber
-                        Case SEQUELcolumn.ColumnDataTypes.SEQUELip_Character, SEQUELcolumn.ColumnDataTypes.SEQUELip_VarCharacter
+                        Case SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR, SEQUELcolumn.ColumnDataTypes.COLUMN_VCHAR
                             f.DataType = DynamiCubeLib.DataTypeConstants.ctString
                             t = "f.DataType = 1"
                             DebugPrint(t)
@@ -1070,7 +1070,7 @@ reqdFieldNotFound:
         Dim sCurNames As New StringCollection
         Dim A, C, D As Short
         For Each fCol In ascobject.SEQUELcolumns
-            If fCol.ColumnIOAttribute <> SEQUEL.Data.SEQUELcolumn.ColumnIOAttributes.SEQUELio_SortandOmit Then
+            If fCol.ColumnIOAttribute <> SEQUEL.Data.SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then
                 sColNames.Add(fCol.ColumnName, fCol.ColumnName)
             End If
         Next

@@ -128,7 +128,7 @@ Partial Public Module ParseParameters
                         End With
                     End If
                     'we need to check the status pf the object here. Confirm if active
-                    If tmpDashboard.SEQUELconnection.SEQUELconnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.DesignMode Then
+                    If tmpDashboard.SEQUELconnection.SEQUELconnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.repository Then
 
                         If viewName Is Nothing Then
                             If tmpDashboard Is Nothing Then

@@ -78,7 +78,7 @@ Partial Public Module ParseParameters
         ' A File-type object is replaced by a fresh object built from the same system, library and
         ' view. Only the option-file and application settings below carry over. The original is
         ' saved to recent before it is removed from its connection's collection.
-        If baseObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.File Then
+        If baseObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.Template Then
             'user wants to duplicate the FILE, then display it to datalens 62814
             it = baseObj
             baseObj = CreateSEQUELobject(it.ObjectSystem, it.ViewLibrary, it.viewName, Nothing, "", repositoryFilePath, repositoryFileName)
@@ -207,7 +207,7 @@ Partial Public Module ParseParameters
                 If buildOptionWhere(baseObj) = False Then
                     If Not drillObj Is Nothing Then
                         If drillObj.ObjectReturnType <> SEQUELobject.ObjectTypeEnum.TABLE Then
-                            If Len(baseObj.SQLclause(SQLClauseType.Union)) > 0 Then
+                            If Len(baseObj.SQLclause(SQLClauseType.clunion)) > 0 Then
                                 ShowProcessing(False, 0, 0)
                                 DebugPrint("ViewPoint is unable to drill to a View with a Union clause.")
                                 safeMsgBox("ViewPoint is unable to drill to a View with a Union clause.", MsgBoxStyle.Exclamation, "", Nothing, Nothing, Enum_msgType.ErrorMsg)
@@ -224,7 +224,7 @@ Partial Public Module ParseParameters
                 ' given. Report objects split the address string into To, CC and BCC; other types
                 ' get the whole string as the address.
                 If EmailAddress.Length > 0 Then
-                    If baseObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.Report Then
+                    If baseObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.HostReport Then
                         SplitEmailAddresses(EmailAddress, EmailCC, EmailBCC)
                         baseObj.EmailAddress = EmailAddress
                         baseObj.EmailCC = EmailCC
@@ -279,7 +279,7 @@ Partial Public Module ParseParameters
                 baseObj.ASoutReplaceRecords = True
             Case "ASemailSEQUELobject"  'to email address, subject, message    61013
                 If EmailAddress.Length > 0 Then
-                    If baseObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.Report Then
+                    If baseObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.HostReport Then
                         SplitEmailAddresses(EmailAddress, EmailCC, EmailBCC)
                         baseObj.EmailAddress = EmailAddress
                         baseObj.EmailCC = EmailCC

@@ -380,7 +380,7 @@ Err_Renamed:
 
         ' In SWS mode system, library and object come from the resolved struct; otherwise /V is
         ' parsed below and the system defaults to the default system.
-        If ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.SWS Then
+        If ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.repository Then
             OLESystem = f.system
             OLElib = f.lib
             OLEobj = f.obj
@@ -397,7 +397,7 @@ Err_Renamed:
             tmpStr = Replace(tmpStr, vbCrLf, "") & ""
             Select Case strVal
                 Case Is = "/V"
-                    If ActiveConnections.Mode <> SEQUEL.Data.SEQUELconnections.enum_mode.SWS Then
+                    If ActiveConnections.Mode <> SEQUEL.Data.SEQUELconnections.enum_mode.repository Then
                         ParseViewName(Nothing, tmpStr, OLESystem, OLElib, OLEobj, RepositoryFileName, RepositoryFilePath, 0, Nothing, True)
                         If Len(OLESystem) = 0 Then
                             SystemName = ActiveConnections.DefaultSystem
@@ -463,7 +463,7 @@ Err_Renamed:
         End With
 
         If tmpDashboard.promptObj Is Nothing Then
-            tmpDashboard.promptObj = oSEQUELobj1.SEQUELconnection.SEQUELobjects.Add(, , SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SharedPrompt)
+            tmpDashboard.promptObj = oSEQUELobj1.SEQUELconnection.SEQUELobjects.Add("", "", SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View)
             tmpDashboard.promptObj.DashboardHwnd = tmpDashboard.dashboard.hwnd
             gblnGlobalPromptdate = False
             gblnGlobalPrompttime = False
@@ -490,7 +490,7 @@ Err_Renamed:
                     ' Variables match by name only; type or format mismatches are logged and the
                     ' first definition is kept.
                     If oSEQUELvar1.VariableName = oSEQUELvar2.VariableName Then
-                        If oSEQUELvar1.VariableType = SEQUEL.Data.SEQUELvariable.ValidVariableTypes.Date Then
+                        If oSEQUELvar1.VariableType = SEQUEL.Data.SEQUELvariable.ValidVariableTypes.DateVar Then
                             If tmpDashboard.promptObj.ExecDateFmt <> oSEQUELobj1.ExecDateFmt Or tmpDashboard.promptObj.ExecDateSep <> oSEQUELobj1.ExecDateSep Then
                                 DebugPrint("Mismatched date types between objects in dashboard for variable " & oSEQUELvar1.VariableName)
                             End If
@@ -515,7 +515,7 @@ Err_Renamed:
                     'copy the default value to the prompt object
                     oSEQUELvar2.VariableValue = oSEQUELvar1.VariableValue
 
-                    If oSEQUELvar1.VariableType = SEQUEL.Data.SEQUELvariable.ValidVariableTypes.Date Then
+                    If oSEQUELvar1.VariableType = SEQUEL.Data.SEQUELvariable.ValidVariableTypes.DateVar Then
                         If gblnGlobalPromptdate = False Then
                             tmpDashboard.promptObj.ExecDateFmt = oSEQUELobj1.ExecDateFmt
                             tmpDashboard.promptObj.ExecDateSep = oSEQUELobj1.ExecDateSep

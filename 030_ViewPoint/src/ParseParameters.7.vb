@@ -196,7 +196,7 @@ Partial Public Module ParseParameters
         End If
         ' The key depends on the connection mode. If the chosen key is missing, the function
         ' returns "" and nothing else is read.
-        If ActiveConnections.Mode = modeNewSequel Then
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
             sTmp = Space(1000)
             apiStatus = GetPrivateProfileString("Data" & sObjNbr, "RepositoryFile", "", sTmp, 1000, galrinorFileName)
             If apiStatus = 0 Then

@@ -20,7 +20,7 @@ Partial Public Module ParseParameters
         Dim rptRepoFilename As String = ""
         Dim rptVariables As String = ""
 
-        ActiveConnections.Mode = SEQUELconnections.enum_mode.ALLOW_EDIT_MODE
+        ActiveConnections.Mode = SEQUELconnections.enum_mode.host
         appCommandLine = appCommandLine.Replace("/g:", "")
         ActiveConnections.CommandLine = appCommandLine
 
@@ -161,7 +161,7 @@ Partial Public Module ParseParameters
             ShowProcessing(isReplace, Comp, 0)
 
             rptExists = False
-            If tmpObj.ObjectType = SEQUELobject.ObjectTypeEnum.UserspaceReport Then rptExists = True
+            If tmpObj.ObjectType = SEQUELobject.ObjectTypeEnum.ClientReport Then rptExists = True
 
             Dim saveAction As String = ""
 
@@ -283,7 +283,7 @@ Partial Public Module ParseParameters
                         newViewText = .FileDescription
                         newViewLib = .RepositoryLibrary
 
-                        If tmpObj.ObjectType = SEQUELobject.ObjectTypeEnum.UserspaceReport Then
+                        If tmpObj.ObjectType = SEQUELobject.ObjectTypeEnum.ClientReport Then
                             ' In non-repository-only mode origFilePath is the folder alone, so it
                             ' never equals the full newRepoPath. rptExists stays True only in
                             ' repository-only mode, when the chosen path and library both match
@@ -303,10 +303,10 @@ Partial Public Module ParseParameters
                             If rptExists = True Then
                                 newViewName = tmpObj.ObjectName
                             Else
-                                newViewName = tmpObj.SEQUELconnection.CreateUniqueName(.FileName, newViewLib, SEQUELobject.ObjectTypeEnum.Report)
+                                newViewName = tmpObj.SEQUELconnection.CreateUniqueName(.FileName, newViewLib, SEQUELobject.ObjectTypeEnum.HostReport)
                             End If
                         Else
-                            newViewName = tmpObj.SEQUELconnection.CreateUniqueName(.FileName, newViewLib, SEQUELobject.ObjectTypeEnum.Report)
+                            newViewName = tmpObj.SEQUELconnection.CreateUniqueName(.FileName, newViewLib, SEQUELobject.ObjectTypeEnum.HostReport)
                         End If
 
                         tmpObj.ReportLibrary = newViewLib
@@ -324,7 +324,7 @@ Partial Public Module ParseParameters
             Try
                 ' Only user space reports already have a client report definition. Every other
                 ' type needs one designed before CreateReport.
-                If tmpObj.ObjectType <> SEQUELobject.ObjectTypeEnum.UserspaceReport Then
+                If tmpObj.ObjectType <> SEQUELobject.ObjectTypeEnum.ClientReport Then
                     tmpObj.DesignNewClientReport()
                 End If
                 tmpObj.ObjectText = newViewText

@@ -10,6 +10,7 @@ Partial Public Module ParseParameters
  
     Private HideDataView As Boolean
     Private UnrepeatableRun As Boolean
+    Private inParseParms As Integer
     Private ActionPrompt As Boolean
     Private inBatch As Boolean
     Private designMode As Boolean
@@ -140,7 +141,7 @@ Partial Public Module ParseParameters
                 If (objDesigner Is Nothing) Then
                     objDesigner = New cDesigner
                 End If
-                objDesigner.newSEQUELview(editingSEQUELconnection, Nothing, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELview, False, False)
+                objDesigner.newSEQUELview(editingSEQUELconnection, Nothing, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View, False, False)
                 Exit Sub
             Else
                 'Try to determine the object type
@@ -150,7 +151,7 @@ Partial Public Module ParseParameters
                 editingSEQUELobject.OpenedFromShortcut = openFromShortcut
                 Dim reportLicenseMessage As String = ""
                 Select Case editingSEQUELobject.ObjectType
-                    Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELview
+                    Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View
                         ' One designer instance is created on first use and shared by all object
                         ' types.
                         If (objDesigner Is Nothing) Then
@@ -159,7 +160,7 @@ Partial Public Module ParseParameters
                         objDesigner.editSEQUELviewFromParseParms(editingSEQUELobject)
                         'Save Recent
                         modRegistry.SaveRecent(editingSEQUELobject, 0, False)
-                    Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELorder
+                    Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport
                         ' Select Case True takes the first matching case. A failed client access
                         ' check always wins, even when design writes are allowed.
                         Select Case True
@@ -177,7 +178,7 @@ Partial Public Module ParseParameters
                             Case Else
                                 Call modCommon.safeMsgBox($"You are not authorized to design SEQUEL reports on {editingSEQUELconnection.SystemName}", MsgBoxStyle.Information, "", Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
                         End Select
-                    Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELreport
+                    Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientReport
                         Dim editText As String = ""
                         editText = editingSEQUELconnection.AllowClientReportDesign
 
@@ -187,7 +188,7 @@ Partial Public Module ParseParameters
                             ' Per-user licensing needs a license from the host before the designer
                             ' opens. If none is granted, editText is filled and the message below
                             ' is shown.
-                            If editingSEQUELconnection.ClientRWLicenseType = SEQUEL.Data.ClientRWLicenseType.licensePerUser Then
+                            If editingSEQUELconnection.ClientRWLicenseType = SEQUEL.Data.ClientRWLicenseType.UserBased Then
                                 If editingSEQUELobject.GetClientReportLicense("MISSING") Then
                                     If (objDesigner Is Nothing) Then
                                         objDesigner = New cDesigner
@@ -210,7 +211,7 @@ Partial Public Module ParseParameters
                         If editText.Length > 0 Then
                             Call modCommon.safeMsgBox("You cannot edit this report because " & editText, MsgBoxStyle.Information, "", Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
                         End If
-                    Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELtable
+                    Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table
                         If connectionAllowsDesignTables Then
                             If (objDesigner Is Nothing) Then
                                 objDesigner = New cDesigner
@@ -222,7 +223,7 @@ Partial Public Module ParseParameters
                         Else
                             Call modCommon.safeMsgBox($"You are not authorized to design SEQUEL tables on {editingSEQUELconnection.SystemName}", MsgBoxStyle.Information, "", Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
                         End If
-                    Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELscript
+                    Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.script
                         If (objDesigner Is Nothing) Then
                             objDesigner = New cDesigner
                         End If
@@ -230,7 +231,7 @@ Partial Public Module ParseParameters
 
                         'Save Recent
                         modRegistry.SaveRecent(editingSEQUELobject, 0, False)
-                    Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELdashboard
+                    Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Dashboard
                         Dim dashboard As New cDashboard
                         ' Cleared before opening so the dashboard is not shown in design mode.
                         designMode = False 'Python 13117

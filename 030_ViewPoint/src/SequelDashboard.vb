@@ -23,7 +23,7 @@ Public Class SequelDashboard
         _sequelConnection = sequelConnection
         ' The controller is told once, at construction, whether the connection is in repository
         ' mode.
-        _dashboardController = New DashboardController(sequelConnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.Mode_REP, _sequelConnection.SEQUELconnections.ConfiguredSystems)
+        _dashboardController = New DashboardController(sequelConnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.repository, _sequelConnection.SEQUELconnections.ConfiguredSystems)
     End Sub
 
     Public Sub NewDashboard()
@@ -62,7 +62,7 @@ Public Class SequelDashboard
     ''' Repository mode fills the repository path and name. Host mode leaves them as passed in.
     ''' </summary>
     Private Sub _dashboardController_BrowseForSequelObjectEvent(ByRef ObjectSystem As String, ByRef ObjectLibrary As String, ByRef ObjectName As String, ByRef RepositoryFilePath As String, ByRef RepositoryFileName As String, Optional IncludeScripts As Boolean = False) Handles _dashboardController.BrowseForSequelObjectEvent
-        If _sequelConnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.Mode_REP Then
+        If _sequelConnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.repository Then
             BrowseForSequelObjectRepository(ObjectSystem, ObjectLibrary, ObjectName, RepositoryFilePath, RepositoryFileName, IncludeScripts)
         Else
             BrowseForSequelObjectHost(ObjectSystem, ObjectLibrary, ObjectName, IncludeScripts)
@@ -127,7 +127,7 @@ Public Class SequelDashboard
                 .HelpContextID = 503
                 .CancelError = True
                 .CallingFormHwnd = _dashboardController.DashboardWindowHandle
-                .flags = SEQUELdialogIFS.IFSdlgFlags.dfLoad + SEQUELdialogIFS.IFSdlgFlags.dfDocument
+                .flags = SEQUELdialogIFS.IFSdlgFlags.IFSdlgFileMustExist + SEQUELdialogIFS.IFSdlgFlags.IFSdlgCenterDialog
                 .FilePath = _sequelConnection.SwsRepository.path
                 .DialogTitle = "Select SEQUEL object"
                 .FilterLabelText = "File type:"
@@ -205,7 +205,7 @@ Public Class SequelDashboard
         ' A script is not shown itself. Its underlying view is opened instead and takes over the
         ' script's option file and application settings. The script is then added to recents and
         ' dropped from the connection's object collection.
-        If objectView.ObjectReturnType = SEQUELobject.ObjectTypeEnum.Object_SCRIPTS Then
+        If objectView.ObjectReturnType = SEQUELobject.ObjectTypeEnum.script Then
             objectObject = objectView
             objectView = CreateSEQUELobject(objectObject.ObjectSystem, objectObject.ViewLibrary, objectObject.viewName, Nothing, "", "", "")
             objectView.OptFileLibrary = objectObject.OptFileLibrary
@@ -219,7 +219,7 @@ Public Class SequelDashboard
         End If
 
         objectView.DashboardHwnd = 0
-        If objectView.ObjectReturnType = SEQUELobject.ObjectTypeEnum.Object_CLIENTREPORT Then
+        If objectView.ObjectReturnType = SEQUELobject.ObjectTypeEnum.ClientReport Then
             clientOKstring = objectView.SEQUELconnection.AllowClientReport
             ' AllowClientReport returns the reason a client report is refused. An empty string
             ' means it is allowed.
@@ -526,10 +526,10 @@ ResetCursor:
                 End With
                 ' The new object has no name until CreateGALRINOR succeeds. The name, library and text
                 ' are assigned afterwards.
-                tmpObject = _sequelConnection.SEQUELobjects.Add
+                tmpObject = _sequelConnection.SEQUELobjects.Add("", "")
                 tmpObject.PublicAuthority = tmpPub
             Else
-                tmpObject = _sequelConnection.SEQUELobjects.Add(tmpLib, tmpName, SEQUELobject.ObjectTypeEnum.Object_DASHBOARD)
+                tmpObject = _sequelConnection.SEQUELobjects.Add(tmpLib, tmpName, SEQUELobject.ObjectTypeEnum.Dashboard)
             End If
 
             tmpObject.ObjectText = tmpDesc
@@ -588,7 +588,7 @@ ResetCursor:
             If webhost = "" Then Exit Sub
             If webhost <> existinglink Then _sequelConnection.SaveWebUrl(webhost)
 
-            tmpObject = _sequelConnection.SEQUELobjects.Add
+            tmpObject = _sequelConnection.SEQUELobjects.Add("", "")
             tmpObject.ObjectText = tmpDesc
             tmpObject.CreateGALRINOR(vptfile, tmpLib, tmpName, DisplayError)
             If DisplayError = "" Then
@@ -651,10 +651,10 @@ ResetCursor:
             ' the existing library/name is overwritten.
             If StrComp(ObjectLibrary, ascdialog.RepositoryLibrary, CompareMethod.Text) Or StrComp(RepositoryFileName, ascdialog.FileName, CompareMethod.Binary) Or StrComp(RepositoryFilePath, ascdialog.FilePath, CompareMethod.Text) Then
                 ObjectName = _sequelConnection.CreateUniqueName(ascdialog.FileName, ascdialog.RepositoryLibrary)
-                tmpObject = _sequelConnection.SEQUELobjects.Add
+                tmpObject = _sequelConnection.SEQUELobjects.Add("", "")
                 tmpObject.PublicAuthority = ascdialog.objPublicAuthority
             Else
-                tmpObject = _sequelConnection.SEQUELobjects.Add(ObjectLibrary, ObjectName, SEQUELobject.ObjectTypeEnum.Object_DASHBOARD)
+                tmpObject = _sequelConnection.SEQUELobjects.Add(ObjectLibrary, ObjectName, SEQUELobject.ObjectTypeEnum.Dashboard)
             End If
             ObjectDescription = ascdialog.FileDescription
             RepositoryFilePath = ascdialog.FilePath
@@ -685,7 +685,7 @@ ResetCursor:
             _sequelConnection.CopyPCfileToIFS(PcDir & "/" & PcMember, RepositoryFilePath & "/" & RepositoryFileName)
             DeleteFile(PcDir & "/" & PcMember)
         Else
-            tmpObject = _sequelConnection.SEQUELobjects.Add(ObjectLibrary, ObjectName, SEQUELobject.ObjectTypeEnum.Object_DASHBOARD)
+            tmpObject = _sequelConnection.SEQUELobjects.Add(ObjectLibrary, ObjectName, SEQUELobject.ObjectTypeEnum.Dashboard)
             tmpObject.CreateGALRINOR(vptfile, ObjectLibrary, ObjectName, DisplayError)
             If DisplayError <> "" Then
                 Success = False
@@ -749,7 +749,7 @@ ResetCursor:
             With ascdialog
                 .ResetDialog()
                 .HelpContextID = 503
-                .flags = SEQUELdialogIFS.IFSdlgFlags.dfLoad + SEQUELdialogIFS.IFSdlgFlags.dfDocument
+                .flags = SEQUELdialogIFS.IFSdlgFlags.IFSdlgFileMustExist + SEQUELdialogIFS.IFSdlgFlags.IFSdlgCenterDialog
                 .CancelError = True
                 .CallingFormHwnd = _dashboardController.DashboardWindowHandle
                 .FilePath = _sequelConnection.SwsRepository.path
@@ -799,7 +799,7 @@ ResetCursor:
             With ascdialog
                 .ResetDialog()
                 .HelpContextID = 503
-                .flags = SEQUELdialogIFS.IFSdlgFlags.dfLoad + SEQUELdialogIFS.IFSdlgFlags.dfDocument
+                .flags = SEQUELdialogIFS.IFSdlgFlags.IFSdlgFileMustExist + SEQUELdialogIFS.IFSdlgFlags.IFSdlgCenterDialog
                 .CancelError = True
                 .CallingFormHwnd = _dashboardController.DashboardWindowHandle
                 .FilePath = _sequelConnection.SwsRepository.path

@@ -92,7 +92,7 @@ Public Class cDashboard
 #Region "Control Methods"
     Public Sub New()
         ' The component and the close-watch timer are started at construction only in run mode.
-        If ActiveConnections.Mode = SEQUELconnections.enum_mode.sm_RUN Then
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.host Then
             dashboard = CreateObject("SEQUEL_Dashboard.Dashboard")
             startBogusTimer()
         End If
@@ -146,7 +146,7 @@ Public Class cDashboard
                 ' A template is swapped for its parent view. The option file and app settings are
                 ' copied across, the template is saved to recent items, and it is removed from the
                 ' connection's object list by its ObjectID string.
-                If newSEQUELobject.ObjectReturnType = SEQUELobject.ObjectTypeEnum.sTemplateDoc Then
+                If newSEQUELobject.ObjectReturnType = SEQUELobject.ObjectTypeEnum.Template Then
                     'the object you selected is a template, so change the object to the template parent; 
                     Dim testobject As SEQUELobject = newSEQUELobject
                     newSEQUELobject = CreateSEQUELobject(testobject.ObjectSystem, testobject.ViewLibrary, testobject.viewName, Nothing, "", RepoFilePath, RepoFileName)
@@ -163,7 +163,7 @@ Public Class cDashboard
 
                 ' AllowClientReport returns an empty string when allowed. Any other text is the
                 ' reason shown to the user, and the object is not opened.
-                If newSEQUELobject.ObjectReturnType = SEQUELobject.ObjectTypeEnum.sDashboard Then
+                If newSEQUELobject.ObjectReturnType = SEQUELobject.ObjectTypeEnum.Dashboard Then
                     Dim tmpstring As String = newSEQUELobject.SEQUELconnection.AllowClientReport
                     If tmpstring <> "" Then
                         safeMsgBox("You may not choose client report because " & tmpstring, MsgBoxStyle.Exclamation, "Client Report Option", Nothing, Nothing, modCommon.Enum_msgType.WarningMsg)

@@ -238,7 +238,7 @@ Public Class cDesigner
         If ASCdsn IsNot Nothing Then ASCdsn.showReport()
     End Sub
 
-    Public Sub newSEQUELview(ByRef Con As SEQUELconnection, Optional ByRef templateObject As SEQUELobject = Nothing, Optional ByRef objType As SEQUELobject.ObjectTypeEnum = SEQUELobject.ObjectTypeEnum.SQLload, _
+    Public Sub newSEQUELview(ByRef Con As SEQUELconnection, Optional ByRef templateObject As SEQUELobject = Nothing, Optional ByRef objType As SEQUELobject.ObjectTypeEnum = SEQUELobject.ObjectTypeEnum.View, _
                              Optional ByRef CalledFromExplorer As Boolean = True, _
                              Optional ByVal skipTemplateWizard As Boolean = False)
         ' The connection is recorded and the wait form shown before the designer starts, so events
@@ -271,9 +271,9 @@ Public Class cDesigner
         ' The None and NotSet license types do nothing and show no message.
         Select Case Con.ClientRWLicenseType
             Case ClientRWLicenseType.None
-            Case ClientRWLicenseType.SEQUELSoft
+            Case ClientRWLicenseType.UserBased
                 If startSEQUELobjectDesigner(Con) Then ASCdsn.SetupNewClientReport(Con, baseObject)
-            Case ClientRWLicenseType.Crystal
+            Case ClientRWLicenseType.Named
                 NewClientReportInCrystal(baseObject)
             Case ClientRWLicenseType.NotSet
             Case Else
@@ -351,16 +351,16 @@ Public Class cDesigner
                         Select Case Con.ClientRWLicenseType
                             Case ClientRWLicenseType.None
                                 ask = String.Format("You are not authorized to design SEQUEL client reports on {0}!", Con.SystemName)
-                            Case ClientRWLicenseType.SEQUELSoft
+                            Case ClientRWLicenseType.UserBased
                                 If startSEQUELobjectDesigner(Con) Then
                                     showFrmWait()
                                     Values = String.Format("cDesigner_editSEQUELobject: {0}/{1} on system {2}.", edtLib, edtObj, edtSys)
                                     DebugPrint(Values)
                                     ASCdsn.editSEQUELobject(edtSys, edtLib, edtObj, ckCurrentObject)
                                 End If
-                            Case ClientRWLicenseType.Crystal
+                            Case ClientRWLicenseType.Named
                                 'call routine to open report in Crystal designer
-                                If tmpObj Is Nothing Then tmpObj = Con.SEQUELobjects.Add(edtLib, edtObj, SEQUELobject.ObjectTypeEnum.SEQUELload)
+                                If tmpObj Is Nothing Then tmpObj = Con.SEQUELobjects.Add(edtLib, edtObj, SEQUELobject.ObjectTypeEnum.ClientReport)
                                 ' When the run-time variables fail to check, the report is not
                                 ' opened.
                                 If CheckRunTimeVariables(tmpObj) = False Then Exit Select

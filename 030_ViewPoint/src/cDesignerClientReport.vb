@@ -19,8 +19,8 @@ Public Class cDesignerClientReport
     CursorReset(False)
 
     Select Case ReturnCode
-      Case RequestReturnCodes.Success
-      Case RequestReturnCodes.Canceled
+      Case RequestReturnCodes.Normal
+      Case RequestReturnCodes.MissingVariableValue
       Case Else
         If Len(ReturnData) > 0 Then
         End If
@@ -40,7 +40,7 @@ Public Class cDesignerClientReport
 
     SetMaxRecords(tmpObject)
 
-    dsnObject.LoadClientReportdata(SEQUELobject.LoadReportDataModes.DataAndSchemaFiles)
+    dsnObject.LoadClientReportdata(1)
 
     ' Spin here until dsnObject_RequestComplete clears the flag. DoEvents lets the completion
     ' event be raised while this method waits on the UI thread. The flag is set before the load
@@ -300,7 +300,7 @@ Public Class cDesignerClientReport
 
       SetMaxRecords(tmpObject)
 
-      dsnObject.LoadClientReportdata(SEQUELobject.LoadReportDataModes.DataAndSchemaFiles)
+      dsnObject.LoadClientReportdata(1)
 
 
       Do

@@ -108,7 +108,7 @@ Public Class cSQLapp
                 browseFrm.showtabs = 4 'File Ops
             Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View
                 browseFrm.showtabs = 4 'File Ops
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Report, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.DDDS
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientTable
                 browseFrm.showtabs = 2 'Data
             Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table
                 browseFrm.showtabs = 0 'Description

@@ -14,7 +14,7 @@ Public Class clsDisplayResultsInAlternateViewer
     ' With no type chosen, reports become PDF. Other results become XLSX when a program is
     ' registered to open it, otherwise XLS.
     If obj.PCFileTypeStr = Nothing Then
-      If obj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.FileTypeReport Then
+      If obj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport Then
         obj.PCFileTypeStr = "*PDF"
       Else
         If CanOpenXLSX() Then
@@ -107,7 +107,7 @@ Public Class clsDisplayResultsInAlternateViewer
     ' Set before Run so that a completion raised during Run still ends the wait.
     CreatingTempFile = True
 
-    tmpObject.ObjectAction = SEQUELobject.ObjectActionEnum.RtvToPC
+    tmpObject.ObjectAction = SEQUELobject.ObjectActionEnum.PCSave
     tmpObject.Run()
 
     ' Ends on any return code, so the file may not exist when OpenTempFile runs. That failure is

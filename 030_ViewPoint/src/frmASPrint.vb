@@ -225,7 +225,7 @@ Friend Class frmASPrint
     Private Sub tmpViewObj_RequestComplete(ByRef ReturnCode As SEQUEL.Data.RequestReturnCodes, ByRef returnData As String, ByRef EventTarget As Integer) Handles tmpViewObj.RequestComplete
         CursorReset(True)
         Select Case ReturnCode
-            Case SEQUEL.Data.RequestReturnCodes.rrNoError : Close()
+            Case SEQUEL.Data.RequestReturnCodes.Normal : Close()
             Case Else : ShowErrorMessage(returnData, tmpViewObj.ObjectSystem, Me, False)
         End Select
     End Sub

@@ -80,12 +80,12 @@ Private Sub BtnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs 
                 SaveRecent(tmpViewObj, 0, False)
                 'Can't run Queries, Stored Procs or Reports (reports get
                 'ran when the EmailJoblog routine is called.
-                If tmpViewObj.ObjectReturnType <> SEQUELobject.ObjectTypeEnum.sbjQuery And _
-                   tmpViewObj.ObjectReturnType <> SEQUELobject.ObjectTypeEnum.sbjStoredProcedure Then
+                If tmpViewObj.ObjectReturnType <> SEQUELobject.ObjectTypeEnum.ClientReport And _
+                   tmpViewObj.ObjectReturnType <> SEQUELobject.ObjectTypeEnum.Application Then
                     tmpViewObj.Run(0, False)
                 End If
                 ' This key must match the one Load reads, or the last-used type is never restored.
-                If Not tmpViewObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.sbjReportAS400 Then
+                If Not tmpViewObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.HostReport Then
                     selectedFileType2Save = "EmailAsType"
                 Else
                     selectedFileType2Save = "EmailAsTypeRptAS400"
@@ -201,7 +201,7 @@ Private Sub frmASSend_Load(ByVal eventSender As System.Object, ByVal eventArgs A
         Dim rptChk As Boolean = False
 
         If tmpViewObj IsNot Nothing Then
-            rptChk = (tmpViewObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.sbjQuery)
+            rptChk = (tmpViewObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.ClientReport)
         End If
         If startupFormLoaded And Not rptChk Then frmStart.Close()
         Me.WindowState = System.Windows.Forms.FormWindowState.Normal
@@ -219,13 +219,13 @@ Private Sub frmASSend_Load(ByVal eventSender As System.Object, ByVal eventArgs A
                 cboFileType.Items.Clear()
 
                 Select Case tmpViewObj.ObjectReturnType
-                    Case SEQUELobject.ObjectTypeEnum.sbjQuery
+                    Case SEQUELobject.ObjectTypeEnum.ClientReport
                         Me.Label2.Visible = True
                         Me.Label3.Visible = True
                         Me.txtCc.Visible = True
                         Me.txtBcc.Visible = True
                         Me.btnSchedule.Visible = False
-                    Case SEQUELobject.ObjectTypeEnum.sbjStoredProcedure
+                    Case SEQUELobject.ObjectTypeEnum.Application
                         Me.Label2.Visible = False
                         Me.Label3.Visible = False
                         Me.txtCc.Visible = False
@@ -241,7 +241,7 @@ Private Sub frmASSend_Load(ByVal eventSender As System.Object, ByVal eventArgs A
 
 
                 'Set the targetFileType registry var
-                If tmpViewObj.ObjectReturnType <> SEQUELobject.ObjectTypeEnum.sbjReportAS400 Then
+                If tmpViewObj.ObjectReturnType <> SEQUELobject.ObjectTypeEnum.HostReport Then
                     targetFileType = "EmailAsType"
                 Else
                     targetFileType = "EmailAsTypeRptAS400"
@@ -363,7 +363,7 @@ Private Sub frmASSend_Load(ByVal eventSender As System.Object, ByVal eventArgs A
         MyBase.Close()
         Dim chk As Boolean = False
         If tmpViewObj IsNot Nothing Then
-            chk = (tmpViewObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.sbjQuery)
+            chk = (tmpViewObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.ClientReport)
         End If
         ' frmStart is closed unless the object is a query, the same rule Load applies.
         If startupFormLoaded And Not chk Then frmStart.Close()
@@ -513,7 +513,7 @@ err_Renamed:
 			Case emailModes.JobLog
 				
 			Case emailModes.SEQUELobject
-				If tmpViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.sbjQuery Then
+				If tmpViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.ClientReport Then
 					txtFileName.Visible = True
 					txtFileNameLocked.Visible = False
 				Else

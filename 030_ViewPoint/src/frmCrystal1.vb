@@ -85,13 +85,13 @@ Public Class frmCrystal1
         ' identical to the lengths written into the field descriptors below, or the header's
         ' record length will disagree with the sum of its fields.
         For Each thisCol In sqlObj.ReportColumns
-            If thisCol.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.ColumnIOAttributeDerived Then
+            If thisCol.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then
                 ColCount = CType(ColCount + 1, Short)
                 Select Case thisCol.ColumnType
-                    Case SEQUELcolumn.ColumnDataTypes.ColumnTypeBCD,
-                         SEQUELcolumn.ColumnDataTypes.ColumnTypeLargeInt,
-                         SEQUELcolumn.ColumnDataTypes.ColumnTypePackedDecimal,
-                         SEQUELcolumn.ColumnDataTypes.ColumnTypeVarDecimal
+                    Case SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED,
+                         SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY,
+                         SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED,
+                         SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT
                         Offset = CType(Offset + thisCol.ColumnDataLength + 1, Short)
                     Case Else
                         ' Character fields are capped at 255 because the descriptor stores the
@@ -145,7 +145,7 @@ Public Class frmCrystal1
             FilePut(f, CByte(0))
         Next i
         For Each thisCol In sqlObj.ReportColumns
-            If thisCol.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.ColumnIOAttributeDerived Then
+            If thisCol.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then
                 ' The field name occupies 11 bytes: the name, zero padding up to 10 characters,
                 ' and the terminating zero written after it.
                 FilePut(f, thisCol.ColumnName, , False)
@@ -157,14 +157,14 @@ Public Class frmCrystal1
                 End If
                 FilePut(f, CByte(0))
                 Select Case thisCol.ColumnType
-                    Case SEQUELcolumn.ColumnDataTypes.ColumnTypePackedDecimal,
-                         SEQUELcolumn.ColumnDataTypes.ColumnTypeBCD,
-                         SEQUELcolumn.ColumnDataTypes.ColumnTypeLargeInt,
-                         SEQUELcolumn.ColumnDataTypes.ColumnTypeVarDecimal
+                    Case SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED,
+                         SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED,
+                         SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY,
+                         SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT
                         ' Numeric report column types become dBase numeric fields, dates become
                         ' date fields, and everything else is stored as character data.
                         FilePut(f, "N", , False)              'Number data
-                    Case SEQUELcolumn.ColumnDataTypes.ColumnTypeDate
+                    Case SEQUELcolumn.ColumnDataTypes.COLUMN_DATE
                         FilePut(f, "D", , False)
                     Case Else
                         FilePut(f, "C", , False)
@@ -175,10 +175,10 @@ Public Class frmCrystal1
                 FilePut(f, CByte(0))
                 FilePut(f, CByte(0))
                 Select Case thisCol.ColumnType
-                    Case SEQUELcolumn.ColumnDataTypes.ColumnTypePackedDecimal,
-                         SEQUELcolumn.ColumnDataTypes.ColumnTypeBCD,
-                         SEQUELcolumn.ColumnDataTypes.ColumnTypeLargeInt,
-                         SEQUELcolumn.ColumnDataTypes.ColumnTypeVarDecimal
+                    Case SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED,
+                         SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED,
+                         SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY,
+                         SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT
                         v = CType(thisCol.ColumnDataLength + 1, Short)
                     Case Else
                         If thisCol.ColumnDataLength < 256 Then
@@ -228,7 +228,7 @@ Public Class frmCrystal1
                                 ascobject.ObjectLibrary & "/" & ascobject.ObjectName, strFile)
         Dim thisVar As SEQUELvariable
 
-        If ActiveConnections.Mode = SEQUELconnections.enum_mode.SEQ_MODE_CLIENTSERVER Then _
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then _
           WritePrivateProfileString("Data" & vSubDir, "RepositoryFile", _
                                     CStr(ascobject.RepositoryFileGalrinor), strFile)
 
@@ -434,7 +434,7 @@ PROC_ERR:
         For Each clColumn In ascobject.ReportColumns
             ' Derived columns are skipped here as in CreateDBF, so the counts compare against the
             ' fields actually written to the data file.
-            If clColumn.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.ColumnIOAttributeDerived Then
+            If clColumn.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then
                 mySQLColl.Add(DBColName(clColumn), CStr(i))
                 i = i + 1
             End If
@@ -1259,14 +1259,14 @@ PCReportPrint_ERR:
         attr.atrViewObj = ascobject
         attr.mbExplorerAttributes = False
         Select Case ascobject.ObjectType
-            Case SEQUELobject.ObjectTypeEnum.Report
+            Case SEQUELobject.ObjectTypeEnum.HostReport
                 attr.showtabs = 4
-            Case SEQUELobject.ObjectTypeEnum.Query
+            Case SEQUELobject.ObjectTypeEnum.ClientReport
                 attr.showtabs = 4
-            Case SEQUELobject.ObjectTypeEnum.SQLPassThrough, _
+            Case SEQUELobject.ObjectTypeEnum.ClientTable, _
                      SEQUELobject.ObjectTypeEnum.Dashboard
                 attr.showtabs = 2
-            Case SEQUELobject.ObjectTypeEnum.Folder
+            Case SEQUELobject.ObjectTypeEnum.Unknown
                 attr.showtabs = 0 'no general tab
             Case Else
                 attr.showtabs = 1
@@ -1386,9 +1386,9 @@ PCReportPrint_ERR:
         DebugPrint(temp)
         CursorReset(False)
         Select Case ReturnCode
-            Case RequestReturnCodes.RequestSucceeded
+            Case RequestReturnCodes.Normal
                 'OK
-            Case RequestReturnCodes.RequestDataReturned
+            Case RequestReturnCodes.NoRecordsAvailable
                 '-----------------------
                 ' Create the dBase file and data
                 Call CreateDBF(ascobject)

@@ -70,10 +70,10 @@ Partial Public Class frmCrystal2
         ' the same width. The header length, the record length and the field sizes have to agree
         ' or the file will not read back.
         For Each slqCol In sqlObj.ReportColumns
-            If slqCol.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.iogetOnly Then
+            If slqCol.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then
                 iNumReportCols = iNumReportCols + 1
                 Select Case slqCol.ColumnType
-                    Case SEQUELcolumn.ColumnDataTypes.sctypeDate, SEQUELcolumn.ColumnDataTypes.sctypeFloat, SEQUELcolumn.ColumnDataTypes.sctypeInt, SEQUELcolumn.ColumnDataTypes.sctypeTimeStamp
+                    Case SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT, SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY, SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED
                         ' Numeric-type fields get one extra byte, so a length of 9 becomes 10.
                         ' Character fields are capped at 255 bytes, the most a one-byte size can
                         ' hold. Any precision above zero adds one byte for the decimal point.
@@ -118,7 +118,7 @@ Partial Public Class frmCrystal2
         FilePut(iFilenum, WriteByte)
         FilePut(iFilenum, CByte(CShort(Now.ToString("yy"))))
         FilePut(iFilenum, CByte(Month(Now)))
-        FilePut(iFilenum, CByte(Day(Now)))
+        FilePut(iFilenum, CByte(DateAndTime.Day(Now)))
 
         'can put 0 filler except for position 12 and 13.
         For i = 4 To 7
@@ -157,7 +157,7 @@ Partial Public Class frmCrystal2
         'using the column information, create the hdr record structure.
         x = 0
         For Each slqCol In sqlObj.ReportColumns
-            If slqCol.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.iogetOnly Then
+            If slqCol.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then
                 ' The name is written as raw characters with no length prefix. Names shorter than
                 ' 10 characters are padded with zeros to 10, and one more zero completes the
                 ' 11-byte name field. The 32-byte descriptor layout relies on names of at most 10
@@ -172,9 +172,9 @@ Partial Public Class frmCrystal2
                 FilePut(iFilenum, CByte(0))
                 'put data type
                 Select Case slqCol.ColumnType
-                    Case SEQUELcolumn.ColumnDataTypes.sctypeDate, SEQUELcolumn.ColumnDataTypes.sctypeFloat, SEQUELcolumn.ColumnDataTypes.sctypeInt, SEQUELcolumn.ColumnDataTypes.sctypeTimeStamp
+                    Case SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT, SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY, SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED
                         FilePut(iFilenum, "N", , False)
-                    Case SEQUELcolumn.ColumnDataTypes.sctypeBoolean
+                    Case SEQUELcolumn.ColumnDataTypes.COLUMN_DATE
                         FilePut(iFilenum, "D", , False)
                     Case Else
                         FilePut(iFilenum, "C", , False)
@@ -193,7 +193,7 @@ Partial Public Class frmCrystal2
                 Select Case slqCol.ColumnType
                     ' Uses the same width rules as the record-length loop above. Each descriptor's
                     ' size byte must match what was summed there.
-                    Case SEQUELcolumn.ColumnDataTypes.sctypeDate, SEQUELcolumn.ColumnDataTypes.sctypeFloat, SEQUELcolumn.ColumnDataTypes.sctypeInt, SEQUELcolumn.ColumnDataTypes.sctypeTimeStamp
+                    Case SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT, SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY, SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED
                         iCurrentPos = slqCol.ColumnDataLength + 1
                     Case Else
                         If slqCol.ColumnDataLength < 256 Then
@@ -1253,11 +1253,11 @@ Err_handler:
             .mbExplorerAttributes = False
 
             Select Case ascobject.ObjectType
-                Case SEQUELobject.ObjectTypeEnum.objtypeClientReport, SEQUELobject.ObjectTypeEnum.objtypeGraph
+                Case SEQUELobject.ObjectTypeEnum.ClientReport, SEQUELobject.ObjectTypeEnum.HostReport
                     .showtabs = 4
-                Case SEQUELobject.ObjectTypeEnum.objtypeHTMLPage, SEQUELobject.ObjectTypeEnum.objtypeClientScreen
+                Case SEQUELobject.ObjectTypeEnum.Table, SEQUELobject.ObjectTypeEnum.ClientTable
                     .showtabs = 2
-                Case SEQUELobject.ObjectTypeEnum.objtypeCube
+                Case SEQUELobject.ObjectTypeEnum.Unknown
                     .showtabs = 0
                 Case Else
                     .showtabs = 1
@@ -1385,8 +1385,8 @@ Err_handler:
         CursorReset(False)
 
         Select Case ReturnCode
-            Case RequestReturnCodes.AllOk
-            Case RequestReturnCodes.EmptyFile
+            Case RequestReturnCodes.Normal
+            Case RequestReturnCodes.NoRecordsAvailable
                 ' An empty result still gets a header-only DBF file. Its length is then above
                 ' zero, so the later length check does not raise error 1001, and the report opens
                 ' with no rows.

@@ -583,7 +583,7 @@ Partial Friend Class frmDefault
             .CancelError = True
             ' Flags are reset on every call, so the additions made for the option file below do
             ' not build up across calls.
-            .flags = SEQUEL.Data.SEQUELdialog.dlgFlags.cdlOFNHideReadOnly
+            .flags = SEQUEL.Data.SEQUELdialog.dlgFlags.dlgCenterDialog
             .objectMustExist = True
             .CallingFormHwnd = Me.Handle.ToInt32
             Select Case Index

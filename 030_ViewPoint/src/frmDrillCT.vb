@@ -619,7 +619,7 @@ ErrorHandler:
             ' Init column number to zero...
             Try
                 For Each rptColDef In tmpViewObj.SEQUELcolumns
-                    If rptColDef.ColumnIOAttribute <> SEQUEL.Data.SEQUELcolumn.ColumnIOAttributes.Dertivative_Column Then
+                    If rptColDef.ColumnIOAttribute <> SEQUEL.Data.SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then
                         ' Do not populate a column on the new Grid if the report definition uses this column to create a Columns reference.
                         sColumnNum = sColumnNum + 1
 
@@ -747,7 +747,7 @@ ErrorHandler:
             Else
                 ' Has an Edit-Code.
                 sEditCode = .ColumnEditCode
-                If .ColumnType = SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.Logical Then
+                If .ColumnType = SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY Then
                     ' Logical columns always use the general format.
                     sFormatStr = "General"
                 Else
@@ -842,19 +842,19 @@ ErrorHandler:
                     ' format set above.
                     Select Case .ColumnEditCode
                         Case "1", "2", "3", "4"
-                            If Not .ColumnType = SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.Logical Then
+                            If Not .ColumnType = SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY Then
                                 ' If on a logical column, the general format is already chosen.
                                 sFormatStr = sFormat & " " & _
                                     ";" & sFormat & " "
                             End If
                         Case "A", "B", "C", "D"
-                            If Not .ColumnType = SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.Logical Then
+                            If Not .ColumnType = SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY Then
                                 ' If on a logical column, the general format is already chosen.
                                 sFormatStr = sFormat & "  " & _
                                                 ";" & sFormat & "\C\R"
                             End If
                         Case "J", "K", "L", "M", " ", vbNullString
-                            If Not .ColumnType = SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.Logical Then
+                            If Not .ColumnType = SEQUEL.Data.SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY Then
                                 ' If on a logical column, the general format is already chosen.
                                 sFormatStr = sFormat & " " & _
                                                 ";" & sFormat & "-"

@@ -56,7 +56,7 @@ Partial Friend Class frmExplorer
         'Pass the recently opened object to the template wizard
         If Not newSequelObject Is Nothing Then
             ' Objects that are not views fall through with no message.
-            If newSequelObject.ObjectType = SEQUELobject.ObjectTypeEnum.OBJECT_TYPE_VIEW Then
+            If newSequelObject.ObjectType = SEQUELobject.ObjectTypeEnum.View Then
 
                 ' Checks run in this order and only the first failure is reported.
                 If newSequelObject.Syntax = "*SEQUEL" Then
@@ -70,12 +70,12 @@ Partial Friend Class frmExplorer
                         Exit Sub
                     End If
 
-                    If newSequelObject.SQLclause(SQLClauseType.SQL_CLAUSE_GROUP_BY).Length > 0 Then
+                    If newSequelObject.SQLclause(SQLClauseType.clgroup).Length > 0 Then
                         MessageBox.Show("The Wizard is unable to use this View as a template. Grouping Views are not supported.")
                         Exit Sub
                     End If
 
-                    If newSequelObject.SQLclause(SQLClauseType.SQL_CLAUSE_UNION).Length > 0 Then
+                    If newSequelObject.SQLclause(SQLClauseType.clunion).Length > 0 Then
                         MessageBox.Show("The Wizard is unable to use this View as a template. Union Views are not supported.")
                         Exit Sub
                     End If
@@ -86,7 +86,7 @@ Partial Friend Class frmExplorer
                     showingWizard = True
 
                     'Not a Template
-                    objDesigner.newSEQUELview(ActiveConnection, newSequelObject, SEQUELobject.ObjectTypeEnum.OBJECT_TYPE_VIEW, True, False)
+                    objDesigner.newSEQUELview(ActiveConnection, newSequelObject, SEQUELobject.ObjectTypeEnum.View, True, False)
                     showingWizard = False
                 Else
                     MyTemplateWizard = New clsTemplateWizard
@@ -123,7 +123,7 @@ Partial Friend Class frmExplorer
                 ' connection. Save and SaveBaseViewToRecent use the wizard's own objects. An
                 ' unlisted request still creates the copy and sets the busy cursor, then does
                 ' nothing.
-                Dim TmpSEQUELobj As SEQUELobject = MyTemplateWizard.SequelConnection.SEQUELobjects.Add(Nothing, Nothing, SEQUELobject.ObjectTypeEnum.OBJECT_TYPE_VIEW)
+                Dim TmpSEQUELobj As SEQUELobject = MyTemplateWizard.SequelConnection.SEQUELobjects.Add(Nothing, Nothing, SEQUELobject.ObjectTypeEnum.View)
                 CopyFacade.CopySEQUELObject(TmpSEQUELobj, MyTemplateWizard.NewSequelObject)
                 CursorBusy()
                 Select Case func
@@ -149,7 +149,7 @@ Partial Friend Class frmExplorer
 
     Private Sub SaveTemplate(ByRef tmpobj As SEQUELobject, hwnd As Integer)
         ' Only direct mode saves to a host library. Every other mode saves to the repository.
-        If tmpobj.SEQUELconnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.direct Then
+        If tmpobj.SEQUELconnection.SEQUELconnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.host Then
             SaveTemplateToHost(tmpobj, hwnd)
         Else
             SaveTemplateToRepository(tmpobj, hwnd)
@@ -161,9 +161,9 @@ Partial Friend Class frmExplorer
         Dim omsgdialog As SEQUELdialog = tmpobj.SEQUELconnection.SEQUELdialog
 
         omsgdialog.HelpContextID = CType(HelpProvider1.GetHelpKeyword(Me), Integer)
-        omsgdialog.flags = SEQUELdialog.dlgFlags.DLG_SELECT_LIB_SEQUEL_COMBO Or _
-                           SEQUELdialog.dlgFlags.DLG_SPECIFY_NAME_AND_DESCRIPTION Or _
-                           SEQUELdialog.dlgFlags.DLG_ONLY_PERMITTED_LIBRARIES
+        omsgdialog.flags = SEQUEL.Data.SEQUELdialog.dlgFlags.dlgCenterDialog Or _
+                           SEQUEL.Data.SEQUELdialog.dlgFlags.dlgShowDescription Or _
+                           SEQUEL.Data.SEQUELdialog.dlgFlags.dlgWarnIfExists
         omsgdialog.objType = "*USRSPC"
         omsgdialog.objSubtype = "*"
         omsgdialog.objDatabase = "*SEQUEL"
@@ -225,7 +225,7 @@ Partial Friend Class frmExplorer
         With tmpobj.SEQUELconnection.SEQUELdialogIFS
 
             .CancelError = True
-            .flags = SEQUELdialogIFS.IFSdlgFlags.DLG_SPECIFY_NAME_AND_DESCRIPTION Or SEQUELdialogIFS.IFSdlgFlags.DLG_REPOSITORY_SHOW_SAVE
+            .flags = SEQUEL.Data.SEQUELdialogIFS.IFSdlgFlags.IFSdlgCenterDialog Or SEQUEL.Data.SEQUELdialogIFS.IFSdlgFlags.IFSdlgWarnIfExists
 
             .CallingFormHwnd = hwnd
 
@@ -336,7 +336,7 @@ Partial Friend Class frmExplorer
                                         tmpobj.SEQUELconnection.SystemName, _
                                         tmpobj.ViewLibrary, _
                                         tmpobj.viewName, _
-                                        tmpobj.ObjectTypeA(SEQUELobject.ObjectTypeEnum.OBJECT_TYPE_MAX), _
+                                        tmpobj.ObjectTypeA(), _
                                         "", VPTfile)
             ' GetTempPath ends with a backslash, so the PC path is temp & VPTfile. The IFS target
             ' joins with "/", e.g. "/PRODLIB/swi/repository" & "/" & "Sales.vptview".

@@ -32,7 +32,7 @@ Partial Friend Class frmExplorer
 
         ' In repository mode the selection comes from the repository file. That step sets the
         ' connection, library, view text and repository fields that later steps read.
-        If ActiveConnections.Mode = SEQUELconnections.enum_mode.DDS_REPOSITORY Then
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
             If Not SetSelectedRepoObject() Then Return
         End If
 
@@ -69,7 +69,7 @@ Partial Friend Class frmExplorer
             ' the option file and application fields. The wrapper is saved to the recent list and
             ' dropped from the connection's object collection. Attribute display keeps the
             ' application object itself.
-            If newSEQUELobject.ObjectReturnType = SEQUELobject.ObjectTypeEnum.SEQUEL_APPLICATION And strAction <> "DisplayObjectAttributes" Then
+            If newSEQUELobject.ObjectReturnType = SEQUELobject.ObjectTypeEnum.Application And strAction <> "DisplayObjectAttributes" Then
                 DebugPrint(String.Format("frmExplorer_ProcessExplorerObjectItem: {0} (application)", strAction))
                 TempObj = newSEQUELobject
                 newSEQUELobject = CreateSEQUELobject(TempObj.ObjectSystem, TempObj.ViewLibrary, TempObj.viewName, Nothing, _SelObjRepoName, _SelObjRepoFilePath, _SelObjRepoFileName)
@@ -92,7 +92,7 @@ Partial Friend Class frmExplorer
             '****************************
             '*** DISPLAY CLIENT REPORT ***
             '****************************
-            If newSEQUELobject.ObjectReturnType = SEQUELobject.ObjectTypeEnum.SEQUEL_CLIENTREPORT Then
+            If newSEQUELobject.ObjectReturnType = SEQUELobject.ObjectTypeEnum.ClientReport Then
                 DebugPrint(String.Format("frmExplorer_ProcessExplorerObjectItem: {0} (client report", strAction))
                 ' An empty reason means client reports are allowed. Any text is shown to the user
                 ' as the reason and the action stops.
@@ -108,7 +108,7 @@ Partial Friend Class frmExplorer
             '*****************************
             '*** DISPLAY CLIENT TABLE ***
             '***************************
-            If newSEQUELobject.ObjectReturnType = SEQUELobject.ObjectTypeEnum.SEQUEL_CLIENTTABLE Then
+            If newSEQUELobject.ObjectReturnType = SEQUELobject.ObjectTypeEnum.ClientTable Then
                 DebugPrint(String.Format("frmExplorer_ProcessExplorerObjectItem: {0} (client table)", strAction))
                 ' SEQUELVersion is compared as a string, character by character, so both sides
                 ' must keep the same zero-padded layout; "08.04.000999" sorts below "08.05.000313"
@@ -172,7 +172,7 @@ BadSelection2:
     Private Function SetSelectedRepoObject() As Boolean
         Dim selectedItemPath As String
 
-        If ActiveConnections.Mode = SEQUELconnections.enum_mode.NOT_CONNECTED Then
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.host Then
             Return False
         End If
 
@@ -321,13 +321,13 @@ BadSelection2:
         If newSEQUELobject Is Nothing Then Return
 
         Select Case newSEQUELobject.ObjectType
-            Case SEQUELobject.ObjectTypeEnum.SEQUEL_CLIENTREPORT
+            Case SEQUELobject.ObjectTypeEnum.ClientReport
                 If Not ActiveConnection.AllowClientReport = "" Then Return
 
-            Case SEQUELobject.ObjectTypeEnum.SEQUEL_REPORT
+            Case SEQUELobject.ObjectTypeEnum.HostReport
                 If ActiveConnection.AllowRW = False Then Return
 
-            Case SEQUELobject.ObjectTypeEnum.SEQUEL_TABLE
+            Case SEQUELobject.ObjectTypeEnum.Table
                 If ActiveConnection.AllowTBL = False Then Return
 
         End Select
@@ -344,11 +344,11 @@ BadSelection2:
             'Defined Object
             Select Case newSEQUELobject.ObjectType
 
-                Case SEQUELobject.ObjectTypeEnum.SEQUEL_TABLE
+                Case SEQUELobject.ObjectTypeEnum.Table
                     .DialogTitle = "Recover SEQUEL View from " & newSEQUELobject.TableLibrary & "/" & newSEQUELobject.TableName & " as"
                     .objLibrary = newSEQUELobject.TableLibrary
 
-                Case SEQUELobject.ObjectTypeEnum.SEQUEL_REPORT, SEQUELobject.ObjectTypeEnum.SEQUEL_CLIENTREPORT
+                Case SEQUELobject.ObjectTypeEnum.HostReport, SEQUELobject.ObjectTypeEnum.ClientReport
                     .DialogTitle = "Recover SEQUEL View from " & newSEQUELobject.ReportLibrary & "/" & newSEQUELobject.ReportName & " as"
                     .objLibrary = newSEQUELobject.ReportLibrary
 
@@ -382,7 +382,7 @@ BadSelection2:
                 CursorWait()
 
                 Select Case newSEQUELobject.ObjectType
-                    Case SEQUELobject.ObjectTypeEnum.SEQUEL_REPORT, SEQUELobject.ObjectTypeEnum.SEQUEL_CLIENTREPORT
+                    Case SEQUELobject.ObjectTypeEnum.HostReport, SEQUELobject.ObjectTypeEnum.ClientReport
                         'Create source view in report library
                         cmd = "RTVRPTSQL REPORT("
                         cmd = cmd & newSEQUELobject.ReportLibrary & "/"
@@ -412,7 +412,7 @@ BadSelection2:
                             End If
                         End If
 
-                    Case SEQUELobject.ObjectTypeEnum.SEQUEL_TABLE
+                    Case SEQUELobject.ObjectTypeEnum.Table
                         'Create source view in table library
                         cmd = "RTVTBLSQL TABLE(" & newSEQUELobject.TableLibrary & "/" & newSEQUELobject.TableName & ") VIEW("
                         If Removed Then
@@ -461,7 +461,7 @@ Jmped:
     ''' Host listing when ActiveConnections reports NOT_CONNECTED, repository listing otherwise.
     ''' </summary>
     Public Function RefreshList(Optional ByVal _lib As String = "") As Boolean
-        If ActiveConnections.Mode = SEQUELconnections.enum_mode.NOT_CONNECTED Then
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.host Then
             RefreshListHost(_lib)
         Else
             RefreshListRepo()

@@ -153,9 +153,9 @@ Partial Friend Class frmExplorer
 
     Private Sub SelectDependentView(ByRef newObjecttype As SEQUELobject.ObjectTypeEnum)
         Select Case ActiveConnections.Mode
-            Case SEQUELconnections.enum_mode.SYSTEMmode
+            Case SEQUELconnections.enum_mode.host
                 SelectDependentViewUserSpace(newObjecttype)
-            Case SEQUELconnections.enum_mode.REPOSITORYmode
+            Case SEQUELconnections.enum_mode.repository
                 SelectDependentViewRepository(newObjecttype)
         End Select
     End Sub
@@ -170,14 +170,14 @@ Partial Friend Class frmExplorer
         tmpObj = New SEQUELobject
 
         Select Case newObjecttype
-            Case SEQUELobject.ObjectTypeEnum.sqlTableView
+            Case SEQUELobject.ObjectTypeEnum.Table
                 tmpObj.TableName = "*CREATE"
                 fullObject = False
-            Case SEQUELobject.ObjectTypeEnum.sqlReportTable
+            Case SEQUELobject.ObjectTypeEnum.ClientTable
                 tmpObj.TableName = "*CREATE"
-            Case SEQUELobject.ObjectTypeEnum.sqlReportView
+            Case SEQUELobject.ObjectTypeEnum.ClientReport
                 tmpObj.ReportName = "*CREATE"
-            Case SEQUELobject.ObjectTypeEnum.Report
+            Case SEQUELobject.ObjectTypeEnum.HostReport
                 tmpObj.ReportName = "*CREATE"
         End Select
 
@@ -190,17 +190,17 @@ Partial Friend Class frmExplorer
             .HelpContextID = CInt(Me.HelpProvider1.GetHelpKeyword(Me))
             ' Only the table-view type gets the plain list. Every other type adds the detailed
             ' list flag.
-            .flags = SEQUELdialog.dlgFlags.FILE_MUST_EXIST + SEQUELdialog.dlgFlags.PATH_MUST_EXIST
+            .flags = SEQUELdialog.dlgFlags.dlgCenterDialog + SEQUELdialog.dlgFlags.dlgShowFavorites
             If fullObject = True Then
-                .flags = .flags + SEQUELdialog.dlgFlags.dlgShowDetailedList
+                .flags = .flags + SEQUELdialog.dlgFlags.dlgShowDescription
             End If
             .objType = "*USRSPC"
             .objSubtype = "SQLV*"
             .objDatabase = "*SEQUEL"
             .objLibrary = tmpCrtLib
             .objectMustExist = True
-            If (newObjecttype = SEQUELobject.ObjectTypeEnum.sqlTableView) Or _
-               (newObjecttype = SEQUELobject.ObjectTypeEnum.sqlReportTable) Then
+            If (newObjecttype = SEQUELobject.ObjectTypeEnum.Table) Or _
+               (newObjecttype = SEQUELobject.ObjectTypeEnum.ClientTable) Then
                 .DialogTitle = "Select existing view or table"
                 .Options = "Views|Host Tables"
                 .OptionSelected = 0
@@ -223,13 +223,13 @@ Partial Friend Class frmExplorer
             ' The library box is set to the chosen library before the create call runs.
             cboLibrary.Text = tmpDialog.objLibrary
 
-            If newObjecttype = SEQUELobject.ObjectTypeEnum.sqlTableView Then
+            If newObjecttype = SEQUELobject.ObjectTypeEnum.Table Then
                 Call newSEQUELtable()
-            ElseIf newObjecttype = SEQUELobject.ObjectTypeEnum.sqlReportTable Then
+            ElseIf newObjecttype = SEQUELobject.ObjectTypeEnum.ClientTable Then
                 Call newSEQUELclientTable()
-            ElseIf newObjecttype = SEQUELobject.ObjectTypeEnum.sqlReportView Then
+            ElseIf newObjecttype = SEQUELobject.ObjectTypeEnum.ClientReport Then
                 Call newSEQUELclientreport()
-            ElseIf newObjecttype = SEQUELobject.ObjectTypeEnum.Report Then
+            ElseIf newObjecttype = SEQUELobject.ObjectTypeEnum.HostReport Then
                 newSEQUELreport()
             End If
         End If
@@ -249,13 +249,13 @@ checkReturn:
         tmpObj = New SEQUELobject
 
         Select Case newObjecttype
-            Case SEQUELobject.ObjectTypeEnum.sqlTableView
+            Case SEQUELobject.ObjectTypeEnum.Table
                 tmpObj.TableName = "*CREATE"
-            Case SEQUELobject.ObjectTypeEnum.sqlReportTable
+            Case SEQUELobject.ObjectTypeEnum.ClientTable
                 tmpObj.TableName = "*CREATE"
-            Case SEQUELobject.ObjectTypeEnum.sqlReportView
+            Case SEQUELobject.ObjectTypeEnum.ClientReport
                 tmpObj.ReportName = "*CREATE"
-            Case SEQUELobject.ObjectTypeEnum.Report
+            Case SEQUELobject.ObjectTypeEnum.HostReport
                 tmpObj.ReportName = "*CREATE"
         End Select
         ' Without a selected repository node, the method does nothing.
@@ -267,8 +267,8 @@ checkReturn:
             With tmpDialog
                 .CancelError = True
 
-                .flags = SEQUELdialogIFS.IFSdlgFlags.FollowPath + _
-                         SEQUELdialogIFS.IFSdlgFlags.PathMustExist
+                .flags = SEQUELdialogIFS.IFSdlgFlags.IFSdlgCenterDialog + _
+                         SEQUELdialogIFS.IFSdlgFlags.IFSdlgFileMustExist
                 .RepositoryOnly = True
                 .CallingFormHwnd = Me.Handle
                 ' Browsing starts in the repository's current folder when one is set, and at its
@@ -311,17 +311,17 @@ checkReturn:
 
                     Select Case newObjecttype
                         ' Logical files and stored procedures are accepted but start nothing.
-                        Case SEQUELobject.ObjectTypeEnum.sqlLogicalFile
+                        Case SEQUELobject.ObjectTypeEnum.Unknown
                             'do nothing
-                        Case SEQUELobject.ObjectTypeEnum.sqlSProcedure
+                        Case SEQUELobject.ObjectTypeEnum.Application
                             'do nothing
-                        Case SEQUELobject.ObjectTypeEnum.sqlTableView
+                        Case SEQUELobject.ObjectTypeEnum.Table
                             newSEQUELtable()
-                        Case SEQUELobject.ObjectTypeEnum.sqlReportTable
+                        Case SEQUELobject.ObjectTypeEnum.ClientTable
                             newSEQUELclientTable()
-                        Case SEQUELobject.ObjectTypeEnum.sqlReportView
+                        Case SEQUELobject.ObjectTypeEnum.ClientReport
                             newSEQUELclientreport()
-                        Case SEQUELobject.ObjectTypeEnum.Report
+                        Case SEQUELobject.ObjectTypeEnum.HostReport
                             newSEQUELreport()
                     End Select
                 End If
@@ -482,7 +482,7 @@ viewpointlogerror:
         If ActiveConnection Is Nothing Then Exit Sub
         ' Stored procedures use the shared cSQLapp property view, which is created on first use
         ' and then reused.
-        If tmpObject.ObjectType = SEQUELobject.ObjectTypeEnum.sqlSProcedure Then
+        If tmpObject.ObjectType = SEQUELobject.ObjectTypeEnum.Application Then
             If objSQLapp Is Nothing Then
                 objSQLapp = New cSQLapp
             End If
@@ -494,13 +494,13 @@ viewpointlogerror:
             With MyAtr
                 .mbExplorerAttributes = True
                 Select Case tmpObject.ObjectType
-                    Case SEQUELobject.ObjectTypeEnum.Trigger
+                    Case SEQUELobject.ObjectTypeEnum.Unknown
                         .showtabs = 0
-                    Case SEQUELobject.ObjectTypeEnum.Report, SEQUELobject.ObjectTypeEnum.sqlReportView
+                    Case SEQUELobject.ObjectTypeEnum.HostReport, SEQUELobject.ObjectTypeEnum.ClientReport
                         .showtabs = 4
-                    Case SEQUELobject.ObjectTypeEnum.sqlReportTable, SEQUELobject.ObjectTypeEnum.sqlTableView
+                    Case SEQUELobject.ObjectTypeEnum.ClientTable, SEQUELobject.ObjectTypeEnum.Table
                         .showtabs = 2
-                    Case SEQUELobject.ObjectTypeEnum.sqlLogicalFile
+                    Case SEQUELobject.ObjectTypeEnum.Unknown
                         .showtabs = 0
                     Case Else
                         .showtabs = 1

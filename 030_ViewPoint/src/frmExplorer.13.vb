@@ -29,7 +29,7 @@ Partial Friend Class frmExplorer
       Select Case tabExplorer.SelectedIndex
         Case 0
 
-          If modDesignCommon.ActiveConnections.Mode = SEQUELconnections.enum_mode.explorer Then
+          If modDesignCommon.ActiveConnections.Mode = SEQUELconnections.enum_mode.host Then
             If Me.lvwObjects.SelectedItems.Count > 0 Then
               ' Only the first selected row counts, and its second column holds the object type.
               sObjTypeMenu = Me.lvwObjects.SelectedItems(0).SubItems(1).Text
@@ -175,7 +175,7 @@ Partial Friend Class frmExplorer
           End If
 
         Case 1
-          If modDesignCommon.ActiveConnections.Mode = SEQUELconnections.enum_mode.explorer Then
+          If modDesignCommon.ActiveConnections.Mode = SEQUELconnections.enum_mode.host Then
 
             If Me.lvwRecent.SelectedItems.Count > 0 Then
               sObjTypeMenu = Me.lvwRecent.SelectedItems(0).SubItems(1).Text

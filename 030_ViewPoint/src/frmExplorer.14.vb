@@ -30,7 +30,7 @@ Partial Friend Class frmExplorer
         ' mnuEnabled feeds only miCreateShortcut, in every case. It is False only in
         ' modeSEQUELOpen.
         mnuEnabled = True
-        If (ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.modeSEQUELOpen) Then
+        If (ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.repository) Then
             mnuEnabled = False
         End If
         ' Properties is set up front for every type. Only WINDOWSFILE turns it off again, so this

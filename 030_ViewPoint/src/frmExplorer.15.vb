@@ -185,7 +185,7 @@ Partial Friend Class frmExplorer
     Public Function ValidateObjectSelection() As Boolean
         ' Repository mode validates the selected repository entry, and any other mode checks the
         ' typed library and object names.
-        If ActiveConnections.Mode = SEQUELconnections.enum_mode.enum_repositoryMode Then
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
             Return ValidateObjectSelectionRepository()
         Else
             Return ValidateObjectSelectionHost()
@@ -224,6 +224,48 @@ Partial Friend Class frmExplorer
             Else
                 InnerGotAS400Object(library, objectName, ObjectType, ObjectSubtype, ObjectText, EventTarget)
             End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds one object of the library being listed to lvwObjects, with its subtype, text and blank
+    ''' extended columns. The empty name that ends the list clears the loading state and fills the
+    ''' extended object information the shown columns need.
+    ''' </summary>
+    Private Sub InnerGotAS400Object(ByRef library As String, ByRef objectName As String, ByRef ObjectType As String, ByRef ObjectSubtype As String, ByRef ObjectText As String, ByRef EventTarget As Integer)
+        If objectName <> "" Then
+            Dim item As ListViewItem = lvwObjects.Items.Add(objectName)
+            Select Case ObjectSubtype
+                Case "SQLTBLV", "SQLTBLVP"
+                    item.ImageIndex = 9
+                Case "SQLTBLC", "SQLTBLCP"
+                    item.ImageIndex = 14
+                Case "SQLRPT", "SQLRPTP"
+                    item.ImageIndex = 8
+                Case "SQLRPTC"
+                    item.ImageIndex = 10
+                Case "SQLSCRIPT", "SQLSCRIPTP"
+                    item.ImageIndex = 7
+                Case "SQLSCRV", "SQLSCRVP"
+                    item.ImageIndex = 18
+                Case "SQLAPP"
+                    item.ImageIndex = 11
+                Case "SQLDASH"
+                    item.ImageIndex = 17
+                Case Else
+                    item.ImageIndex = 3
+            End Select
+            item.SubItems.Add(ObjectSubtype)
+            item.SubItems.Add(ObjectText)
+            For j As Integer = 3 To 17
+                item.SubItems.Add(" ")
+            Next j
+        Else
+            GettingObjectsFlag = False
+            txtExplorerMessage.Visible = False
+            UpdateStatus("Ready...")
+            CheckExtendedObjectInfo()
+            CursorReset(False)
         End If
     End Sub
 
@@ -286,7 +328,7 @@ Partial Friend Class frmExplorer
 
     Private Sub frmExplorer_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
-        If ActiveConnections.Mode = SEQUELconnections.enum_mode.enum_repositoryMode Then
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
             miDefaults.Visible = False
         End If
 

@@ -139,7 +139,7 @@ Partial Friend Class frmExplorer
 
         With frmExplorerCutCopyPaste
             .FormFunction = 3
-            If ActiveConnections.Mode = SEQUELconnections.enum_mode.Design Then
+            If ActiveConnections.Mode = SEQUELconnections.enum_mode.host Then
                 ' In Design mode the target is the selected library, so LibraryNode must be set
                 ' here.
                 CutCopyToLibrary = LibraryNode.Text
@@ -149,7 +149,7 @@ Partial Friend Class frmExplorer
                 Dim idx As Integer
                 fd = ActiveConnection.SEQUELdialogIFS
                 fd.CancelError = True
-                fd.flags = SEQUELdialogIFS.IFSdlgFlags.dlgSaveToRepositoryOnly + SEQUELdialogIFS.IFSdlgFlags.dlgDefaultRepository
+                fd.flags = SEQUELdialogIFS.IFSdlgFlags.IFSdlgWarnIfExists + SEQUELdialogIFS.IFSdlgFlags.IFSdlgCenterDialog
                 fd.RepositoryOnly = True
                 fd.RepositoryLibrary = ActiveConnection.DftRepositoryLib
 

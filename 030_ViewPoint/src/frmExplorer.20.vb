@@ -278,7 +278,7 @@ Partial Friend Class frmExplorer
 
 
     Private Function CheckActiveConnection() As Boolean
-        If ActiveConnections.Mode = SEQUELconnections.enum_mode.Dynamic Then
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
             'we can't have more than one 400 connection at the moment.
             If ActiveConnection Is Nothing OrElse UCase(ActiveConnection.SystemName) <> UCase(existingSystems(selExistingSystem)) Then
                 ActiveConnection = ConnectTo400(existingSystems(selExistingSystem))
@@ -566,7 +566,7 @@ Partial Friend Class frmExplorer
             ' Removing the repository path from the node Name leaves the folder path relative to
             ' the repository.
             .FolderPath = folderPath.Replace(CurrentRepository.path, Nothing)
-            .flags = SEQUELnewRepoFolder.newRepoFldlgFlags.AddFolder
+            .flags = SEQUELnewRepoFolder.newRepoFldlgFlags.dlgFlag_NewFolder
             .ShowForm(0, True)
             If .Cancelled = False Then
                 If Not tvwRepo.SelectedNode.Parent Is Nothing Then
@@ -587,7 +587,7 @@ Partial Friend Class frmExplorer
 
         With ActiveConnection.SEQUELnewRepoFolder
             .FolderPath = folderPath.Replace(CurrentRepository.path, Nothing)
-            .flags = SEQUELnewRepoFolder.newRepoFldlgFlags.RenameFolder
+            .flags = SEQUELnewRepoFolder.newRepoFldlgFlags.dlgFlag_RenameFolder
             .selectedFolder = tvwRepo.SelectedNode.Text
             .ShowForm(0, True)
             If .Cancelled = False Then

@@ -20,7 +20,7 @@ Partial Friend Class frmExplorer
         ReDim CutCopyFromList(0)
         Dim DeletePrompt As String
         If tabExplorer.SelectedIndex = 0 Then
-            If modDesignCommon.ActiveConnections.Mode = SEQUELconnections.enum_mode.AS400NATIVE Then
+            If modDesignCommon.ActiveConnections.Mode = SEQUELconnections.enum_mode.host Then
                 If lvwObjects.FocusedItem IsNot Nothing Then
                     ' make sure we only allow the delete if the user has access
                     If ActiveConnection.DftChgDft = False AndAlso LibraryNode.Text <> ActiveConnection.DftViewCrtLib Then

@@ -466,7 +466,7 @@ MyCustomLibLoader:
       CheckMapTemplate()
 
       ' AS400 mode shows the library explorer; any other mode shows the repository panels instead.
-      If ActiveConnections.Mode = enum_mode.AS400 Then
+      If ActiveConnections.Mode = enum_mode.host Then
         pnlRepo.Visible = False
         splitRepo.Visible = False
         pnlExplorer.Dock = DockStyle.Top
@@ -555,7 +555,7 @@ MyCustomLibLoader:
     UpdateMenuItem(miEmailRecipient, False, True)
     UpdateMenuItem(miPrint, False, True)
 
-    If ActiveConnections.Mode = enum_mode.AS400 Then
+    If ActiveConnections.Mode = enum_mode.host Then
       If lvwObjects.SelectedItems.Count <= 0 Then
         Exit Sub
       Else
@@ -601,7 +601,7 @@ MyCustomLibLoader:
     UpdateMenuItem(miEmailRecipient, True, True)
     UpdateMenuItem(miPrint, True, True)
 
-    If ActiveConnections.Mode = enum_mode.AS400 Then
+    If ActiveConnections.Mode = enum_mode.host Then
       If lvwObjects.SelectedItems.Count <= 0 Then
         Exit Sub
       Else
@@ -738,7 +738,7 @@ MyCustomLibLoader:
 
     ' With a single system in AS400 mode it connects at once; nodTmp is that system's placeholder
     ' child, so its Parent is the system node.
-    If (existingSystems.Count = 1) And (ActiveConnections.Mode = enum_mode.AS400) Then
+    If (existingSystems.Count = 1) And (ActiveConnections.Mode = enum_mode.host) Then
       CloseSplashScreen()
       ActiveConnection = ConnectTo400(existingSystems(0))
       ' Val turns an empty or non-numeric stored filter into 0.

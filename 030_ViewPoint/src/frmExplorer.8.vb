@@ -94,7 +94,7 @@ LoadProperties_Err:
         Dim i As Short
         Dim tokens As Object
         ' In this mode the list is filled from the server repository instead of the local host.
-        If ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.modePLUS Then
+        If ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.repository Then
             LoadRecentRepo()
             Return
         End If

@@ -35,7 +35,7 @@ Partial Friend Class frmExplorer
 
         ' Enterprise mode skips selection validation. Other modes abort if the popup selection is
         ' not valid.
-        If LastBand = "PopupMenu" AndAlso Not ActiveConnections.Mode = SEQUELconnections.enum_mode.ENTERPRISE Then
+        If LastBand = "PopupMenu" AndAlso Not ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
             If Not ValidateObjectSelection() Then
                 Exit Sub
             End If
@@ -73,7 +73,7 @@ Partial Friend Class frmExplorer
 
         If LastBand = "PopupMenu" Then
 
-            If ActiveConnections.Mode = SEQUELconnections.enum_mode.DOS Then
+            If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
 
                 ' In DOS mode the selected repository file name is passed on. Every other mode
                 ' passes "new.vptreport" instead.
@@ -101,7 +101,7 @@ Partial Friend Class frmExplorer
 
                 Select Case mView.ObjectReturnType
 
-                    Case SEQUELobject.ObjectTypeEnum.seqtable, SEQUELobject.ObjectTypeEnum.seqview
+                    Case SEQUELobject.ObjectTypeEnum.Table, SEQUELobject.ObjectTypeEnum.View
 
                         If objDesigner Is Nothing Then objDesigner = New cDesigner()
 
@@ -142,13 +142,13 @@ Partial Friend Class frmExplorer
                     Exit Sub
                 Case vbYes
 
-                    SelectDependentView(SEQUELobject.ObjectTypeEnum.seqCLIENTreport)
+                    SelectDependentView(SEQUELobject.ObjectTypeEnum.ClientReport)
 
 
                 Case Else
                     ' A CLIENT licence type cannot design the view inside the client report
                     ' designer. The user is sent to build and save a view first.
-                    If ActiveConnection.ClientRWLicenseType = ClientRWLicenseType.CLIENT Then
+                    If ActiveConnection.ClientRWLicenseType = ClientRWLicenseType.Named Then
                         safeMsgBox("You must first create and save a View, then click File|New|SEQUEL Client Report to initiate the Client Report design.", vbInformation, "New SEQUEL Client Report", , , Enum_msgType.StatusMsg)
                         ' This calls the explorer's own view method, which may open the template
                         ' wizard.
@@ -157,7 +157,7 @@ Partial Friend Class frmExplorer
                         If objDesigner Is Nothing Then objDesigner = New cDesigner()
 
                         showingWizard = True
-                        objDesigner.newSEQUELview(ActiveConnection, , SEQUELobject.ObjectTypeEnum.seqCLIENTreport, True, False)
+                        objDesigner.newSEQUELview(ActiveConnection, , SEQUELobject.ObjectTypeEnum.ClientReport, True, False)
                         showingWizard = False
 
                         Exit Sub
@@ -175,7 +175,7 @@ Partial Friend Class frmExplorer
 
         If LastBand = "PopupMenu" Then
 
-            If Not ActiveConnections.Mode = SEQUELconnections.enum_mode.ENTERPRISE Then
+            If Not ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
                 If Not ValidateObjectSelection() Then
                     Exit Sub
                 End If
@@ -230,7 +230,7 @@ Partial Friend Class frmExplorer
 
                     ' Only a view can serve as the base of a client table. A selected table falls
                     ' through to the prompt.
-                    Case SEQUELobject.ObjectTypeEnum.seqview
+                    Case SEQUELobject.ObjectTypeEnum.View
 
                         If objDesigner Is Nothing Then objDesigner = New cDesigner()
                         showingWizard = True
@@ -264,13 +264,13 @@ Partial Friend Class frmExplorer
                     Exit Sub
                 Case vbYes
 
-                    SelectDependentView(SEQUELobject.ObjectTypeEnum.seqCLIENT)
+                    SelectDependentView(SEQUELobject.ObjectTypeEnum.ClientTable)
 
                 Case Else
 
                     If objDesigner Is Nothing Then objDesigner = New cDesigner()
                     showingWizard = True
-                    objDesigner.newSEQUELview(ActiveConnection, , SEQUELobject.ObjectTypeEnum.seqCLIENT, True, False)
+                    objDesigner.newSEQUELview(ActiveConnection, , SEQUELobject.ObjectTypeEnum.ClientTable, True, False)
                     showingWizard = False
                     Exit Sub
 
@@ -294,7 +294,7 @@ Partial Friend Class frmExplorer
 
         If LastBand = "PopupMenu" Then
 
-            If Not ActiveConnections.Mode = SEQUELconnections.enum_mode.ENTERPRISE Then
+            If Not ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
                 If Not ValidateObjectSelection() Then
                     Exit Sub
                 End If
@@ -341,7 +341,7 @@ Partial Friend Class frmExplorer
 
                 Select Case mView.ObjectReturnType
 
-                    Case SEQUELobject.ObjectTypeEnum.seqtable, SEQUELobject.ObjectTypeEnum.seqview
+                    Case SEQUELobject.ObjectTypeEnum.Table, SEQUELobject.ObjectTypeEnum.View
 
                         If objDesigner Is Nothing Then objDesigner = New cDesigner()
                         showingWizard = True
@@ -373,13 +373,13 @@ Partial Friend Class frmExplorer
                     Exit Sub
                 Case vbYes
 
-                    SelectDependentView(SEQUELobject.ObjectTypeEnum.seqreport)
+                    SelectDependentView(SEQUELobject.ObjectTypeEnum.HostReport)
 
                 Case Else
 
                     If objDesigner Is Nothing Then objDesigner = New cDesigner()
                     showingWizard = True
-                    objDesigner.newSEQUELview(ActiveConnection, , SEQUELobject.ObjectTypeEnum.seqreport, True, False)
+                    objDesigner.newSEQUELview(ActiveConnection, , SEQUELobject.ObjectTypeEnum.HostReport, True, False)
                     showingWizard = False
 
 
@@ -546,7 +546,7 @@ ErrorHandler:
 #Region " Create CPS "
     Public Sub newSEQUELtable()
 
-        If LastBand = "PopupMenu" AndAlso Not ActiveConnections.Mode = SEQUELconnections.enum_mode.ENTERPRISE Then
+        If LastBand = "PopupMenu" AndAlso Not ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
             If Not ValidateObjectSelection() Then
                 Exit Sub
             End If
@@ -589,7 +589,7 @@ ErrorHandler:
                 ' This checks objectType, while the other methods check ObjectReturnType.
                 Select Case mTbl.objectType
 
-                    Case SEQUELobject.ObjectTypeEnum.seqview
+                    Case SEQUELobject.ObjectTypeEnum.View
                         ' The designer reads the view library and name from the object, so they
                         ' are copied from the current selection before it is passed on.
                         mTbl.ViewLibrary = cboLibrary.Text
@@ -629,13 +629,13 @@ ErrorHandler:
 
                 Case vbYes
 
-                    SelectDependentView(SEQUELobject.ObjectTypeEnum.seqtable)
+                    SelectDependentView(SEQUELobject.ObjectTypeEnum.Table)
 
                 Case Else
 
                     If objDesigner Is Nothing Then objDesigner = New cDesigner()
                     showingWizard = True
-                    objDesigner.newSEQUELview(ActiveConnection, , SEQUELobject.ObjectTypeEnum.seqtable, True, False)
+                    objDesigner.newSEQUELview(ActiveConnection, , SEQUELobject.ObjectTypeEnum.Table, True, False)
                     showingWizard = False
 
             End Select
@@ -674,7 +674,7 @@ ErrorHandler:
         ' empty), or when the caller asks to skip it.
         If (ActiveConnection.DftTemplateLib = "*NONE" Or ActiveConnection.DftTemplateLib = "") Or SkipTemplateWizard Then
             showingWizard = True
-            objDesigner.newSEQUELview(ActiveConnection, , SEQUELobject.ObjectTypeEnum.seqview, True, True)
+            objDesigner.newSEQUELview(ActiveConnection, , SEQUELobject.ObjectTypeEnum.View, True, True)
             showingWizard = False
             Exit Sub
         End If
@@ -685,7 +685,7 @@ ErrorHandler:
         With MyTemplateWizard
             .SequelConnection = ActiveConnection
             ' In enterprise mode templates are browsed from the repository folder "/_Templates".
-            If .SequelConnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.ENTERPRISE Then
+            If .SequelConnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.repository Then
                 .SequelConnection.SwsRepository.CurrentFolder = "/_Templates"
             End If
             .BaseSequelObject = Nothing

@@ -297,7 +297,7 @@ Friend Class frmExplorerCutCopyPaste
 
         ' In IFS mode the target name comes from CreateUniqueName instead of the source name, and
         ' the file path comes from the IFS dialog.
-        If ActiveConnections.Mode = SEQUELconnections.enum_mode.ifs Then
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
             newObjName = PasteConnection.CreateUniqueName(objName, newLib, 1)
             newFilePath = PasteConnection.SEQUELdialogIFS.FilePath & "/" & PasteConnection.SEQUELdialogIFS.FileName
         End If
@@ -369,7 +369,7 @@ Friend Class frmExplorerCutCopyPaste
                 'success.  has it already been converted?
                 PasteConnection.GetAS400objects(newLib, newObjName, "*USRSPC", "SQL*", Me.Handle.ToInt32)
 
-                If ActiveConnections.Mode = SEQUELconnections.enum_mode.ifs Then
+                If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
                     Dim galrinorFilePath As String
                     galrinorFilePath = ActiveConnections.CreateGALRINOR(PasteConnection.SystemName, newObjName, newLib, newFilePath)
                     If galrinorFilePath <> String.Empty Then

@@ -93,12 +93,12 @@ Public Class frmGauge
     Public Sub getValues()
         Dim value As String
         value = ""
-        tmpDashboard.gaugeValueRequested(Me, ViewPointNetGauge.ValueRequestedKeyType.MaxType, Gauge.MaxValueKey, value)
+        tmpDashboard.gaugeValueRequested(Me, ViewPointNetGauge.ValueRequestedKeyType.MaxValue, Gauge.MaxValueKey, value)
         value = ""
-        tmpDashboard.gaugeValueRequested(Me, ViewPointNetGauge.ValueRequestedKeyType.MinType, Gauge.MinValueKey, value)
+        tmpDashboard.gaugeValueRequested(Me, ViewPointNetGauge.ValueRequestedKeyType.MinValue, Gauge.MinValueKey, value)
 
         value = ""
-        tmpDashboard.gaugeValueRequested(Me, ViewPointNetGauge.ValueRequestedKeyType.MainType, Gauge.MainValueKey, value)
+        tmpDashboard.gaugeValueRequested(Me, ViewPointNetGauge.ValueRequestedKeyType.MainValue, Gauge.MainValueKey, value)
     End Sub
 
     Public ReadOnly Property hWnd() As Integer

@@ -118,9 +118,9 @@ cmd2ndLevel_Click_Err:
 		If SortOrder Then
 			' Descending order passes "0" instead of JobMrk, so it does not depend on the selected
 			' mark.
-			Msg = sqConnection.GetJobLog("0", JobLogSequence.DescUid, 50)
+			Msg = sqConnection.GetJobLog("0", JobLogSequence.Backward, 50)
 		Else
-			Msg = sqConnection.GetJobLog(JobMrk, JobLogSequence.AscUid, 50)
+			Msg = sqConnection.GetJobLog(JobMrk, JobLogSequence.Forward, 50)
 		End If
 		
 		For i = 0 To UBound(Msg)

@@ -371,7 +371,7 @@ Partial Friend Class frmObjAtr
         atrViewObj.LoadVPTdef(dashboardGALRINOR)
         ' File mode reads the dashboard from the repository; any other mode reads it from the
         ' host.
-        If atrViewObj.SEQUELconnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.modeFile Then
+        If atrViewObj.SEQUELconnection.SEQUELconnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.repository Then
             LoadDashboardAttributesRepository()
         Else
             LoadDashboardAttributesHost()

@@ -172,7 +172,7 @@ Partial Friend Class frmObjAtr
 				Me.txtLinkedLibrary(2).Text = "*LIBL"
 			End If
 			Me.chkEmbeddedView(2).Tag = modDesignCommon.FormattedSQL(Me.atrViewObj)
-			If .ObjectType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.tabletype Then
+			If .ObjectType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table Then
 				' LoadDisplayXML writes the display definition to DisplayDefFile; the file is read
 				' only to see whether a definition exists, then deleted.
 				.LoadDisplayXML("")
@@ -311,7 +311,7 @@ Partial Friend Class frmObjAtr
 		Dim FirstLoop As Boolean = True
 		
 		Select Case Me.atrViewObj.ObjectType
-			Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.viewtype, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.JoinType, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.tabletype
+			Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientTable, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table
 				txtText(0).Text = Me.atrViewObj.ViewText
 			Case Else
 				txtText(0).Text = Me.atrViewObj.ObjectText
@@ -320,74 +320,74 @@ Partial Friend Class frmObjAtr
 		Select Case Me.atrViewObj.ExecOptimize
 			' Each SelectedIndex must match the item order in its combo box; a value not listed
 			' leaves the combo's selection as it was.
-			Case SEQUEL.Data.SEQUELobject.ExecOptimizeEnum.FullAccessPath
+			Case SEQUEL.Data.SEQUELobject.ExecOptimizeEnum.Total
 				Me.cboOpt.SelectedIndex = 0
-			Case SEQUEL.Data.SEQUELobject.ExecOptimizeEnum.FirstSubsetAccessPath
+			Case SEQUEL.Data.SEQUELobject.ExecOptimizeEnum.FIRSTIO
 				Me.cboOpt.SelectedIndex = 1
-			Case SEQUEL.Data.SEQUELobject.ExecOptimizeEnum.FullIO
+			Case SEQUEL.Data.SEQUELobject.ExecOptimizeEnum.MINWAIT
 				Me.cboOpt.SelectedIndex = 2
-			Case SEQUEL.Data.SEQUELobject.ExecOptimizeEnum.Sequential
+			Case SEQUEL.Data.SEQUELobject.ExecOptimizeEnum.FINISH
 				Me.cboOpt.SelectedIndex = 3
 		End Select
 		
 		Select Case Me.atrViewObj.ExecAllowCopy
-			Case SEQUEL.Data.SEQUELobject.ExecAllowCopyEnum.Allow
+			Case SEQUEL.Data.SEQUELobject.ExecAllowCopyEnum.IFRQD
 				Me.cboALWCPY.SelectedIndex = 0
-			Case SEQUEL.Data.SEQUELobject.ExecAllowCopyEnum.NotAllow
+			Case SEQUEL.Data.SEQUELobject.ExecAllowCopyEnum.YES
 				Me.cboALWCPY.SelectedIndex = 1
-			Case SEQUEL.Data.SEQUELobject.ExecAllowCopyEnum.Optimized
+			Case SEQUEL.Data.SEQUELobject.ExecAllowCopyEnum.NO
 				Me.cboALWCPY.SelectedIndex = 2
 		End Select
 		
 		Select Case Me.atrViewObj.ExecJoinType
-			Case SEQUEL.Data.SEQUELobject.ExecJoinTypeEnum.Inner
+			Case SEQUEL.Data.SEQUELobject.ExecJoinTypeEnum.INNERJOIN
 				Me.cboJTYPE.SelectedIndex = 0
-			Case SEQUEL.Data.SEQUELobject.ExecJoinTypeEnum.Outer
+			Case SEQUEL.Data.SEQUELobject.ExecJoinTypeEnum.PARTOUT
 				Me.cboJTYPE.SelectedIndex = 1
-			Case SEQUEL.Data.SEQUELobject.ExecJoinTypeEnum.Exception
+			Case SEQUEL.Data.SEQUELobject.ExecJoinTypeEnum.ONLYDFT
 				Me.cboJTYPE.SelectedIndex = 2
 		End Select
 		
 		Select Case Me.atrViewObj.ExecJoinOrder
-			Case SEQUEL.Data.SEQUELobject.ExecJoinOrderEnum.Dynamic
+			Case SEQUEL.Data.SEQUELobject.ExecJoinOrderEnum.ANYORDER
 				Me.cboJORDER.SelectedIndex = 0
-			Case SEQUEL.Data.SEQUELobject.ExecJoinOrderEnum.Fixed
+			Case SEQUEL.Data.SEQUELobject.ExecJoinOrderEnum.FILEORDER
 				Me.cboJORDER.SelectedIndex = 1
 		End Select
 		
 		Select Case Me.atrViewObj.ExecDateSep
 			Case SEQUEL.Data.SEQUELobject.ExecDateSepEnum.Slash
 				Me.cboDATSEP.SelectedIndex = 0
-			Case SEQUEL.Data.SEQUELobject.ExecDateSepEnum.Space
+			Case SEQUEL.Data.SEQUELobject.ExecDateSepEnum.BLANK
 				Me.cboDATSEP.SelectedIndex = 1
 			Case SEQUEL.Data.SEQUELobject.ExecDateSepEnum.Comma
 				Me.cboDATSEP.SelectedIndex = 2
-			Case SEQUEL.Data.SEQUELobject.ExecDateSepEnum.Colon
+			Case SEQUEL.Data.SEQUELobject.ExecDateSepEnum.Job
 				Me.cboDATSEP.SelectedIndex = 3
-			Case SEQUEL.Data.SEQUELobject.ExecDateSepEnum.Dash
+			Case SEQUEL.Data.SEQUELobject.ExecDateSepEnum.HYPHEN
 				Me.cboDATSEP.SelectedIndex = 4
 			Case SEQUEL.Data.SEQUELobject.ExecDateSepEnum.Period
 				Me.cboDATSEP.SelectedIndex = 5
-			Case SEQUEL.Data.SEQUELobject.ExecDateSepEnum.DoubleQuote
+			Case SEQUEL.Data.SEQUELobject.ExecDateSepEnum.none
 				Me.cboDATSEP.SelectedIndex = 6
 		End Select
 		
 		Select Case Me.atrViewObj.ExecDateFmt
-			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.MMDDYY
+			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.Job
 				Me.cboDATFMT.SelectedIndex = 0
-			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.DDMMYY
+			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.USA
 				Me.cboDATFMT.SelectedIndex = 1
-			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.YYMMDD
+			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.ISO
 				Me.cboDATFMT.SelectedIndex = 2
-			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.YYDDMM
+			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.EUR
 				Me.cboDATFMT.SelectedIndex = 3
-			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.MMDDYYYY
+			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.JIS
 				Me.cboDATFMT.SelectedIndex = 4
-			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.DDMMYYYY
+			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.JUL
 				Me.cboDATFMT.SelectedIndex = 5
-			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.YYYYDDMM
+			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.JL1
 				Me.cboDATFMT.SelectedIndex = 6
-			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.YYYYMMDD
+			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.Field
 				Me.cboDATFMT.SelectedIndex = 7
 			Case SEQUEL.Data.SEQUELobject.ExecDateFormatEnum.MDY
 				Me.cboDATFMT.SelectedIndex = 8
@@ -398,34 +398,34 @@ Partial Friend Class frmObjAtr
 		End Select
 		
 		Select Case Me.atrViewObj.ExecTimeSep
-			Case SEQUEL.Data.SEQUELobject.ExecTimeSepEnum.Slash
+			Case SEQUEL.Data.SEQUELobject.ExecTimeSepEnum.Job
 				Me.cboTIMSEP.SelectedIndex = 0
-			Case SEQUEL.Data.SEQUELobject.ExecTimeSepEnum.Space
+			Case SEQUEL.Data.SEQUELobject.ExecTimeSepEnum.BLANK
 				Me.cboTIMSEP.SelectedIndex = 1
 			Case SEQUEL.Data.SEQUELobject.ExecTimeSepEnum.Comma
 				Me.cboTIMSEP.SelectedIndex = 2
 			Case SEQUEL.Data.SEQUELobject.ExecTimeSepEnum.Colon
 				Me.cboTIMSEP.SelectedIndex = 3
-			Case SEQUEL.Data.SEQUELobject.ExecTimeSepEnum.Dash
+			Case SEQUEL.Data.SEQUELobject.ExecTimeSepEnum.none
 				Me.cboTIMSEP.SelectedIndex = 4
 			Case SEQUEL.Data.SEQUELobject.ExecTimeSepEnum.Period
 				Me.cboTIMSEP.SelectedIndex = 5
 		End Select
 		
 		Select Case Me.atrViewObj.ExecTimeFmt
-			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.HHMMSS
+			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.Job
 				Me.cboTIMFMT.SelectedIndex = 0
-			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.HHMM
+			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.USA
 				Me.cboTIMFMT.SelectedIndex = 1
-			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.HHMMSSHH
+			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.ISO
 				Me.cboTIMFMT.SelectedIndex = 2
-			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.HHMMAMPM
+			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.EUR
 				Me.cboTIMFMT.SelectedIndex = 3
-			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.HHMMSSAMPM
+			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.JIS
 				Me.cboTIMFMT.SelectedIndex = 4
 			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.HMS
 				Me.cboTIMFMT.SelectedIndex = 5
-			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.HMSA
+			Case SEQUEL.Data.SEQUELobject.ExecTimeFormatEnum.Field
 				Me.cboTIMFMT.SelectedIndex = 6
 		End Select
 		

@@ -43,7 +43,7 @@ Partial Friend Class frmObjAtr
 
             ' Frame objects hide the two Omit rows. Their cells still exist, so the row indexes
             ' above stay valid.
-            If atrViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.Frame Then
+            If atrViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.script Then
                 .Rows.Item(6).Visible = False
                 .Rows.Item(7).Visible = False
             End If
@@ -219,6 +219,37 @@ Partial Friend Class frmObjAtr
             Me.txtLinkedLibrary(Index).BackColor = System.Drawing.SystemColors.Window
         End If
     End Sub
+    ''' <summary>
+    ''' Browse button of the based-on frames (2 table, 3 report, 4 client report): picks a SEQUEL
+    ''' view on the host and puts its library and name in the linked fields. Cancelling the dialog
+    ''' leaves them as they were.
+    ''' </summary>
+    Private Sub cmdBrowseView_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim Index As Short = GetControlArrayIndex(eventSender)
+        With atrConnection.SEQUELdialog
+            .flags = SEQUEL.Data.SEQUELdialog.dlgFlags.dlgCenterDialog
+            .objType = "*USRSPC"
+            .objSubtype = "SQLV*"
+            .objDatabase = "*SEQUEL"
+            .objLibrary = txtLinkedLibrary(Index).Text
+            .objName = txtLinkedName(Index).Text
+            .objectMustExist = True
+            .DialogTitle = "Select existing view"
+            .NameLabel = "SEQUEL object:"
+            .CallingFormHwnd = Me.Handle.ToInt32
+            .CancelError = True
+            Try
+                .ShowOpen(0)
+            Catch
+                Exit Sub
+            End Try
+            If Len(.objName) > 0 Then
+                txtLinkedLibrary(Index).Text = .objLibrary
+                txtLinkedName(Index).Text = .objName
+            End If
+        End With
+    End Sub
+
     Private Sub chkTableXML_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkTableXML.CheckStateChanged
         ' Any change is reverted to the value in Tag, so the box cannot be changed by the user.
         ' Tag must hold a numeric CheckState.
@@ -323,7 +354,7 @@ UpdateErr:
                         Me.fraAttributes(4).Enabled = False
                         Me.fraAttributes(5).Enabled = False
                         ' Program objects get fraAttributes(10) disabled on the table tab.
-                        If Me.atrViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.Program Then
+                        If Me.atrViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.Application Then
                             Me.fraAttributes(10).Enabled = False
                         Else
                             Me.fraAttributes(10).Enabled = True

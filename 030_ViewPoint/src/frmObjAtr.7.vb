@@ -75,7 +75,7 @@ Partial Friend Class frmObjAtr
 	Private Sub cboUNIQUE_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboUNIQUE.SelectedIndexChanged
         ' The colour changes only when the object has an ORDER clause; without one it is left as
         ' it is.
-        If Len(atrViewObj.SQLclause(SQLClauseType.ORDER)) > 0 Then
+        If Len(atrViewObj.SQLclause(SQLClauseType.clorder)) > 0 Then
             If sender.SelectedIndex = 1 Then
                 ' Index 1 takes back the normal colour, borrowed from cboALWCPY; any other choice
                 ' is shown in red.

@@ -52,13 +52,13 @@ Partial Friend Class frmObjAtr
         If atrConnection.UseExtendedText = True Then
             _txtText_0.MaxLength = 128
             _txtText_2.MaxLength = 128
-            If atrViewObj.SEQUELconnection.ClientRWLicenseType = ClientRWLicenseType.ClientRWPremium Then _txtText_4.MaxLength = 128
+            If atrViewObj.SEQUELconnection.ClientRWLicenseType = ClientRWLicenseType.Named Then _txtText_4.MaxLength = 128
             _txtText_5.MaxLength = 128
         End If
         ' WM-1022
-        If atrViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.ScriptObject Then
+        If atrViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.script Then
             tabAttributes.TabPages.Item("_tabSQL").Tag = False
-        ElseIf atrViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.DashboardObject Then
+        ElseIf atrViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.Dashboard Then
             tabAttributes.TabPages.Item("_tabSQL").Tag = False
         End If
 
@@ -69,7 +69,7 @@ Partial Friend Class frmObjAtr
         ' an explicit initialTab.
         intShowTabs = showtabs
 
-        If atrViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.ClientReportObject Then
+        If atrViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.ClientReport Then
             If intShowTabs >= 4 Then
                 ' WM-301
                 ' Replaced the "True" condition with the tab visibility based on 
@@ -120,7 +120,7 @@ Partial Friend Class frmObjAtr
             intShowTabs = intShowTabs - 1
         End If
 
-        If atrViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.ScriptObject Then
+        If atrViewObj.ObjectType = SEQUELobject.ObjectTypeEnum.script Then
             tabAttributes.TabPages.Item("_tabScript").Tag = True
             strInitialTab = "_tabScript"
         End If
@@ -317,7 +317,7 @@ Partial Friend Class frmObjAtr
         ' This decides the final Remarks tab state, whatever was set for it earlier. Remarks need
         ' the server version and are never shown for report, client file, script or dashboard
         ' objects.
-        If atrConnection.SEQUELVersion >= ("08.03.000206") And atrViewObj.ObjectType <> SEQUELobject.ObjectTypeEnum.ReportObject And atrViewObj.ObjectType <> SEQUELobject.ObjectTypeEnum.ClientFileObject And atrViewObj.ObjectType <> SEQUELobject.ObjectTypeEnum.ScriptObject And atrViewObj.ObjectType <> SEQUELobject.ObjectTypeEnum.DashboardObject Then
+        If atrConnection.SEQUELVersion >= ("08.03.000206") And atrViewObj.ObjectType <> SEQUELobject.ObjectTypeEnum.HostReport And atrViewObj.ObjectType <> SEQUELobject.ObjectTypeEnum.ClientReport And atrViewObj.ObjectType <> SEQUELobject.ObjectTypeEnum.script And atrViewObj.ObjectType <> SEQUELobject.ObjectTypeEnum.Dashboard Then
             tabAttributes.TabPages.Item("_tabRemarks").Tag = True
             loadRemarks()
         Else 'igxv-1347

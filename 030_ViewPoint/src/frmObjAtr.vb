@@ -63,6 +63,7 @@ Partial Friend Class frmObjAtr
 	Private CanMakeChanges As Boolean
 	Public showtabs As Short
 	Public isLoaded As Boolean
+	Private intObjectSpan As Short
 	
 	Private showUniqueUnionMsg As Boolean
 	

@@ -126,14 +126,14 @@ Partial Friend Class frmOptions
             .AllowAddNew = False
             .AllowDelete = False
             .AllowEdit = False
-            .ScrollBars = MidaVan.sgScrollBar.sgFull
+            .ScrollBars = MidaVan.sgScrollBar.sgScrollBarsBoth
             .UserDragging = MidaVan.sgUserRowColDrag.sgBoth '2 - MS is Full, SB is 1
             .DataMode = MidaVan.sgDataMode.sgStaticData
             .EqualColWidth = False
             .HeadingWordWrap = True
             .AutoResizeHeadings = True
             .ColumnClickSort = True
-            .SelectionMode = MidaVan.sgSelectionMode.sgFullRowMulti
+            .SelectionMode = MidaVan.sgSelectionMode.sgRowsHighlight
             .MultiSelect = MidaVan.sgMultiSelect.sgMultiExtended
             .UserHiding = MidaVan.sgUserRowColHide.sgUserHideNone
             .Rows.RemoveAll(True)  'Remove all previous data
@@ -149,25 +149,25 @@ Partial Friend Class frmOptions
                 .Add("Customer")
                 .Add("Sales")
                 With .Item("Year") 'Set the column formats and Width for all columns
-                    .DataType = MidaVan.sgDataType.sgTypeNumeric
+                    .DataType = MidaVan.sgDataType.sgDouble
 
-                    CType(.Style, MidaVan.IsgStyle).TextAlignment = MidaVan.sgAlignment.sgCenter
+                    CType(.Style, MidaVan.IsgStyle).TextAlignment = MidaVan.sgAlignment.sgCenterCenter
                     .Width = UpgradeSupport.TextWidth(Me, "YearXXX")
                 End With
                 With .Item("Qtr")
-                    .DataType = MidaVan.sgDataType.sgTypeNumeric
+                    .DataType = MidaVan.sgDataType.sgDouble
 
-                    CType(.Style, MidaVan.IsgStyle).TextAlignment = MidaVan.sgAlignment.sgCenter
+                    CType(.Style, MidaVan.IsgStyle).TextAlignment = MidaVan.sgAlignment.sgCenterCenter
                     .Width = UpgradeSupport.TextWidth(Me, "QtrXXX")
                 End With
                 With .Item("Customer")
-                    .DataType = MidaVan.sgDataType.sgTypeText
+                    .DataType = MidaVan.sgDataType.sgString
                     CType(.Style, MidaVan.IsgStyle).TextAlignment = MidaVan.sgAlignment.sgLeft
                     .Width = UpgradeSupport.TextWidth(Me, New String("X"c, 22))
                 End With
                 With .Item("Sales")
-                    .DataType = MidaVan.sgDataType.sgTypeCurrency
-                    CType(.Style, MidaVan.IsgStyle).TextAlignment = MidaVan.sgAlignment.sgCenter
+                    .DataType = MidaVan.sgDataType.sgCurrency
+                    CType(.Style, MidaVan.IsgStyle).TextAlignment = MidaVan.sgAlignment.sgCenterCenter
                     .Width = UpgradeSupport.TextWidth(Me, "SalesXXXXXXXX")
                 End With
             End With

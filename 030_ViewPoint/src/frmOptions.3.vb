@@ -29,7 +29,7 @@ Partial Friend Class frmOptions
 		If bSaveXML Then
 			'we want to save only a single layout to reg.xml for a given file
 			grdView.ColumnClickSort = False
-			sLayout = SharpGridXMLCleaner(grdView.GetLayoutString(MidaVan.sgLayoutFormat.sgLayoutXML), True, "Options_Save")
+			sLayout = SharpGridXMLCleaner(grdView.GetLayoutString(MidaVan.sgLayoutFormat.sgXML), True, "Options_Save")
 			sLayout = SharpGridPrintSettings("SET", grdView, sLayout)
 			WriteStringToFile(sLayout, GetAppDataPath & "\DftFormatLayout.xml")
 			grdView.ColumnClickSort = True
@@ -41,7 +41,7 @@ Partial Friend Class frmOptions
 				.AllowAddNew = False
 				.AllowDelete = False
 				.AllowEdit = False
-				.ScrollBars = MidaVan.sgScrollBar.sgScrollBoth
+				.ScrollBars = MidaVan.sgScrollBar.sgScrollBarsBoth
 				.UserDragging = MidaVan.sgUserRowColDrag.sgDragNone
 				.DataMode = MidaVan.sgDataMode.sgUnbound
 				.HeadingWordWrap = True
@@ -56,7 +56,7 @@ Partial Friend Class frmOptions
 				.HeadingColCount = 1
 				.SelectionMode = MidaVan.sgSelectionMode.sgSelectionCell
 				.MultiSelect = MidaVan.sgMultiSelect.sgMultiSelectNone
-				.UserHiding = MidaVan.sgUserRowColHide.sgHideNone
+				.UserHiding = MidaVan.sgUserRowColHide.sgUserHideNone
 				.EvenOddStyle = MidaVan.sgEvenOddStyle.sgEvenOddNone
 				If .Groups.Count > 0 Then .Groups.RemoveAll()
 				.FitLastColumn = False
@@ -255,7 +255,7 @@ localerr:
             TrimRecentListQty(sKey, 0)
         Next
         If frmExplorer.isLoaded Then
-            If ActiveConnections.Mode = SEQUELconnections.enum_mode.unc_mode Then
+            If ActiveConnections.Mode = SEQUELconnections.enum_mode.host Then
                 frmExplorer.lvwRecent.Items.Clear()
             Else
                 frmExplorer.lvwRecentRepo.Items.Clear()

@@ -70,7 +70,7 @@ Partial Friend Class frmOptions
 
         ' Same True to 1 conversion as above, applied to whether the active connection mode is
         ' repository mode.
-        Me.chkrepomode.CheckState = System.Math.Abs(CInt(ActiveConnections.Mode = SEQUELconnections.enum_mode.MODE_REPOSITORY))
+        Me.chkrepomode.CheckState = System.Math.Abs(CInt(ActiveConnections.Mode = SEQUELconnections.enum_mode.repository))
         Me.chkrepomode.Tag = Me.chkrepomode.CheckState
 
         Dim swsUrl As String = modRegistry.GetSwsUrl
@@ -279,7 +279,7 @@ Partial Friend Class frmOptions
         Me._Label1_6.Visible = False
         ' The product library picker appears only in repository mode, with an SWS auth token and a
         ' current repository.
-        If ActiveConnections.Mode = SEQUELconnections.enum_mode.MODE_REPOSITORY Then
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
             If getRepoModeProdLib() Then
                 Me.cboProdLib.Visible = True
                 Me.cboProdLib.Enabled = True

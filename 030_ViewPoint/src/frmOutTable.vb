@@ -632,14 +632,14 @@ OldError_Renamed:
 
 
         Select Case ReturnCode
-            Case SEQUEL.Data.RequestReturnCodes.seqOK
+            Case SEQUEL.Data.RequestReturnCodes.Normal
                 safeMsgBox(Mid(returnData, 22), MsgBoxStyle.Information Or MsgBoxStyle.OkOnly, My.Application.Info.Title, Nothing, Nothing, modCommon.Enum_msgType.StatusMsg)
             Case Else
                 ShowErrorMessage(returnData, tmpViewObj.ObjectSystem, Me, False)
         End Select
 
         'close the form
-        If ReturnCode = SEQUEL.Data.RequestReturnCodes.seqOK Or (InStr(22, returnData, "inserted", CompareMethod.Text)) Then
+        If ReturnCode = SEQUEL.Data.RequestReturnCodes.Normal Or (InStr(22, returnData, "inserted", CompareMethod.Text)) Then
             Call Close()
         End If
 
@@ -943,7 +943,7 @@ OldError_Renamed:
             ' With CancelError set, cancelling the dialog raises an error that jumps to the label,
             ' so the combo text is left as it was.
             .CancelError = True
-            .flags = SEQUEL.Data.SEQUELdialog.dlgFlags.dlgps400
+            .flags = SEQUEL.Data.SEQUELdialog.dlgFlags.dlgCenterDialog
             .CallingFormHwnd = Me.Handle.ToInt32()
             .objectMustExist = True
             .DialogTitle = "Select job description"
@@ -973,7 +973,7 @@ OldError_Renamed:
             On Error GoTo OldError_Renamed
 
             .CancelError = True
-            .flags = SEQUEL.Data.SEQUELdialog.dlgFlags.dlgps400
+            .flags = SEQUEL.Data.SEQUELdialog.dlgFlags.dlgCenterDialog
             .CallingFormHwnd = Me.Handle.ToInt32()
             .DialogTitle = "Select file"
             .objType = "*DBF"
@@ -985,7 +985,7 @@ OldError_Renamed:
             .NameLabel = "File:"
             ' Flags are combined with +, which matches Or only while each added flag is a distinct
             ' bit not already set.
-            .flags = .flags + SEQUEL.Data.SEQUELdialog.dlgFlags.dlgftfile + SEQUEL.Data.SEQUELdialog.dlgFlags.dlgftlib
+            .flags = .flags + SEQUEL.Data.SEQUELdialog.dlgFlags.dlgShowPhysicalFilesOnly + SEQUEL.Data.SEQUELdialog.dlgFlags.dlgShowDataFilesOnly
             .ShowOpen(0)
             Me.cboVlib.Text = .objLibrary
             Me.cboFileName.Text = .objName

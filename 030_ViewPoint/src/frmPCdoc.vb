@@ -89,7 +89,7 @@ Friend Class frmPCdoc
                 cboPCFmt.Items.Clear()
                 ' AS400query objects remember their last format under a separate key. This choice
                 ' must match cmdSave_Click.
-                If tmpViewObj.ObjectReturnType <> SEQUELobject.ObjectTypeEnum.AS400query Then
+                If tmpViewObj.ObjectReturnType <> SEQUELobject.ObjectTypeEnum.HostReport Then
                     lastSaveKey = "SaveAsType"
                 Else
                     lastSaveKey = "SaveAsTypeRptAS400"
@@ -142,7 +142,7 @@ Friend Class frmPCdoc
                     Case Else
                         Select Case ActiveConnections.Mode
                             ' In library mode the name is cut to its first 8 characters.
-                            Case SEQUELconnections.enum_mode.library : tmpName = Microsoft.VisualBasic.Left(tmpViewObj.ObjectName, 8)
+                            Case SEQUELconnections.enum_mode.host : tmpName = Microsoft.VisualBasic.Left(tmpViewObj.ObjectName, 8)
                             Case SEQUELconnections.enum_mode.Repository : tmpName = CStr(tmpViewObj.RepositoryFileNameNoExt)
                         End Select
                 End Select
@@ -260,7 +260,7 @@ Friend Class frmPCdoc
             arrayOfDesc = CType(tmpViewObj.GetPCFormatDesc.Clone, String())
             ' The format is stored by its name, not the description shown in the combo.
             tmpViewObj.ASoutFileTypeStr = arrayOfNames(cboPCFmt.SelectedIndex)
-            tmpViewObj.ObjectAction = SEQUELobject.ObjectActionEnum.PCsel
+            tmpViewObj.ObjectAction = SEQUELobject.ObjectActionEnum.ASOutDoc
             tmpViewObj.ASoutReplaceRecords = True
 
             ' Recorded before Run, so it is kept even if the run fails.
@@ -271,7 +271,7 @@ Friend Class frmPCdoc
             On Error Resume Next
             tmpViewObj.Run(0, False)
 
-            If tmpViewObj.ObjectReturnType <> SEQUELobject.ObjectTypeEnum.AS400query Then
+            If tmpViewObj.ObjectReturnType <> SEQUELobject.ObjectTypeEnum.HostReport Then
                 lastKeyType = "SaveAsType"
             Else
                 lastKeyType = "SaveAsTypeRptAS400"
@@ -295,7 +295,7 @@ ErrorPtr:
     Private Sub tmpViewObj_RequestComplete(ByRef ReturnCode As RequestReturnCodes, ByRef returnData As String, ByRef EventTarget As Integer) Handles tmpViewObj.RequestComplete
         Select Case ReturnCode
 
-            Case RequestReturnCodes.TaskIsComplete
+            Case RequestReturnCodes.Normal
 
                 CursorResetAll()
                 ' The first 21 characters of returnData are dropped; only the rest is shown.
@@ -435,7 +435,7 @@ ErrorPtr:
             ' CancelError makes Cancel raise an error, which skips the update of cboJobD.
             On Error GoTo ErrHand
             .CancelError = True
-            .flags = SEQUELdialog.dlgFlags.ALLOWMULTISELECT Or SEQUELdialog.dlgFlags.RETURNASNAMES
+            .flags = SEQUELdialog.dlgFlags.dlgCenterDialog
             .CallingFormHwnd = Me.Handle.ToInt32
             .objectMustExist = True
             .DialogTitle = "Select job description"
@@ -470,7 +470,7 @@ ErrHand:
 
             .HelpContextID = CInt(HelpProvider1.GetHelpKeyword(Me))
             .CancelError = True
-            .flags = SEQUELdialogIFS.IFSdlgFlags.BROWSE
+            .flags = SEQUELdialogIFS.IFSdlgFlags.IFSdlgCenterDialog
             .CallingFormHwnd = CInt(Me.Handle)
 
 

@@ -65,7 +65,7 @@ Friend Class frmPCsave
         Try
 
             Select Case ReturnCode
-                Case SEQUEL.Data.RequestReturnCodes.success, SEQUEL.Data.RequestReturnCodes.receivedByReporting, SEQUEL.Data.RequestReturnCodes.receivedByTrigger
+                Case SEQUEL.Data.RequestReturnCodes.Normal, SEQUEL.Data.RequestReturnCodes.MaxRecordsReached, SEQUEL.Data.RequestReturnCodes.EndOfFile
                     ' Whole seconds elapsed since loadForm stored the start time.
                     tmpObject.ObjectRunTime_Finish = CInt(Microsoft.VisualBasic.Timer - objectStartTime)
                     Dim msg As String = String.Format("{0} results written to {1}{2}", Trim(tmpObject.ObjectName), vbNewLine, tmpObject.PCFileName)
@@ -81,7 +81,7 @@ Friend Class frmPCsave
                     Call DebugPrint(msg)
                     Call safeMsgBox(msg, MsgBoxStyle.Information, My.Application.Info.Title, Nothing, Nothing, Enum_msgType.StatusMsg)
 
-                Case SEQUEL.Data.RequestReturnCodes.MissingRecords
+                Case SEQUEL.Data.RequestReturnCodes.NoRecordsAvailable
                     ExitCode = ExitCodeEnum.NoRecords
                     Call safeMsgBox("No Records Available...", MsgBoxStyle.OkOnly, "", Nothing, Nothing, Enum_msgType.WarningMsg)
 
@@ -125,7 +125,7 @@ Friend Class frmPCsave
     Private Function GetNumberOfRecords() As String
         Dim msg As String = ""
         ' Reads the newest 10 job log entries first, so the most recent transfer line wins.
-        For Each item As String In Me.tmpObject.SEQUELconnection.GetJobLog("0", SEQUELconnection.JobLogSequence.Descending, 10)
+        For Each item As String In Me.tmpObject.SEQUELconnection.GetJobLog("0", SEQUELconnection.JobLogSequence.Backward, 10)
             If item.Contains("records transferred") Then
                 ' Drops the first 11 characters and keeps the leading digits. Returns an empty
                 ' string when no digits follow, so the caller leaves out the record count line.

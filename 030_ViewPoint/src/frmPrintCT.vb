@@ -123,7 +123,7 @@ Partial Public Class frmPrintCT
         'writes all information necessary to create the view in the galrinor file
         modViewPoint.WritePrivateProfileString("Data" & tmpNum, "View", Me.ascobject.ObjectSystem & "/" & Me.ascobject.ObjectLibrary & "/" & Me.ascobject.ObjectName, strFile)
 
-        If modDesignCommon.ActiveConnections.Mode = SEQUELconnections.enum_mode.enmRepository Then
+        If modDesignCommon.ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
             modViewPoint.WritePrivateProfileString("Data" & tmpNum, "RepositoryFile", CStr(Me.ascobject.RepositoryFileGalrinor), strFile)
         End If
 
@@ -257,7 +257,7 @@ Partial Public Class frmPrintCT
             modViewPoint.WritePrivateProfileString(galrinorGraphName, "UseSavedTitle", tmpLoc, strFile)
 
             'write labels with legends
-            If tmpG.PieLabelWithLegend And tmpG.Graph1.GraphType = GraphsLib.GraphTypeConstants.PIE_GRAPH Then
+            If tmpG.PieLabelWithLegend And tmpG.Graph1.GraphType = GraphsLib.GraphTypeConstants.gphPie3D Then
                 tmpLoc = "Y"
                 modViewPoint.WritePrivateProfileString(galrinorGraphName, "PieLabelWithLegend", tmpLoc, strFile)
             End If
@@ -695,6 +695,38 @@ err_GraphFileLoadNew:
         End With
     End Sub
 
+    ''' <summary>
+    ''' Loads the client table data to the PC as a dBase file (RequestComplete ends the wait, and
+    ''' makes an empty file when no records came), then the cube layout over it through LayoutLoad,
+    ''' which also pops the WherePush made here. A failure is shown, sets mbLoadPrintCTFailed and
+    ''' closes the form. The callers pass no file name; the data always goes to TableDataFile.
+    ''' </summary>
+    Private Sub PCTableLoad(ByVal sFileName As String)
+        mbLoadPrintCTFailed = False
+        WherePush("frmPrintCT_PCTableLoad")
+        Try
+            With ascobject
+                SetWhat("load CT data for object " & .ObjectID & " to " & .TableDataFile)
+                bLoadingClientData = True
+                .LoadClientTabledata(1)
+                Do
+                    modCommon.Sleep(1)
+                    Application.DoEvents()
+                Loop While bLoadingClientData
+                If CInt(FileLen(.TableDataFile)) = 0 Then
+                    Err.Raise(1001, , "No view data was returned from the System i.")
+                End If
+            End With
+            LayoutLoad()
+        Catch ex As Exception
+            modViewPoint.CursorReset(True)
+            DisplayErrMsg(0, ex.Message, ERR_TITLE, True, ascobject.ObjectSystem)
+            WherePop()
+            mbLoadPrintCTFailed = True
+            Me.Close()
+        End Try
+    End Sub
+
     '{------------------------------------------------------------------}
     '{ Procedure: PCTableDisplay                                        }
     '{                                                                  }
@@ -825,7 +857,7 @@ ViewerErr:
 
         With ascobject
             'If email is set "open..." then display the results of the query in a report after closing the report
-            If .ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.EmailObject Then
+            If .ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ASEmail Then
                 sTo = .EmailAddress
                 If sTo = vbNullString Then
                     ' Quotes in every part become apostrophes and spaces are removed from the
@@ -1328,9 +1360,9 @@ err_Init:
         modViewPoint.CursorReset(False)
 
         Select Case ReturnCode
-            Case RequestReturnCodes.GoodOpen
+            Case RequestReturnCodes.Normal
                 OpenDataPathID = ReturnData
-            Case RequestReturnCodes.NeedTableCreated
+            Case RequestReturnCodes.NoRecordsAvailable
                 m_helper.CreateDBF(ascobject)
             Case Else
                 ' A 10-character ReturnData is treated as a message code and looked up from its
@@ -1510,7 +1542,7 @@ err_Init:
         Do While Me.inDashboard
             ' Clicking X on a dashboard member closes the whole dashboard, unless the dashboard is
             ' in design mode.
-            If UnloadMode = vbFormControlMenu Then
+            If UnloadMode = CloseReason.UserClosing Then
                 If tmpDashboard.inDesignMode Then
                     Exit Do
                 Else

@@ -19,8 +19,8 @@ Friend Class frmReport
         txtCopies.Text = tmpViewObj.ASoutRptCopies
         ' Abs maps the stored flag onto CheckState: a True of -1 becomes 1 (Checked) and 0 stays
         ' Unchecked.
-        chkHold.CheckState = Abs(tmpViewObj.ASoutRptHoldOnOutQueue)
-        chkSave.CheckState = Abs(tmpViewObj.ASoutRptSaveAfterPrint)
+        chkHold.CheckState = Abs(CInt(tmpViewObj.ASoutRptHoldOnOutQueue))
+        chkSave.CheckState = Abs(CInt(tmpViewObj.ASoutRptSaveAfterPrint))
 
     End Sub
 	
@@ -204,7 +204,7 @@ Friend Class frmReport
             ' this fixed-width, zero-padded form.
             btnSchedule.Enabled = tmpConnection.SEQUELVersion > "08.03.000232"
             ' A VB True is -1, so Abs turns it into 1, which is CheckState.Checked.
-            chkSchedule.CheckState = Abs(tmpViewObj.SchedDate <> "*CURRENT")
+            chkSchedule.CheckState = Abs(CInt(tmpViewObj.SchedDate <> "*CURRENT"))
 
             If chkSchedule.CheckState = 1 Then
 
@@ -305,7 +305,7 @@ Friend Class frmReport
 
         Select Case ReturnCode
 
-            Case RequestReturnCodes.SQL_SUCCESS
+            Case RequestReturnCodes.Normal
 
                 Call Me.Close()
 

@@ -334,11 +334,11 @@ Friend Class frmSchedule
                     End If
                     .Schedtime = CStr(TimeValue(CStr(DTPickTime1.Value)))
                     If _optFrequency_0.Checked Then
-                        .SchedFreq = SEQUEL.Data.SEQUELobject.ScheduleFrequency.OneTime
+                        .SchedFreq = SEQUEL.Data.SEQUELobject.ScheduleFrequency.schonce
                     ElseIf optFrequency(1).Checked Then
-                        .SchedFreq = SEQUEL.Data.SEQUELobject.ScheduleFrequency.Weekly
+                        .SchedFreq = SEQUEL.Data.SEQUELobject.ScheduleFrequency.schweekly
                     Else
-                        .SchedFreq = SEQUEL.Data.SEQUELobject.ScheduleFrequency.Monthly
+                        .SchedFreq = SEQUEL.Data.SEQUELobject.ScheduleFrequency.schmonthly
                     End If
                     .SchedRetain = chkRetain.CheckState = CheckState.Checked
                     For index = 0 To 5
@@ -497,9 +497,9 @@ Friend Class frmSchedule
             ' Populate the form elements
             With tmpViewObject
                 Select Case .SchedFreq
-                    Case SEQUEL.Data.SEQUELobject.ScheduleFrequency.OneTime : _optFrequency_0.Checked = True
-                    Case SEQUEL.Data.SEQUELobject.ScheduleFrequency.Weekly : _optFrequency_1.Checked = True
-                    Case SEQUEL.Data.SEQUELobject.ScheduleFrequency.Monthly : _optFrequency_2.Checked = True
+                    Case SEQUEL.Data.SEQUELobject.ScheduleFrequency.schonce : _optFrequency_0.Checked = True
+                    Case SEQUEL.Data.SEQUELobject.ScheduleFrequency.schweekly : _optFrequency_1.Checked = True
+                    Case SEQUEL.Data.SEQUELobject.ScheduleFrequency.schmonthly : _optFrequency_2.Checked = True
                 End Select
                 ' In VB, CInt(True) is -1, so Math.Abs maps True to 1 (CheckState.Checked) and
                 ' False to 0 (CheckState.Unchecked).

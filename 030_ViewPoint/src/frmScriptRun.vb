@@ -66,7 +66,7 @@ Friend Class frmScriptRun
                 Me.Hide()
                 CursorWait()
                 tmpObject.ASoutJobDescription = cboJobD.Text
-                tmpObject.ObjectAction = SEQUELobject.ObjectActionEnum.RUNSCRIPT
+                tmpObject.ObjectAction = SEQUELobject.ObjectActionEnum.ASScript
                 tmpObject.Run(0, False)
             End If
         Catch ex As Exception
@@ -169,7 +169,7 @@ Friend Class frmScriptRun
             .HelpContextID = CInt(HelpProvider1.GetHelpKeyword(Me))
             On Error GoTo err_cmdBrowse_1
             .CancelError = True
-            .flags = SEQUELdialog.dlgFlags.sqlOFNSearchJobD
+            .flags = SEQUELdialog.dlgFlags.dlgCenterDialog
             .CallingFormHwnd = Me.Handle.ToInt32
             .objectMustExist = True
             .DialogTitle = "Select job description"
@@ -324,7 +324,7 @@ err_cmdBrowse_1:
         CursorReset(True)
 
         Select Case ReturnCode
-            Case SEQUEL.Data.RequestReturnCodes.RUNPASSRC
+            Case SEQUEL.Data.RequestReturnCodes.ScriptStep
                 ScriptCmd = Strings.Left(returnData, 7)
                 Select Case ScriptCmd
                     Case "RUNSCRI" ' Script was run
@@ -363,7 +363,7 @@ err_cmdBrowse_1:
                     Case Else
                         Exit Sub
                 End Select
-            Case SEQUEL.Data.RequestReturnCodes.SUCCESS
+            Case SEQUEL.Data.RequestReturnCodes.Normal
                 If Not IsViewSQLcmdRunning Then
                     If startupFormLoaded Then frmStart.Close()
                 End If
@@ -372,7 +372,7 @@ err_cmdBrowse_1:
                     tmpDashboard.scriptCompleted(tmpObject.ScriptName)
                 End If
                 Me.Close()
-            Case SEQUEL.Data.RequestReturnCodes.RUNSEQUELSCRIPT
+            Case SEQUEL.Data.RequestReturnCodes.EndOfList
                 If Not IsViewSQLcmdRunning Then
                     showCompletionMsg()
 

@@ -756,7 +756,7 @@ ErrorHandler:
             .HelpContextID = CInt(HelpProvider1.GetHelpKeyword(Me))
             On Error GoTo ErrorHandler
             .CancelError = True
-            .flags = SEQUEL.Data.SEQUELdialog.dlgFlags.dlgOFN_HIDEREADONLY
+            .flags = SEQUEL.Data.SEQUELdialog.dlgFlags.dlgCenterDialog
             .CallingFormHwnd = Me.Handle.ToInt32
             .DialogTitle = "Select file"
             .objType = "*DBF"
@@ -767,9 +767,9 @@ ErrorHandler:
             .objMember = txtMemberName.Text
             .objFormat = VBNullString
             .NameLabel = "File:"
-            .flags = .flags Or SEQUEL.Data.SEQUELdialog.dlgFlags.dlgCBO_NAME2
-            .flags = .flags Or SEQUEL.Data.SEQUELdialog.dlgFlags.dlgTXT_MEMBER
-            .flags = .flags Or SEQUEL.Data.SEQUELdialog.dlgFlags.dlgTXT_LIBRARY
+            .flags = .flags Or SEQUEL.Data.SEQUELdialog.dlgFlags.dlgShowPhysicalFilesOnly
+            .flags = .flags Or SEQUEL.Data.SEQUELdialog.dlgFlags.dlgShowMember
+            .flags = .flags Or SEQUEL.Data.SEQUELdialog.dlgFlags.dlgShowDataFilesOnly
             .ShowOpen(0)
             txtLibraryName.Text = .objLibrary
             cboASFile.Text = .objName
@@ -833,7 +833,7 @@ ErrorHandler:
                 ' Forms, dashboards, scripts and tabbed objects keep the view option. PC print, PC
                 ' file and e-mail stay enabled only for dashboards and scripts; all other options
                 ' are disabled.
-                If tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Form Or tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.dashboard Or tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Script Or tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Tabbed Then 'form
+                If tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Dashboard Or tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.dashboard Or tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Script Or tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.script Then 'form
                     optSwitch(SWITCH_V_VIEW).Checked = True
                     For i = 1 To 6
                         Select Case i
@@ -902,7 +902,7 @@ ErrorHandler:
 
             ' Only cube objects change formats. The PC target gets rich text and text only; the
             ' host target gets the full list back from the arr400 copies.
-            If tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Cube Then 'cube
+            If tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientTable Then 'cube
                 cboPCFileType.Items.Clear()
                 If Index = 0 Then
                     ReDim arrFormatName(1)

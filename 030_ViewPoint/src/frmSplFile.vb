@@ -932,17 +932,17 @@ ErrorHandler:
            
             Select Case ReturnCode
                 'Everything went OK ... 
-                Case SEQUEL.Data.RequestReturnCodes.Complete
+                Case SEQUEL.Data.RequestReturnCodes.Normal
                     SpoolFile = ReturnData
                     DisplaySpoolFile("", False, enumSpoolType.sqlReport)
 
                     'We didn't produce any data
-                Case SEQUEL.Data.RequestReturnCodes.NoRecordsReturned
+                Case SEQUEL.Data.RequestReturnCodes.NoRecordsAvailable
                     ShowProcessing(False, 0, 0)
                     ExitCode = ExitCodeEnum.NoRecords
                     safeMsgBox("No records returned", MsgBoxStyle.OkOnly, "", Nothing, Nothing, modCommon.Enum_msgType.WarningMsg)
 
-                Case SEQUEL.Data.RequestReturnCodes.Failure
+                Case SEQUEL.Data.RequestReturnCodes.UnIdentified
                     ShowProcessing(False, 0, 0)
                     ShowErrorMessage(ReturnData, tmpViewObj.ObjectSystem, Me, False)
                     Close()
@@ -1010,13 +1010,13 @@ ErrorHandler:
 		
 		tmpfrm.mbExplorerAttributes = False
         Select Case tmpViewObj.ObjectType
-            Case SEQUELobject.ObjectTypeEnum.SpoolFile
+            Case SEQUELobject.ObjectTypeEnum.HostReport
                 tmpfrm.showtabs = 4
-            Case SEQUELobject.ObjectTypeEnum.SQLReport
+            Case SEQUELobject.ObjectTypeEnum.ClientReport
                 tmpfrm.showtabs = 4
-            Case SEQUELobject.ObjectTypeEnum.SequelFile, CType(7, SEQUELobject.ObjectTypeEnum)
+            Case SEQUELobject.ObjectTypeEnum.Table, CType(7, SEQUELobject.ObjectTypeEnum)
                 tmpfrm.showtabs = 2
-            Case SEQUELobject.ObjectTypeEnum.ViewPointDefinition
+            Case SEQUELobject.ObjectTypeEnum.Unknown
                 tmpfrm.showtabs = 0
             Case Else
                 tmpfrm.showtabs = 1
@@ -1571,6 +1571,30 @@ Err_Renamed:
 Err_Renamed:
         Me.BringToFront()
 
+    End Sub
+
+    ''' <summary>
+    ''' Page setup of the spool viewer: the dialog shows the preview's orientation and margins
+    ''' (twips on the control, hundredths of an inch in the dialog). OK keeps them as this window's
+    ''' margins, fits the font to the page again and rebuilds the preview.
+    ''' </summary>
+    Private Sub PageSetup()
+        If Not PrinterIsInstalled(True) Then Exit Sub
+        Using dlg As New PageSetupDialog
+            dlg.PageSettings = New Printing.PageSettings
+            dlg.PageSettings.Landscape = (vspSpool.Orientation = VSPrinter8Lib.OrientationSettings.orLandscape)
+            dlg.PageSettings.Margins = New Printing.Margins(CInt(vspSpool.MarginLeft / 14.4), CInt(vspSpool.MarginRight / 14.4), CInt(vspSpool.MarginTop / 14.4), CInt(vspSpool.MarginBottom / 14.4))
+            If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            With dlg.PageSettings
+                vspSpool.Orientation = If(.Landscape, VSPrinter8Lib.OrientationSettings.orLandscape, VSPrinter8Lib.OrientationSettings.orPortrait)
+                galrinorMargL = CSng(.Margins.Left * 14.4)
+                galrinorMargR = CSng(.Margins.Right * 14.4)
+                galrinorMargT = CSng(.Margins.Top * 14.4)
+                galrinorMargB = CSng(.Margins.Bottom * 14.4)
+            End With
+        End Using
+        SetupPreviewControl(False)
+        LoadPreview()
     End Sub
 
     ''' <summary>

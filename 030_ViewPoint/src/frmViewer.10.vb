@@ -221,7 +221,7 @@ Partial Public Class frmViewer
               With grdRow.CellAt(k - 1, 1)
                 .Style.ForeColor = UpgradeSupport.ColorToUInt(Color.Blue)
                 .Style.Font.Underline = True
-                .Style.MousePointer = sgMousePointer.sgLink
+                .Style.MousePointer = sgMousePointer.sgMousePointerHandPoint
               End With
             End If
           Next k

@@ -59,19 +59,19 @@ Partial Public Class frmViewer
 
         ' Runs after the QTEMP check, so Save stays hidden for designer or filter objects even
         ' when that check showed it.
-        If mbFromDesign = True Or tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.otFilter Then
+        If mbFromDesign = True Or tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table Then
             miSave.Visible = False
         End If
 
         If mbFromDesign = False Then
             'From run option, can't format
             miFormat.Visible = False
-        ElseIf tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.otTable And (tmpViewObj.RunUsingSQL Or tmpViewObj.ViewReadOnly) Then
+        ElseIf tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table And (tmpViewObj.RunUsingSQL Or tmpViewObj.ViewReadOnly) Then
             miFormat.Visible = True
             miLayout.Enabled = False
         Else
             miFormat.Visible = True
-            If tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.otFilter And tmpViewObj.TableReadOnly Then
+            If tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table And tmpViewObj.TableReadOnly Then
                 miLayout.Enabled = False
             Else
                 miLayout.Enabled = True
@@ -105,7 +105,7 @@ Partial Public Class frmViewer
             .HeadingColCount = 1
             .SelectionMode = MidaVan.sgSelectionMode.sgRowsHighlight
             .MultiSelect = MidaVan.sgMultiSelect.sgMultiSelectNone
-            .UserHiding = MidaVan.sgUserRowColHide.sgNoUserHiding
+            .UserHiding = MidaVan.sgUserRowColHide.sgUserHideNone
         End With
 
         With grdRow
@@ -137,7 +137,7 @@ Partial Public Class frmViewer
                 showRegroupOption = True
             Else
                 'check to see if the wdata from SQL clause even has the array
-                Dim sql As String = tmpViewObj.SQLclause(SQLClauseType.sqlWDATAK)
+                Dim sql As String = tmpViewObj.SQLclause(SQLClauseType.clselect)
                 'VDB will not handle regroup, Do not allow when WDATA is SQL clause
                 If sql.Contains(" WDATA(") Then
                     showRegroupOption = False
@@ -149,7 +149,7 @@ Partial Public Class frmViewer
             showRegroupOption = False
         End If
 
-        If tmpViewObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.otTable Then
+        If tmpViewObj.ObjectReturnType = SEQUELobject.ObjectTypeEnum.Table Then
             miSubtotals.Visible = True
             tsbSubtotals.Visible = True
         End If
@@ -199,7 +199,7 @@ Partial Public Class frmViewer
 
         If Not tmpViewObj Is Nothing Then
             'Cancel any processing
-            tmpViewObj.ObjectAction = SEQUELobject.ObjectActionEnum.CancelProcess
+            tmpViewObj.ObjectAction = SEQUELobject.ObjectActionEnum.CloseODP
             tmpViewObj.Run(0, False)      'Cancel run
 
         End If
@@ -366,11 +366,11 @@ Partial Public Class frmViewer
         DebugPrint("frmViewer_InnerRequestComplete, ReturnCode=" & CInt(ReturnCode))
         Try
             Select Case ReturnCode
-                Case RequestReturnCodes.NoRecords ' No records returned
+                Case RequestReturnCodes.NoRecordsAvailable ' No records returned
                     loadNoRecords = True
                 ' A declined reprompt also arrives here, with Reprompt passing "Cancelled Prompt"
                 ' as ReturnData.
-                Case RequestReturnCodes.OpenData, RequestReturnCodes.CancelPrompt ' Data open returned
+                Case RequestReturnCodes.Normal, RequestReturnCodes.MissingVariableValue ' Data open returned
                     DebugPrint(String.Format("frmViewer - tmpViewObj_RequestComplete ReturnData = {0}", ReturnData))
                     OpenDataPathID = ReturnData
 
@@ -544,7 +544,7 @@ Partial Public Class frmViewer
         Else
             ' Declining the prompt completes the request as CancelPrompt, which
             ' InnerRequestComplete handles in the OpenData branch.
-            tmpViewObj.RaiseRequestCompleteEvent(New Object() {RequestReturnCodes.CancelPrompt, "Cancelled Prompt", 0})
+            tmpViewObj.RaiseRequestCompleteEvent(New Object() {RequestReturnCodes.MissingVariableValue, "Cancelled Prompt", 0})
         End If
 
     End Sub

@@ -251,7 +251,7 @@ Partial Public Class frmViewer    'Form implements IFrmViewer so contains need t
 #Region "Double Click"
     Private Sub grdView_DblClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdView.DblClick
         With grdView
-            If mlCurRow > 0 And .Rows.At(mlCurRow).Type = MidaVan.sgRowType.sgDataRow Then
+            If mlCurRow > 0 And .Rows.At(mlCurRow).Type = MidaVan.sgRowType.sgRowData Then
                 SetViewMode("S")
             End If
         End With
@@ -346,7 +346,7 @@ Partial Public Class frmViewer    'Form implements IFrmViewer so contains need t
         End With
 
         'Right Click Popup Menus
-        If e.button = 2 And grdView.Rows.At(mlCurRow).Type = MidaVan.sgRowType.sgDataRow Then
+        If e.button = 2 And grdView.Rows.At(mlCurRow).Type = MidaVan.sgRowType.sgRowData Then
 
             'Show popupColumn if a column Headings is right-clicked
             grdView.Row = mlCurRow
@@ -382,7 +382,7 @@ L1:
             'v3211a checks nullity
             If .CurrentCell Is Nothing Then Exit Sub
 
-            If mlCurRow > 0 And .Rows.At(mlCurRow).Type = MidaVan.sgRowType.sgDataRow Then
+            If mlCurRow > 0 And .Rows.At(mlCurRow).Type = MidaVan.sgRowType.sgRowData Then
                 Dim retcode As Integer
                 Dim oCurCell As MidaVan.SGCell = grdView.CurrentCell
                 If CBool(oCurCell.Style.MousePointer.Equals(MidaVan.sgMousePointer.sgMousePointerHandPoint)) = True And oCurCell.Style.Font.Underline Then

@@ -104,7 +104,7 @@ Partial Public Class frmViewer
                 sDesc = ""
                 'SWS repository support
 
-                If tmpViewObj.SEQUELconnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.Gupta Then
+                If tmpViewObj.SEQUELconnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.repository Then
                     sDesc = sDesc & tmpViewObj.RepositoryFilePath + "/" + tmpViewObj.RepositoryFileName + ":"
                     ' The repository path is replaced, ignoring case, with "*REPOSITORY".
                     sDesc = Replace(sDesc, tmpViewObj.SEQUELconnection.SwsRepository.path, "*REPOSITORY", compare:=CompareMethod.Text)
@@ -270,7 +270,7 @@ Partial Public Class frmViewer
                 If grdView.Columns(colindex).Width > 0 And grdView.Columns(colindex).Hidden = False Then
                     oCol = tmpViewObj.SEQUELcolumns(colindex)
                     Select Case oCol.ColumnType
-                        Case SEQUELcolumn.ColumnDataTypes.SEQUELcharacter, SEQUELcolumn.ColumnDataTypes.SEQUELdate, SEQUELcolumn.ColumnDataTypes.SEQUELtime, SEQUELcolumn.ColumnDataTypes.TimeStamp
+                        Case SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY, SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT, SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED
                             dataColumn = True
                             If oCol.ColumnDataPrecision > MaxDec Then
                                 MaxDec = oCol.ColumnDataPrecision
@@ -577,20 +577,20 @@ GetFile:
                 RowIndex = RowIndex + 1
                 ColumnIndex = 0
 
-                If grd.Rows.At(row).Type = MidaVan.sgRowType.sgRTNormal Then
+                If grd.Rows.At(row).Type = MidaVan.sgRowType.sgRowData Then
                     For col = Range.ColStart + 1 To Range.ColEnd + 1
                         ColumnIndex = ColumnIndex + 1
                         ' Hidden and zero-width columns still use up a ColumnIndex slot, and that
                         ' slot stays Nothing.
                         If grd.Columns.At(col).Width > 0 And grd.Columns.At(col).Hidden = False Then
                             Select Case tmpViewObj.SEQUELcolumns(col).ColumnType
-                                Case SEQUELcolumn.ColumnDataTypes.SEQUELcharacter, SEQUELcolumn.ColumnDataTypes.SEQUELdate, SEQUELcolumn.ColumnDataTypes.SEQUELtime, SEQUELcolumn.ColumnDataTypes.TimeStamp
+                                Case SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY, SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT, SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED, SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED
                                     bTimeOnly = False
                                     ' Example: "$1,234.50 CR" becomes "1,234.50 -" before
                                     ' unformatNumericVal. An empty cell is charted as "0".
-                                    UseThisDecimal = ReplaceNoCase(grd.CellAt(row, col).Text, LocalCurrencySign, "") & ""
-                                    UseThisDecimal = ReplaceNoCase(UseThisDecimal, "DR", "") & ""
-                                    UseThisDecimal = ReplaceNoCase(UseThisDecimal, "CR", "-") & ""
+                                    UseThisDecimal = Replace(grd.CellAt(row, col).Text, LocalCurrencySign, "", , , CompareMethod.Text) & ""
+                                    UseThisDecimal = Replace(UseThisDecimal, "DR", "", , , CompareMethod.Text) & ""
+                                    UseThisDecimal = Replace(UseThisDecimal, "CR", "-", , , CompareMethod.Text) & ""
                                     If UseThisDecimal.Length = 0 Then
                                         bTimeOnly = True
                                         UseThisDecimal = "0"

@@ -113,7 +113,7 @@ Partial Public Class frmViewer
         'and then open the chart with the saved starting record
         grdView.Selection.Ranges.RemoveAll()
         'Select the saved range - don't enumerate the records
-        grdView.Selection.Ranges.Add(MidaVan.sgRangeType.sgRngNormal, colStart, firstRow, CInt(numRows), rowStart)
+        grdView.Selection.Ranges.Add(MidaVan.sgRangeType.sgCellRange, colStart, firstRow, CInt(numRows), rowStart)
 
         'now convert the end column to the number of columns
         'used later to create the graph
@@ -131,7 +131,7 @@ Partial Public Class frmViewer
         With thisChart.Graph1
             .GraphName = chartkey
             .GraphFile = templateFile
-            .DrawMode = GraphsLib.DrawModeConstants.gphDrawNormal
+            .DrawMode = GraphsLib.DrawModeConstants.gphDraw
             .RandomData = GraphsLib.RandomDataConstants.gphOff
         End With
         TmpStr = Space(2)

@@ -10,6 +10,10 @@ Partial Public Class frmViewer
     Implements IFrmViewer
     Implements IGraphDataSource
 
+    ' The grid's footer text sources: none, or the footer formula.
+    Private Const idxGroupFooterBlank As Integer = 0
+    Private Const idxGroupFooterFormula As Integer = 1
+
     '*****************************************************************
     'Purpose : Calculate the optimal size for the form.
     '
@@ -35,13 +39,13 @@ Partial Public Class frmViewer
         tmpCol = grdView.Columns.At(iCol)
         If bApply Then
             If msColAttr(iCol, 0) = "CAR" Then
-                tmpCol.Style.TextAlignment = sgAlignRight
+                tmpCol.Style.TextAlignment = sgAlignment.sgRight
             End If
 
             If msColAttr(iCol, 1) = "HYPER" Then
                 tmpCol.Style.ForeColor = UpgradeSupport.ColorToUInt(Color.Blue)
                 tmpCol.Style.Font.Underline = True
-                tmpCol.Style.MousePointer = sgMousePointerQuestion
+                tmpCol.Style.MousePointer = sgMousePointer.sgMousePointerQuestion
             End If
 
             If msColAttr(iCol, 2) = "WRAP" Then
@@ -85,7 +89,7 @@ Partial Public Class frmViewer
                         .Groups.Item(iGrp).FooterTextSource = idxGroupFooterFormula
                         .Groups.Item(iGrp).FooterVisible = True
                     Next
-                    .RefreshGroups(SGEXPAND_ALL)
+                    .RefreshGroups(sgExpand.sgExpandOpen)
 
                 End If
             Else
@@ -96,14 +100,14 @@ Partial Public Class frmViewer
                         .Groups.Item(iGrp).FooterTextSource = idxGroupFooterBlank
                         .Groups.Item(iGrp).FooterVisible = False
                     Next
-                    .RefreshGroups(SGEXPAND_ALL)
+                    .RefreshGroups(sgExpand.sgExpandOpen)
                 End If
             End If
 
             ' After the refresh, group rows are made at least as tall as row 0.
             If .Groups.Count > 0 Then
                 For rwCnt = 1 To .RowCount - 1
-                    If .Rows(rwCnt).Type = sgGroupRow Then
+                    If .Rows(rwCnt).Type = sgRowType.sgGroupRow Then
                         If .Rows(rwCnt).Height < .Rows(0).Height Then
                             .Rows(rwCnt).Height = .Rows(0).Height
                         End If
@@ -375,7 +379,7 @@ Partial Public Class frmViewer
                     For iRow = startRow To endRow
                         ' Group rows and other non-data rows are skipped, so totals are not
                         ' copied.
-                        If grdView.Rows.At(iRow).Type = sgDataRow Then
+                        If grdView.Rows.At(iRow).Type = sgRowType.sgRowData Then
                             sOutStr = sOutStr & vbCrLf
                             sTextLine = Nothing
                             For iCol = startCol To endCol

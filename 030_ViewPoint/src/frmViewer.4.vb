@@ -46,7 +46,7 @@ Partial Public Class frmViewer
         Dim NullVar123 As Short
         NullVar123 = WritePrivateProfileString("Data" & tmpobject, "View", tmpViewObj.ObjectSystem & "/" & tmpObjLibrary & "/" & tmpObjectName, strFile)
         ' The repository file is recorded only in local mode.
-        If (ActiveConnections.Mode = SEQUELconnections.enum_mode.LocalMode) Then
+        If (ActiveConnections.Mode = SEQUELconnections.enum_mode.repository) Then
             Dim NullVar124 As Short
             NullVar124 = WritePrivateProfileString("Data" & tmpobject, "RepositoryFile", ascobject.RepositoryFileGalrinor, strFile)
         End If
@@ -199,7 +199,7 @@ Partial Public Class frmViewer
             NullVar143 = WritePrivateProfileString(tmpName, "UseSavedTitle", tmpLoc, strFile)
             ' This key is written only for a pie graph with the option set. Otherwise any existing
             ' value is left in the file.
-            If tmpGrapher.PieLabelWithLegend And tmpGrapher.Graph1.GraphType = GraphsLib.GraphTypeConstants.gtPie Then
+            If tmpGrapher.PieLabelWithLegend And tmpGrapher.Graph1.GraphType = GraphsLib.GraphTypeConstants.gphPie3D Then
                 tmpLoc = "Y"
                 Dim NullVar144 As Short
                 NullVar144 = WritePrivateProfileString(tmpName, "PieLabelWithLegend", tmpLoc, strFile)
@@ -322,7 +322,7 @@ Partial Public Class frmViewer
                     If StrComp(var.ColumnName, Mid(arrPassedVars(j + 1), 2), CompareMethod.Text) = 0 Then
                         tmps = var.ColumnValue
                         Select Case var.ColumnType
-                            Case SEQUELcolumn.ColumnDataTypes.Generic_Text, SEQUELcolumn.ColumnDataTypes.Date_Data
+                            Case SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR, SEQUELcolumn.ColumnDataTypes.COLUMN_VCHAR
                                 tmps = RTrim(tmps)
                                 ' An empty text value becomes a single space, so the slot is not
                                 ' read as empty and the variable lookup is skipped.
@@ -337,7 +337,7 @@ Partial Public Class frmViewer
                                 End If
                             ' Column types below Generic_Text are numeric and are passed
                             ' unformatted.
-                            Case Is < SEQUELcolumn.ColumnDataTypes.Generic_Text
+                            Case Is < SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR
                                 tmps = unformatNumericVal(tmps)
                         End Select
 
@@ -352,14 +352,14 @@ Partial Public Class frmViewer
                         If StrComp(tmpVar.VariableName, arrPassedVars(j + 1), CompareMethod.Text) = 0 Then
                             tmps = tmpVar.VariableValue
                             Select Case tmpVar.VariableType
-                                Case SEQUELvariable.ValidVariableTypes.Text_Type, SEQUELvariable.ValidVariableTypes.Date_Format, SEQUELvariable.ValidVariableTypes.DateAdd_Format
+                                Case SEQUELvariable.ValidVariableTypes.Qstring, SEQUELvariable.ValidVariableTypes.DateVar, SEQUELvariable.ValidVariableTypes.Time
                                     tmps = RTrim(tmps)
                                     If tmps = vbNullString Then tmps = " "
                                     QuoteDouble(tmps)
                                     If grpnm <> "SQLSCRIPTP" And grpnm <> "SQLSCRVP" Then
                                         tmps = "'" & tmps & "'"
                                     End If
-                                Case SEQUELvariable.ValidVariableTypes.Numeric_Format
+                                Case SEQUELvariable.ValidVariableTypes.Number
                                     tmps = unformatNumericVal(tmps)
                             End Select
                             arrpassedVals(j + 1) = tmps
@@ -411,7 +411,7 @@ Partial Public Class frmViewer
                     For ll = tRow To bRow
                         ' Only data rows are copied. Cells are tab separated, the trailing tab is
                         ' removed and each row ends with CRLF.
-                        If grdView.Rows.At((ll)).Type = MidaVan.sgRowType.sgRowDataRow Then
+                        If grdView.Rows.At((ll)).Type = MidaVan.sgRowType.sgRowData Then
                             tmpline = vbNullString
                             For i = lCol To rCol
                                 tmpline = tmpline & grdView.CellAt((ll), i).Text & vbTab
@@ -443,7 +443,7 @@ Partial Public Class frmViewer
 
                     End With
                     For ll = tRow To bRow
-                        If grdRow.Rows.At((ll)).Type = MidaVan.sgRowType.sgRowDataRow Then
+                        If grdRow.Rows.At((ll)).Type = MidaVan.sgRowType.sgRowData Then
                             tmpline = vbNullString
                             For i = lCol To rCol
                                 tmpline = tmpline & .CellAt((ll), i).Text & vbTab

@@ -94,7 +94,7 @@ Partial Public Class frmViewer
                         ' Blank detail cells are set to 0 and stay 0 after export. Only cells that
                         ' showed "n/a" are tagged here and restored after the export.
                         If .Rows.At(R).Tag <> "subtotal" Then
-                            If .Rows.At(R).Type = sgRowType.sgDETAIL Then
+                            If .Rows.At(R).Type = sgRowType.sgRowData Then
                                 If Len(Trim(.CellAt(R, C).Value)) = 0 Then
                                     .CellAt(R, C).Value = 0
                                 End If
@@ -125,7 +125,7 @@ Partial Public Class frmViewer
 
                 For C = 1 To .ColCount - 1
                     For R = 1 To .RowCount - 1
-                        If .Rows.At(R).Type = sgRowType.sgDETAIL Then
+                        If .Rows.At(R).Type = sgRowType.sgRowData Then
                             If .CellAt(R, C).Tag = "n/a" Then
                                 .CellAt(R, C).Value = "n/a"
                                 .CellAt(R, C).Tag = ""

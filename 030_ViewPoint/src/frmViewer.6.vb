@@ -588,7 +588,7 @@ ExitRoutine:
         ' As a last resort the layout is produced from the product's SQLEXEC object and copied
         ' into the temp cache, so the next call stops at the cache check. The generated file and
         ' the temporary object are then removed.
-        myObject = tmpConnection.SEQUELobjects.Add(GetProductLibrary(tmpConnection.SystemName), "SQLEXEC", SEQUEL.Data.SEQUELobject.ObjectTypeEnum.MenuOption)
+        myObject = tmpConnection.SEQUELobjects.Add(GetProductLibrary(tmpConnection.SystemName), "SQLEXEC", SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View)
         myObject.LoadDisplayXML("")
         FileCopy(myObject.DisplayDefFile, tmpFileName)
         DeleteFile(myObject.DisplayDefFile)

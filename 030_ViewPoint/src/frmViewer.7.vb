@@ -148,7 +148,7 @@ Partial Public Class frmViewer
         'we need the SelectionMode to be something other than sgCellSelect
         'which is good anyway since myGrid only allows one cell at a time
         'to be selected, and then only from row select.
-        grdView.SelectionMode = MidaVan.sgSelectionMode.sgByRow
+        grdView.SelectionMode = MidaVan.sgSelectionMode.sgRowsHighlight
 
         'sometimes the grid will be laid out with rows two or more transactions high.
         'we need the MultiSelect to be turned on
@@ -288,7 +288,7 @@ ErrHand2:
         On Error GoTo ErrHand1
         For Each col As SEQUELcolumn In tmpViewObj.SEQUELcolumns
             ' Output-only columns have no grid column, so they are left out of the count.
-            If col.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.coloutputonly Then vCnt = vCnt + 1
+            If col.ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then vCnt = vCnt + 1
         Next
         'assume it's valid:
         LayoutLoadValid = True
@@ -303,7 +303,7 @@ ErrHand2:
         ' GridColNum advances only for non-output-only columns, keeping the object's columns
         ' aligned with the grid's columns 1..n.
         For vCnt = 1 To tmpViewObj.SEQUELcolumns.Count
-            If tmpViewObj.SEQUELcolumns.Item(vCnt).ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.coloutputonly Then
+            If tmpViewObj.SEQUELcolumns.Item(vCnt).ColumnIOAttribute <> SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN Then
                 GridColNum = GridColNum + 1
                 sTempValue1 = tmpViewObj.SEQUELcolumns.Item(vCnt).ColumnDisplayName & tmpViewObj.SEQUELcolumns.Item(vCnt).ColumnName
                 ' A grid column matches if its DBField equals either the display name alone or the
@@ -417,7 +417,7 @@ ErrHand2:
             ' With CancelError set, cancelling ShowOpen raises an error. That jumps to the label
             ' at the end, so a cancel exits silently.
             .CancelError = True
-            .flags = SEQUELdialog.dlgFlags.dlgFlagsFileMustExist
+            .flags = SEQUELdialog.dlgFlags.dlgCenterDialog
             .objectMustExist = True          'only (FILE) options in this dialog
             .CallingFormHwnd = Me.Handle.ToInt32
             .DialogTitle = "Select option file"
@@ -430,7 +430,7 @@ ErrHand2:
             .NameLabel = "File:"
             ' The flags are combined by addition, so each added flag must not already be set in
             ' .flags.
-            .flags = (.flags + SEQUELdialog.dlgFlags.dlgFlagsShowMembers + SEQUELdialog.dlgFlags.dlgFlagsDefMemHighlight)
+            .flags = (.flags + SEQUELdialog.dlgFlags.dlgShowMember + SEQUELdialog.dlgFlags.dlgCheckMember)
             .ShowOpen()
             If Not ObjectExists(tmpConnection, .objName, .objLibrary, "*FILE") Then
                 safeMsgBox(.objName & " not found in library " & .objLibrary & "!", MsgBoxStyle.Exclamation, "File not found", Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
@@ -582,7 +582,7 @@ OptionFileError:
                         End If
                     ' Right-aligned columns that are not dates are treated as numeric. They are
                     ' trimmed on both sides and may have their thousands separator swapped.
-                    ElseIf .Columns.At(j + 1).Style.TextAlignment = MidaVan.sgAlignment.sgAlignTopRight Then
+                    ElseIf .Columns.At(j + 1).Style.TextAlignment = MidaVan.sgAlignment.sgRightTop Then
                         'Numeric data gets the special treatment:
                         RecFields(j) = Trim(RecFields(j))
                         If ReplaceThousandsSeparator Then
@@ -670,7 +670,7 @@ ErrorHandler:
         'The existing code would not return 1 time out of 10 unless a msgbox or something else was in the routine. 
         'Preferably this should be asynchronous but we are using so many different components which did not support that
         'we had to use the synchronous approach.
-        tmpViewObj.ObjectAction = SEQUELobject.ObjectActionEnum.LoadDataLoad
+        tmpViewObj.ObjectAction = SEQUELobject.ObjectActionEnum.RunObject
         tmpViewObj.Run()
         tmpViewObj.ObjectText = ""
         ViewTitle = ""

@@ -58,7 +58,7 @@ Partial Public Class frmViewer
             If tmpOption Is Nothing Then
                 'get the values to pass to the options
                 For Each curColumn In tmpViewObj.SEQUELcolumns
-                    If Not (curColumn.ColumnIOAttribute = SEQUELcolumn.ColumnIOAttributes.colHidden) Then
+                    If Not (curColumn.ColumnIOAttribute = SEQUELcolumn.ColumnIOAttributes.COLUMN_HIDDEN) Then
                         ' Number-aligned cells are trimmed. Other text is passed with its spaces
                         ' intact.
                         If grdView.Columns.At(iCol).Style.TextAlignment = sgAlignment.sgAlignNumber Then
@@ -70,7 +70,7 @@ Partial Public Class frmViewer
 
                         ' Date columns are passed through SetValidDate so options receive a date
                         ' the view object accepts, not the grid's display text.
-                        If (curColumn.ColumnType = SEQUELcolumn.ColumnDataTypes.colDateA) Or (curColumn.ColumnType = SEQUELcolumn.ColumnDataTypes.colDateC) Or (curColumn.ColumnType = SEQUELcolumn.ColumnDataTypes.colDateF) Then
+                        If (curColumn.ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE) Or (curColumn.ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_TIME) Or (curColumn.ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_TIMESTAMP) Then
                             curColumn.ColumnValue = SEQUEL.Data.DataTypeFacade.SetValidDate(tmpViewObj, curColumn.ColumnValue)
                         End If
 

@@ -56,7 +56,7 @@ Partial Public Class frmViewer
             g_FormatNumbers = .ColumnEditCode
 
             ' Integer columns always get "General" and ignore any edit code.
-            If .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeInteger Then
+            If .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY Then
                Return "General" 'format for no edit code
             End If
 
@@ -147,15 +147,15 @@ Partial Public Class frmViewer
             ' with currency "$", length 7 and precision 2 gives "$#,###.00  ;$#,###.00\C\R".
             Select Case .ColumnEditCode
                Case "1", "2", "3", "4"
-                  If .ColumnType <> SEQUELcolumn.ColumnDataTypes.ColumnTypeInteger Then
+                  If .ColumnType <> SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY Then
                      SharpGridDataFormat = numFormat & " ;" & numFormat & " "
                   End If
                Case "A", "B", "C", "D"
-                  If .ColumnType <> SEQUELcolumn.ColumnDataTypes.ColumnTypeInteger Then
+                  If .ColumnType <> SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY Then
                      SharpGridDataFormat = numFormat & "  ;" & numFormat & "\C\R"
                   End If
                Case "J", "K", "L", "M", " ", Nothing
-                  If .ColumnType <> SEQUELcolumn.ColumnDataTypes.ColumnTypeInteger Then
+                  If .ColumnType <> SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY Then
                      SharpGridDataFormat = numFormat & " ;" & numFormat & "-"
                   End If
                Case "N", "O", "P", "Q"
@@ -200,12 +200,12 @@ Partial Public Class frmViewer
                ElseIf .ColumnEditCode >= "5" And .ColumnEditCode <= "9" Then
                   SharpGridDataType = MidaVan.sgDataType.sgString
                   mbCharAlignRight = True
-               ElseIf .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeBoolean Or Len(strEditWord) > 0 Then
+               ElseIf .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR Or Len(strEditWord) > 0 Then
                   SharpGridDataType = MidaVan.sgDataType.sgString
                   If Len(strEditWord) > 0 Then
                      mbCharAlignRight = True
                   End If
-               ElseIf .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeDateTime Then
+               ElseIf .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE Then
                   If mg_bStaticJobDateFormat = False Then
                      ' get the job defined date format from the connection long data type type row.
                      ExecDateFmtA = tmpViewObj.ExecDateFmtA
@@ -232,10 +232,10 @@ Partial Public Class frmViewer
                      mbCharAlignRight = True
                   End If
 
-               ElseIf .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeInteger Then
+               ElseIf .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY Then
                   ' *SEQUEL integers are Single whatever their length.
                   SharpGridDataType = MidaVan.sgDataType.sgSingle
-               ElseIf .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeBits Or .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeBinary Or .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeBCD Then
+               ElseIf .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT Or .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED Or .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED Then
                   If .ColumnDataPrecision = 0 Then
                      ' Unlike the other databases, this branch has no Integer step, so 5 to 15
                      ' digits go straight to Double.
@@ -264,14 +264,14 @@ Partial Public Class frmViewer
             Case .ColumnEditCode >= "5" And .ColumnEditCode <= "9"
                SharpGridDataType = MidaVan.sgDataType.sgString
                mbCharAlignRight = True
-            Case .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeBoolean Or Len(strEditWord) > 0 ' Yes/No is treated as a character for Sharpgrid handling of text alignment
+            Case .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR Or Len(strEditWord) > 0 ' Yes/No is treated as a character for Sharpgrid handling of text alignment
                SharpGridDataType = MidaVan.sgDataType.sgString
                If Len(strEditWord) > 0 Then
                   mbCharAlignRight = True
                End If
-            Case .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeBoolean
+            Case .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR
                SharpGridDataType = MidaVan.sgDataType.sgString
-            Case .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeDateTime
+            Case .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE
                If mg_bStaticJobDateFormat = False Then
                   ' get the job defined date format from the connection long data type type row.
                   ExecDateFmtA = tmpViewObj.ExecDateFmtA
@@ -296,13 +296,13 @@ Partial Public Class frmViewer
                   Case Else
                      SharpGridDataType = MidaVan.sgDataType.sgDate
                End Select
-            Case .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeInteger
+            Case .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY
                If .ColumnDataLength > 8 Then
                   SharpGridDataType = MidaVan.sgDataType.sgDouble
                Else
                   SharpGridDataType = MidaVan.sgDataType.sgSingle
                End If
-            Case .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeBits Or .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeBinary Or .ColumnType = SEQUELcolumn.ColumnDataTypes.ColumnTypeBCD
+            Case .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_FLOAT Or .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED Or .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_ZONED
                If .ColumnDataPrecision = 0 Then
                   ' Digit counts map to the smallest type that holds them. Up to 4 digits fit a
                   ' Short (9999), up to 9 fit an Integer, up to 15 fit a Double without loss, and
@@ -382,16 +382,16 @@ Partial Public Class frmViewer
 
       ' The tab set depends on the object type, and empty views get 0.
       Select Case tmpViewObj.ObjectType
-         Case SEQUELobject.ObjectTypeEnum.TemplateObject
+         Case SEQUELobject.ObjectTypeEnum.Template
             ObjectAttributes.showtabs = 4
 
-         Case SEQUELobject.ObjectTypeEnum.GraphControlObject
+         Case SEQUELobject.ObjectTypeEnum.ClientReport
             ObjectAttributes.showtabs = 4
 
-         Case SEQUELobject.ObjectTypeEnum.DynamicCubeObject, SEQUELobject.ObjectTypeEnum.OLAPSelectorsObject
+         Case SEQUELobject.ObjectTypeEnum.ClientTable, SEQUELobject.ObjectTypeEnum.Table
             ObjectAttributes.showtabs = 2
 
-         Case SEQUELobject.ObjectTypeEnum.ViewPointEmpty
+         Case SEQUELobject.ObjectTypeEnum.Unknown
             ObjectAttributes.showtabs = 0
 
          Case Else

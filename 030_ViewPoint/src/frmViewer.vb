@@ -189,8 +189,8 @@ Imports SEQUEL.Common.Utilities
     ' ----------------------------------------------------------------- Data Variables
     ' --------------------------------------------------------------------------------------
 
-    Private WithEvents tmpViewObj As SEQUEL.Data.SEQUELobject
-    Private WithEvents tmpConnection As SEQUEL.Data.SEQUELconnection
+    Public WithEvents tmpViewObj As SEQUEL.Data.SEQUELobject
+    Public WithEvents tmpConnection As SEQUEL.Data.SEQUELconnection
     Private WithEvents tmpOption As SEQUEL.Data.SEQUELoption
     Public ViewTitle As String
     Public ViewPath As String

@@ -68,7 +68,7 @@ Partial Friend Class frmViewerCfg
             If vm.CondFontUnln Then
                 FontStyle = FontStyle Or System.Drawing.FontStyle.Underline
             End If
-            lblCondFont.Font = New System.Drawing.Font(vm.CondFontName, vm.CondFontSize, FontStyle)
+            lblCondFont.Font = New System.Drawing.Font(vm.CondFontName, CSng(vm.CondFontSize), FontStyle)
             lblCondFont.Text = vm.CondFontName & ", " & vm.CondFontSize
             ' END 1/20/04
 
@@ -91,7 +91,7 @@ Partial Friend Class frmViewerCfg
             Select Case vm.CondAlign
                 Case 0 ' Default alignment
                     Select Case myFrmViewer.grdView.Columns(Col).DataType
-                        Case MidaVan.sgDataType.dtBoolean
+                        Case MidaVan.sgDataType.sgBoolean
                             cboAlignment.SelectedIndex = 0
                         Case Else
                             cboAlignment.SelectedIndex = 2
@@ -131,7 +131,7 @@ Partial Friend Class frmViewerCfg
                     Select Case .TextAlignment
                         Case MidaVan.sgAlignment.sgDefault
                             Select Case myFrmViewer.grdView.Columns(Col).DataType
-                                Case MidaVan.sgDataType.dtBoolean
+                                Case MidaVan.sgDataType.sgBoolean
                                     cboAlignment.SelectedIndex = 0
                                 Case Else
                                     cboAlignment.SelectedIndex = 2
@@ -185,7 +185,7 @@ Partial Friend Class frmViewerCfg
                 Dim colNodes() As System.Windows.Forms.TreeNode = tvMarkers.Nodes.Find(sgCond.ConditionColKey, False)
                 If colNodes.Length > 0 Then
                     Dim sMark As String = GetOpEnglish(sgCond.Condition.Operator) & " " & sgCond.Condition.Value1
-                    If sgCond.Condition.Operator = MidaVan.sgConditionEnum.cdBetween Then sMark &= " and " & sgCond.Condition.Value2
+                    If sgCond.Condition.Operator = MidaVan.sgOperator.cdBetween Then sMark &= " and " & sgCond.Condition.Value2
                     colNodes(0).Nodes.Add(sgCond.StyleName, sMark).Tag = sgCond.StyleName
                     With .Styles(sgCond.StyleName)
                         m_ViewMarkers.Add(sgCond.ConditionColKey, sgCond.Condition.Operator, sgCond.Condition.Value1, sgCond.Condition.Value2, sgCond.StyleName, sgCond.StyleName,
@@ -208,7 +208,7 @@ Partial Friend Class frmViewerCfg
         nod = tvMarkers.SelectedNode
         If nod IsNot Nothing Then
             ' Only fields that are neither text nor boolean must have numeric values.
-            If mCurFieldType <> MidaVan.sgDataType.dtText And mCurFieldType <> MidaVan.sgDataType.dtBoolean Then
+            If mCurFieldType <> MidaVan.sgDataType.sgString And mCurFieldType <> MidaVan.sgDataType.sgBoolean Then
                 If Not IsNumeric(txtCondVal1.Text) Then
                     MsgBox("'" & txtCondVal1.Text & "' is not a valid number.", MsgBoxStyle.Exclamation, "Please try again...")
                     txtCondVal1.Focus()
@@ -217,7 +217,7 @@ Partial Friend Class frmViewerCfg
                     v1 = CDbl(txtCondVal1.Text)
 
                     ' Make sure they enter a second value if value 2 is required by the condition
-                    If cboCondOp.SelectedIndex + 2 = MidaVan.sgConditionEnum.cdBetween Then
+                    If cboCondOp.SelectedIndex + 2 = MidaVan.sgOperator.cdBetween Then
                         If Not IsNumeric(txtCondVal2.Text) Then
                             MsgBox("'" & txtCondVal2.Text & "' is not a valid number.", MsgBoxStyle.Exclamation, "Please try again...")
                             txtCondVal2.Focus()
@@ -244,7 +244,7 @@ Partial Friend Class frmViewerCfg
 
             ' Create an english sentence for the conditional style being created
             sMark = GetOpEnglish(cboCondOp.SelectedIndex + 2) + " " + txtCondVal1.Text
-            If cboCondOp.SelectedIndex + 2 = MidaVan.sgConditionEnum.cdBetween Then sMark += " and " + txtCondVal2.Text
+            If cboCondOp.SelectedIndex + 2 = MidaVan.sgOperator.cdBetween Then sMark += " and " + txtCondVal2.Text
 
             ' Get name of the column
             If sAction = "E" Then

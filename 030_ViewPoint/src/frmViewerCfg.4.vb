@@ -48,7 +48,7 @@ Partial Friend Class frmViewerCfg
             ' This counts the merged columns, and the count, not a column position, becomes the
             ' merge text. With none, it shows 1 and the box is unchecked.
             For iCol As Short = 1 To CType(myFrmViewer.grdView.Columns, MidaVan.IsgColumns).Count - 1
-                If CType(CType(myFrmViewer.grdView.Columns(iCol), MidaVan.IsgColumn).MergeCells, MidaVan.sgCellMerge) = MidaVan.sgCellMerge.sgCellMerge Then iMerge = iMerge + 1
+                If CType(CType(myFrmViewer.grdView.Columns(iCol), MidaVan.IsgColumn).MergeCells, MidaVan.sgCellMerge) = MidaVan.sgCellMerge.sgCMMerge Then iMerge = iMerge + 1
             Next iCol
             If iMerge > 0 Then
                 cboMergeCells.Text = CType(iMerge, String)
@@ -68,7 +68,7 @@ Partial Friend Class frmViewerCfg
             If .GroupByBoxVisible Then chkGroupByVisible.CheckState = System.Windows.Forms.CheckState.Checked
             txtGroupByText.Text = .GroupByBoxText
             ' The hide-group-column checkbox mirrors BkgPictureAlignment being sgAlignedInGrid.
-            If CType(.BkgPictureAlignment, MidaVan.sgPicAlignment) = MidaVan.sgPicAlignment.sgAlignedInGrid Then
+            If CType(.BkgPictureAlignment, MidaVan.sgPicAlignment) = MidaVan.sgPicAlignment.sgAlignTile Then
                 chkHideGroupCol.CheckState = System.Windows.Forms.CheckState.Checked
             Else
                 chkHideGroupCol.CheckState = System.Windows.Forms.CheckState.Unchecked
@@ -84,7 +84,7 @@ Partial Friend Class frmViewerCfg
                     ' object columns are left out. Item text is "Caption | Key" and item data is
                     ' ColIndex.
                     If VB.Len(CType(c, MidaVan.IsgColumn).DBField) > 0 Then
-                        If CType(c, MidaVan.IsgColumn).DataType <> MidaVan.sgDataType.sgBoolean And CType(c, MidaVan.IsgColumn).DataType <> MidaVan.sgDataType.sgOLEObject Then
+                        If CType(c, MidaVan.IsgColumn).DataType <> MidaVan.sgDataType.sgBoolean And CType(c, MidaVan.IsgColumn).DataType <> MidaVan.sgDataType.sgObject Then
                             Addcbo(cboNumericFields, GetCaption(CType(c, MidaVan.IsgColumn).Caption) & " | " & CType(c, MidaVan.IsgColumn).Key, CType(c, MidaVan.IsgColumn).ColIndex)
                         End If
                     End If

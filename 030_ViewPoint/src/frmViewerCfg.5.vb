@@ -303,7 +303,7 @@ Partial Friend Class frmViewerCfg
     ''' </summary>
     Private Function InchToTwipX(ByVal sInch As String) As Single
         If sInch = "" Then sInch = "0"
-        If VB.Right(sInch, 1) = System.Chr(34) Then
+        If VB.Right(sInch, 1) = VB.Chr(34) Then
             sInch = VB.Left(sInch, Len(sInch) - 1)
         End If
         Dim retData As Single = Val(sInch) * TwipsPerInchX
@@ -312,7 +312,7 @@ Partial Friend Class frmViewerCfg
     End Function
     Private Function InchToTwipY(ByVal sInch As String) As Single
         If sInch = "" Then sInch = "0"
-        If VB.Right(sInch, 1) = System.Chr(34) Then
+        If VB.Right(sInch, 1) = VB.Chr(34) Then
             sInch = VB.Left(sInch, Len(sInch) - 1)
         End If
         Dim retData As Single = Val(sInch) * TwipsPerInchX
@@ -358,13 +358,13 @@ Partial Friend Class frmViewerCfg
     ''' 0.50".
     ''' </summary>
     Private Function TwipToInchX(ByVal sglTwipCount As Single) As String
-        Dim retData As String = FormatNumber((sglTwipCount / TwipsPerInchX), 2) & System.Chr(34)
+        Dim retData As String = FormatNumber((sglTwipCount / TwipsPerInchX), 2) & VB.Chr(34)
 
         Return retData
     End Function
 
     Private Function TwipToInchY(ByVal sglTwipCount As Single) As String
-        Dim retData As String = FormatNumber((sglTwipCount / TwipsPerInchY), 2) & System.Chr(34)
+        Dim retData As String = FormatNumber((sglTwipCount / TwipsPerInchY), 2) & VB.Chr(34)
 
         Return retData
     End Function
@@ -374,7 +374,7 @@ Partial Friend Class frmViewerCfg
     ''' gives 0.50".
     ''' </summary>
     Private Function PixelToInchY(ByVal pix As Integer) As String
-        Dim retDat As String = FormatNumber((pix / PixelsPerInchX), 2) & System.Chr(34)
+        Dim retDat As String = FormatNumber((pix / PixelsPerInchX), 2) & VB.Chr(34)
 
         Return retDat
     End Function

@@ -227,20 +227,20 @@ APIMakeDirectory_Error:
         Next iVar
 
         If Len(strWhere) > 0 Then
-            If Len(tmpObj.SQLclause(SQLClauseType.SQL_HAVING)) = 0 Then
-                sSql = tmpObj.SQLclause(SQLClauseType.SQL_SELECT)
-                sSql = sSql & " " & tmpObj.SQLclause(SQLClauseType.SQL_FROM)
+            If Len(tmpObj.SQLclause(SQLClauseType.clhaving)) = 0 Then
+                sSql = tmpObj.SQLclause(SQLClauseType.clselect)
+                sSql = sSql & " " & tmpObj.SQLclause(SQLClauseType.clfrom)
                 If tmpObj.DataBase = "*SEQUEL" Then
-                    sSql = sSql & " " & tmpObj.SQLclause(SQLClauseType.SQL_LEFTOUTERJOIN)
+                    sSql = sSql & " " & tmpObj.SQLclause(SQLClauseType.cljoin)
                 End If
-                If Len(tmpObj.SQLclause(SQLClauseType.SQL_WHERE)) > 0 Then
-                    sSql = sSql & " " & tmpObj.SQLclause(SQLClauseType.SQL_WHERE) & " AND " & strWhere
+                If Len(tmpObj.SQLclause(SQLClauseType.clwhere)) > 0 Then
+                    sSql = sSql & " " & tmpObj.SQLclause(SQLClauseType.clwhere) & " AND " & strWhere
                 Else
                     sSql = sSql & " WHERE " & strWhere
                 End If
-                sSql = sSql & " " & tmpObj.SQLclause(SQLClauseType.SQL_GROUP_BY)
-                sSql = sSql & " " & tmpObj.SQLclause(SQLClauseType.SQL_ORDER_BY)
-                sSql = sSql & " " & tmpObj.SQLclause(SQLClauseType.SQL_JOIN_ON)
+                sSql = sSql & " " & tmpObj.SQLclause(SQLClauseType.clgroup)
+                sSql = sSql & " " & tmpObj.SQLclause(SQLClauseType.clorder)
+                sSql = sSql & " " & tmpObj.SQLclause(SQLClauseType.clfetch)
                 tmpObj.sqlStmt = sSql
                 tmpObj.RunUsingSQL = True
                 DebugPrint("buildOptionWhere SQL = ")

@@ -280,7 +280,7 @@ Public Module modDesignCommon
             ' Without an existing object the type is unknown; otherwise the existing object's type
             ' is reused.
             If ExistingObject Is Nothing Then
-                tmpObject = tmpConnection.SEQUELobjects.Add(objLibrary, objName, SEQUELobject.ObjectTypeEnum.sqUnknown)
+                tmpObject = tmpConnection.SEQUELobjects.Add(objLibrary, objName, SEQUELobject.ObjectTypeEnum.Unknown)
             Else
                 tmpObject = tmpConnection.SEQUELobjects.Add(objLibrary, objName, ExistingObject.ObjectType)
             End If
@@ -348,7 +348,7 @@ Public Module modDesignCommon
 	End Function
 
 	''return true if OK to continue, false if cancel or error
-	Public Function CheckRunTimeVariables(ByRef tmpObject As SEQUELobject, ByRef strAction As String, Optional ByRef designMode As Boolean = False, Optional ByRef frmDsn As System.Windows.Forms.Form = Nothing, Optional ByVal COMFormHwnd As Int32 = 0, Optional ByVal isReprompt As Boolean = False) As Boolean
+	Public Function CheckRunTimeVariables(ByRef tmpObject As SEQUELobject, Optional ByRef strAction As String = "", Optional ByRef designMode As Boolean = False, Optional ByRef frmDsn As System.Windows.Forms.Form = Nothing, Optional ByVal COMFormHwnd As Int32 = 0, Optional ByVal isReprompt As Boolean = False) As Boolean
 		Dim tmpVar As SEQUELvariable
 		Dim ContinueFlag As Boolean
 		Dim promptNeeded As Boolean
@@ -368,7 +368,7 @@ Public Module modDesignCommon
 
 
 		Select Case tmpObject.ObjectType
-			Case SEQUELobject.ObjectTypeEnum.sqFunction, SEQUELobject.ObjectTypeEnum.sqReport, SEQUELobject.ObjectTypeEnum.sqQuery, SEQUELobject.ObjectTypeEnum.sqFile, SEQUELobject.ObjectTypeEnum.sqProgram, SEQUELobject.ObjectTypeEnum.sqCommand, SEQUELobject.ObjectTypeEnum.sqWindowScript
+			Case SEQUELobject.ObjectTypeEnum.ClientReport, SEQUELobject.ObjectTypeEnum.HostReport, SEQUELobject.ObjectTypeEnum.View, SEQUELobject.ObjectTypeEnum.Table, SEQUELobject.ObjectTypeEnum.Application, SEQUELobject.ObjectTypeEnum.ClientTable, SEQUELobject.ObjectTypeEnum.script
 
 				For Each tmpVar In tmpObject.SEQUELvariables
 					' One empty value is enough to prompt for the whole set.

@@ -65,6 +65,47 @@ L0:
 
     End Function
 
+    ''' <summary>
+    ''' Builds the overlay text from PDFOutput, the reverse of ParsePDFData: each document property
+    ''' that is set as KEYWORD('value') with quotes doubled, PAGESIZE('*size') ((report) is stored
+    ''' as *KEEP), and last OVERLAY(unit (('path/name' size top left)...)) when there are images.
+    ''' The text is kept in imagedata and returned. bSave is True where the text is stored on the
+    ''' object and False where it goes to the overlay editor; the text is the same for both.
+    ''' </summary>
+    Public Function BuildOverlayString(ByVal bSave As Boolean) As String
+        Dim parts As New List(Of String)
+        With PDFOutput
+            Dim props() As String = {"TITLE", .Title, "SUBJECT", .subject, "AUTHOR", .author, "CREATOR", .creator,
+                                     "KEYWORDS", .keywords, "OWNERPWD", .ownerpwd, "USERPWD", .userpwd}
+            For i As Integer = 0 To props.Length - 1 Step 2
+                If props(i + 1) <> "" Then parts.Add(props(i) & "('" & Replace(props(i + 1), "'", "''") & "')")
+            Next
+            If .pagesize <> "" Then parts.Add("PAGESIZE('*" & If(.pagesize = "(report)", "KEEP", .pagesize) & "')")
+            If .offset IsNot Nothing AndAlso UBound(.offset) > 0 Then
+                Dim images As String = ""
+                For i As Integer = 1 To UBound(.offset)
+                    With .offset(i)
+                        Dim size As String
+                        Select Case .Pcent
+                            Case -3
+                                size = "*FIT"
+                            Case -2
+                                size = "*FITLENGTH"
+                            Case -1
+                                size = "*FITWIDTH"
+                            Case Else
+                                size = CStr(.Pcent)
+                        End Select
+                        images &= "('" & If(.Path = "", "", .Path & "/") & .Name & "' " & size & " " & Trim(Str(.Top)) & " " & Trim(Str(.Left)) & ")"
+                    End With
+                Next
+                parts.Add("OVERLAY(" & If(.overlayUOM = "", "*IN", .overlayUOM) & " (" & images & "))")
+            End If
+        End With
+        imagedata = String.Join(" ", parts)
+        Return imagedata
+    End Function
+
     Public Sub chgUoM(ByRef xUoM As String)
 
         Select Case xUoM

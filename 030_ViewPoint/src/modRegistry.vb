@@ -1522,7 +1522,7 @@ Module modRegistry
         If SaveType = 0 Then
 
             Select Case RecentObject.ObjectType
-                Case SEQUELobject.ObjectTypeEnum.objquery
+                Case SEQUELobject.ObjectTypeEnum.View
                     TYP = "SQLVIEW"
                     ' Queries on the *SEQUEL database keep SQLVIEW; any other database makes the
                     ' type SQLVIEWM.
@@ -1530,25 +1530,25 @@ Module modRegistry
                     Else
                         TYP = "SQLVIEWM"
                     End If
-                Case SEQUELobject.ObjectTypeEnum.objreport
+                Case SEQUELobject.ObjectTypeEnum.HostReport
                     TYP = "SQLRPT"
-                Case SEQUELobject.ObjectTypeEnum.objreportcomposer
+                Case SEQUELobject.ObjectTypeEnum.ClientReport
                     TYP = "SQLRPTC"
-                Case SEQUELobject.ObjectTypeEnum.objscript
+                Case SEQUELobject.ObjectTypeEnum.script
                     If RecentObject.ScriptView Then
                         TYP = "SQLSCRV"
                     Else
                         TYP = "SQLSCRIPT"
                     End If
-                Case SEQUELobject.ObjectTypeEnum.objtable
+                Case SEQUELobject.ObjectTypeEnum.Table
                     TYP = "SQLTBLV"
-                Case SEQUELobject.ObjectTypeEnum.objtablecomposer
+                Case SEQUELobject.ObjectTypeEnum.ClientTable
                     TYP = "SQLTBLC"
-                Case SEQUELobject.ObjectTypeEnum.objapplication
+                Case SEQUELobject.ObjectTypeEnum.Application
                     TYP = "SQLAPP"
-                Case SEQUELobject.ObjectTypeEnum.objdashboard
+                Case SEQUELobject.ObjectTypeEnum.Dashboard
                     TYP = "SQLDASH"
-                Case SEQUELobject.ObjectTypeEnum.novalue
+                Case SEQUELobject.ObjectTypeEnum.Unknown
                     TYP = "UNKNOWN"
 
             End Select
@@ -1565,7 +1565,7 @@ Module modRegistry
 
 
             If SaveType >= 2 Then
-                If RecentObject.ObjectType = SEQUELobject.ObjectTypeEnum.objtable Then
+                If RecentObject.ObjectType = SEQUELobject.ObjectTypeEnum.Table Then
                     TYP = "SQLTBLV"
                 Else
                     TYP = "SQLTBLC"
@@ -1573,7 +1573,7 @@ Module modRegistry
                 SaveType = SaveType - 2
             End If
             If SaveType >= 1 Then
-                If RecentObject.ObjectType = SEQUELobject.ObjectTypeEnum.objreportcomposer Then
+                If RecentObject.ObjectType = SEQUELobject.ObjectTypeEnum.ClientReport Then
                     TYP = "SQLRPTC"
                 Else
                     TYP = "SQLRPT"
@@ -1763,7 +1763,7 @@ Module modRegistry
         ' now same thing for Repo.
         ' save all queries and reports of the repository to recent files.
 
-        If ActiveConnections.Mode = SEQUELconnections.enum_mode.repositorymode AndAlso RecentObject.RepositoryFileName <> "" Then
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository AndAlso RecentObject.RepositoryFileName <> "" Then
 
             bAlreadyThere = False
 
@@ -1888,7 +1888,7 @@ Module modRegistry
 
             If frmExplorer.isLoaded Then
                 Try
-                    If frmExplorer.ExtendedObjectInfoLevel > 0 And (ActiveConnections.Mode = SEQUELconnections.enum_mode.databasemode) Then
+                    If frmExplorer.ExtendedObjectInfoLevel > 0 And (ActiveConnections.Mode = SEQUELconnections.enum_mode.host) Then
                         msg = "updateObjectLastUsed: extendedobjectinfolevel > 0"
                         DebugPrint(msg)
 

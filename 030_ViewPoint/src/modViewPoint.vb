@@ -57,8 +57,8 @@ Public Module modViewPoint
       Dim cntr As Integer = 0
       ShowProcessing(IsImportedObj, cntr, 0)
       Select Case newSEQUELobject.ObjectReturnType
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELview, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELreport, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELtable
-            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionEmail
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table
+            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ASEmail
             If Len(newSEQUELobject.EmailAddress) = 0 Then noActionPrompt = False
             If noActionPrompt Then
                CursorWait()
@@ -77,7 +77,7 @@ Public Module modViewPoint
                ' a new dialog rather than the last object and cancelled flag.
                My.Forms.frmASSend = Nothing
             End If
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELclientReport
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientReport
             ' Client reports in one process must share one license type, the same rule
             ' DisplaySEQUELobject applies.
             If LastCrystalType <> 0 And LastCrystalType <> newSEQUELobject.SEQUELconnection.ClientRWLicenseType Then
@@ -91,7 +91,7 @@ Public Module modViewPoint
                MessageBox.Show("You must restart ViewPoint to email Client Reports using a different license type.", "ViewPoint", MessageBoxButtons.OK, MessageBoxIcon.Information)
                Exit Sub
             End If
-            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionEmail
+            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ASEmail
             If Len(newSEQUELobject.EmailAddress) = 0 Then noActionPrompt = False
             If noActionPrompt Then
                CursorWait()
@@ -157,8 +157,8 @@ Public Module modViewPoint
             End Try
          ' For client tables gbCancel is reset first, so only this send dialog can cancel the
          ' export. Unlike the branches above, a missing address does not force the dialog.
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELclientTable
-            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionEmail
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientTable
+            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ASEmail
             Dim crxFrm As frmPrintCT = New frmPrintCT
             gbCancel = False
             If Not noActionPrompt Then
@@ -199,8 +199,8 @@ L1:
       Dim cntr As Integer = 0
       ShowProcessing(IsImportedObj, cntr, 0)
       Select Case newSEQUELobject.ObjectReturnType
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELview, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELreport, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELtable
-            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionDocument
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table
+            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ASOutDoc
             newSEQUELobject.ASoutReplaceRecords = True
             If noActionPrompt Then
                SaveRecent(newSEQUELobject, 0, False)
@@ -250,8 +250,8 @@ L1:
       End If
 
       Select Case newSEQUELobject.ObjectReturnType
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELview, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELtable
-            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionTableTransfer
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table
+            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ASOutTable
             If noActionPrompt Then
                SaveRecent(newSEQUELobject, 0, False)
                'if using default lib then make sure user has default library authority
@@ -295,15 +295,15 @@ L1:
       Dim cntr As Integer = 0
       ShowProcessing(IsImportedObj, cntr, 0)
       Select Case newSEQUELobject.ObjectReturnType
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELview, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELscript, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELtable
-            If newSEQUELobject.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELscript And Not newSEQUELobject.ScriptView Then
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.script, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table
+            If newSEQUELobject.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.script And Not newSEQUELobject.ScriptView Then
                IsImportedObj = True
                CursorReset(IsImportedObj)
                Dim sMsg As String = "ViewPoint can't save this type of object"
                safeMsgBox(sMsg, MsgBoxStyle.Information, "", Nothing, Nothing, Enum_msgType.ErrorMsg)
                Exit Sub
             End If
-            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionOutFile
+            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ASOutfile
             If noActionPrompt Then
                SaveRecent(newSEQUELobject, 0, False)
                'if using default lib then make sure user has default library authority
@@ -345,13 +345,13 @@ L1:
       Dim cntr As Integer = 0
       ShowProcessing(IsImportedObj, cntr, 0)
       Select Case newSEQUELobject.ObjectReturnType
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELview, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELreport, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELtable
-            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionASprinter
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table
+            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ASPrint
             If noActionPrompt Then
                SaveRecent(newSEQUELobject, 0, False)
                newSEQUELobject.Run(0, False)
             Else
-               If newSEQUELobject.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELreport Then
+               If newSEQUELobject.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport Then
                   My.Forms.frmReport.tmpViewObj = newSEQUELobject
                   My.Forms.frmReport.ShowDialog(ActiveConnections.COMFormWindow)
                   If ActiveConnections.COMFormHwnd Then
@@ -598,10 +598,10 @@ L2:
 
       'increment progress bar
       If Not (HideDataView Or inBatch) Then
-         If newSEQUELobject.ObjectReturnType <> SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELscript Then
+         If newSEQUELobject.ObjectReturnType <> SEQUEL.Data.SEQUELobject.ObjectTypeEnum.script Then
             ' Progress is shown only for objects whose recorded run time exceeds 1, or for client
             ' reports. It is never shown for scripts, hidden views or batch runs.
-            If (newSEQUELobject.ObjectRunTime_First > 1) Or (newSEQUELobject.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELclientReport) Then
+            If (newSEQUELobject.ObjectRunTime_First > 1) Or (newSEQUELobject.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientReport) Then
                With newSEQUELobject
                   ShowProcessing(True, .ObjectRunTime_First, 0)
                End With
@@ -611,7 +611,7 @@ L2:
 
       On Error GoTo L2
       Select Case newSEQUELobject.ObjectReturnType
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELview, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELtable, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELapp
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Application
             DebugPrint(String.Format("DisplaySEQUELobject: {0} (view, table, application)", newSEQUELobject.ObjectName))
 
             ' A script view is resolved on the host into a temporary view in QTEMP, then shown
@@ -631,10 +631,10 @@ L2:
             ' Nothing. The first member access below then raises and lands in the handler.
             CreateNewFrmViewer(NewFrmViewer, bFromDesign, bRegroupView, sOverrideXML, HideDataView)
 
-            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionDisplay
-            If newSEQUELobject.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELtable Then
+            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.RunObject
+            If newSEQUELobject.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table Then
                NewFrmViewer.Icon = My.Resources.table
-            ElseIf newSEQUELobject.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELapp Then
+            ElseIf newSEQUELobject.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Application Then
                NewFrmViewer.Icon = My.Resources.application
             End If
 
@@ -688,10 +688,10 @@ L2:
             ' Every display branch loads its form before calling Run; keep that order.
             newSEQUELobject.Run(0, False)
             NewFrmViewer = Nothing
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELreport
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport
             DebugPrint(String.Format("DisplaySEQUELobject: {0} (host report)", newSEQUELobject.ObjectName))
             NewFrmSplFile = New ViewPoint.frmSplFile
-            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionDisplay
+            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.RunObject
             NewFrmSplFile.tmpViewObj = newSEQUELobject
             NewFrmSplFile.sequelDashboard = sequelDashboard
             If Dashboard Then
@@ -706,11 +706,11 @@ L2:
             newSEQUELobject.Run(0, False)
             NewFrmSplFile = Nothing
 
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELclientReport
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientReport
 
             DebugPrint(String.Format("DisplaySEQUELobject: {0} (client report)", newSEQUELobject.ObjectName))
 
-            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionDisplay
+            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.RunObject
             ' Once a client report has run, LastCrystalType pins the license type for the process,
             ' and 0 means none has run yet. A different type is refused here, and the method then
             ' falls through to the normal end.
@@ -787,10 +787,10 @@ L2:
                      NewFrmCrystal = Nothing
                End Select
             End If
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELclientTable
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientTable
             DebugPrint(String.Format("DisplaySEQUELobject: {0} (client table)", newSEQUELobject.ObjectName))
             NewFrmPrintCT = New frmPrintCT
-            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionDisplay
+            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.RunObject
             NewFrmPrintCT.ascobject = newSEQUELobject
             NewFrmPrintCT.sequelDashboard = sequelDashboard
             NewFrmPrintCT.ascobject.SEQUELvariables = newSEQUELobject.SEQUELvariables
@@ -818,11 +818,11 @@ L2:
                End If
             End If
             NewFrmPrintCT = Nothing
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELscript
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.script
             DebugPrint(String.Format("DisplaySEQUELobject: {0} (script)", newSEQUELobject.ObjectName))
             NewFrmSUrun = New ViewPoint.frmScriptRun
             NewFrmSUrun.tmpDashboard = tmpDashboard
-            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionDisplay
+            newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.RunObject
             newSEQUELobject.RepeatableRun = False
             NewFrmSUrun.tmpObject = newSEQUELobject
             NewFrmSUrun.RunInBatch = inBatch
@@ -836,7 +836,7 @@ L2:
                If Not inBatch Then
                   NewFrmSUrun.RunScriptDesignMode(newSEQUELobject.ObjectSystem, newSEQUELobject.ScriptLibrary, newSEQUELobject.ScriptName, newSEQUELobject)
                Else
-                  newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionRunScript
+                  newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ASScript
                   newSEQUELobject.Run(0, False)
                End If
             Else
@@ -846,7 +846,7 @@ L2:
                End If
             End If
          ' Only the legacy dashboard path adds the dashboard to the recent list.
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SQLDashboard
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Dashboard
             If UseLegacyDashboards() = False Then
                Dim newDashboard As New SequelDashboard(newSEQUELobject.SEQUELconnection)
                newDashboard.OpenDashboardSequelObject(newSEQUELobject, False)
@@ -875,25 +875,25 @@ L2:
       sError = CLng(mOrgCnt.ToString)
       strError = Err.Description
       Select Case newSEQUELobject.ObjectReturnType
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELview, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELtable, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELapp
-            If newSEQUELobject.ObjectReturnType <> SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELview OrElse Not displayInAlt Then
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Application
+            If newSEQUELobject.ObjectReturnType <> SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View OrElse Not displayInAlt Then
                If NewFrmViewer IsNot Nothing Then
                   NewFrmViewer.Close()
                   NewFrmViewer = Nothing
                End If
             End If
 
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELreport
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport
             If NewFrmSplFile IsNot Nothing Then
                NewFrmSplFile.Close()
                NewFrmSplFile = Nothing
             End If
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELclientTable
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientTable
             If NewFrmPrintCT IsNot Nothing Then
                NewFrmPrintCT.Close()
                NewFrmPrintCT = Nothing
             End If
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELscript
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.script
             If NewFrmSUrun IsNot Nothing Then
                NewFrmSUrun.Close()
                NewFrmSUrun = Nothing
@@ -1366,9 +1366,9 @@ L2:
             'show main form
             Case Nothing, "/Z", "/Y"
                If GetRepoMode() Then
-                  ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.Repository_Mode
+                  ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.repository
                Else
-                  ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.Direct_Mode
+                  ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.host
                End If
 
                frmExplorer.InitializeForm()
@@ -1386,7 +1386,7 @@ L2:
                frmStart.Close()
 
                ' The repository is loaded only after the explorer is visible.
-               If ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.Repository_Mode Then
+               If ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.repository Then
                   frmExplorer.InitializeRepository()
                End If
 
@@ -1427,10 +1427,10 @@ L2:
       Dim IsImportedObj As Boolean = True
       If PrinterIsInstalled(IsImportedObj) Then
          Select Case newSEQUELobject.ObjectReturnType
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELview, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELtable, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELapp
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Application
                Dim NewFrmViewer As New frmViewer
                CursorWait()
-               newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionDisplay
+               newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.RunObject
                NewFrmViewer.tmpViewObj = newSEQUELobject
                If Len(ParseParameters.galrinorFile) > 0 Then
                   NewFrmViewer.PrintVPTobjects = True
@@ -1447,10 +1447,10 @@ L2:
                SaveRecent(newSEQUELobject, 0, False)
                newSEQUELobject.Run(0, False)
                NewFrmViewer = Nothing
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELreport
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport
                Dim NewFrmSplFile As New frmSplFile
                CursorWait()
-               newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionDisplay
+               newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.RunObject
                NewFrmSplFile.tmpViewObj = newSEQUELobject
                NewFrmSplFile.PrintThisReport = True
                If noActionPrompt Then
@@ -1463,7 +1463,7 @@ L2:
                SaveRecent(newSEQUELobject, 0, False)
                newSEQUELobject.Run(0, False)
                NewFrmSplFile = Nothing
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELclientReport
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientReport
                If LastCrystalType <> 0 And LastCrystalType <> newSEQUELobject.SEQUELconnection.ClientRWLicenseType Then
                   Dim tmp As Boolean = False
                   ShowProcessing(tmp, 0, 0)
@@ -1479,7 +1479,7 @@ L2:
                      Case "11"
                         Dim crxFrm As frmCrystal1 = NewFrmCrystal1()
                         If crxFrm Is Nothing Then GoTo L3
-                        newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionDisplay
+                        newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.RunObject
 
                         crxFrm.ascobject = newSEQUELobject
                         Dim showPrintDialog = Not noActionPrompt
@@ -1489,7 +1489,7 @@ L2:
                      Case "2008"
                         Dim crxFrm As frmCrystal2 = NewFrmCrystal2()
                         If crxFrm Is Nothing Then GoTo L3
-                        newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionDisplay
+                        newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.RunObject
 
                         crxFrm.ascobject = newSEQUELobject
                         Dim showPrintDialog As Boolean = Not noActionPrompt
@@ -1501,9 +1501,9 @@ L2:
                SaveRecent(newSEQUELobject, 0, False)
                IsImportedObj = True
                CursorReset(IsImportedObj)
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELclientTable
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientTable
                Dim NewFrmPrintCT As New frmPrintCT
-               newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionDisplay
+               newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.RunObject
                NewFrmPrintCT.ascobject = newSEQUELobject
                Dim showPrintDialog As Boolean = Not noActionPrompt
                NewFrmPrintCT.LoadForm()
@@ -1547,7 +1547,7 @@ L3:
          DebugPrint("modViewPoint_PCsaveSEQUELobject - before case statement")
          DebugPrint("modViewPoint_PCsaveSEQUELobject - newSEQUELobject.ObjectReturnType = " & newSEQUELobject.ObjectReturnType)
          Select Case newSEQUELobject.ObjectReturnType
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELview, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELtable, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELapp
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table, SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Application
                DebugPrint("modViewPoint_PCsaveSEQUELobject - object return type is View, Table, or Application")
                Dim newFrmPCsave As New frmPCsave
                DebugPrint("modViewPoint_PCsaveSEQUELobject - After frmPCsave created")
@@ -1573,7 +1573,7 @@ L3:
                End If
 
                DebugPrint("modViewPoint_PCsaveSEQUELobject - Before setting ObjectAction to PCSave")
-               newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionPCsaved
+               newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.PCSave
                DebugPrint("modViewPoint_PCsaveSEQUELobject - Before setting newFrmPCsave.tmpObject")
                newFrmPCsave.tmpObject = newSEQUELobject
                DebugPrint("modViewPoint_PCsaveSEQUELobject - Before newFrmPCsave.loadForm")
@@ -1584,7 +1584,7 @@ L3:
                newSEQUELobject.Run(0, False)
                DebugPrint("modViewPoint_PCsaveSEQUELobject - After newSEQUELobject.Run")
 
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELreport
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport
                Dim newFrmSplFile As New frmSplFile
                If Not noActionPrompt Then
                   ' A cancel on a host report only releases the form, because no cursor level has
@@ -1592,7 +1592,7 @@ L3:
                   If Not promptPCsave(newSEQUELobject, Nothing) Then GoTo L5
                End If
                CursorWait()
-               newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.ActionDisplay
+               newSEQUELobject.ObjectAction = SEQUEL.Data.SEQUELobject.ObjectActionEnum.RunObject
                newFrmSplFile.tmpViewObj = newSEQUELobject
                newFrmSplFile.SaveThisReport = True
                newFrmSplFile.loadform()
@@ -1600,7 +1600,7 @@ L3:
                newSEQUELobject.Run(0, False)
 L5:
                newFrmSplFile = Nothing
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELclientReport
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientReport
                If Not noActionPrompt Then
                   If Not promptPCsave(newSEQUELobject, Nothing) Then
                      CursorReset(True)
@@ -1628,7 +1628,7 @@ L5:
                   ' license always uses frmCrystal1. Execution-only and no license pick by
                   ' CroViewerVersion, and any other type saves nothing.
                   Select Case newSEQUELobject.SEQUELconnection.ClientRWLicenseType
-                     Case SEQUEL.Data.ClientRWLicenseType.InternalDtlLicense
+                     Case SEQUEL.Data.ClientRWLicenseType.UserBased
                         Dim crxFrm As frmCrystal1 = NewFrmCrystal1()
                         If crxFrm Is Nothing Then GoTo L4
                         crxFrm.ascobject = newSEQUELobject
@@ -1639,7 +1639,7 @@ L5:
                         ' Temporary files from the report run are cleaned after each export.
                         newSEQUELobject.CleanUpTempFiles()
 
-                     Case SEQUEL.Data.ClientRWLicenseType.ExecOnlyLicense, SEQUEL.Data.ClientRWLicenseType.NoLicense
+                     Case SEQUEL.Data.ClientRWLicenseType.Named, SEQUEL.Data.ClientRWLicenseType.None
                         'include 2008 for older objects
                         Select Case CroViewerVersion(newSEQUELobject)
                            Case "11"
@@ -1662,7 +1662,7 @@ L5:
                   End Select
                End If
 
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELclientTable
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientTable
                Dim newFrmPrintCT As New frmPrintCT
 
                If Not noActionPrompt Then
@@ -1712,7 +1712,7 @@ L4:
       promptPCsave = True
       ShowProcessing(False, 0, 0)
       Select Case saveObject.ObjectReturnType
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELreport
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport
             DebugPrint("modViewPoint_promptPCsave - HostReport")
             ReDim vTF(1), vFmts(1)
             vTF(0) = "*RTF"
@@ -1720,7 +1720,7 @@ L4:
             vTF(1) = "*TEXT"
             vFmts(1) = "Text only (*.txt)"
             strSectionName = "SaveAsTypeRptPC"
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELclientReport
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientReport
             DebugPrint("modViewPoint_promptPCsave - ClientReport")
             ReDim vTF(5), vFmts(5)
             vTF(0) = "*HTML"
@@ -1736,7 +1736,7 @@ L4:
             vTF(5) = "*RPT"
             vFmts(5) = "Crystal Report (*.rpt)"
             strSectionName = "SaveAsTypeCRptPC"
-         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.SEQUELclientTable
+         Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientTable
             DebugPrint("modViewPoint_promptPCsave - ClientTable")
             ReDim vTF(2), vFmts(2)
             vTF(0) = "*HTML"
@@ -1805,7 +1805,7 @@ L4:
                .FilterIndex = defType
                ' The default file name is the object name in direct mode and the repository name
                ' otherwise.
-               If ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.Direct_Mode Then
+               If ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.host Then
                   .FileName = saveObject.ObjectName
                Else
                   .FileName = CStr(saveObject.RepositoryFileNameNoExt)
@@ -1963,7 +1963,7 @@ L4:
          strScheduling = CStr(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False).GetValue("DisableScheduling"))
       Catch ex As Exception
       End Try
-      If ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.Repository_Mode Then
+      If ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.repository Then
          SchedulingAllowed = False
       Else
          SchedulingAllowed = (strScheduling <> "Y")
@@ -2705,6 +2705,7 @@ zz:
 
    Public Const LOCALE_SSHORTDATE As Short = 31
    Public Const LOCALE_SLONGDATE As Short = 32
+   Public Const LOCALE_SCURRENCY As Short = 20
 
 
    '******ShowWindow() Commands ********'''''
@@ -2975,7 +2976,7 @@ zz:
          If desc.Length > 0 Then
             lastVersion.Append(desc & vbCrLf)
          End If
-         If ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.Repository_Mode Then
+         If ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.repository Then
             lastVersion.Append(String.Format("SWS URL: {0}{1}{2}", vbTab, GetSwsUrl(), vbCrLf))
             lastVersion.Append(String.Format("SWS Version: {0}{1}{2}", vbTab, getSWS_Version(), vbCrLf))
          End If
@@ -3247,9 +3248,9 @@ zz:
          End If
 
          Select Case newSEQUELobject.SEQUELconnection.ClientRWLicenseType
-            Case SEQUEL.Data.ClientRWLicenseType.InternalDtlLicense
+            Case SEQUEL.Data.ClientRWLicenseType.UserBased
                x = "11"
-            Case SEQUEL.Data.ClientRWLicenseType.ExecOnlyLicense, SEQUEL.Data.ClientRWLicenseType.NoLicense
+            Case SEQUEL.Data.ClientRWLicenseType.Named, SEQUEL.Data.ClientRWLicenseType.None
                x = GetReportViewer()
          End Select
          If x.ToUpper = "OLD" Or x.ToUpper = "XI" Then

@@ -134,15 +134,15 @@ err_getUpdateFile:
         obj.RunVPCommand(splReleased, "OVRPRTF *PRTF HOLD(*YES) OVRSCOPE(*JOB)", 0)
 
         Select Case obj.ObjectType
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.sqlView
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View
                 prfSpl = "DSPVIEWD " & obj.ViewLibrary & "/" & obj.viewName & " OUTPUT(*PRINT)"
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.sqlTable
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table
                 prfSpl = "DSPVIEWD " & obj.TableLibrary & "/" & obj.TableName & " OUTPUT(*PRINT)"
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.sqlReport
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.HostReport
                 prfSpl = "PRTRPTD " & obj.ReportLibrary & "/" & obj.ReportName & ""
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.sqlScript
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.script
                 prfSpl = "DSPSCRIPTD " & obj.ScriptLibrary & "/" & obj.ScriptName & " OUTPUT(*PRINT)"
-            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.sqlDashboard
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Dashboard
                 prfSpl = "DSPDASHD DASHBOARD(" & obj.ObjectLibrary.Trim() & "/" & obj.ObjectName.Trim() & ") TYPE(*ALL) OUTPUT(*PRINT)"
             Case CType(5, SEQUEL.Data.SEQUELobject.ObjectTypeEnum)
             Case Else
@@ -262,7 +262,7 @@ err_getUpdateFile:
                     'before we test to see if we include this field in
                     'the list of drilldown options, we must check
                     'if the obj is a table, and if so, is it a dimension
-                    If appObj.ObjectType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.sqlTable Then
+                    If appObj.ObjectType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Table Then
                         Dim isDim As Boolean = False
                         For Each dim1 As SEQUEL.Data.TableDimension In appObj.TableDimensions
                             If StrComp(dim1.fieldName, objFld.ColumnName, CompareMethod.Text) = 0 Then
@@ -464,7 +464,7 @@ hell:
 
         ' The describe call doubles as an existence check. If it fails, the result stays False and
         ' the target gets no menu entry.
-        objText = tmpCon.GetObjectDescription(objLib, objName, "*USRSPC", SEQUEL.Data.SEQUELconnection.ObjectDetail.detailed).Text
+        objText = tmpCon.GetObjectDescription(objLib, objName, "*USRSPC", SEQUEL.Data.SEQUELconnection.ObjectDetail.objd0400).Text
         Return True
 hell:
     End Function
