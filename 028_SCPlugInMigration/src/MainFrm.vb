@@ -68,7 +68,7 @@ Public Class MainFrm
             modUtility.DebugPrint("Error opening spreadsheet: " & ex.Message)
             MessageBox.Show("Unable to open the spreadsheet '" & txtFileName.Text & "'. Make sure that it is a valid Excel spreadsheet and end any running instances of Excel.")
             excel.Quit()
-            Marshal.ReleaseComObject(excel)
+            If Marshal.IsComObject(excel) Then Marshal.ReleaseComObject(excel)
             excel = Nothing
             Exit Sub
         End Try
@@ -83,8 +83,8 @@ Public Class MainFrm
             modUtility.DebugPrint("Error accessing ScDataWorksheet: " & ex.Message)
             MessageBox.Show("The spreadsheet '" & txtFileName.Text & "' does not contain any ShowCase information.")
             excel.Quit()
-            Marshal.ReleaseComObject(workbook)
-            Marshal.ReleaseComObject(excel)
+            If Marshal.IsComObject(workbook) Then Marshal.ReleaseComObject(workbook)
+            If Marshal.IsComObject(excel) Then Marshal.ReleaseComObject(excel)
             excel = Nothing
             Exit Sub
         End Try

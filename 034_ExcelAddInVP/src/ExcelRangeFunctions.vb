@@ -94,7 +94,7 @@ Public Class ExcelRangeFunctions
             Return False
         Finally
             ' The Finally block also runs after Return True, so the test range is always released.
-            If Not r Is Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(r)
+            If Not r Is Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(r) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(r)
             r = Nothing
             GC.Collect()
         End Try

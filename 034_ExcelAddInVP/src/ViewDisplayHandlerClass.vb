@@ -100,7 +100,7 @@ Public Class ViewDisplayHandlerClass
                 _newViewDef.SequelObject.PCFileTypeStr = "*XLSX"
                 _newViewDef.SequelObject.PCFileName = tmpXlsxPath
 
-                _newViewDef.SequelObject.ObjectAction = SEQUELobject.ObjectActionEnum.SEQUELobjectRunToAPPNX
+                _newViewDef.SequelObject.ObjectAction = SEQUELobject.ObjectActionEnum.PCSaveExcelAddIn
                 ' The handler reads _newViewDef, so that field must still refer to this view when
                 ' RequestComplete fires. The handler detaches itself.
                 AddHandler CType(_newViewDef.SequelObject, SEQUELobject).RequestComplete, AddressOf sequelObject_RequestComplete
@@ -111,9 +111,9 @@ Public Class ViewDisplayHandlerClass
                 Catch ex As Exception
                     TraceLog.DebugPrint("Error in RunSelectedObject", True, ex)
                 End Try
-                ' Any code other than SequelDataOK makes this return False, even when a warning
+                ' Any code other than Normal makes this return False, even when a warning
                 ' was accepted and data was loaded.
-                If _newViewDef.SequelObject.RequestReturnCode <> RequestReturnCodes.SequelDataOK Then
+                If _newViewDef.SequelObject.RequestReturnCode <> RequestReturnCodes.Normal Then
                     returnValue = False
                 End If
             Else
@@ -147,13 +147,13 @@ Public Class ViewDisplayHandlerClass
         RemoveHandler CType(_newViewDef.SequelObject, SEQUELobject).RequestComplete, AddressOf sequelObject_RequestComplete
 
         ' Data is loaded only for the RunToAPPNX action set by RunSelectedObject.
-        If Not _newViewDef.SequelObject.ObjectAction = SEQUELobject.ObjectActionEnum.SEQUELobjectRunToAPPNX Then
+        If Not _newViewDef.SequelObject.ObjectAction = SEQUELobject.ObjectActionEnum.PCSaveExcelAddIn Then
             MessageBox.Show("The use of the legacy Excel Add-In has been deprecated.", "Viewpoint - ExcelAddInVP")
             Exit Sub
         End If
 
         Select Case returnCode
-            Case RequestReturnCodes.SequelDataOK
+            Case RequestReturnCodes.Normal
                 Try
                     LoadDataReturnedFromView(_newViewDef.SequelObject.PCFileName)
 
@@ -163,7 +163,7 @@ Public Class ViewDisplayHandlerClass
                     TraceLog.DebugPrint("An error occurred in LoadDataReturnedFromView.", True, ex)
                 End Try
 
-            Case RequestReturnCodes.SequelNoErrorWithWarning
+            Case RequestReturnCodes.UnIdentified
                 'Check for skipped records or max records exceeded
                 Dim dataError As String = "" 'string representing data error
                 Dim jobLogMessage As String = "" 'string for messages found in the joblog
@@ -205,7 +205,7 @@ Public Class ViewDisplayHandlerClass
                     End If
                 End If
 
-            Case RequestReturnCodes.SequelNoRecordsAvailable
+            Case RequestReturnCodes.NoRecordsAvailable
                 'got record count of zero returned from view
                 TraceLog.DebugPrint("SEQUEL.DATA.Return Code; NO Records Available ", True, Nothing)
                 If _newViewDef.LoadedFromXml = True Then
@@ -238,7 +238,7 @@ Public Class ViewDisplayHandlerClass
 
         SearchJobLogForString = ""
         'look at job log to see if any records were skipped or if the max number of records was exceeded
-        Dim vbJobLogArray() As String = _newViewDef.SequelObject.SEQUELconnection.GetJobLog("0", SEQUELconnection.JobLogSequence.NewestToOldest, 100)
+        Dim vbJobLogArray() As String = _newViewDef.SequelObject.SEQUELconnection.GetJobLog("0", SEQUELconnection.JobLogSequence.Backward, 100)
 
         Dim iString As Integer ' index variable for the array
         Dim currentLine As String = ""
@@ -410,9 +410,9 @@ Public Class ViewDisplayHandlerClass
                             Dim variableValue As Object = App.Range(Common.FixAddress(vi.ValueRangeAddress)).Value
                             ' Character, date and logical values are passed exactly as the cell
                             ' holds them.
-                            If sv.VariableType = SEQUELvariable.ValidVariableTypes.Character Or sv.VariableType = SEQUELvariable.ValidVariableTypes.DateField Then
+                            If sv.VariableType = SEQUELvariable.ValidVariableTypes.Number Or sv.VariableType = SEQUELvariable.ValidVariableTypes.DateVar Then
                                 sv.VariableValue = variableValue
-                            ElseIf sv.VariableType = SEQUELvariable.ValidVariableTypes.Logical Then
+                            ElseIf sv.VariableType = SEQUELvariable.ValidVariableTypes.Expr Then
                                 sv.VariableValue = variableValue
                             Else
                                 'if not character then see if we need to enclose it in double quotes

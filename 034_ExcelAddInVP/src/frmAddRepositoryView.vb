@@ -1,4 +1,4 @@
-Imports XmlDataManagerClass
+Imports ExcelAddInVP.XmlDataManagerClass
 
 Public Class frmAddRepositoryView
 

@@ -1,5 +1,5 @@
 Option Explicit On
-Imports XmlDataManagerClass
+Imports ExcelAddInVP.XmlDataManagerClass
 
 Public Class frmDynamicColumns
     Private _viewDefs As List(Of ViewDefinition)

@@ -44,7 +44,7 @@ Public Class frmSelectColumns
 
         Dim selectedColumns() As Char = _viewDef.SelectedColumnNames.ToArray
 
-        Dim arrSelectedColumns() As String = _viewDef.SelectedColumnNames.Split("@", StringSplitOptions.RemoveEmptyEntries)
+        Dim arrSelectedColumns() As String = _viewDef.SelectedColumnNames.Split({"@"}, StringSplitOptions.RemoveEmptyEntries)
 
         'KEY = Internal Column Name
         'VALUE = Display Name

@@ -1,6 +1,6 @@
 Imports Microsoft.Office.Interop
-Imports XmlDataManagerClass
-Imports XmlDataManagerClass.ViewDefinition
+Imports ExcelAddInVP.XmlDataManagerClass
+Imports ExcelAddInVP.XmlDataManagerClass.ViewDefinition
 Imports System.Windows.Forms
 
 Public Class frmVariables
