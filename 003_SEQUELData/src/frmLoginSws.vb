@@ -56,6 +56,8 @@ Friend Class frmLoginSws
         If cboAuthType.SelectedIndex < 0 Then Exit Sub
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         If mySwsServer.Login(txtUser.Text.Trim(), txtPwd.Text, mySwsServer.AuthenticationProviders(cboAuthType.SelectedIndex).name) Then
+            ' The callers of ShowLogin read the server's Repositories next.
+            mySwsServer.LoadRepositories()
             DialogResult = System.Windows.Forms.DialogResult.OK
         End If
         System.Windows.Forms.Cursor.Current = Cursors.Default

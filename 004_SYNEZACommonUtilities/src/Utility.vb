@@ -310,7 +310,7 @@ Public NotInheritable Class Utility
     DebugPrint(logException, policy, True)
   End Sub
 
-  Public Shared Function GetLocaleInfo(ByVal LCType As Integer, ByVal lpLCData As String, ByVal cchData As Integer) As Integer
+  Public Shared Function GetLocaleInfo(ByVal LCType As Integer, ByRef lpLCData As String, ByVal cchData As Integer) As Integer
 
     Return NativeMethods.GetLocaleInfo(GetUserDefaultLCID(), LCType, lpLCData, cchData)
 

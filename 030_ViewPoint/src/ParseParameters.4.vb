@@ -372,6 +372,8 @@ errorExit:
         ExitCode = ExitCodeEnum.ErrorOccurred
         DebugPrint(String.Format("ParseParameters_ProcessObject error: {0} {1}{2}{3}", _
         Err.Number, Err.Description, vbNewLine, Err.Source))
+        ' On Error clears Err, so its description is kept first for the data-queue message.
+        Dim errorMsgTemp = Err.Description
         ' Cleanup errors are ignored so a failure here cannot loop back into this handler.
         On Error Resume Next
         'if called from a web application, error msg should be saved in OLEDB file for display
@@ -381,7 +383,6 @@ errorExit:
         End If
         If rspSwitchFlag Then
             ' The data-queue message carries Err.Description, not errMsg.
-            Dim errorMsgTemp = Err.Description
             dll_DataQ.writeKeyedDataQueue(dataQInfo(2), dataQInfo(1), dataQConnectionArray, dataQInfo(3), "ERRVPT0005 " & errorMsgTemp)
             rspSwitchFlag = False
         End If

@@ -278,7 +278,7 @@ Partial Friend Class frmExplorer
 
 
     Private Function CheckActiveConnection() As Boolean
-        If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
+        If ActiveConnections.Mode = SEQUELconnections.enum_mode.host Then
             'we can't have more than one 400 connection at the moment.
             If ActiveConnection Is Nothing OrElse UCase(ActiveConnection.SystemName) <> UCase(existingSystems(selExistingSystem)) Then
                 ActiveConnection = ConnectTo400(existingSystems(selExistingSystem))

@@ -421,10 +421,10 @@ L1:
       sTime.Hour_Renamed = CShort(Mid(dateStr, 8, 2))
       sTime.Minute_Renamed = CShort(Mid(dateStr, 10, 2))
       sTime.Second_Renamed = CShort(Mid(dateStr, 12, 2))
-      Dim ftime As Date
+      Dim ftime As Double
       SystemTimeToVariantTime(sTime, ftime)
       ' CStr formats the date with the current culture.
-      Return CStr(ftime)
+      Return CStr(Date.FromOADate(ftime))
 L2:
       DebugPrint(String.Format("modViewPoint_ConvertAS400Date error: {0} {1}", Err.Number, Err.Description))
    End Function
@@ -1253,7 +1253,8 @@ L2:
       If Not mainStarted Then
          mainStarted = True
          System.Threading.Thread.CurrentThread.Name = "ViewPointMain"
-         appTaskVisible = Environment.UserInteractive
+         ' Mono answers False here on every machine; there an X display is the desktop a user sees.
+         appTaskVisible = Environment.UserInteractive OrElse Not String.IsNullOrEmpty(Environment.GetEnvironmentVariable("DISPLAY"))
          appCommandLine = Command().Trim
          e = appCommandLine
          Try
@@ -1309,6 +1310,7 @@ L2:
          ' setup.
          If e.ToUpperInvariant.Contains("/?") Then
             ShowCommandLineSwitchHelp()
+            frmStart.Close()
             Exit Sub
          End If
 
@@ -2645,7 +2647,7 @@ zz:
       Dim Y As Integer
    End Structure
 
-   Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+   Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
    Public Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
 
    Public Declare Function SHGetSpecialFolderLocation Lib "shell32" (ByVal hWndOwner As Integer, ByVal nFolder As Integer, ByRef ppidl As Integer) As Integer
@@ -2749,7 +2751,7 @@ zz:
    Declare Function ShellExecute Lib "shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal lpOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
    Declare Function GetDesktopWindow Lib "user32" () As Integer
 
-   Declare Function SystemTimeToVariantTime Lib "oleaut32.dll" (ByRef lpSystemTime As SystemTime, ByRef vtime As Date) As Integer
+   Declare Function SystemTimeToVariantTime Lib "oleaut32.dll" (ByRef lpSystemTime As SystemTime, ByRef vtime As Double) As Integer
    Declare Function SetParent Lib "user32" (ByVal hWndChild As Integer, ByVal hWndNewParent As Integer) As Integer
    Declare Function GetParent Lib "user32" (ByVal hWnd As Integer) As Integer
 

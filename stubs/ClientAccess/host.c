@@ -358,11 +358,28 @@ CA_EXPORT int cwbCO_SetPromptMode(int systemHandle, int mode)
     return sys ? CWB_OK : CWB_INVALID_API_HANDLE;
 }
 
+/* Client Access's sign-on cache: the user last given for a system in this process, and the password
+   that signed it on. */
+static struct { char name[256], user[11], password[257]; } signons[16];
+
 /* Checks the user and password against the setting Password.<user> of the system's section. There
-   is no sign-on window here, so every prompt mode signs on as CWBCO_PROMPT_NEVER does. */
+   is no sign-on window here (the DB2 provider stand-in prompts): a sign-on that may prompt and has
+   no password of its own takes the cached user and password of its system. */
 int ca_signon(ca_system *sys, int errorHandle)
 {
     char key[32], password[257];
+    int slot = 0, given = sys->user[0] && sys->password[0];
+    while (slot < 15 && signons[slot].name[0] && strcasecmp(signons[slot].name, sys->name)) slot++;
+    if (!given && sys->promptMode != 2 && !strcasecmp(signons[slot].name, sys->name)
+        && (!sys->user[0] || !strcmp(sys->user, signons[slot].user))) {
+        memcpy(sys->user, signons[slot].user, sizeof sys->user);
+        memcpy(sys->password, signons[slot].password, sizeof sys->password);
+    }
+    if (given) {
+        snprintf(signons[slot].name, sizeof signons[slot].name, "%s", sys->name);
+        memcpy(signons[slot].user, sys->user, sizeof sys->user);
+        signons[slot].password[0] = 0;
+    }
     if (!ca_system_known(sys->name)) {
         ca_error_add(errorHandle, "Host %s not found: it is not among the Systems of %s.", sys->name, ca_settings_path());
         return CWB_HOST_NOT_FOUND;
@@ -377,6 +394,7 @@ int ca_signon(ca_system *sys, int errorHandle)
         return CWB_WRONG_PASSWORD;
     }
     sys->signedOn = 1;
+    if (given) memcpy(signons[slot].password, sys->password, sizeof sys->password);
     return CWB_OK;
 }
 

@@ -237,7 +237,9 @@ CA_EXPORT int cwbRC_RunCmd(int rcSystemHandle, const char *commandString, int ms
 }
 
 /* VPTINIT, the product's authorization, is a licence check: it always answers QRY9900 in its
-   second (return) parameter. No other program exists on this host. */
+   second (return) parameter. VPTTERM, which ends the product's session, has nothing to end here:
+   it answers a blank message id.
+   No other program exists on this host. */
 CA_EXPORT int cwbRC_CallPgm(int rcSystemHandle, int programHandle, int msgHandle)
 {
     ca_lock();
@@ -245,13 +247,14 @@ CA_EXPORT int cwbRC_CallPgm(int rcSystemHandle, int programHandle, int msgHandle
     ca_system *sys = system_of(rcSystemHandle);
     rc_program *p = ca_object(programHandle, H_PROGRAM);
     int rc = !sys ? CWBRC_INVALID_SYSTEM_HANDLE : !p ? CWBRC_INVALID_PROGRAM : CWBRC_PROGRAM_NOT_FOUND;
-    if (rc == CWBRC_PROGRAM_NOT_FOUND && strcmp(p->name, "VPTINIT") == 0 && object_exists(sys->name, p->library, p->name, "*PGM")) {
+    int init = rc == CWBRC_PROGRAM_NOT_FOUND && strcmp(p->name, "VPTINIT") == 0;
+    if ((init || (rc == CWBRC_PROGRAM_NOT_FOUND && strcmp(p->name, "VPTTERM") == 0)) && object_exists(sys->name, p->library, p->name, "*PGM")) {
         rc = CWB_OK;
         rc_parm *reply = p->count > 1 && (p->parms[1].type & 2) && p->parms[1].length < 512 ? &p->parms[1] : NULL;
         if (reply) {
             char text[512];
             int required, errors, first;
-            snprintf(text, sizeof text, "%-*.*s", reply->length, reply->length, "QRY9900");
+            snprintf(text, sizeof text, "%-*.*s", reply->length, reply->length, init ? "QRY9900" : "");
             ca_convert(1208, ca_host_ccsid(sys->name), (unsigned char *)text, reply->length, reply->data,
                        reply->length, &required, &errors, &first);
         }
