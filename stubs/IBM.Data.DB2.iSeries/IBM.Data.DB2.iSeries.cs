@@ -1,7 +1,8 @@
 // Stands in for IBM.Data.DB2.iSeries, IBM's .NET provider for DB2 for i (iDB2Connection, iDB2Command,
 // iDB2DataReader). The host's database is not rebuilt: a connection opens without a host, and every
-// reader it gives has no columns and no rows. Without a user and password it prompts for them, as IBM i
-// Access does, and signs them on to the host stand-in (stubs/ClientAccess), which keeps them for the system.
+// reader it gives has no columns and no rows. Without a user and password a windowed program gets IBM i
+// Access's sign-on window (a console program, such as a test host, none), and what is typed signs on to
+// the host stand-in (stubs/ClientAccess), which keeps it for the system.
 using System;
 using System.Data;
 using System.Data.Common;
@@ -27,7 +28,7 @@ namespace IBM.Data.DB2.iSeries
 
         public void Open()
         {
-            if (string.IsNullOrEmpty(Setting("UserID")) || string.IsNullOrEmpty(Setting("Password")))
+            if ((string.IsNullOrEmpty(Setting("UserID")) || string.IsNullOrEmpty(Setting("Password"))) && SignOn.Windowed())
                 SignOn.Prompt(Setting("DataSource"));
             state = ConnectionState.Open;
         }
@@ -74,6 +75,19 @@ namespace IBM.Data.DB2.iSeries
         [DllImport(Lib)] static extern int cwbCO_SetUserIDEx(int systemHandle, string userID);
         [DllImport(Lib)] static extern int cwbCO_SetPassword(int systemHandle, string password);
         [DllImport(Lib)] static extern int cwbCO_Signon(int systemHandle, int errorHandle);
+
+        /// <summary>True when the program is a windowed one (PE subsystem 2, Windows GUI).</summary>
+        internal static bool Windowed()
+        {
+            string program = System.Reflection.Assembly.GetEntryAssembly()?.Location;
+            if (string.IsNullOrEmpty(program)) return false;
+            using (var reader = new System.IO.BinaryReader(System.IO.File.OpenRead(program)))
+            {
+                reader.BaseStream.Position = 0x3C;
+                reader.BaseStream.Position = reader.ReadInt32() + 24 + 68;
+                return reader.ReadUInt16() == 2;
+            }
+        }
 
         /// <summary>Asks for a user and password and signs them on to the system; throws when that fails or is cancelled.</summary>
         internal static void Prompt(string system)
