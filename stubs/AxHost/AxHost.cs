@@ -212,24 +212,9 @@ namespace AxHostStandIn
             return unchecked((uint)ColorTranslator.ToOle(color));
         }
 
-        protected static double GetOADateFromTime(DateTime time)
-        {
-            return time.ToOADate();
-        }
-
-        protected static DateTime GetTimeFromOADate(double date)
-        {
-            return DateTime.FromOADate(date);
-        }
-
         protected static object GetIFontFromFont(Font font)
         {
             return font == null ? null : new OleFont(font);
-        }
-
-        protected static object GetIFontDispFromFont(Font font)
-        {
-            return GetIFontFromFont(font);
         }
 
         protected static Font GetFontFromIFont(object font)
@@ -238,30 +223,15 @@ namespace AxHostStandIn
             return oleFont == null ? null : oleFont.ToFont();
         }
 
-        protected static Font GetFontFromIFontDisp(object font)
-        {
-            return GetFontFromIFont(font);
-        }
-
         protected static object GetIPictureFromPicture(Image image)
         {
             return image == null ? null : new OlePicture(image);
-        }
-
-        protected static object GetIPictureDispFromPicture(Image image)
-        {
-            return GetIPictureFromPicture(image);
         }
 
         protected static Image GetPictureFromIPicture(object picture)
         {
             OlePicture olePicture = picture as OlePicture;
             return olePicture == null ? null : olePicture.Image;
-        }
-
-        protected static Image GetPictureFromIPictureDisp(object picture)
-        {
-            return GetPictureFromIPicture(picture);
         }
 
         /// <summary>Connects a wrapper's event sink to the stand-in's connection point for the event interface.</summary>

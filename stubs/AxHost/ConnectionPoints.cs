@@ -34,6 +34,19 @@ namespace AxHostStandIn
             }
         }
 
+        /// <summary>The mouse buttons as an ActiveX event gives them: 1 left, 2 right, 4 middle.</summary>
+        protected static short Button(MouseButtons buttons)
+        {
+            return (short)(((buttons & MouseButtons.Left) != 0 ? 1 : 0) | ((buttons & MouseButtons.Right) != 0 ? 2 : 0) | ((buttons & MouseButtons.Middle) != 0 ? 4 : 0));
+        }
+
+        /// <summary>The modifier keys held, as an ActiveX event gives them: 1 shift, 2 control, 4 alt.</summary>
+        protected static short Shift()
+        {
+            Keys keys = ModifierKeys;
+            return (short)(((keys & Keys.Shift) != 0 ? 1 : 0) | ((keys & Keys.Control) != 0 ? 2 : 0) | ((keys & Keys.Alt) != 0 ? 4 : 0));
+        }
+
         public void FindConnectionPoint(ref Guid riid, out IConnectionPoint ppCP)
         {
             ConnectionPoint point;

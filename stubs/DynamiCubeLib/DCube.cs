@@ -247,17 +247,6 @@ namespace DynamiCubeLib
             }
         }
 
-        private short Shift()
-        {
-            Keys keys = ModifierKeys;
-            return (short)(((keys & Keys.Shift) != 0 ? 1 : 0) | ((keys & Keys.Control) != 0 ? 2 : 0) | ((keys & Keys.Alt) != 0 ? 4 : 0));
-        }
-
-        private static short Button(MouseButtons buttons)
-        {
-            return (short)(((buttons & MouseButtons.Left) != 0 ? 1 : 0) | ((buttons & MouseButtons.Right) != 0 ? 2 : 0) | ((buttons & MouseButtons.Middle) != 0 ? 4 : 0));
-        }
-
         protected override void OnMouseDown(MouseEventArgs e)
         {
             base.OnMouseDown(e);

@@ -131,7 +131,6 @@ namespace DynamiCubeLib
         public SortType SortType { get; set; }
         public bool Visible { get; set; }
         public int Width { get; set; }
-        public bool Expanded { get; private set; }
         public DataItems DataItems { get; private set; }
 
         /// <summary>Moving a field to another axis puts it last there and closes the gap it leaves.</summary>
@@ -151,7 +150,6 @@ namespace DynamiCubeLib
 
         public void ShowDetail(bool show)
         {
-            Expanded = show;
             owner.Changed();
         }
     }

@@ -481,17 +481,6 @@ namespace GraphsLib
 
         private bool Hot { get { return (HotConstants)Get("Hot") != HotConstants.gphNotHot; } }
 
-        private short Shift()
-        {
-            Keys keys = ModifierKeys;
-            return (short)(((keys & Keys.Shift) != 0 ? 1 : 0) | ((keys & Keys.Control) != 0 ? 2 : 0) | ((keys & Keys.Alt) != 0 ? 4 : 0));
-        }
-
-        private static short Button(MouseButtons buttons)
-        {
-            return (short)(((buttons & MouseButtons.Left) != 0 ? 1 : 0) | ((buttons & MouseButtons.Right) != 0 ? 2 : 0) | ((buttons & MouseButtons.Middle) != 0 ? 4 : 0));
-        }
-
         /// <summary>Over a hot spot of a hot graph, HotTrack tells where (Y counted up from the bottom) and what is there.</summary>
         protected override void OnMouseMove(MouseEventArgs e)
         {

@@ -25,8 +25,6 @@ namespace Microsoft.Office.Interop.Excel
     public enum XlSheetVisibility { xlSheetVisible = -1, xlSheetHidden = 0, xlSheetVeryHidden = 2 }
     public enum XlCutCopyMode { xlCopy = 1, xlCut = 2 }
 
-    public delegate void AppEvents_NewWorkbookEventHandler(Workbook Wb);
-    public delegate void AppEvents_WorkbookOpenEventHandler(Workbook Wb);
     public delegate void AppEvents_WorkbookActivateEventHandler(Workbook Wb);
     public delegate void AppEvents_WorkbookNewSheetEventHandler(Workbook Wb, object Sh);
 
@@ -48,8 +46,6 @@ namespace Microsoft.Office.Interop.Excel
         object InputBox(string Prompt, object Title = null, object Default = null, object Left = null, object Top = null,
             object HelpFile = null, object HelpContextID = null, object Type = null);
         void Quit();
-        event AppEvents_NewWorkbookEventHandler NewWorkbook;
-        event AppEvents_WorkbookOpenEventHandler WorkbookOpen;
         event AppEvents_WorkbookActivateEventHandler WorkbookActivate;
         event AppEvents_WorkbookNewSheetEventHandler WorkbookNewSheet;
     }
@@ -122,13 +118,9 @@ namespace Microsoft.Office.Interop.Excel
             foreach (var book in Workbooks.List.ToList()) book.Close(false);
         }
 
-        public event AppEvents_NewWorkbookEventHandler NewWorkbook;
-        public event AppEvents_WorkbookOpenEventHandler WorkbookOpen;
         public event AppEvents_WorkbookActivateEventHandler WorkbookActivate;
         public event AppEvents_WorkbookNewSheetEventHandler WorkbookNewSheet;
 
-        internal void OnNewWorkbook(Workbook book) { NewWorkbook?.Invoke(book); Activate(book); }
-        internal void OnWorkbookOpen(Workbook book) { WorkbookOpen?.Invoke(book); Activate(book); }
         internal void OnNewSheet(Workbook book, Worksheet sheet) => WorkbookNewSheet?.Invoke(book, sheet);
 
         internal void Activate(Workbook book)
@@ -166,7 +158,7 @@ namespace Microsoft.Office.Interop.Excel
             var book = new Workbook(_app, "Book" + ++_newBooks);
             if (withSheet) book.ActiveWorksheet = book.Worksheets.AddSheet("Sheet1", 0);
             List.Add(book);
-            _app.OnNewWorkbook(book);
+            _app.Activate(book);
             return book;
         }
 
@@ -176,7 +168,7 @@ namespace Microsoft.Office.Interop.Excel
         {
             var book = Workbook.Load(_app, Filename);
             List.Add(book);
-            _app.OnWorkbookOpen(book);
+            _app.Activate(book);
             return book;
         }
 

@@ -37,7 +37,6 @@ namespace Microsoft.Office.Interop.Excel
         public Range Columns => new Range(Sheet, R1, C1, R2, C2, Kind.Columns);
         public Range Cells => new Range(Sheet, R1, C1, R2, C2);
         public Range EntireColumn => new Range(Sheet, 1, C1, Worksheet.MaxRows, C2);
-        public Range EntireRow => new Range(Sheet, R1, 1, R2, Worksheet.MaxColumns);
         private int RowCount => R2 - R1 + 1;
         private int ColumnCount => C2 - C1 + 1;
 

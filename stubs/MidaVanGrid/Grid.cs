@@ -541,17 +541,6 @@ namespace MidaVanGrid
         }
 
         // Mouse and keys: the control's events as the COM control raises them.
-        private static short Button(MouseButtons b)
-        {
-            return (short)(((b & MouseButtons.Left) != 0 ? 1 : 0) | ((b & MouseButtons.Right) != 0 ? 2 : 0) | ((b & MouseButtons.Middle) != 0 ? 4 : 0));
-        }
-
-        private static short Shift()
-        {
-            Keys m = ModifierKeys;
-            return (short)(((m & Keys.Shift) != 0 ? 1 : 0) | ((m & Keys.Control) != 0 ? 2 : 0) | ((m & Keys.Alt) != 0 ? 4 : 0));
-        }
-
         protected override void OnHandleCreated(EventArgs e)
         {
             base.OnHandleCreated(e);

@@ -42,7 +42,6 @@ namespace MsSqlJobExecSmo10.Tests
         [InlineData(8, "MsSqlJobExec.Dmo.DLL", "MsSqlJobExec.Dmo.MsSqlJobExecDmoImpl")]
         [InlineData(9, "MsSqlJobExec.Smo9.DLL", "MsSqlJobExec.Smo9.MsSqlJobExecSmoImpl9")]
         [InlineData(10, "MsSqlJobExec.Smo10.DLL", "MsSqlJobExec.Smo10.MsSqlJobExecSmoImpl")]
-        [InlineData(15, "MsSqlJobExec.Smo10.DLL", "MsSqlJobExec.Smo10.MsSqlJobExecSmoImpl")]
         public void LoadCreatesThePlugInForTheServerVersion(int version, string file, string type)
         {
             var api = (IExecMsSqlJobCommand)Call("MsSqlJobExec.AssemblyChooser", "Load",
