@@ -146,7 +146,7 @@ Partial Friend Class frmExplorer
 
 
                 Case Else
-                    ' A CLIENT licence type cannot design the view inside the client report
+                    ' A Named licence type cannot design the view inside the client report
                     ' designer. The user is sent to build and save a view first.
                     If ActiveConnection.ClientRWLicenseType = ClientRWLicenseType.Named Then
                         safeMsgBox("You must first create and save a View, then click File|New|SEQUEL Client Report to initiate the Client Report design.", vbInformation, "New SEQUEL Client Report", , , Enum_msgType.StatusMsg)

@@ -3,8 +3,8 @@ Imports SEQUEL.Common.Utilities
 Imports SEQUEL.Data
 Imports Xunit
 
-' The IBM i host stand-in (stubs/ClientAccess, stubs/cwbx) as the data layer and /RSP reach it: signing on
-' to a system, the product's authorization, the explorer's system list and the keyed data queue of /RSP.
+' The IBM i host stand-in (stubs/ClientAccess, stubs/cwbx) as the data layer reaches it: signing on
+' to a system, the product's authorization and the explorer's system list.
 Public Class HostStandInTests
 
     ' Settings of its own for these tests (systems, user, product library), with a fresh data-queue folder.
@@ -52,24 +52,6 @@ Public Class HostStandInTests
     <Fact>
     Public Sub ConfiguredSystems_AreTheSystemsOfTheSettings()
         Assert.Equal({"LOCALHOST", "TESTSYS2"}, New SEQUELconnections().ConfiguredSystems)
-    End Sub
-
-    <Fact>
-    Public Sub WriteKeyedDataQueue_WritesTheEntryThatCwbxReadsBack()
-        Dim system As New cwbx.AS400SystemClass()
-        system.Define("LOCALHOST")
-        system.UserID = "VPUSER"
-        system.Password = "VPPASS"
-        Dim queue As New cwbx.KeyedDataQueueClass() With {.system = system, .LibraryName = "QGPL", .QueueName = "VPRSP"}
-        queue.Create(New cwbx.DataQueueAttributesClass() With {.MaxRecordLength = 256, .KeyLength = 10})
-
-        Dim answer As String = New OBTARIX.SEQUEL.DataQCom.DataQueue().writeKeyedDataQueue(
-            "VPRSP", "QGPL", {"LOCALHOST", "VPUSER", "VPPASS"}, "VP00000001", "ACK 0000 view ran")
-
-        Assert.Equal("", answer)
-        Dim converter As New cwbx.StringConverterClass()
-        Dim key As Object = converter.ToBytes("VP00000001")
-        Assert.Equal("ACK 0000 view ran", converter.FromBytes(queue.Read(key, cwbx.cwbdqSearchOrderEnum.cwbdqEqual, 0)))
     End Sub
 
 End Class

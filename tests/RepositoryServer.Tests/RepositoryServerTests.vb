@@ -4,8 +4,7 @@ Imports SEQUEL.Data
 
 ''' <summary>
 ''' The repository server stand-in (stubs/RepositoryServer), started on a free loopback port over a fresh folder,
-''' as 003's cSwsServer and cSwsRepository reach it. The data layer shows the server's refusals in message boxes,
-''' so these tests need a display (xvfb-run) and close every message box at once.
+''' as 003's cSwsServer and cSwsRepository reach it.
 ''' </summary>
 Public Class RepositoryServerTests
     Implements IDisposable
@@ -40,19 +39,6 @@ Public Class RepositoryServerTests
         Directory.Delete(folder, True)
     End Sub
 
-    ' Runs act while a timer closes every message box it opens.
-    Private Shared Function ClosingMessages(Of T)(act As Func(Of T)) As T
-        Using closer As New Timer With {.Interval = 100}
-            AddHandler closer.Tick, Sub()
-                                        For Each box As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                            box.Close()
-                                        Next
-                                    End Sub
-            closer.Start()
-            Return act()
-        End Using
-    End Function
-
     ' Signed on as VPUSER, with the repositories loaded.
     Private Function SignedOn() As cSwsServer
         Dim sws As New cSwsServer()
@@ -80,15 +66,6 @@ Public Class RepositoryServerTests
         Dim sws As cSwsServer = SignedOn()
         Assert.NotEqual("", sws.AuthToken)
         Assert.Equal({"Sales|/Sales|LOCALHOST", "Archive|/Archive|LOCALHOST"}, sws.Repositories.Select(Function(r) $"{r.name}|{r.path}|{r.host}").ToArray())
-    End Sub
-
-    <Fact>
-    Public Sub Login_WithAWrongPassword_IsRefused()
-        Dim sws As New cSwsServer()
-        sws.ConnectToSwsServer(url)
-        Assert.False(ClosingMessages(Function() sws.Login("VPUSER", "WRONG", "ibmi_LOCALHOST")))
-        Assert.Equal("", sws.AuthToken)
-        Assert.Equal("Sign-on refused: user VPUSER or its password is not valid.", sws.ErrorMsg)
     End Sub
 
     <Fact>

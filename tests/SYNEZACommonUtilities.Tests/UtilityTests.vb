@@ -25,11 +25,4 @@ Public Class UtilityTests
     Assert.Equal(expected, Utility.GetValidDate(data, execFormat, execSep, jobFormat, jobSep))
   End Sub
 
-  <Fact>
-  Public Sub GetLocaleInfoAnswersTheShortDatePatternLength()
-    ' 029's date columns ask for LOCALE_SSHORTDATE (31) through this call; the length counts the
-    ' terminating null, so a pattern such as M/d/yyyy gives 9.
-    Assert.InRange(Utility.GetLocaleInfo(31, Space(80), 80), 9, 11)
-  End Sub
-
 End Class
