@@ -5,6 +5,7 @@ using System.Security.Cryptography;
 using System.Text;
 using MsSqlJobExec;
 using MsSqlJobExec.Common;
+using MsSqlJobExec.Common.Enums;
 using Xunit;
 
 namespace MsSqlJobExecSmo10.Tests
@@ -77,6 +78,14 @@ namespace MsSqlJobExecSmo10.Tests
                 Assert.Null(e);
             else
                 Assert.Equal("Security hash calculation failed.", Assert.IsType<CryptographicException>(e).Message);
+        }
+
+        [Fact]
+        public void CancelSwitchSetsCancelMode()
+        {
+            var cmd = Parse(" -j " + Job, " -u sa", " -c ");
+
+            Assert.Equal(ExecMode.Cancel, cmd.ExecMode);
         }
 
         [Fact]

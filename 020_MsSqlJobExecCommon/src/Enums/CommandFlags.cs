@@ -69,11 +69,6 @@ namespace MsSqlJobExec.Common.Enums
         /// <summary>
         /// /z = hash a value before use
         /// </summary>
-        SecurityHash = (byte)'z',
-
-        /// <summary>
-        /// /n = job step count mode (ExecMode.JobStepCount) instead of running the job
-        /// </summary>
-        StepCount = (byte)'n'
+        SecurityHash = (byte)'z'
     }
 }

@@ -6,7 +6,6 @@ namespace MsSqlJobExec.Common.Enums
     public enum ExecMode
     {
         Run,
-        Cancel,
-        JobStepCount
+        Cancel
     }
 }

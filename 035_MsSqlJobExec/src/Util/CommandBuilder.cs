@@ -98,8 +98,8 @@ namespace MsSqlJobExec.Util
                     cmd.TrustedConnection = true;
                     break;
 
-                case CommandFlags.StepCount:
-                    cmd.ExecMode = ExecMode.JobStepCount;
+                case CommandFlags.Cancel:
+                    cmd.ExecMode = ExecMode.Cancel;
                     break;
 
                 case CommandFlags.Verbose:
