@@ -313,7 +313,7 @@ Partial Public Module ParseParameters
             ' tmpPath is everything before "/G:". tmpFileName is everything after ".galrinor", with
             ' three spaces added. "C:\R\A.GALRINOR /G:X" gives tmpPath "C:\R\A.GALRINOR " and tmpFileName "
             ' /G:X   ". Both are appended after the switches at the end.
-            tmpFileName = Mid$(strParm & "   ", InStr(1, strParm, ".galrinor", vbTextCompare) + 4)
+            tmpFileName = Mid$(strParm & "   ", InStr(1, strParm, ".galrinor", vbTextCompare) + Len(".galrinor"))
         End If
         ' From here strParm is rebuilt only from the file's contents. Whatever the caller passed,
         ' apart from the /G: pieces, is discarded.

@@ -75,6 +75,19 @@ Public Class CommandLineTests
     End Sub
 
     <Fact>
+    Public Sub GalrinorFileAfterGSwitchKeepsItsQuietMode()
+        ' What follows the file's name on the line comes after the file's switches, so it must not
+        ' carry a piece of ".galrinor" into the value of /Q:N.
+        Dim galrinor As String = Path.Combine(folder, "Sales.galrinor")
+        File.WriteAllLines(galrinor, {"[Data]", "View=SYS1/SALESLIB/SALESVIEW", "[Function]", "Option=VIEW", "QuietMode=N"})
+        modCommon.appTaskVisible = True
+        modCommon.msgLevel = 3
+
+        Parse("/G:" & galrinor.Replace("/", "\"))
+        Assert.Equal(0S, modCommon.msgLevel)
+    End Sub
+
+    <Fact>
     Public Sub ShortcutFormWritesAGalrinorFileThatLoadParmsReadsBack()
         ' The dashboard's way through the shortcut form: it writes a temporary .galrinor file through
         ' the INI Declares and hands back the switches LoadParms reads from it.
