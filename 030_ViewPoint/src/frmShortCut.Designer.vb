@@ -4,6 +4,7 @@
 		MyBase.New()
 		'This call is required by the Windows Form Designer.
 		InitializeComponent()
+		LoadControlArrays()
 	End Sub
 	'Form overrides dispose to clean up the component list.
 	<System.Diagnostics.DebuggerNonUserCode()> Protected Overloads Overrides Sub Dispose(ByVal Disposing As Boolean)

@@ -48,8 +48,9 @@ Friend Class frmShortCut
 	
     ''' <summary>
     ''' Each control's slot must equal the number in its name, matching the SWITCH constants.
-    ''' Handlers are attached here at Load, so the Checked value set while the designer builds the
-    ''' form does not reach them.
+    ''' Handlers are attached here, after the designer builds the form, so the Checked value it sets
+    ''' does not reach them. It runs at construction: CreateShortCutGALRINOR is also called on a
+    ''' form that is never shown.
     ''' </summary>
     Private Sub LoadControlArrays()
         fraSwitch(0) = _fraSwitch_0
@@ -86,10 +87,6 @@ Friend Class frmShortCut
     Private Function GetControlArrayIndex(ByVal control As Control) As Int16
         Return CShort(System.Text.RegularExpressions.Regex.Match(control.Name, "_(\d*)$").Groups(1).Value)
     End Function
-
-    Private Sub frmShortCut_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        LoadControlArrays()
-    End Sub
 	
 	''' <summary>
 	''' Errors are ignored, and empty text selects nothing.

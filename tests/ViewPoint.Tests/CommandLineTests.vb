@@ -90,11 +90,10 @@ Public Class CommandLineTests
     <Fact>
     Public Sub ShortcutFormWritesAGalrinorFileThatLoadParmsReadsBack()
         ' The dashboard's way through the shortcut form: it writes a temporary .galrinor file through
-        ' the INI Declares and hands back the switches LoadParms reads from it.
+        ' the INI Declares and hands back the switches LoadParms reads from it. The form is never
+        ' shown, as the explorer's dashboard shortcut calls it.
         Dim shortcut As Object = Activator.CreateInstance(GetType(ParseParameters).Assembly.GetType("ViewPoint.frmShortCut"), True)
         shortcut.DashboardMode = True
-        ' Its Load, as the first showing raises it (Activated, which asks the host, is left out).
-        GetType(Form).GetMethod("OnLoad", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(shortcut, {EventArgs.Empty})
         shortcut._optSwitch_0.Checked = True
         shortcut.txtWinTitle.Text = "Sales by region"
         shortcut.chkSwitch_Q.Checked = True
