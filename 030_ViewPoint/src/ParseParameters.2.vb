@@ -526,7 +526,14 @@ Partial Public Module ParseParameters
                 If Not (UseLegacyDashboards()) Then 'Use Expandable Dashboards
                     Dim dashFile As String = galrinorFile
                     galrinorFile = ""
-                    Dim theDashboard As New SequelDashboard(ConnectToFirstSystemInGALRINOR(dashFile))
+                    Dim dashConnection As SEQUEL.Data.SEQUELconnection = ConnectToFirstSystemInGALRINOR(dashFile)
+                    ' The failed connect has shown its message; the run ends as for a missing file.
+                    If dashConnection Is Nothing Then
+                        ShowProcessing(False, 0, 0)
+                        If startupFormLoaded Then frmStart.Close()
+                        Exit Sub
+                    End If
+                    Dim theDashboard As New SequelDashboard(dashConnection)
                     theDashboard.OpenDashboardPcFile(dashFile, designMode)
                     Exit Sub
                 End If
@@ -540,6 +547,12 @@ Partial Public Module ParseParameters
                     ' is decided only by the branch taken here.
                     designMode = False
                     tmpDashboard.SEQUELconnection = ConnectToFirstSystemInGALRINOR(galrinorFile)  'MT06
+                    If tmpDashboard.SEQUELconnection Is Nothing Then
+                        ShowProcessing(False, 0, 0)
+                        If startupFormLoaded Then frmStart.Close()
+                        inParseParms = 0
+                        Exit Sub
+                    End If
                     tmpDashboard.SetupnewDashboard()
                     tmpDashboard.openDashboard(galrinorFile, "", "")
                     modViewPoint.CursorReset(False)
@@ -556,6 +569,12 @@ Partial Public Module ParseParameters
 
                     designMode = False
                     tmpDashboard.SEQUELconnection = ConnectToFirstSystemInGALRINOR(galrinorFile) 'MT06
+                    If tmpDashboard.SEQUELconnection Is Nothing Then
+                        ShowProcessing(False, 0, 0)
+                        If startupFormLoaded Then frmStart.Close()
+                        inParseParms = 0
+                        Exit Sub
+                    End If
                     tmpDashboard.setupReadOnlyDashboard(False)
                     tmpDashboard.openDashboard(galrinorFile, "", "")
                     modViewPoint.CursorReset(False)
