@@ -3,6 +3,7 @@ using System;
 using System.Drawing;
 using System.IO;
 using System.Runtime.InteropServices;
+using System.Threading;
 using System.Windows.Forms;
 
 namespace SEQUEL_Progress
@@ -20,7 +21,7 @@ namespace SEQUEL_Progress
         private readonly Label message = new Label { Location = new Point(12, 10), Size = new Size(316, 32) };
         private readonly ProgressBar bar = new ProgressBar { Location = new Point(12, 46), Size = new Size(316, 14) };
         private readonly Label animation = new Label { Location = new Point(12, 64), Size = new Size(316, 16) };
-        private readonly Timer clock = new Timer { Interval = 100 };
+        private readonly System.Windows.Forms.Timer clock = new System.Windows.Forms.Timer { Interval = 100 };
         private DateTime started;
         private string aviFile = "";
 
@@ -28,6 +29,13 @@ namespace SEQUEL_Progress
         {
             window.Controls.AddRange(new Control[] { message, bar, animation });
             clock.Tick += (sender, e) => bar.Value = Math.Min(bar.Maximum, (int)((DateTime.Now - started).TotalMilliseconds / 100));
+            // The window runs on a thread of its own, as in a program of its own, so the caller's application
+            // counts it not among its forms and ends when its own forms have closed.
+            var created = new ManualResetEvent(false);
+            var loop = new Thread(() => { IntPtr handle = window.Handle; created.Set(); Application.Run(); }) { IsBackground = true };
+            loop.SetApartmentState(ApartmentState.STA);
+            loop.Start();
+            created.WaitOne();
         }
 
         /// <summary>Id of the process the window works for.</summary>
@@ -40,6 +48,11 @@ namespace SEQUEL_Progress
         /// or runs on when there is no estimate.
         /// </summary>
         public void Show(string msg, string title, bool showBar = false, int estTime = 0, int hwndOwner = 0)
+        {
+            window.Invoke((MethodInvoker)(() => ShowOnLoop(msg, title, showBar, estTime, hwndOwner)));
+        }
+
+        private void ShowOnLoop(string msg, string title, bool showBar, int estTime, int hwndOwner)
         {
             message.Text = msg;
             window.Text = title;
@@ -56,12 +69,16 @@ namespace SEQUEL_Progress
 
         public void Hide()
         {
-            clock.Enabled = false;
-            window.Hide();
+            window.Invoke((MethodInvoker)(() => { clock.Enabled = false; window.Hide(); }));
         }
 
         /// <summary>Lets the user pick the animation (an .avi file) the window names.</summary>
         public void changeAVI()
+        {
+            window.Invoke((MethodInvoker)ChooseAVI);
+        }
+
+        private void ChooseAVI()
         {
             using (OpenFileDialog dialog = new OpenFileDialog { Filter = "Animations (*.avi)|*.avi", FileName = aviFile })
             {
