@@ -17,36 +17,44 @@ namespace Microsoft.Office.Interop.Excel
     public class Workbook
     {
         private readonly ApplicationClass _app;
+        private readonly Sheets _worksheets;
+        private readonly Names _names;
+        private readonly CustomXMLParts _customXMLParts = new CustomXMLParts();
+        private bool _closed;
         internal Worksheet ActiveWorksheet;
 
         internal Workbook(ApplicationClass app, string name)
         {
             _app = app;
             Name = name;
-            Worksheets = new Sheets(this);
-            Names = new Names(this);
+            _worksheets = new Sheets(this);
+            _names = new Names(this);
             Window = new Window(this);
         }
 
-        public Application Application => _app;
+        public Application Application => Usable<Application>(_app);
         public string Name { get; private set; }
         public string FullName { get; private set; }
-        public Sheets Worksheets { get; }
+        public Sheets Worksheets => Usable(_worksheets);
         public Sheets Sheets => Worksheets;
-        public Names Names { get; }
-        public CustomXMLParts CustomXMLParts { get; } = new CustomXMLParts();
+        public Names Names => Usable(_names);
+        public CustomXMLParts CustomXMLParts => Usable(_customXMLParts);
         public object ActiveSheet => ActiveWorksheet;
         public bool Saved { get; set; } = true;
         internal Window Window { get; }
         public Windows Windows => new Windows(new[] { Window });
 
-        public void Activate() => _app.Activate(this);
+        public void Activate() => Usable(_app).Activate(this);
+
+        /// <summary>Gives value while the workbook is open: Excel refuses the objects of a closed workbook.</summary>
+        internal T Usable<T>(T value) => _closed ? throw new COMException("Exception from HRESULT: 0x800A01A8") : value;
 
         public void Close(object SaveChanges = null, object Filename = null, object RouteWorkbook = null)
         {
             if (SaveChanges is bool save && save) SaveAs(Filename ?? FullName);
-            _app.Workbooks.List.Remove(this);
+            Usable(_app).Workbooks.List.Remove(this);
             _app.Closed(this);
+            _closed = true;
         }
 
         public void Save() => SaveAs(FullName);

@@ -23,19 +23,21 @@ namespace Microsoft.Office.Interop.Excel
     {
         internal const int MaxRows = 1048576, MaxColumns = 16384;
         private readonly Dictionary<long, Cell> _cells = new Dictionary<long, Cell>();
+        private readonly Workbook _book;
+        private XlSheetVisibility _visible = XlSheetVisibility.xlSheetVisible;
         private string _name;
         internal Range Selection;
 
         internal Worksheet(Workbook book, string name)
         {
-            Parent = book;
+            _book = book;
             _name = name;
             Selection = new Range(this, 1, 1, 1, 1);
         }
 
-        public Workbook Parent { get; }
+        public Workbook Parent => _book.Usable(_book);
         public Application Application => Parent.Application;
-        public XlSheetVisibility Visible { get; set; } = XlSheetVisibility.xlSheetVisible;
+        public XlSheetVisibility Visible { get => _book.Usable(_visible); set => _visible = _book.Usable(value); }
         public int Index => Parent.Worksheets.List.IndexOf(this) + 1;
         public object Next => Parent.Worksheets.List.ElementAtOrDefault(Index);
         public Range Cells => new Range(this, 1, 1, MaxRows, MaxColumns);
@@ -59,7 +61,7 @@ namespace Microsoft.Office.Interop.Excel
         {
             get
             {
-                if (_cells.Count == 0) return new Range(this, 1, 1, 1, 1);
+                if (CellStore.Count == 0) return new Range(this, 1, 1, 1, 1);
                 var keys = _cells.Keys.Select(Split).ToList();
                 return new Range(this, keys.Min(k => k.Row), keys.Min(k => k.Column), keys.Max(k => k.Row), keys.Max(k => k.Column));
             }
@@ -108,24 +110,27 @@ namespace Microsoft.Office.Interop.Excel
         private static long Key(int row, int column) => ((long)row << 16) | (uint)column;
         private static (int Row, int Column) Split(long key) => ((int)(key >> 16), (int)(key & 0xFFFF));
 
-        internal Cell GetCell(int row, int column) => _cells.TryGetValue(Key(row, column), out var cell) ? cell : null;
+        /// <summary>The sheet's cells, refused once its workbook is closed.</summary>
+        private Dictionary<long, Cell> CellStore => _book.Usable(_cells);
+
+        internal Cell GetCell(int row, int column) => CellStore.TryGetValue(Key(row, column), out var cell) ? cell : null;
 
         internal Cell EnsureCell(int row, int column)
         {
             var key = Key(row, column);
-            if (!_cells.TryGetValue(key, out var cell)) _cells[key] = cell = new Cell();
+            if (!CellStore.TryGetValue(key, out var cell)) _cells[key] = cell = new Cell();
             return cell;
         }
 
         internal void SetCell(int row, int column, Cell cell)
         {
-            if (cell == null || cell.IsEmpty) _cells.Remove(Key(row, column));
-            else _cells[Key(row, column)] = cell;
+            if (cell == null || cell.IsEmpty) CellStore.Remove(Key(row, column));
+            else CellStore[Key(row, column)] = cell;
         }
 
         /// <summary>The cells that hold anything within an area, row by row.</summary>
         internal List<(int Row, int Column, Cell Cell)> CellsIn(int r1, int c1, int r2, int c2) =>
-            _cells.Select(e => (Split(e.Key), e.Value))
+            CellStore.Select(e => (Split(e.Key), e.Value))
                   .Where(e => e.Item1.Row >= r1 && e.Item1.Row <= r2 && e.Item1.Column >= c1 && e.Item1.Column <= c2)
                   .Select(e => (e.Item1.Row, e.Item1.Column, e.Value))
                   .OrderBy(e => e.Row).ThenBy(e => e.Column).ToList();
@@ -138,7 +143,7 @@ namespace Microsoft.Office.Interop.Excel
         {
             int max = rows ? MaxRows : MaxColumns;
             var moved = new List<(long Key, Cell Cell)>();
-            foreach (var entry in _cells.ToList())
+            foreach (var entry in CellStore.ToList())
             {
                 var (r, c) = Split(entry.Key);
                 int pos = rows ? r : c, other = rows ? c : r;

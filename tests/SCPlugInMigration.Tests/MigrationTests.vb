@@ -125,4 +125,36 @@ Public Class MigrationTests
         Assert.Matches("^NB_ORDERS_\d{6}$", CStr(views(0).Element(ns + "cellRefNameBox")))
         app.Quit()
     End Sub
+
+    ' With no earlier migration the query's view is looked for on LOCALHOST, where the user has signed on (VPUSER) and
+    ' whose host refuses the product authorization; the code then closes the workbook and goes on to its success
+    ' branch, which the closed workbook refuses: the original workbook stays as it was, beside its SAVE_ copy.
+    <Fact>
+    Public Sub RefusedMigrationLeavesTheOriginalWorkbookAsItWas()
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Directory.CreateDirectory(folder)
+        Dim system As New cwbx.AS400SystemClass()
+        system.Define("LOCALHOST")
+        system.UserID = "VPUSER"
+        system.Password = "VPPASS"
+        system.Connect(cwbx.cwbcoServiceEnum.cwbcoServiceDataQueues)
+        Dim file As String = ShowCaseWorkbook()
+        Dim original As Byte() = IO.File.ReadAllBytes(file)
+        Dim main = Global.SCPlugInMigration.My.MyProject.Forms.MainFrm
+        Dim user As New Timer With {.Interval = 200}
+        AddHandler user.Tick, Sub() Answer()
+        Try
+            main.Show()
+            main.txtFileName.Text = file
+            GetType(MainFrm).GetField("wk_safeFileName", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(main, "Book.xlsm")
+            user.Start()
+            Assert.ThrowsAny(Of Exception)(Sub() main.btnProcess.PerformClick())
+        Finally
+            user.Stop()
+            main.Close()
+        End Try
+
+        Assert.Equal(original, IO.File.ReadAllBytes(file))
+        Assert.True(IO.File.Exists(Path.Combine(folder, "SAVE_Book.xlsm")))
+    End Sub
 End Class
