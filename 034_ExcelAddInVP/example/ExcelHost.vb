@@ -7,7 +7,7 @@ Imports Excel = Microsoft.Office.Interop.Excel
 ''' Excel's part for the add-in, on the Excel stand-in: opens a workbook (the one named on the command line, else
 ''' Sales.xlsx beside this program, which holds one stored view of LOCALHOST), creates and starts the add-in as the
 ''' host does, clicks its ribbon buttons and shuts it down. Each window the add-in opens is listed and closed, as a
-''' user who cancels it would.
+''' user who cancels it would, but the sign-on window, which the user at the screen answers.
 ''' </summary>
 Public Module ExcelHost
 
@@ -20,15 +20,16 @@ Public Module ExcelHost
         Dim user As New Timer With {.Interval = 1000}
         AddHandler user.Tick, Sub() CloseDialog(excel)
         user.Start()
-        For Each label In {"Add View", "Refresh All", "View References", "Query Variable"}
+        For Each label In {"Add View", "Refresh", "Refresh All", "Select View(s)", "View References", "Extendable Area", "Query Variable"}
             Console.WriteLine("Click " & label)
-            CType(FindControl(ribbon, label), RibbonButton).PerformClick()
+            Dim button = CType(FindControl(ribbon, label), RibbonButton)
+            Deliver(button, AddressOf button.PerformClick)
         Next
         Dim quickGoTo = CType(FindControl(ribbon, "Quick GoTo"), RibbonComboBox)
-        quickGoTo.PerformDropDown()
+        Deliver(quickGoTo, AddressOf quickGoTo.PerformDropDown)
         For Each item In quickGoTo.Items
             Console.WriteLine("Quick GoTo " & item.Label)
-            quickGoTo.PerformTextChanged(item.Label)
+            Deliver(quickGoTo, Sub() quickGoTo.PerformTextChanged(item.Label))
             Console.WriteLine("  selected " & CType(excel.Selection, Excel.Range).Address())
             Exit For
         Next
@@ -60,10 +61,22 @@ Public Module ExcelHost
         Return Nothing
     End Function
 
-    ''' <summary>The user closes the window the add-in (or the data layer) has open on top of Excel.</summary>
+    ''' <summary>
+    ''' Hands the user's action to a ribbon control; what escapes the add-in's handler ends here and is printed, as
+    ''' Excel reports an add-in's user interface errors.
+    ''' </summary>
+    Private Sub Deliver(ByVal control As RibbonControl, ByVal action As Action)
+        Try
+            action()
+        Catch ex As Exception
+            Console.WriteLine("  add-in error (" & control.Name & "): " & ex.GetType().FullName & ": " & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>The user closes the window the add-in (or the data layer) has open on top of Excel, but the sign-on window.</summary>
     Private Sub CloseDialog(ByVal excel As Excel.Application)
         Dim top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible AndAlso f.Handle.ToInt32 <> excel.Hwnd)
-        If top Is Nothing Then Return
+        If top Is Nothing OrElse top.Text = "Signon to IBM i" Then Return
         ' Mono's message box keeps its text in the field msgbox_text.
         Dim message = top.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(top)
         Console.WriteLine("  window '" & top.Text & "' " & If(message, String.Join(" ", top.Controls.Cast(Of Control).Select(Function(c) c.Text))))

@@ -1,8 +1,7 @@
 // Stand-in for the VSTO ribbon (Microsoft.Office.Tools.Common, Microsoft.Office.Tools.Ribbon): the ribbon
 // designer's classes, with the members 034_ExcelAddInVP calls. The host (Excel) reaches the controls through the
-// ribbon's Tabs and delivers the user's clicks and typing with PerformClick, PerformDropDown and PerformTextChanged.
-// As in Office, an exception thrown by the add-in's handler ends there; it is reported on the error output, as
-// Office's "Show add-in user interface errors" reports it.
+// ribbon's Tabs and delivers the user's clicks and typing with PerformClick, PerformDropDown and PerformTextChanged;
+// what the add-in's handler throws reaches the host.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -36,17 +35,7 @@ namespace Microsoft.Office.Tools.Ribbon
         public bool Visible { get; set; } = true;
         public bool Enabled { get; set; } = true;
 
-        internal void Raise(RibbonControlEventHandler handler)
-        {
-            try
-            {
-                handler?.Invoke(this, new RibbonControlEventArgs(this));
-            }
-            catch (Exception ex)
-            {
-                Console.Error.WriteLine($"Add-in error ({Name}): {ex.GetType().FullName}: {ex.Message}");
-            }
-        }
+        internal void Raise(RibbonControlEventHandler handler) => handler?.Invoke(this, new RibbonControlEventArgs(this));
     }
 
     public class RibbonTab : RibbonComponent
