@@ -23,9 +23,10 @@ Partial Friend Class frmExplorer
 
 #End Region
 
-    Public Sub newViewFromTemplate(Optional ByVal newSequelObject As SEQUELobject = Nothing)
+    Public Sub newViewFromTemplate(Optional ByVal newSequelObject As SEQUELobject = Nothing, Optional ByVal mapTemplate As Boolean = False)
 
         ' A passed-in object skips the selection, designer, connection and authority checks below.
+        ' mapTemplate starts 025's map wizard on the view instead of the template paths.
         If newSequelObject Is Nothing Then
             If Not ValidateObjectSelection() Then
                 Exit Sub
@@ -57,6 +58,11 @@ Partial Friend Class frmExplorer
         If Not newSequelObject Is Nothing Then
             ' Objects that are not views fall through with no message.
             If newSequelObject.ObjectType = SEQUELobject.ObjectTypeEnum.View Then
+                If mapTemplate Then
+                    Dim mapWizard As New SEQUEL.Design.Map.Wizard.WizardViewController
+                    mapWizard.StartWizard(ActiveConnections, newSequelObject)
+                    Exit Sub
+                End If
 
                 ' Checks run in this order and only the first failure is reported.
                 If newSequelObject.Syntax = "*SEQUEL" Then

@@ -22,13 +22,17 @@ Partial Friend Class frmExplorer
             Select Case ObjectType
                 Case "SQLVIEW", "SQLVIEWP"
                     UpdateMenuItem("miUseTemplate", True, True)
+                    UpdateMenuItem("miUseMapTemplate", True, _showMapOption)
                 Case "SQLVIEWM", "SQLVIEWMP"
                     UpdateMenuItem("miUseTemplate", True, True)
+                    UpdateMenuItem("miUseMapTemplate", True, _showMapOption)
                 Case Else
                     UpdateMenuItem("miUseTemplate", True, False)
+                    UpdateMenuItem("miUseMapTemplate", True, False)
             End Select
         Else
             UpdateMenuItem("miUseTemplate", True, False)
+            UpdateMenuItem("miUseMapTemplate", True, False)
         End If
 
         ' Without design rights every local design flag is forced False. Only these copies change;

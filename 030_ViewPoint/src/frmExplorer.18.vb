@@ -621,6 +621,13 @@ Partial Friend Class frmExplorer
         LastBand = ""
         _SelObjName = ""
     End Sub
+    Private Sub miUseMapTemplatePopup_Click(sender As Object, e As EventArgs) Handles cmsUseMapTemplate.Click
+        SetSelectedObject()
+        LastBand = "PopupMenu"
+        newViewFromTemplate(Nothing, True)
+        LastBand = ""
+        _SelObjName = ""
+    End Sub
     Private Sub miNewTable_Click(sender As Object, e As EventArgs) Handles miNewTable.Click, tsNewTable.Click
         SetSelectedObject()
         newSEQUELtable()

@@ -32,6 +32,14 @@ Partial Friend Class frmExplorer
 
     End Sub
 
+    Private Sub miUseMapTemplate_Click(sender As Object, e As System.EventArgs) Handles miUseMapTemplate.Click, tsUseMapTemplate.Click
+
+        SetSelectedObject()
+        newViewFromTemplate(Nothing, True)
+        _SelObjName = ""
+
+    End Sub
+
     Private Sub cmsType_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmsType.Click
         Call showHideObjDesc("Type", cmsType.Checked)
     End Sub

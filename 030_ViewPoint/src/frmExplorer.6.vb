@@ -143,6 +143,12 @@ Partial Friend Class frmExplorer
 				UpdateMenuItem(Me.cmsUseTemplate, ItemEnabled, ItemVisible)
 				UpdateMenuItem(Me.tsUseTemplate, ItemVisible)
 
+			Case "MIUSEMAPTEMPLATE"
+				' Unlike tsUseTemplate, the toolbar item takes both flags, so it stays hidden without the map DLLs.
+				UpdateMenuItem(Me.miUseMapTemplate, ItemEnabled, ItemVisible)
+				UpdateMenuItem(Me.cmsUseMapTemplate, ItemEnabled, ItemVisible)
+				UpdateMenuItem(Me.tsUseMapTemplate, ItemEnabled, ItemVisible)
+
 			Case "MIRECOVERVIEW"
 				' This command has only a context-menu entry.
 				UpdateMenuItem(Me.cmsRecoverView, ItemEnabled, ItemVisible)

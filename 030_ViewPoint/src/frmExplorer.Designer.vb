@@ -764,7 +764,7 @@ Partial Class frmExplorer
         '
         'miNew
         '
-        Me.miNew.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.miNewView, Me.miNewTable, Me.miNewClientTable, Me.miNewReport, Me.miNewClientReport, Me.miNewScript, Me.miNewScriptView, Me.miNewDashboard, Me.miNewApplication, Me.miUseTemplate, Me.miNewWarehouseWizard, Me.miNewScriptSet})
+        Me.miNew.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.miNewView, Me.miNewTable, Me.miNewClientTable, Me.miNewReport, Me.miNewClientReport, Me.miNewScript, Me.miNewScriptView, Me.miNewDashboard, Me.miNewApplication, Me.miUseTemplate, Me.miUseMapTemplate, Me.miNewWarehouseWizard, Me.miNewScriptSet})
         Me.miNew.Enabled = False
         Me.miNew.Image = CType(resources.GetObject("miNew.Image"), System.Drawing.Image)
         Me.miNew.ImageTransparentColor = System.Drawing.Color.Magenta
@@ -1358,6 +1358,7 @@ Partial Class frmExplorer
         Me.miUseMapTemplate.Name = "miUseMapTemplate"
         Me.miUseMapTemplate.Size = New System.Drawing.Size(243, 22)
         Me.miUseMapTemplate.Text = "Use This View as a Map Template"
+        Me.miUseMapTemplate.Visible = False
         '
         'ToolStripExplorer
         '

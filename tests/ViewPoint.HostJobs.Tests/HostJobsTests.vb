@@ -1,9 +1,12 @@
+Imports System.Reflection
 Imports Microsoft.Win32
 
 ' 030's host and repository jobs over the stand-ins: the /RSP switch's messages on the listener's keyed data
-' queue (the host refuses the product's authorization, VPTINIT, so its connect ends there), and the
-' repository login that the explorer's repository mode starts with.
+' queue (the host refuses the product's authorization, VPTINIT, so its connect ends there), the
+' repository login that the explorer's repository mode starts with, and, on a connection as after its sign-on,
+' the explorer's map template item.
 Public Class HostJobsTests
+    Implements IDisposable
 
     Private Shared ReadOnly folder As String = Path.Combine(Path.GetTempPath(), "ViewPoint.HostJobs.Tests")
 
@@ -82,6 +85,62 @@ Public Class HostJobsTests
         Finally
             server.Kill()
         End Try
+    End Sub
+
+    Private Const Inside As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
+
+    ' LOCALHOST's connection as after its sign-on, behind the licence check: the data layer's connections hand it
+    ' out, and its objects list gives the view SEQUEL/MYVIEW with the columns the host describes.
+    Private Shared Function SignedOn() As SEQUEL.Data.SEQUELconnection
+        Dim columns As New SEQUEL.Data.SEQUELcolumns()
+        columns.Add("CITY")
+        Dim connection As SEQUEL.Data.SEQUELconnection = Nothing
+        Dim view As SEQUEL.Data.SEQUELobject = HostAnswers.Wrap(New SEQUEL.Data.SEQUELobject(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"get_ObjectType", Function(a) SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View}, {"get_ObjectLibrary", Function(a) "SEQUEL"},
+            {"get_ObjectName", Function(a) "MYVIEW"}, {"get_SEQUELcolumns", Function(a) columns}, {"get_SEQUELconnection", Function(a) connection}})
+        Dim objects As SEQUEL.Data.SEQUELobjects = HostAnswers.Wrap(New SEQUEL.Data.SEQUELobjects(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"Add", Function(a) view}})
+        connection = HostAnswers.Wrap(New SEQUEL.Data.SEQUELconnection(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"get_SystemName", Function(a) "LOCALHOST"}, {"get_SEQUELobjects", Function(a) objects}})
+        SEQUEL.Data.VPConnector.Connections = HostAnswers.Wrap(New SEQUEL.Data.SEQUELconnections(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"Add", Function(a) connection}})
+        Return connection
+    End Function
+
+    ' The explorer as its Load leaves it (LOCALHOST listed, design allowed), active on LOCALHOST.
+    Private Shared Function SignedOnExplorer() As Form
+        Dim form As Form = CType(Activator.CreateInstance(GetType(ViewPoint.ParseParameters).Assembly.GetType("ViewPoint.frmExplorer"), True), Form)
+        CType(form.GetType().GetField("existingSystems", Inside).GetValue(form), List(Of String)).Add("LOCALHOST")
+        form.GetType().GetField("fbDesignAllowed", Inside).SetValue(form, True)
+        form.GetType().GetProperty("ActiveConnection", Inside).SetValue(form, SignedOn())
+        Return form
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        SEQUEL.Data.VPConnector.Connections = Nothing
+    End Sub
+
+    <Fact>
+    Public Sub MapTemplateItem_ShownForAView_StartsTheMapWizardOnIt()
+        ' The map DLLs looked for in the working folder, SEQUEL/MYVIEW typed, and a view's menus.
+        Using explorer As Form = SignedOnExplorer()
+            Dim type As Type = explorer.GetType()
+            Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
+            type.GetMethod("CheckMapTemplate", Inside).Invoke(explorer, Nothing)
+            CType(type.GetProperty("cboLibrary", Inside).GetValue(explorer), ComboBox).Text = "SEQUEL"
+            CType(type.GetProperty("txtView", Inside).GetValue(explorer), TextBox).Text = "MYVIEW"
+            type.GetMethod("updateFileDesignMenus", Inside).Invoke(explorer, {"SQLVIEW"})
+            Dim item As ToolStripMenuItem = CType(type.GetProperty("miUseMapTemplate").GetValue(explorer), ToolStripMenuItem)
+            Assert.True(item.Available AndAlso item.Enabled)
+
+            item.PerformClick()
+
+            ' 025's wizard opens on the view's address page, its field list holding the view's columns.
+            Using wizard As Form = Application.OpenForms.Cast(Of Form)().Single(Function(f) f.Text = "Google Map Wizard")
+                Dim fields As ListView = CType(wizard.Controls.Find("AvailableFieldsListView", True).Single(Function(c) c.Visible), ListView)
+                Assert.Equal({"CITY"}, fields.Items.Cast(Of ListViewItem)().Select(Function(i) i.Name))
+            End Using
+        End Using
     End Sub
 
 End Class
