@@ -657,6 +657,36 @@ Browse:
         isLoaded = False
     End Sub
 
+    ''' <summary>
+    ''' The designer's caption ends in "for "; the system is the one the caller set in dftConnection.
+    ''' </summary>
+    Private Sub frmDefault_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+        sCluePrev = sClue
+        sClue = "frmDefault_Activated"
+        Me.Text = "SEQUEL Defaults for " & dftConnection.SystemName
+        sClue = sCluePrev
+    End Sub
+
+    ''' <summary>
+    ''' Clearing the WithEvents field detaches the list events, so lists from the connection no longer
+    ''' reach the closed dialog; the caller sets it again before the next ShowDialog.
+    ''' </summary>
+    Private Sub frmDefault_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        sCluePrev = sClue
+        sClue = "frmDefault_FormClosing"
+        dftConnection = Nothing
+        sClue = sCluePrev
+    End Sub
+
+    ''' <summary>
+    ''' The Execute choice needs nothing when focus leaves it: cmdOK_Click reads optExecute(1).
+    ''' </summary>
+    Private Sub optExecute_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _optExecute_0.Leave, _optExecute_1.Leave
+        sCluePrev = sClue
+        sClue = "frmDefault_optExecute_Leave"
+        sClue = sCluePrev
+    End Sub
+
     Private Sub cmdHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdHelp.Click
         ShowHelp(CInt(Me.HelpProvider1.GetHelpKeyword(Me)))
     End Sub

@@ -4,7 +4,7 @@ Imports Microsoft.Win32
 ' 030's host and repository jobs over the stand-ins: the /RSP switch's messages on the listener's keyed data
 ' queue (the host refuses the product's authorization, VPTINIT, so its connect ends there), the
 ' repository login that the explorer's repository mode starts with, and, on a connection as after its sign-on,
-' the explorer's map template item.
+' the explorer's map template item and its SEQUEL Defaults dialog.
 Public Class HostJobsTests
     Implements IDisposable
 
@@ -101,7 +101,7 @@ Public Class HostJobsTests
         Dim objects As SEQUEL.Data.SEQUELobjects = HostAnswers.Wrap(New SEQUEL.Data.SEQUELobjects(), New Dictionary(Of String, Func(Of Object(), Object)) From {
             {"Add", Function(a) view}})
         connection = HostAnswers.Wrap(New SEQUEL.Data.SEQUELconnection(), New Dictionary(Of String, Func(Of Object(), Object)) From {
-            {"get_SystemName", Function(a) "LOCALHOST"}, {"get_SEQUELobjects", Function(a) objects}})
+            {"get_SystemName", Function(a) "LOCALHOST"}, {"get_SEQUELVersion", Function(a) "11.09.999999"}, {"get_SEQUELobjects", Function(a) objects}})
         SEQUEL.Data.VPConnector.Connections = HostAnswers.Wrap(New SEQUEL.Data.SEQUELconnections(), New Dictionary(Of String, Func(Of Object(), Object)) From {
             {"Add", Function(a) connection}})
         Return connection
@@ -141,6 +141,27 @@ Public Class HostJobsTests
                 Assert.Equal({"CITY"}, fields.Items.Cast(Of ListViewItem)().Select(Function(i) i.Name))
             End Using
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub SequelDefaults_CaptionNamesTheSystem_AndTheClosedDialogLetsGoOfItsConnection()
+        Dim caption As String = Nothing
+        Dim dialog As Form = Nothing
+        Using explorer As Form = SignedOnExplorer(), answer As New Timer With {.Interval = 100}
+            AddHandler answer.Tick, Sub()
+                                        dialog = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Text.StartsWith("SEQUEL Defaults"))
+                                        If dialog Is Nothing Then Return
+                                        answer.Stop()
+                                        ' The activation a window manager gives the shown dialog (plain Xvfb has none).
+                                        GetType(Form).GetMethod("OnActivated", Inside).Invoke(dialog, {EventArgs.Empty})
+                                        caption = dialog.Text
+                                        dialog.Close()
+                                    End Sub
+            answer.Start()
+            explorer.GetType().GetMethod("ShowDefaults").Invoke(explorer, Nothing)
+        End Using
+        Assert.Equal("SEQUEL Defaults for LOCALHOST", caption)
+        Assert.Null(dialog.GetType().GetProperty("dftConnection").GetValue(dialog))
     End Sub
 
 End Class
