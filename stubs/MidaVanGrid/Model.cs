@@ -102,7 +102,6 @@ namespace MidaVanGrid
         {
             Reset();
             Func<string, string> a = n => (string)x.Attribute(n);
-            if (a("name") != null) Name = a("name");
             if (a("BackColor") != null) back = uint.Parse(a("BackColor"), CultureInfo.InvariantCulture);
             if (a("BackColor2") != null) back2 = uint.Parse(a("BackColor2"), CultureInfo.InvariantCulture);
             if (a("ForeColor") != null) fore = uint.Parse(a("ForeColor"), CultureInfo.InvariantCulture);

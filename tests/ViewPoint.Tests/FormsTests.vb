@@ -12,4 +12,15 @@ Public Class FormsTests
             End Try
         Next
     End Sub
+
+    ' Tools > ViewPoint Options: Load copies the grid's Heading style into its Frozen style and then uses both.
+    <Fact>
+    Public Sub OptionsFormLoadsWithHeadingAndFrozenGridStyles()
+        Using options As Form = CType(Activator.CreateInstance(GetType(ParseParameters).Assembly.GetType("ViewPoint.frmOptions"), True), Form)
+            ' Load as showing the form runs it, with an error in it reaching the test rather than the program's error prompt.
+            GetType(Form).GetMethod("OnLoad", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(options, {EventArgs.Empty})
+            Dim styles As Object = CObj(options.Controls.Find("grdView", True).Single()).Styles
+            Assert.True(styles.Contains("Heading") AndAlso styles.Contains("Frozen"))
+        End Using
+    End Sub
 End Class
