@@ -74,6 +74,23 @@ Public Class MigrationTests
         Next
     End Sub
 
+    ' 028's Process button on the workbook, handed to click, with a user answering the windows it opens.
+    Private Sub Migrate(ByVal file As String, ByVal click As Action(Of Action))
+        Dim main = Global.SCPlugInMigration.My.MyProject.Forms.MainFrm
+        Dim user As New Timer With {.Interval = 200}
+        AddHandler user.Tick, Sub() Answer()
+        Try
+            main.Show()
+            main.txtFileName.Text = file
+            GetType(MainFrm).GetField("wk_safeFileName", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(main, "Book.xlsm")
+            user.Start()
+            click(AddressOf main.btnProcess.PerformClick)
+        Finally
+            user.Stop()
+            main.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub MigrationNamesTheQueriesAreasAndStoresTheirViews()
         If Directory.Exists(folder) Then Directory.Delete(folder, True)
@@ -85,18 +102,9 @@ Public Class MigrationTests
                 key.SetValue("HostName", "ARCHIVE")
             End Using
         Next
-        Dim main = Global.SCPlugInMigration.My.MyProject.Forms.MainFrm
-        Dim user As New Timer With {.Interval = 200}
-        AddHandler user.Tick, Sub() Answer()
         Try
-            main.Show()
-            main.txtFileName.Text = file
-            GetType(MainFrm).GetField("wk_safeFileName", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(main, "Book.xlsm")
-            user.Start()
-            main.btnProcess.PerformClick()
+            Migrate(file, Sub(click) click())
         Finally
-            user.Stop()
-            main.Close()
             Registry.CurrentUser.DeleteSubKeyTree(BreadCrumbs.TrimEnd("\"c))
         End Try
 
@@ -140,19 +148,7 @@ Public Class MigrationTests
         system.Connect(cwbx.cwbcoServiceEnum.cwbcoServiceDataQueues)
         Dim file As String = ShowCaseWorkbook()
         Dim original As Byte() = IO.File.ReadAllBytes(file)
-        Dim main = Global.SCPlugInMigration.My.MyProject.Forms.MainFrm
-        Dim user As New Timer With {.Interval = 200}
-        AddHandler user.Tick, Sub() Answer()
-        Try
-            main.Show()
-            main.txtFileName.Text = file
-            GetType(MainFrm).GetField("wk_safeFileName", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(main, "Book.xlsm")
-            user.Start()
-            Assert.ThrowsAny(Of Exception)(Sub() main.btnProcess.PerformClick())
-        Finally
-            user.Stop()
-            main.Close()
-        End Try
+        Migrate(file, Sub(click) Assert.ThrowsAny(Of Exception)(click))
 
         Assert.Equal(original, IO.File.ReadAllBytes(file))
         Assert.True(IO.File.Exists(Path.Combine(folder, "SAVE_Book.xlsm")))
