@@ -98,6 +98,7 @@ namespace SEQUEL_Progress
             int host = args.Length > 0 ? int.Parse(args[0]) : 0;
             window.Controls.AddRange(new Control[] { message, bar, animation });
             clock.Tick += (sender, e) => bar.Value = Math.Min(bar.Maximum, (int)((DateTime.Now - started).TotalMilliseconds / 100));
+            // Asking for the handle makes the window now, so the reader's Invoke has a window to go to before the first Show.
             IntPtr handle = window.Handle;
             System.Windows.Forms.Timer watch = new System.Windows.Forms.Timer { Interval = 1000, Enabled = host > 0 };
             watch.Tick += (sender, e) =>
