@@ -1292,7 +1292,13 @@ namespace DDActiveReportsViewer2
 		/// </summary>
 		~IARViewerEvents_EventProvider()
 		{
-			this.ReleaseSinks();
+			try
+			{
+				this.ReleaseSinks();
+			}
+			catch (System.Exception)
+			{
+			}
 		}
 		/// <summary>
 		/// Unadvises every remaining sink, then releases the connection point and drops the
