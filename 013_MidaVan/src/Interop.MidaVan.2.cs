@@ -176,7 +176,7 @@ namespace MidaVan {
         /// should read it again after the call.
         /// </summary>
         [System.Runtime.InteropServices.DispId(314)]
-        void Sort([System.Runtime.InteropServices.In()] int RowPosStart, [System.Runtime.InteropServices.In()] int RowPosEnd, [System.Runtime.InteropServices.In()] ref object[] parameters);
+        void Sort([System.Runtime.InteropServices.In()] int RowPosStart, [System.Runtime.InteropServices.In()] int RowPosEnd, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.Out()] ref object[] parameters);
         
         [System.Runtime.InteropServices.DispId(315)]
         void EnsureCellVisible([System.Runtime.InteropServices.In()] int RowKey, [System.Runtime.InteropServices.In()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string ColKey);

@@ -120,7 +120,7 @@ namespace MidaVan
 		/// caller's array itself.
 		/// </summary>
 		[DispId(314)]
-		public virtual extern void Sort([In] int RowPosStart, [In] int RowPosEnd, [In] ref object[] parameters);
+		public virtual extern void Sort([In] int RowPosStart, [In] int RowPosEnd, [In][Out] ref object[] parameters);
 
 		[DispId(315)]
 		public virtual extern void EnsureCellVisible([In] int RowKey, [In][MarshalAs(UnmanagedType.BStr)] string ColKey);
