@@ -82,9 +82,9 @@ namespace SEQUELDashboard.Tests
         }
 
         /// <summary>
-        /// Adds a horizontal gauge showing the constant 42 through the gauge wizard.
+        /// Adds a horizontal gauge through the gauge wizard, showing the constant 42 unless another main value is given.
         /// </summary>
-        private static void AddGauge(frmDesign designer)
+        private static void AddGauge(frmDesign designer, string mainValue = "42:0|0|0|0")
         {
             Command(designer, "gaugeToolStripMenuItem");
             Form wizard = null;
@@ -92,7 +92,7 @@ namespace SEQUELDashboard.Tests
             Find<RadioButton>(wizard, "optHorizontal").PerformClick();
             Find<ListView>(wizard, "lvwHorizontal").Items.Cast<ListViewItem>().Single(i => (string)i.Tag == "Thermometer02").Selected = true;
             Find<Button>(wizard, "NextButton").PerformClick();
-            Find<TextBox>(wizard, "MainValueText").Text = "42:0|0|0|0";
+            Find<TextBox>(wizard, "MainValueText").Text = mainValue;
             Button finish = Find<Button>(wizard, "FinishButton");
             Assert.True(WaitFor(() => finish.Enabled), "the dashboard's value makes the main value valid");
             finish.PerformClick();
@@ -179,6 +179,22 @@ namespace SEQUELDashboard.Tests
             orders.PerformClick();
             Assert.Equal(new[] { "/V:LOCALHOST/SALES/TODAY", "/V:LOCALHOST/SALES/ORDERS" }, actions);
             runner.CloseDashboard();
+        }
+
+        [Fact]
+        public void AGaugeAveragesTheSelectedCellsOfItsView()
+        {
+            File.WriteAllText(_file, "[Dashboard]\r\nSnapToGrid=N\r\n[Data]\r\nView=LOCALHOST/SALES/ORDERS\r\n");
+            DashboardController controller = NewController();
+            controller.SequelObjectGetGridDataEvent += (Form form, int rs, int re, int cs, int ce, out string data) => data = "2\t4\t9";
+            controller.NewDashboard("LOCALHOST", true);
+            Assert.True(controller.LoadDashboard(_file));
+            frmDesign designer = Designer(controller);
+            AddGauge(designer, "LOCALHOST/SALES/ORDERS:0|0|0|2:AVG");
+            ViewPointGauge gauge = designer.PnlWorkSurface.Controls.OfType<ViewPointGauge>().Single();
+            Assert.Equal("5", gauge.MainValue);
+            Assert.True(controller.SaveDashboard(_file));
+            controller.CloseDashboard();
         }
 
         [Fact]

@@ -95,6 +95,7 @@ namespace SEQUEL.Dashboard.Components
                         double.TryParse(sTemp, out temp);
                         vals += temp;
                     }
+                    if (valFunction.ToUpper() == "AVG") { vals = vals / selVals.Length; }
                     break;
                 default:
                     break;
