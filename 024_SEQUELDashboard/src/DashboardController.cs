@@ -2521,7 +2521,7 @@ namespace SEQUEL.Dashboard
 
 
             // border
-            dict.Add("ShowBorder", ConvertBoolToTrueFalse(chart.Border));
+            dict.Add("ShowBorder", ConvertBoolToYN(chart.Border));
 
 
             // add chart specific kvp's from chartwizard
