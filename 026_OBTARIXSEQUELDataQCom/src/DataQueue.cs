@@ -72,6 +72,13 @@ namespace OBTARIX.SEQUEL.DataQCom
 				errMsg = e.Message;
 				return false;
 			}
+			finally
+			{
+				if (isConnected())
+				{
+					oAS400.Disconnect(cwbx.cwbcoServiceEnum.cwbcoServiceAll);
+				}
+			}
 		}
 		public string writeKeyedDataQueue(string qName, string qLib, string[] connectInfo, string dq_UniqueID, string dataQMessage)
 		{
@@ -101,10 +108,6 @@ namespace OBTARIX.SEQUEL.DataQCom
 					dqKeyed.Write(stringCvtr.ToBytes(dataQMessage), stringCvtr.ToBytes(dq_UniqueID), true);
 					Utility.DebugPrint("DataQueue.writeKeyedDataQueue() Write to DataQ completed: " + dataQMessage + " Unique ID: "+ dq_UniqueID, true);
 
-					// This disconnect runs only on a successful write. The "No Connection",
-					// missing-queue and exception paths return without it.
-					oAS400.Disconnect(cwbx.cwbcoServiceEnum.cwbcoServiceAll);
-
 					return string.Empty;
 				}
 				Utility.DebugPrint("DataQueue.writeKeyedDataQueue() Error: DataQ does not exist", true);
@@ -114,6 +117,13 @@ namespace OBTARIX.SEQUEL.DataQCom
 			{
 				Utility.DebugPrint("DataQueue.writeKeyedDataQueue() Error: " + e.Message, true);
 				return e.Message;
+			}
+			finally
+			{
+				if (isConnected())
+				{
+					oAS400.Disconnect(cwbx.cwbcoServiceEnum.cwbcoServiceAll);
+				}
 			}
 		}
 
@@ -148,6 +158,13 @@ namespace OBTARIX.SEQUEL.DataQCom
 			catch (Exception e)
 			{
 				return e.Message;
+			}
+			finally
+			{
+				if (isConnected())
+				{
+					oAS400.Disconnect(cwbx.cwbcoServiceEnum.cwbcoServiceAll);
+				}
 			}
 		}
 
