@@ -73,6 +73,13 @@ namespace MsSqlJobExec
                 CommandBuilder.PrintUsage(cle.Message);
                 return 2;
             }
+            catch (Exception e) when (_jobCommand == null)
+            {
+                JobTrace("Error While Building Job Command: " + e.GetType().Name);
+
+                CommandBuilder.PrintUsage(e.Message);
+                return 2;
+            }
             catch (CryptographyException ce)
             {
                 JobTrace("Cryptography Error");

@@ -15,8 +15,19 @@ namespace MsSqlJobExec.Tests
         [InlineData(" -h ", "MsSqlJobExec could not run because an error occurred:")]
         public void RefusedStartExitsWithTwoAndTheFailureLine(string lines, string failureLine)
         {
-            var start = new ProcessStartInfo(typeof(Program).Assembly.Location,
-                Convert.ToBase64String(Encoding.UTF8.GetBytes(lines)))
+            AssertRefused(Convert.ToBase64String(Encoding.UTF8.GetBytes(lines)), failureLine);
+        }
+
+        // An argument that does not decode fails before the job command exists; its reason is printed.
+        [Fact]
+        public void UndecodableArgumentExitsWithTwoAndItsReason()
+        {
+            AssertRefused("not-base64!", "The input is not a valid Base-64 string");
+        }
+
+        private static void AssertRefused(string argument, string failureLine)
+        {
+            var start = new ProcessStartInfo(typeof(Program).Assembly.Location, argument)
             {
                 UseShellExecute = false,
                 RedirectStandardOutput = true
