@@ -63,7 +63,13 @@ namespace SEQUEL_Timer
 
         ~__XTimer_EventProvider()
         {
-            Release();
+            try
+            {
+                Release();
+            }
+            catch (Exception)
+            {
+            }
         }
 
         // Unadvises every sink still registered and lets go of the connection point.
