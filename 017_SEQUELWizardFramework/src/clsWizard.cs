@@ -19,31 +19,25 @@ namespace SEQUEL.WizardFramework
 			// Handlers are detached from the old form before the new one is stored, so a replaced
 			// form no longer raises this wizard's events and is never wired twice.
 			set {
-				FormClosingEventHandler formClosingEventHandler = frmWizard_FormClosing;
-				EventHandler eventHandler = cmdCancel_Click;
-				EventHandler eventHandler1 = cmdNext_Click;
-				EventHandler eventHandler2 = cmdBack_Click;
-				EventHandler eventHandler3 = cmdFinish_Click;
-				EventHandler eventHandler4 = cmdHelp_Click;
 				if (_WizardForm != null)
 				{
-					_WizardForm.FormClosing -= formClosingEventHandler;
-					_WizardForm.cmdCancelClick -= eventHandler;
-					_WizardForm.cmdNextClick -= eventHandler1;
-					_WizardForm.cmdBackClick -= eventHandler2;
-					_WizardForm.cmdFinishClick -= eventHandler3;
-					_WizardForm.cmdHelpClick -= eventHandler4;
+					_WizardForm.FormClosing -= frmWizard_FormClosing;
+					_WizardForm.cmdCancelClick -= cmdCancel_Click;
+					_WizardForm.cmdNextClick -= cmdNext_Click;
+					_WizardForm.cmdBackClick -= cmdBack_Click;
+					_WizardForm.cmdFinishClick -= cmdFinish_Click;
+					_WizardForm.cmdHelpClick -= cmdHelp_Click;
 				}
 
 				_WizardForm = value;
 				if (_WizardForm != null)
 				{
-					_WizardForm.FormClosing += formClosingEventHandler;
-					_WizardForm.cmdCancelClick += eventHandler;
-					_WizardForm.cmdNextClick += eventHandler1;
-					_WizardForm.cmdBackClick += eventHandler2;
-					_WizardForm.cmdFinishClick += eventHandler3;
-					_WizardForm.cmdHelpClick += eventHandler4;
+					_WizardForm.FormClosing += frmWizard_FormClosing;
+					_WizardForm.cmdCancelClick += cmdCancel_Click;
+					_WizardForm.cmdNextClick += cmdNext_Click;
+					_WizardForm.cmdBackClick += cmdBack_Click;
+					_WizardForm.cmdFinishClick += cmdFinish_Click;
+					_WizardForm.cmdHelpClick += cmdHelp_Click;
 				}
 			}
 		}
@@ -158,16 +152,15 @@ namespace SEQUEL.WizardFramework
 			// the buttons.
 			set {
 				// Associate events to the IWizardPage object
-				IWizardPage.ButtonsEnabledChangeEventHandler buttonsEnabledChangeEventHandler = mvarCurrentWizardPage_ButtonsEnabledChange;
 				if (_mvarCurrentWizardPage != null)
 				{
-					_mvarCurrentWizardPage.ButtonsEnabledChange -= buttonsEnabledChangeEventHandler;
+					_mvarCurrentWizardPage.ButtonsEnabledChange -= mvarCurrentWizardPage_ButtonsEnabledChange;
 				}
 
 				_mvarCurrentWizardPage = value;
 				if (_mvarCurrentWizardPage != null)
 				{
-					_mvarCurrentWizardPage.ButtonsEnabledChange += buttonsEnabledChangeEventHandler;
+					_mvarCurrentWizardPage.ButtonsEnabledChange += mvarCurrentWizardPage_ButtonsEnabledChange;
 				}
 			}
 		}
