@@ -155,11 +155,11 @@ Partial Friend Class WizardView
         Dim currentCmbBox As ComboBox = TryCast(sender, ComboBox)
 
         ' SelectedIndex -1 means the selection was cleared, so there is nothing to write.
-        If currentCmbBox IsNot Nothing AndAlso CType(currentCmbBox, ComboBox).SelectedIndex > -1 Then
+        If currentCmbBox IsNot Nothing AndAlso currentCmbBox.SelectedIndex > -1 Then
             'We know the sender is a combox box
             Dim selectedImage As CustomImage
             Try
-                selectedImage = TryCast(CType(currentCmbBox, ComboBox).SelectedItem, CustomImage)
+                selectedImage = TryCast(currentCmbBox.SelectedItem, CustomImage)
 
                 If selectedImage IsNot Nothing Then
                     'we need to grab the proper bound object from this row 

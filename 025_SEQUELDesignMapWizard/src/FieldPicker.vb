@@ -24,7 +24,7 @@ Public Class FieldPicker
 
     Public Property AvailableFields() As SEQUELcolumns
         Get
-            Return CType(AvailableFieldsListView.AvailableFields, SEQUELcolumns)
+            Return AvailableFieldsListView.AvailableFields
         End Get
         Set(ByVal value As SEQUELcolumns)
             AvailableFieldsListView.AvailableFields = value

@@ -264,7 +264,7 @@ Public Class ctl05_Filters
 
     Private Sub grdFilter_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            Dim row As DataGridViewRow = CType(Me.grdFilter.Rows(Me.grdFilter.CurrentCell.RowIndex), DataGridViewRow)
+            Dim row As DataGridViewRow = Me.grdFilter.Rows(Me.grdFilter.CurrentCell.RowIndex)
             Dim vfld As view_field = baseViewFieldsList.Item(CInt(row.Tag))
             ' Typing in an unticked row ticks it and restores the field's stored values into the
             ' other cells. The cell being edited is left alone so the typed text stays.
@@ -283,7 +283,7 @@ Public Class ctl05_Filters
 
     Private Sub grdFilter_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            Dim row As DataGridViewRow = CType(Me.grdFilter.Rows(Me.grdFilter.CurrentCell.RowIndex), DataGridViewRow)
+            Dim row As DataGridViewRow = Me.grdFilter.Rows(Me.grdFilter.CurrentCell.RowIndex)
             Dim vfld As view_field = baseViewFieldsList.Item(CInt(row.Tag))
             Dim HdrText As String = Me.grdFilter.Columns(Me.grdFilter.CurrentCell.ColumnIndex).Name
             If row.Cells("Selected").Value = False Then
