@@ -29,7 +29,7 @@ Module modData
 
         ' Only when AssistanceLevel is not 9 does the list begin with the "NONE" entry that skips
         ' the wizard.
-        If (Con.AssistanceLevel <> 9) Then
+        If (Con.AssistanceLevel <> enum_AssistanceLevel.Level9_NoWizard) Then
             'Add a selection to view available fields.
             Dim tmpStruct As struct_template
             tmpStruct = New struct_template
