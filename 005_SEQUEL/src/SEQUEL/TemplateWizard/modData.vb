@@ -363,7 +363,7 @@ Module modData
     Private Function updateAggColHeading(ByRef fld As view_field, ByVal tmpFieldSql As String) As String
         'Purpose: to find and replace (or insert a missing) COLHDG
 
-        Dim tmpIgc As String
+        Dim colHdgText As String
         If tmpFieldSql.Contains("COLHDG(") Then
             Return tmpFieldSql
         End If
@@ -371,7 +371,7 @@ Module modData
         'Get the column to formulate the COLHDG but from the raw sql.
         Dim newColumn As SEQUELcolumn
         newColumn = wizCls.BaseSequelObject.SEQUELcolumns.Item(fld.SqColIndex, False)
-        tmpIgc = ""
+        colHdgText = ""
         Dim tmpColHdg() As String
         ReDim tmpColHdg(2)
         tmpColHdg(0) = newColumn.ColumnHeading1
@@ -392,16 +392,16 @@ Module modData
             End If
 
         Next
-        tmpIgc &= String.Format(" COLHDG({0}{1}{2}) ", tmpColHdg(0), tmpColHdg(1), tmpColHdg(2))
+        colHdgText &= String.Format(" COLHDG({0}{1}{2}) ", tmpColHdg(0), tmpColHdg(1), tmpColHdg(2))
         If tmpFieldSql.Contains("/*<S-") Then
             'there's an existing COLHDG comment.  insert the formatted COLHDG
             'into the existing hunk of SQL.
             Dim insertLoc As Integer
             insertLoc = tmpFieldSql.IndexOf("/*<S-") + "/*<S-".Length
-            Return tmpFieldSql.Substring(0, insertLoc) & tmpIgc & tmpFieldSql.Substring(insertLoc)
+            Return tmpFieldSql.Substring(0, insertLoc) & colHdgText & tmpFieldSql.Substring(insertLoc)
         Else
             'Add the hunk to end of the field.
-            tmpFieldSql &= " /*<S- " & tmpIgc & "-S>*/"
+            tmpFieldSql &= " /*<S- " & colHdgText & "-S>*/"
             Return tmpFieldSql
         End If
     End Function
