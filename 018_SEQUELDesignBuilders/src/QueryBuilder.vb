@@ -78,8 +78,8 @@ Public Class QueryBuilder : Implements IViewQueryBuilder
         ' select list is not rejected; only SELECT and the modifiers are written.
         For Each selectText As ISelectClauseInformation In queryInfo.SelectClause
             With selectClause
-                .Append(Chr(13) + Chr(10))
-                .Append(Chr(9))
+                .Append(ControlChars.CrLf)
+                .Append(ControlChars.Tab)
 
                 'leave out the comma and space on the first record.
                 If Not firstField Then
@@ -113,13 +113,13 @@ Public Class QueryBuilder : Implements IViewQueryBuilder
         '
         '     is a better way to represent this information.
 
-        fromClause.Append(Chr(13) + Chr(10))
+        fromClause.Append(ControlChars.CrLf)
         fromClause.Append(STR_FROM)
 
         For Each fromText As IFromClauseInformation In queryInfo.FromClause
             With fromClause
-                .Append(Chr(13) + Chr(10))
-                .Append(Chr(9))
+                .Append(ControlChars.CrLf)
+                .Append(ControlChars.Tab)
 
                 'leave out the comma and space on the first record.
                 If Not firstFile AndAlso fromText.JoinClause Is Nothing Then
@@ -143,14 +143,14 @@ Public Class QueryBuilder : Implements IViewQueryBuilder
         Dim joinClause As StringBuilder = New StringBuilder(" ")
         Dim firstJoin As Boolean = True
 
-        joinClause.Append(Chr(13) + Chr(10))
+        joinClause.Append(ControlChars.CrLf)
         joinClause.Append(queryInfo.JoinType)
         joinClause.Append(" ")
 
         For Each singleJoinclause As IJoinClauseInformation In queryInfo.JoinClause
             With joinClause
-                .Append(Chr(13) + Chr(10))
-                .Append(Chr(9))
+                .Append(ControlChars.CrLf)
+                .Append(ControlChars.Tab)
 
                 'leave out the word AND on the first record.
                 If Not firstJoin Then
@@ -177,7 +177,7 @@ Public Class QueryBuilder : Implements IViewQueryBuilder
         Dim flgJoin As Boolean
 
         If queryInfo.WhereClause.Count > 0 Then
-            whereClause.Append(Chr(13) + Chr(10))
+            whereClause.Append(ControlChars.CrLf)
             whereClause.Append(STR_WHERE)
 
             For Each whereText As IWhereClauseInformation In queryInfo.WhereClause
@@ -185,8 +185,8 @@ Public Class QueryBuilder : Implements IViewQueryBuilder
                     If flgJoin Then
                         .Append(STR_AND)
                     End If
-                    .Append(Chr(13) + Chr(10))
-                    .Append(Chr(9))
+                    .Append(ControlChars.CrLf)
+                    .Append(ControlChars.Tab)
                     .Append(whereText.WhereText)
                     flgJoin = whereText.IsJoin
                 End With
@@ -204,13 +204,13 @@ Public Class QueryBuilder : Implements IViewQueryBuilder
         Dim firstGroupBy As Boolean = True
 
         If queryInfo.GroupByClause.Count > 0 Then
-            groupByClause.Append(Chr(13) + Chr(10))
+            groupByClause.Append(ControlChars.CrLf)
             groupByClause.Append(STR_GROUPBY)
 
             For Each groupByRecord As IGroupByInformation In queryInfo.GroupByClause
                 With groupByClause
-                    .Append(Chr(13) + Chr(10))
-                    .Append(Chr(9))
+                    .Append(ControlChars.CrLf)
+                    .Append(ControlChars.Tab)
 
                     'leave out the comma on the first record.
                     If Not firstGroupBy Then
@@ -234,14 +234,14 @@ Public Class QueryBuilder : Implements IViewQueryBuilder
         Dim havingClause As StringBuilder = New StringBuilder
 
         If queryInfo.HavingClause.Count > 0 Then
-            havingClause.Append(Chr(13) + Chr(10))
+            havingClause.Append(ControlChars.CrLf)
             havingClause.Append(STR_HAVING)
 
             'now we append the having conditionals
             For Each havingRecord As IHavingClauseInformation In queryInfo.HavingClause
                 With havingClause
-                    .Append(Chr(13) + Chr(10))
-                    .Append(Chr(9))
+                    .Append(ControlChars.CrLf)
+                    .Append(ControlChars.Tab)
                     .Append(havingRecord.HavingText)
                 End With
             Next
@@ -258,14 +258,14 @@ Public Class QueryBuilder : Implements IViewQueryBuilder
         Dim firstOrderBy As Boolean = True
 
         If queryInfo.OrderByClause.Count > 0 Then
-            orderByClause.Append(Chr(13) + Chr(10))
+            orderByClause.Append(ControlChars.CrLf)
             orderByClause.Append(STR_ORDERBY)
 
             'now we append the order bys
             For Each orderByRecord As IOrderByClauseInformation In queryInfo.OrderByClause
                 With orderByClause
-                    .Append(Chr(13) + Chr(10))
-                    .Append(Chr(9))
+                    .Append(ControlChars.CrLf)
+                    .Append(ControlChars.Tab)
 
                     'leave out the comma on the first record.
                     If Not firstOrderBy Then
