@@ -980,7 +980,7 @@ Friend Class WizardDataToScriptInfoTranslator
                 ' Taken from application settings rather than from the wizard.
                 .MapPageLocation = My.Settings.MapPageLocation
 
-                ' Always starts as a SequelScript. The SWI and ViewPoint flags are ORed onto it,
+                ' Always starts as Standard. The WebInterface and ViewPoint flags are ORed onto it,
                 ' so several script types can be set at once.
                 .ScriptType = ScriptBuilderScriptTypes.Standard
 

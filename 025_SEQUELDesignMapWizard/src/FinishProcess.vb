@@ -211,8 +211,8 @@ Friend Class FinishProcess
             GetScriptLibraryName(result, postfix)))
 
         scriptToSave = New ScriptInformation
-        ' Script is always set, and SWI and VP are ORed in as flags. With both options on, the
-        ' type is Script Or SWI Or VP.
+        ' Standard is always set, and WebInterface and ViewPoint are ORed in as flags. With both
+        ' options on, the type is Standard Or WebInterface Or ViewPoint.
         scriptInfo.ScriptType = ScriptBuilderScriptTypes.Standard
         If result._wizardData.CreateSwiScript Then
             scriptInfo.ScriptType = scriptInfo.ScriptType Or ScriptBuilderScriptTypes.WebInterface
