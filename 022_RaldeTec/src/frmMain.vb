@@ -348,8 +348,7 @@ Public Class frmMain
            oSystem.UserID = inUserID
            oSystem.Password = inPassword
            oSystem.PromptMode = 2
-           'cwbcoServiceDataQueue = 6
-           oSystem.Connect(6)
+           oSystem.Connect(cwbcoServiceEnum.cwbcoServiceDataQueues)
        Catch ex As Exception
            errMsg = "UserID/Password is not valid try again."
            Return False
