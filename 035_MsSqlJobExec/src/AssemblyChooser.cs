@@ -21,26 +21,26 @@ namespace MsSqlJobExec
 
             switch (jobCommand.SqlServerVersion)
             {
-                case 8:
+                case AppConsts.SqlServer2000RealVersion:
                     dllToLoad = AppConsts.DmoDllName;
                     break;
-                case 9:
+                case AppConsts.SqlServer2005RealVersion:
                     dllToLoad = AppConsts.SmoDllName09;
                     break;
 
-                case 11:
+                case AppConsts.SqlServer2012RealVersion:
                     dllToLoad = AppConsts.SmoDllName11;
                     break;
 
-                case 12:
+                case AppConsts.SqlServer2014RealVersion:
                     dllToLoad = AppConsts.SmoDllName12;
                     break;
 
-                case 13:
+                case AppConsts.SqlServer2016RealVersion:
                     dllToLoad = AppConsts.SmoDllName13;
                     break;
 
-                case 14:
+                case AppConsts.SqlServer2017RealVersion:
                     dllToLoad = AppConsts.SmoDllName14;
                     break;
 
