@@ -24,10 +24,10 @@ namespace MsSqlJobExec.Util
             foreach (var cmdChunk in cmdChunks)
             {
                 // First char is the ID we attached to it, per the Agent...
-                var firstChar = (CommandFlags)(byte)cmdChunk.ToCharArray()[2];
+                var commandFlag = (CommandFlags)(byte)cmdChunk.ToCharArray()[2];
 
                 // ...followed by a dash, followed by the single space we used to join these up (see SplitChars). 
-                AssignCommandFlag(jobCmd, firstChar, cmdChunk.Substring(4));
+                AssignCommandFlag(jobCmd, commandFlag, cmdChunk.Substring(4));
             }
 
             // Decrypt the password, if we're encrypted. The base64-encoded string becomes the encryption key.
@@ -64,11 +64,11 @@ namespace MsSqlJobExec.Util
         /// Determine what the value of this command chunk should be
         /// </summary>
         /// <param name="cmd">The structure in which to hold the values</param>
-        /// <param name="firstChar">The first character of the data-block to process</param>
+        /// <param name="commandFlag">The first character of the data-block to process</param>
         /// <param name="value">The remaining portion of the data block</param>
-        private static void AssignCommandFlag(JobCommand cmd, CommandFlags firstChar, string value)
+        private static void AssignCommandFlag(JobCommand cmd, CommandFlags commandFlag, string value)
         {
-            switch (firstChar)
+            switch (commandFlag)
             {
                 case CommandFlags.eXitCode:
                     cmd.ExitCode = value;

@@ -36,7 +36,7 @@ namespace MsSqlJobExec.Util
         #region // Decryption routines
         public static string Decrypt(string encryptedText, string key)
         {
-            byte[] encryptedBytes;
+            byte[] decryptedBytes;
 
             // Set up the decryptor, with things like block size and mode
             using (var managedKeyCipher = new RijndaelManaged
@@ -53,10 +53,10 @@ namespace MsSqlJobExec.Util
                 managedKeyCipher.Key = CreateDecryptionKeyBytes(key);
 
                 // Create the magic decryption machine!
-                encryptedBytes = managedKeyCipher.CreateDecryptor().TransformFinalBlock(bytesFromCryptChars, 0, bytesFromCryptChars.Length);
+                decryptedBytes = managedKeyCipher.CreateDecryptor().TransformFinalBlock(bytesFromCryptChars, 0, bytesFromCryptChars.Length);
             }
 
-            return Encoding.UTF8.GetString(encryptedBytes);
+            return Encoding.UTF8.GetString(decryptedBytes);
         }
 
         private static byte[] GetCryptDataFromBase64(char[] cryptChars)

@@ -7,7 +7,7 @@ namespace MsSqlJobExec.Util
 {
     internal static class ShutDownNotificationMonitor
     {
-        private static Thread _conioThread;
+        private static Thread _monitorThread;
         private static string _shutdownObjectUniqueId;
 
         public static void Start(string shutdownObjectUid)
@@ -22,11 +22,11 @@ namespace MsSqlJobExec.Util
 
             _shutdownObjectUniqueId = shutdownObjectUid;
 
-            _conioThread = new Thread(Run)
+            _monitorThread = new Thread(Run)
                           {
                               IsBackground = true
                           };
-            _conioThread.Start();
+            _monitorThread.Start();
             // It will exit when the Execute() method is done
         }
 
