@@ -148,12 +148,12 @@ namespace MsSqlJobExec.Smo10
 		{
 			ji.ApiType = SupportedApi.Smo10;
 			bool success = false;
-			int init = 0;
+			int attempts = 0;
 			while (!success)
 			{
 				try
 				{
-					init++;
+					attempts++;
 					UpdateJobRequiredInfo(job, ji);
 					success = true;
 				}
@@ -163,7 +163,7 @@ namespace MsSqlJobExec.Smo10
 					Thread.Sleep(AppConsts.JobRunPollingInterval);
 					// The counter rises before each attempt and the sleep comes before the check,
 					// so the sixth failure throws after a sixth sleep.
-					if (init >= 6)
+					if (attempts >= 6)
 					{
 						Console.WriteLine(Lf + "Failed to UpdateJobRequiredInfo.");
 						// Rethrowing with "throw e" resets the stack trace to this line.

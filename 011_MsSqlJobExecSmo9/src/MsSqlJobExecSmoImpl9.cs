@@ -51,9 +51,9 @@ namespace MsSqlJobExec.Smo9
                 emsg += Lf + AppConsts.ErrJobNotRunning;
                 throw new JobFailedException(emsg);
             }
-            catch (ExecutionFailureException etme)
+            catch (ExecutionFailureException efe)
             {
-                Exception ex = etme;
+                Exception ex = efe;
                 String emsg = ex.Message;
                 Console.WriteLine(Lf + "MS SQL EXEC Error ---" + Lf + "{0}", ex.StackTrace);
                 while (ex.InnerException != null)
@@ -173,18 +173,18 @@ namespace MsSqlJobExec.Smo9
         {
             // Set before the retry loop, so the API type is recorded even if every attempt fails.
             ji.ApiType = SupportedApi.Smo09;
-            bool updateJob = false;
+            bool updated = false;
             int loopcnt = 0;
             // Makes up to 6 attempts. After each failure it sleeps one polling interval, including
             // after the 6th, before the exception is rethrown. The required fields are
             // all-or-nothing from the caller's view.
-            while (!updateJob)
+            while (!updated)
             {
                 try
                 {
                     loopcnt++;
                     UpdateJobRequiredInfo(job, ji);
-                    updateJob = true;
+                    updated = true;
                 }
                 catch (Exception ex)
                 {
