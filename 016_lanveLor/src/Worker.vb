@@ -25,9 +25,9 @@ Public Class Worker
     Private Function CreateTempGalrinorFile(ByVal ReportFileName As String)
 
 
-        Dim sText As String = "Function"
-        Dim sValue As String = "Option"
-        Dim sDefault As String = "CRYSTALADDIN"
+        Dim sSection As String = "Function"
+        Dim sKey As String = "Option"
+        Dim sValue As String = "CRYSTALADDIN"
         Dim sFile As String
         Dim sReportName As String
         Dim sDirectory As String
@@ -47,7 +47,7 @@ Public Class Worker
         ' Closed at once so the profile call can open the file. An existing file is truncated.
         File.Create(sGalrinorFile).Close()
 
-        WritePrivateProfileString(sText, sValue, sDefault, sGalrinorFile)
+        WritePrivateProfileString(sSection, sKey, sValue, sGalrinorFile)
         System.Diagnostics.Process.Start(sGalrinorFile)
     End Function
 
