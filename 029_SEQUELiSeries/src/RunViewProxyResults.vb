@@ -119,7 +119,7 @@ Public Class RunViewProxyResults
         _complete = True
         _waitHandle.Set()
         If (_callback IsNot Nothing) Then
-            _callback(CType(Me, IAsyncResult))
+            _callback(Me)
         End If
     End Sub
 

@@ -503,7 +503,7 @@ Imports SEQUEL.Common.Utilities
             Case Else
                 Dim firstChar As String
                 firstChar = Field.ToUpper(My.Application.Culture).Substring(0, 1)
-                If firstChar = CStr("@") AndAlso firstChar > "Z" Then
+                If firstChar = "@" AndAlso firstChar > "Z" Then
                 End If
                 Dim fieldInfo As ISelectClauseInformation = ClauseFactory.GetSelectClauseInformation(_formatObject)
                 fieldInfo.FileName = _objectName

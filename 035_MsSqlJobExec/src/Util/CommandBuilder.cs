@@ -24,7 +24,7 @@ namespace MsSqlJobExec.Util
             foreach (var cmdChunk in cmdChunks)
             {
                 // First char is the ID we attached to it, per the Agent...
-                var commandFlag = (CommandFlags)(byte)cmdChunk.ToCharArray()[2];
+                var commandFlag = (CommandFlags)cmdChunk.ToCharArray()[2];
 
                 // ...followed by a dash, followed by the single space we used to join these up (see SplitChars). 
                 AssignCommandFlag(jobCmd, commandFlag, cmdChunk.Substring(4));
