@@ -107,8 +107,7 @@ namespace AxMidaVan
             // Every wrapper here forwards straight to the control; until the ActiveX control has
             // been created, ocx is null and the guard throws InvalidActiveXStateException instead
             // of a NullReferenceException.
-            MidaVan.SGStyle retVal = this.ocx.GetEffectiveCellStyle(rowKey, colIndex);
-            return retVal;
+            return this.ocx.GetEffectiveCellStyle(rowKey, colIndex);
         }
         
         /// <summary>
@@ -124,8 +123,7 @@ namespace AxMidaVan
             // The control expects an OLE picture, so the Windows Forms image is converted with
             // AxHost.GetIPictureFromPicture before the call; the effect value is passed through
             // unchanged and picks which drop icon is being set.
-            stdole.IPictureDisp param0_cast = ((stdole.IPictureDisp)(GetIPictureFromPicture(param0)));
-            this.ocx.set_OLEDropIcons(effect, param0_cast);
+            this.ocx.set_OLEDropIcons(effect, ((stdole.IPictureDisp)(GetIPictureFromPicture(param0))));
         }
         
         /// <summary>
@@ -166,8 +164,7 @@ namespace AxMidaVan
             }
             // The same format value should be used when the layout is loaded again with
             // LoadLayoutFromFile or LoadLayoutFromURL.
-            string retVal = this.ocx.GetLayoutString(format);
-            return retVal;
+            return this.ocx.GetLayoutString(format);
         }
         
         /// <summary>

@@ -28,7 +28,6 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportData", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.Object[] tempObject_16;
             // The array must match the interface method's parameter list in count and order (path,
             // format, flags, cell separator, row separator). MethodInfo.Invoke throws
             // TargetParameterCountException on a count mismatch and ArgumentException on a type
@@ -40,15 +39,13 @@ namespace AxMidaVan
             tempAux_20[2] = default(MidaVan.sgExportFlag);
             tempAux_20[3] = ",";
             tempAux_20[4] = "";
-            tempObject_16 = tempAux_20;
-            System.Type tempType_17 = typeof(MidaVan.IsgGrid);
             // GetMethod by name throws AmbiguousMatchException if the interface ever declares more
             // than one method with this name. It returns null if no such method exists, and then
             // the Invoke below throws NullReferenceException.
-            System.Reflection.MethodInfo myMethod_18 = tempType_17.GetMethod("ExportData");
+            System.Reflection.MethodInfo myMethod_18 = typeof(MidaVan.IsgGrid).GetMethod("ExportData");
             // Exceptions raised by the control arrive wrapped in TargetInvocationException, not
             // directly as they do from the overload below.
-            myMethod_18.Invoke(ocx, tempObject_16);
+            myMethod_18.Invoke(ocx, tempAux_20);
         }
         /// <summary>
         /// Exports as an Excel spreadsheet with the given export flags, which the program passes by
@@ -85,7 +82,6 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportDataString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.Object[] tempObject_24;
             // Four slots, because there is no file path: format, flags, cell separator, row
             // separator.
             object[] tempAux_28 = new object[4];
@@ -93,13 +89,10 @@ namespace AxMidaVan
             tempAux_28[1] = default(MidaVan.sgExportFlag);
             tempAux_28[2] = ",";
             tempAux_28[3] = "";
-            tempObject_24 = tempAux_28;
-            System.Type tempType_25 = typeof(MidaVan.IsgGrid);
-            System.Reflection.MethodInfo myMethod_26 = tempType_25.GetMethod("ExportDataString");
+            System.Reflection.MethodInfo myMethod_26 = typeof(MidaVan.IsgGrid).GetMethod("ExportDataString");
             // Invoke returns object. The cast assumes the control returns a string or null. Any
             // other type makes the cast throw InvalidCastException.
-            System.String tempVoidCallTemp_16 = (System.String)myMethod_26.Invoke(ocx, tempObject_24);
-            return tempVoidCallTemp_16;
+            return (System.String)myMethod_26.Invoke(ocx, tempAux_28);
         }
 
         public virtual System.String ExportDataString(MidaVan.sgDataFormat dataFormat, MidaVan.sgExportFlag flags, System.String cellSeparator, System.String rowSeparator)
@@ -108,8 +101,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportDataString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.String tempVoidCallTemp_17 = ocx.ExportDataString(dataFormat, flags, cellSeparator, rowSeparator);
-            return tempVoidCallTemp_17;
+            return ocx.ExportDataString(dataFormat, flags, cellSeparator, rowSeparator);
         }
 
         /// <summary>
@@ -122,7 +114,6 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ImportData", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.Object[] tempObject_32;
             // Four slots in the order path, format, cell separator, row separator. These must keep
             // the interface's parameter order.
             object[] tempAux_36 = new object[4];
@@ -130,10 +121,8 @@ namespace AxMidaVan
             tempAux_36[1] = dataFormat;
             tempAux_36[2] = ",";
             tempAux_36[3] = "";
-            tempObject_32 = tempAux_36;
-            System.Type tempType_33 = typeof(MidaVan.IsgGrid);
-            System.Reflection.MethodInfo myMethod_34 = tempType_33.GetMethod("ImportData");
-            myMethod_34.Invoke(ocx, tempObject_32);
+            System.Reflection.MethodInfo myMethod_34 = typeof(MidaVan.IsgGrid).GetMethod("ImportData");
+            myMethod_34.Invoke(ocx, tempAux_36);
         }
         public virtual void ImportData(System.String filePath, MidaVan.sgDataFormat dataFormat, System.String cellSeparator, System.String rowSeparator)
         {
@@ -154,16 +143,13 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ImportDataString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.Object[] tempObject_40;
             object[] tempAux_44 = new object[4];
             tempAux_44[0] = data;
             tempAux_44[1] = dataFormat;
             tempAux_44[2] = ",";
             tempAux_44[3] = "";
-            tempObject_40 = tempAux_44;
-            System.Type tempType_41 = typeof(MidaVan.IsgGrid);
-            System.Reflection.MethodInfo myMethod_42 = tempType_41.GetMethod("ImportDataString");
-            myMethod_42.Invoke(ocx, tempObject_40);
+            System.Reflection.MethodInfo myMethod_42 = typeof(MidaVan.IsgGrid).GetMethod("ImportDataString");
+            myMethod_42.Invoke(ocx, tempAux_44);
         }
         public virtual void ImportDataString(System.String data, MidaVan.sgDataFormat dataFormat, System.String cellSeparator, System.String rowSeparator)
         {
@@ -185,7 +171,6 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportHTML", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.Object[] tempObject_48;
             // Slot order is path, first row position, row count, flags, template. Reordering these
             // would silently swap the values passed to the control.
             object[] tempAux_52 = new object[5];
@@ -196,10 +181,8 @@ namespace AxMidaVan
             tempAux_52[2] = - 1;
             tempAux_52[3] = default(MidaVan.sgExportFlag);
             tempAux_52[4] = "";
-            tempObject_48 = tempAux_52;
-            System.Type tempType_49 = typeof(MidaVan.IsgGrid);
-            System.Reflection.MethodInfo myMethod_50 = tempType_49.GetMethod("ExportHTML");
-            myMethod_50.Invoke(ocx, tempObject_48);
+            System.Reflection.MethodInfo myMethod_50 = typeof(MidaVan.IsgGrid).GetMethod("ExportHTML");
+            myMethod_50.Invoke(ocx, tempAux_52);
         }
         public virtual void ExportHTML(System.String filePath, int firstRowPos, int rowCount, MidaVan.sgExportFlag flags, System.String hTMLTemplate)
         {
@@ -220,18 +203,14 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportHTMLString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.Object[] tempObject_57;
             object[] tempAux_60 = new object[4];
             tempAux_60[0] = - 1;
             tempAux_60[1] = - 1;
             tempAux_60[2] = default(MidaVan.sgExportFlag);
             tempAux_60[3] = "";
-            tempObject_57 = tempAux_60;
-            System.Type tempType_58 = typeof(MidaVan.IsgGrid);
-            System.Reflection.MethodInfo myMethod_59 = tempType_58.GetMethod("ExportHTMLString");
+            System.Reflection.MethodInfo myMethod_59 = typeof(MidaVan.IsgGrid).GetMethod("ExportHTMLString");
             // As with ExportDataString, this assumes the reflected call returns a string or null.
-            System.String tempVoidCallTemp_22 = (System.String)myMethod_59.Invoke(ocx, tempObject_57);
-            return tempVoidCallTemp_22;
+            return (System.String)myMethod_59.Invoke(ocx, tempAux_60);
         }
         public virtual System.String ExportHTMLString(int firstRowPos, int rowCount, MidaVan.sgExportFlag flags, System.String hTMLTemplate)
         {
@@ -239,8 +218,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportHTMLString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.String tempVoidCallTemp_23 = ocx.ExportHTMLString(firstRowPos, rowCount, flags, hTMLTemplate);
-            return tempVoidCallTemp_23;
+            return ocx.ExportHTMLString(firstRowPos, rowCount, flags, hTMLTemplate);
         }
 
         public virtual MidaVan.sgGridHitTest HitTest(float x, float y)
@@ -249,8 +227,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("HitTest", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            MidaVan.sgGridHitTest tempVoidCallTemp_24 = ocx.HitTest(x, y);
-            return tempVoidCallTemp_24;
+            return ocx.HitTest(x, y);
         }
 
         /// <summary>
@@ -263,8 +240,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("HitTestEx", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            MidaVan.sgGridHitTest tempVoidCallTemp_25 = ocx.HitTestEx(x, y, ref rowKey, ref colKey, ref cellKind);
-            return tempVoidCallTemp_25;
+            return ocx.HitTestEx(x, y, ref rowKey, ref colKey, ref cellKind);
         }
 
         /// <summary>
@@ -277,8 +253,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("HitTestObject", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            MidaVan.sgGridHitTest tempVoidCallTemp_26 = ocx.HitTestObject(x, y, ref topMostObject);
-            return tempVoidCallTemp_26;
+            return ocx.HitTestObject(x, y, ref topMostObject);
         }
 
         public virtual void LoadAllRecords()
@@ -362,8 +337,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CreateRange", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            MidaVan.SGRange tempVoidCallTemp_27 = ocx.CreateRange(type, left, top, right, bottom);
-            return tempVoidCallTemp_27;
+            return ocx.CreateRange(type, left, top, right, bottom);
         }
 
         public virtual void RefetchRow(int rowKey)
@@ -465,8 +439,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("RowBookmark", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.Object tempVoidCallTemp_29 = ocx.RowBookmark(rowPosition);
-            return tempVoidCallTemp_29;
+            return ocx.RowBookmark(rowPosition);
         }
 
         public virtual void RedrawRow(int rowPosition)
@@ -522,8 +495,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("KeyBookmark", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.Object tempVoidCallTemp_33 = ocx.KeyBookmark(rowKey);
-            return tempVoidCallTemp_33;
+            return ocx.KeyBookmark(rowKey);
         }
 
         public virtual void RedrawCell(int rowPosition, int colPosition)
@@ -635,8 +607,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_Cell", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            MidaVan.SGCell tempVoidCallTemp_35 = ocx.get_Cell(rowKey, colKey, default(MidaVan.sgCellKind));
-            return tempVoidCallTemp_35;
+            return ocx.get_Cell(rowKey, colKey, default(MidaVan.sgCellKind));
         }
         public virtual MidaVan.SGCell get_Cell(int rowKey, System.String colKey, MidaVan.sgCellKind cellKind)
         {
@@ -644,8 +615,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_Cell", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            MidaVan.SGCell tempVoidCallTemp_36 = ocx.get_Cell(rowKey, colKey, cellKind);
-            return tempVoidCallTemp_36;
+            return ocx.get_Cell(rowKey, colKey, cellKind);
         }
 
         public virtual MidaVan.SGCell get_CellAt(int rowPosition, int colPosition)
@@ -654,8 +624,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_CellAt", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            MidaVan.SGCell tempVoidCallTemp_37 = ocx.get_CellAt(rowPosition, colPosition);
-            return tempVoidCallTemp_37;
+            return ocx.get_CellAt(rowPosition, colPosition);
         }
 
         /// <summary>
@@ -680,8 +649,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_CellAsPicture", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            stdole.IPictureDisp tempVoidCallTemp_38 = ocx.get_CellAsPicture(rowKey, colKey);
-            return GetPictureFromIPicture(tempVoidCallTemp_38);
+            return GetPictureFromIPicture(ocx.get_CellAsPicture(rowKey, colKey));
         }
 
         public virtual void set_ValueEx(int rowKey, int colIndex, System.Object res)
@@ -698,8 +666,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_ValueEx", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.Object tempVoidCallTemp_39 = ocx.get_ValueEx(rowKey, colIndex);
-            return tempVoidCallTemp_39;
+            return ocx.get_ValueEx(rowKey, colIndex);
         }
 
         public virtual bool get_IsColVisible(int col)
@@ -708,8 +675,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_IsColVisible", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            bool tempVoidCallTemp_40 = ocx.get_IsColVisible(col);
-            return tempVoidCallTemp_40;
+            return ocx.get_IsColVisible(col);
         }
 
         public virtual bool get_IsRowVisible(int row)
@@ -718,8 +684,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("get_IsRowVisible", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            bool tempVoidCallTemp_41 = ocx.get_IsRowVisible(row);
-            return tempVoidCallTemp_41;
+            return ocx.get_IsRowVisible(row);
         }
 
         /// <summary>
