@@ -32,20 +32,20 @@ namespace AxMidaVan
             // format, flags, cell separator, row separator). MethodInfo.Invoke throws
             // TargetParameterCountException on a count mismatch and ArgumentException on a type
             // mismatch.
-            object[] tempAux_20 = new object[5];
-            tempAux_20[0] = filePath;
-            tempAux_20[1] = dataFormat;
+            object[] args = new object[5];
+            args[0] = filePath;
+            args[1] = dataFormat;
             // default(sgExportFlag) is the enum's zero value, so no flag bits are set.
-            tempAux_20[2] = default(MidaVan.sgExportFlag);
-            tempAux_20[3] = ",";
-            tempAux_20[4] = "";
+            args[2] = default(MidaVan.sgExportFlag);
+            args[3] = ",";
+            args[4] = "";
             // GetMethod by name throws AmbiguousMatchException if the interface ever declares more
             // than one method with this name. It returns null if no such method exists, and then
             // the Invoke below throws NullReferenceException.
-            System.Reflection.MethodInfo myMethod_18 = typeof(MidaVan.IsgGrid).GetMethod("ExportData");
+            System.Reflection.MethodInfo method = typeof(MidaVan.IsgGrid).GetMethod("ExportData");
             // Exceptions raised by the control arrive wrapped in TargetInvocationException, not
             // directly as they do from the overload below.
-            myMethod_18.Invoke(ocx, tempAux_20);
+            method.Invoke(ocx, args);
         }
         /// <summary>
         /// Exports as an Excel spreadsheet with the given export flags, which the program passes by
@@ -84,15 +84,15 @@ namespace AxMidaVan
             }
             // Four slots, because there is no file path: format, flags, cell separator, row
             // separator.
-            object[] tempAux_28 = new object[4];
-            tempAux_28[0] = dataFormat;
-            tempAux_28[1] = default(MidaVan.sgExportFlag);
-            tempAux_28[2] = ",";
-            tempAux_28[3] = "";
-            System.Reflection.MethodInfo myMethod_26 = typeof(MidaVan.IsgGrid).GetMethod("ExportDataString");
+            object[] args = new object[4];
+            args[0] = dataFormat;
+            args[1] = default(MidaVan.sgExportFlag);
+            args[2] = ",";
+            args[3] = "";
+            System.Reflection.MethodInfo method = typeof(MidaVan.IsgGrid).GetMethod("ExportDataString");
             // Invoke returns object. The cast assumes the control returns a string or null. Any
             // other type makes the cast throw InvalidCastException.
-            return (System.String)myMethod_26.Invoke(ocx, tempAux_28);
+            return (System.String)method.Invoke(ocx, args);
         }
 
         public virtual System.String ExportDataString(MidaVan.sgDataFormat dataFormat, MidaVan.sgExportFlag flags, System.String cellSeparator, System.String rowSeparator)
@@ -116,13 +116,13 @@ namespace AxMidaVan
             }
             // Four slots in the order path, format, cell separator, row separator. These must keep
             // the interface's parameter order.
-            object[] tempAux_36 = new object[4];
-            tempAux_36[0] = filePath;
-            tempAux_36[1] = dataFormat;
-            tempAux_36[2] = ",";
-            tempAux_36[3] = "";
-            System.Reflection.MethodInfo myMethod_34 = typeof(MidaVan.IsgGrid).GetMethod("ImportData");
-            myMethod_34.Invoke(ocx, tempAux_36);
+            object[] args = new object[4];
+            args[0] = filePath;
+            args[1] = dataFormat;
+            args[2] = ",";
+            args[3] = "";
+            System.Reflection.MethodInfo method = typeof(MidaVan.IsgGrid).GetMethod("ImportData");
+            method.Invoke(ocx, args);
         }
         public virtual void ImportData(System.String filePath, MidaVan.sgDataFormat dataFormat, System.String cellSeparator, System.String rowSeparator)
         {
@@ -143,13 +143,13 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ImportDataString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            object[] tempAux_44 = new object[4];
-            tempAux_44[0] = data;
-            tempAux_44[1] = dataFormat;
-            tempAux_44[2] = ",";
-            tempAux_44[3] = "";
-            System.Reflection.MethodInfo myMethod_42 = typeof(MidaVan.IsgGrid).GetMethod("ImportDataString");
-            myMethod_42.Invoke(ocx, tempAux_44);
+            object[] args = new object[4];
+            args[0] = data;
+            args[1] = dataFormat;
+            args[2] = ",";
+            args[3] = "";
+            System.Reflection.MethodInfo method = typeof(MidaVan.IsgGrid).GetMethod("ImportDataString");
+            method.Invoke(ocx, args);
         }
         public virtual void ImportDataString(System.String data, MidaVan.sgDataFormat dataFormat, System.String cellSeparator, System.String rowSeparator)
         {
@@ -173,16 +173,16 @@ namespace AxMidaVan
             }
             // Slot order is path, first row position, row count, flags, template. Reordering these
             // would silently swap the values passed to the control.
-            object[] tempAux_52 = new object[5];
-            tempAux_52[0] = filePath;
+            object[] args = new object[5];
+            args[0] = filePath;
             // The int literal is boxed as System.Int32, which must match the int parameter type
             // expected by reflection.
-            tempAux_52[1] = - 1;
-            tempAux_52[2] = - 1;
-            tempAux_52[3] = default(MidaVan.sgExportFlag);
-            tempAux_52[4] = "";
-            System.Reflection.MethodInfo myMethod_50 = typeof(MidaVan.IsgGrid).GetMethod("ExportHTML");
-            myMethod_50.Invoke(ocx, tempAux_52);
+            args[1] = - 1;
+            args[2] = - 1;
+            args[3] = default(MidaVan.sgExportFlag);
+            args[4] = "";
+            System.Reflection.MethodInfo method = typeof(MidaVan.IsgGrid).GetMethod("ExportHTML");
+            method.Invoke(ocx, args);
         }
         public virtual void ExportHTML(System.String filePath, int firstRowPos, int rowCount, MidaVan.sgExportFlag flags, System.String hTMLTemplate)
         {
@@ -203,14 +203,14 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("ExportHTMLString", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            object[] tempAux_60 = new object[4];
-            tempAux_60[0] = - 1;
-            tempAux_60[1] = - 1;
-            tempAux_60[2] = default(MidaVan.sgExportFlag);
-            tempAux_60[3] = "";
-            System.Reflection.MethodInfo myMethod_59 = typeof(MidaVan.IsgGrid).GetMethod("ExportHTMLString");
+            object[] args = new object[4];
+            args[0] = - 1;
+            args[1] = - 1;
+            args[2] = default(MidaVan.sgExportFlag);
+            args[3] = "";
+            System.Reflection.MethodInfo method = typeof(MidaVan.IsgGrid).GetMethod("ExportHTMLString");
             // As with ExportDataString, this assumes the reflected call returns a string or null.
-            return (System.String)myMethod_59.Invoke(ocx, tempAux_60);
+            return (System.String)method.Invoke(ocx, args);
         }
         public virtual System.String ExportHTMLString(int firstRowPos, int rowCount, MidaVan.sgExportFlag flags, System.String hTMLTemplate)
         {
