@@ -517,8 +517,7 @@ namespace AxMidaVan
         }
 
         /// <summary>
-        /// Passes the enum's zero value plus one, which is the sgExpand member whose underlying
-        /// value is 1, not the default member. Changing this to default(...) would pass 0 instead.
+        /// Passes sgExpandOpen (1), not the default member sgExpandGroups (0).
         /// </summary>
         public virtual void RefreshGroups()
         {
@@ -526,7 +525,7 @@ namespace AxMidaVan
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("RefreshGroups", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            ocx.RefreshGroups(default(MidaVan.sgExpand) + 1);
+            ocx.RefreshGroups(MidaVan.sgExpand.sgExpandOpen);
         }
         public virtual void RefreshGroups(MidaVan.sgExpand expand)
         {
