@@ -122,9 +122,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_Tool", AxHost.ActiveXInvokeKind.MethodInvoke);
-            // The cast keeps the return type fixed at Int16 whatever numeric type the interop
-            // layer declares for this getter.
-            System.Int16 ret  = (System.Int16)ocx.get_Tool(index);
+            System.Int16 ret  = ocx.get_Tool(index);
             return ret ;
         }
 
@@ -139,7 +137,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_Extra", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = (System.Int16)ocx.get_Extra(index);
+            System.Int16 ret  = ocx.get_Extra(index);
             return ret ;
         }
 
@@ -226,15 +224,11 @@ namespace AxGraphsLib
             ocx.set_Legend(index, param0);
         }
 
-        /// <summary>
-        /// The float casts on the Single getters pin the .NET type of the returned value. They do
-        /// not round or clamp it.
-        /// </summary>
         public virtual System.Single get_OverlayData(short index)
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_OverlayData", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = (System.Single)ocx.get_OverlayData(index);
+            System.Single ret  = ocx.get_OverlayData(index);
             return ret ;
         }
 
@@ -268,7 +262,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_SDKInfo", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = (System.Single)ocx.get_SDKInfo(index);
+            System.Single ret  = ocx.get_SDKInfo(index);
             return ret ;
         }
 
@@ -291,7 +285,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_XPos", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = (System.Single)ocx.get_XPos(index);
+            System.Single ret  = ocx.get_XPos(index);
             return ret ;
         }
 
@@ -336,7 +330,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_ZPos", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = (System.Single)ocx.get_ZPos(index);
+            System.Single ret  = ocx.get_ZPos(index);
             return ret ;
         }
 
@@ -419,7 +413,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_OverlayXPos", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = (System.Single)ocx.get_OverlayXPos(index);
+            System.Single ret  = ocx.get_OverlayXPos(index);
             return ret ;
         }
 
@@ -528,7 +522,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_Data", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = (System.Single)ocx.get_Data(index);
+            System.Single ret  = ocx.get_Data(index);
             return ret ;
         }
 
@@ -562,7 +556,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_EBarDataMinus", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = (System.Single)ocx.get_EBarDataMinus(index);
+            System.Single ret  = ocx.get_EBarDataMinus(index);
             return ret ;
         }
 
@@ -577,7 +571,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_EBarDataPlus", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = (System.Single)ocx.get_EBarDataPlus(index);
+            System.Single ret  = ocx.get_EBarDataPlus(index);
             return ret ;
         }
 
@@ -592,7 +586,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_EBarXPosMinus", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = (System.Single)ocx.get_EBarXPosMinus(index);
+            System.Single ret  = ocx.get_EBarXPosMinus(index);
             return ret ;
         }
 
@@ -607,7 +601,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_EBarXPosPlus", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = (System.Single)ocx.get_EBarXPosPlus(index);
+            System.Single ret  = ocx.get_EBarXPosPlus(index);
             return ret ;
         }
 
@@ -711,7 +705,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("hWnd", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int32)ocx.hWnd;
+                return ocx.hWnd;
             }
 
             set
@@ -734,7 +728,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("BorderStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.BorderStyle;
+                return ocx.BorderStyle;
             }
 
             set
@@ -747,7 +741,7 @@ namespace AxGraphsLib
         
         /// <summary>
         /// The scalar properties from here on share one pattern. Each is hidden from designer
-        /// serialization, checks ocx, and casts or forwards straight to the control. The enum
+        /// serialization, checks ocx, and forwards straight to the control. The enum
         /// properties use the control's own constant types, so a value outside those enums still
         /// reaches the control unchanged.
         /// </summary>
@@ -759,7 +753,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("AutoInc", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.AutoIncConstants)ocx.AutoInc;
+                return ocx.AutoInc;
             }
 
             set
@@ -778,7 +772,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("Backdrop", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.Backdrop;
+                return ocx.Backdrop;
             }
 
             set
@@ -797,7 +791,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("BackdropStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.BackdropStyleConstants)ocx.BackdropStyle;
+                return ocx.BackdropStyle;
             }
 
             set
@@ -816,7 +810,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("Background", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.Background;
+                return ocx.Background;
             }
 
             set
@@ -835,7 +829,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("BackgroundStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.BackgroundStyleConstants)ocx.BackgroundStyle;
+                return ocx.BackgroundStyle;
             }
 
             set
@@ -854,7 +848,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("BackgroundUse", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.BackgroundUseConstants)ocx.BackgroundUse;
+                return ocx.BackgroundUse;
             }
 
             set
@@ -873,7 +867,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("BottomTitle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.BottomTitle;
+                return ocx.BottomTitle;
             }
 
             set
@@ -892,7 +886,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("CageEdgeColor", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.CageEdgeColor;
+                return ocx.CageEdgeColor;
             }
 
             set
@@ -911,7 +905,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("CageFlip", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.CageFlipConstants)ocx.CageFlip;
+                return ocx.CageFlip;
             }
 
             set
@@ -930,7 +924,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("CageStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.CageStyleConstants)ocx.CageStyle;
+                return ocx.CageStyle;
             }
 
             set
@@ -949,7 +943,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("CageWallColor", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.CageWallColor;
+                return ocx.CageWallColor;
             }
 
             set
@@ -973,7 +967,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("ColorData", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Object)ocx.ColorData;
+                return ocx.ColorData;
             }
 
             set
@@ -996,7 +990,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("CtlVersion", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.CtlVersion;
+                return ocx.CtlVersion;
             }
 
             set
@@ -1015,7 +1009,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("CurveOrder", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.CurveOrder;
+                return ocx.CurveOrder;
             }
 
             set
@@ -1034,7 +1028,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("CurveSteps", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.CurveSteps;
+                return ocx.CurveSteps;
             }
 
             set
@@ -1053,7 +1047,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("CurveType", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.CurveTypeConstants)ocx.CurveType;
+                return ocx.CurveType;
             }
 
             set
@@ -1072,7 +1066,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("DataLabels", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.DataLabelsConstants)ocx.DataLabels;
+                return ocx.DataLabels;
             }
 
             set
@@ -1091,7 +1085,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("DataLabelText", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Object)ocx.DataLabelText;
+                return ocx.DataLabelText;
             }
 
             set
@@ -1110,7 +1104,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("DataReset", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.DataResetConstants)ocx.DataReset;
+                return ocx.DataReset;
             }
 
             set
@@ -1129,7 +1123,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("DrawMode", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.DrawModeConstants)ocx.DrawMode;
+                return ocx.DrawMode;
             }
 
             set
@@ -1148,7 +1142,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("DrawStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.DrawStyleConstants)ocx.DrawStyle;
+                return ocx.DrawStyle;
             }
 
             set
@@ -1167,7 +1161,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("EBarGraphDataMinus", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Object)ocx.EBarGraphDataMinus;
+                return ocx.EBarGraphDataMinus;
             }
 
             set
@@ -1186,7 +1180,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("EBarGraphDataPlus", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Object)ocx.EBarGraphDataPlus;
+                return ocx.EBarGraphDataPlus;
             }
 
             set
@@ -1205,7 +1199,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("EBarSource", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.EBarSourceConstants)ocx.EBarSource;
+                return ocx.EBarSource;
             }
 
             set
@@ -1224,7 +1218,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("EBarStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.EBarStyleConstants)ocx.EBarStyle;
+                return ocx.EBarStyle;
             }
 
             set
@@ -1243,7 +1237,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("EBarUse", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.EBarUseConstants)ocx.EBarUse;
+                return ocx.EBarUse;
             }
 
             set
@@ -1262,7 +1256,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("EBarValue", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Single)ocx.EBarValue;
+                return ocx.EBarValue;
             }
 
             set
@@ -1281,7 +1275,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("EBarXPosDataMinus", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Object)ocx.EBarXPosDataMinus;
+                return ocx.EBarXPosDataMinus;
             }
 
             set
@@ -1300,7 +1294,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("EBarXPosDataPlus", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Object)ocx.EBarXPosDataPlus;
+                return ocx.EBarXPosDataPlus;
             }
 
             set
@@ -1319,7 +1313,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("Elevation", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.Elevation;
+                return ocx.Elevation;
             }
 
             set
@@ -1338,7 +1332,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("ExtraData", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Object)ocx.ExtraData;
+                return ocx.ExtraData;
             }
 
             set
@@ -1357,7 +1351,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("FontFamily", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.FontFamily;
+                return ocx.FontFamily;
             }
 
             set
@@ -1376,7 +1370,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("FontName", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.FontName;
+                return ocx.FontName;
             }
 
             set
@@ -1395,7 +1389,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("FontSize", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.FontSize;
+                return ocx.FontSize;
             }
 
             set
@@ -1414,7 +1408,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("FontStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.FontStyleConstants)ocx.FontStyle;
+                return ocx.FontStyle;
             }
 
             set
@@ -1433,7 +1427,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("FontUse", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.FontUseConstants)ocx.FontUse;
+                return ocx.FontUse;
             }
 
             set
@@ -1452,7 +1446,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("Foreground", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.Foreground;
+                return ocx.Foreground;
             }
 
             set
@@ -1471,7 +1465,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("ForegroundUse", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.ForegroundUseConstants)ocx.ForegroundUse;
+                return ocx.ForegroundUse;
             }
 
             set
@@ -1490,7 +1484,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("GraphCaption", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.GraphCaption;
+                return ocx.GraphCaption;
             }
 
             set
@@ -1513,7 +1507,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("GraphData", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Object)ocx.GraphData;
+                return ocx.GraphData;
             }
 
             set
@@ -1532,7 +1526,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("GraphStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.GraphStyle;
+                return ocx.GraphStyle;
             }
 
             set
@@ -1551,7 +1545,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("GraphTitle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.GraphTitle;
+                return ocx.GraphTitle;
             }
 
             set
@@ -1570,7 +1564,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("GraphType", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.GraphTypeConstants)ocx.GraphType;
+                return ocx.GraphType;
             }
 
             set
@@ -1589,7 +1583,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("GridLineStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.GridLineStyleConstants)ocx.GridLineStyle;
+                return ocx.GridLineStyle;
             }
 
             set
@@ -1608,7 +1602,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("GridStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.GridStyleConstants)ocx.GridStyle;
+                return ocx.GridStyle;
             }
 
             set
@@ -1627,7 +1621,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("HelpFile", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.HelpFile;
+                return ocx.HelpFile;
             }
 
             set
@@ -1646,7 +1640,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("Hot", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.HotConstants)ocx.Hot;
+                return ocx.Hot;
             }
 
             set
@@ -1665,7 +1659,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null )
                     throw new AxHost.InvalidActiveXStateException("HotButton", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.HotButton;
+                return ocx.HotButton;
             }
 
             set
@@ -1690,7 +1684,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("HWin", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int32)ocx.HWin;
+				return ocx.HWin;
 			}
 			set
 			{
@@ -1708,7 +1702,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("ImageFile", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.String)ocx.ImageFile;
+				return ocx.ImageFile;
 			}
 
 			set
@@ -1727,7 +1721,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("IndexStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.IndexStyleConstants)ocx.IndexStyle;
+				return ocx.IndexStyle;
 			}
 
 			set
@@ -1746,7 +1740,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("LabelEvery", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.LabelEvery;
+				return ocx.LabelEvery;
 			}
 
 			set
@@ -1765,7 +1759,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("Labels", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.LabelsConstants)ocx.Labels;
+				return ocx.Labels;
 			}
 
 			set
@@ -1784,7 +1778,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("LabelStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.LabelStyleConstants)ocx.LabelStyle;
+				return ocx.LabelStyle;
 			}
 
 			set
@@ -1803,7 +1797,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("LabelText", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Object)ocx.LabelText;
+				return ocx.LabelText;
 			}
 
 			set
@@ -1822,7 +1816,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("LeftTitle", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.String)ocx.LeftTitle;
+				return ocx.LeftTitle;
 			}
 
 			set
@@ -1841,7 +1835,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("LeftTitleStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.LeftTitleStyleConstants)ocx.LeftTitleStyle;
+				return ocx.LeftTitleStyle;
 			}
 
 			set
@@ -1860,7 +1854,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("LegendPos", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.LegendPosConstants)ocx.LegendPos;
+				return ocx.LegendPos;
 			}
 
 			set
@@ -1879,7 +1873,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("LegendSize", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.LegendSize;
+				return ocx.LegendSize;
 			}
 
 			set
@@ -1898,7 +1892,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("LegendStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.LegendStyleConstants)ocx.LegendStyle;
+				return ocx.LegendStyle;
 			}
 
 			set
@@ -1917,7 +1911,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("LegendText", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Object)ocx.LegendText;
+				return ocx.LegendText;
 			}
 
 			set
@@ -1936,7 +1930,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("LineStats", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.LineStatsConstants)ocx.LineStats;
+				return ocx.LineStats;
 			}
 
 			set
@@ -1955,7 +1949,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("MousePointer", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.MousePointerConstants)ocx.MousePointer;
+				return ocx.MousePointer;
 			}
 
 			set
@@ -1974,7 +1968,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("NMView", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.NMView;
+				return ocx.NMView;
 			}
 
 			set
@@ -1997,7 +1991,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("NumPoints", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.NumPoints;
+				return ocx.NumPoints;
 			}
 
 			set
@@ -2016,7 +2010,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("NumSets", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.NumSets;
+				return ocx.NumSets;
 			}
 
 			set
@@ -2035,7 +2029,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("NView", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.NView;
+				return ocx.NView;
 			}
 
 			set
@@ -2054,7 +2048,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("NWin", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.NWin;
+				return ocx.NWin;
 			}
 
 			set
@@ -2073,7 +2067,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("OverlayColor", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.OverlayColor;
+				return ocx.OverlayColor;
 			}
 
 			set
@@ -2092,7 +2086,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("OverlayGraph", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.OverlayGraphConstants)ocx.OverlayGraph;
+				return ocx.OverlayGraph;
 			}
 
 			set
@@ -2111,7 +2105,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("OverlayGraphData", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Object)ocx.OverlayGraphData;
+				return ocx.OverlayGraphData;
 			}
 
 			set
@@ -2130,7 +2124,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("OverlayGraphStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.OverlayGraphStyleConstants)ocx.OverlayGraphStyle;
+				return ocx.OverlayGraphStyle;
 			}
 
 			set
@@ -2149,7 +2143,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("OverlayGraphType", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.OverlayGraphTypeConstants)ocx.OverlayGraphType;
+				return ocx.OverlayGraphType;
 			}
 
 			set
@@ -2168,7 +2162,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("OverlayPattern", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.OverlayPattern;
+				return ocx.OverlayPattern;
 			}
 
 			set
@@ -2187,7 +2181,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("OverlayPatternedLines", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.OverlayPatternedLinesConstants)ocx.OverlayPatternedLines;
+				return ocx.OverlayPatternedLines;
 			}
 
 			set
@@ -2206,7 +2200,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("OverlaySymbol", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.OverlaySymbolConstants)ocx.OverlaySymbol;
+				return ocx.OverlaySymbol;
 			}
 
 			set
@@ -2225,7 +2219,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("OverlayThickLines", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.OverlayThickLinesConstants)ocx.OverlayThickLines;
+				return ocx.OverlayThickLines;
 			}
 
 			set
@@ -2244,7 +2238,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("Palette", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.PaletteConstants)ocx.Palette;
+				return ocx.Palette;
 			}
 
 			set
@@ -2263,7 +2257,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("PatternData", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Object)ocx.PatternData;
+				return ocx.PatternData;
 			}
 
 			set
@@ -2282,7 +2276,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("PatternedLines", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.PatternedLinesConstants)ocx.PatternedLines;
+				return ocx.PatternedLines;
 			}
 
 			set
@@ -2301,7 +2295,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("Perspective", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.Perspective;
+				return ocx.Perspective;
 			}
 
 			set
@@ -2349,7 +2343,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("PrintStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.PrintStyleConstants)ocx.PrintStyle;
+				return ocx.PrintStyle;
 			}
 
 			set
@@ -2368,7 +2362,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("PropertyCaption", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.String)ocx.PropertyCaption;
+				return ocx.PropertyCaption;
 			}
 
 			set
@@ -2387,7 +2381,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("PropertyPages", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.PropertyPagesConstants)ocx.PropertyPages;
+				return ocx.PropertyPages;
 			}
 
 			set
@@ -2406,7 +2400,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("QuickData", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.String)ocx.QuickData;
+				return ocx.QuickData;
 			}
 
 			set
@@ -2430,7 +2424,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("_QuickData", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.String)ocx._QuickData;
+				return ocx._QuickData;
 			}
 			set
 			{
@@ -2448,7 +2442,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("RandomData", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.RandomDataConstants)ocx.RandomData;
+				return ocx.RandomData;
 			}
 
 			set
@@ -2467,7 +2461,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("RightTitle", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.String)ocx.RightTitle;
+				return ocx.RightTitle;
 			}
 
 			set
@@ -2486,7 +2480,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("RightTitleStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.RightTitleStyleConstants)ocx.RightTitleStyle;
+				return ocx.RightTitleStyle;
 			}
 
 			set
@@ -2505,7 +2499,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("Rotation", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.Rotation;
+				return ocx.Rotation;
 			}
 
 			set
@@ -2524,7 +2518,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("SDKMouse", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.SDKMouseConstants)ocx.SDKMouse;
+				return ocx.SDKMouse;
 			}
 
 			set
@@ -2543,7 +2537,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("SDKPaint", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.SDKPaintConstants)ocx.SDKPaint;
+				return ocx.SDKPaint;
 			}
 
 			set
@@ -2562,7 +2556,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("SeeThru", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.SeeThruConstants)ocx.SeeThru;
+				return ocx.SeeThru;
 			}
 
 			set
@@ -2585,7 +2579,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("StackedTabs", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Boolean)ocx.StackedTabs;
+				return ocx.StackedTabs;
 			}
 
 			set
@@ -2604,7 +2598,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("SurfaceColorMax", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.SurfaceColorMax;
+				return ocx.SurfaceColorMax;
 			}
 
 			set
@@ -2623,7 +2617,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("SurfaceColorMin", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.SurfaceColorMin;
+				return ocx.SurfaceColorMin;
 			}
 
 			set
@@ -2642,7 +2636,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("SurfaceWallColor", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.SurfaceWallColor;
+				return ocx.SurfaceWallColor;
 			}
 
 			set
@@ -2661,7 +2655,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("SymbolData", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Object)ocx.SymbolData;
+				return ocx.SymbolData;
 			}
 
 			set
@@ -2680,7 +2674,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("SymbolSize", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.SymbolSize;
+				return ocx.SymbolSize;
 			}
 
 			set
@@ -2699,7 +2693,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("ThickLines", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.ThickLinesConstants)ocx.ThickLines;
+				return ocx.ThickLines;
 			}
 
 			set
@@ -2722,7 +2716,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("ThisPoint", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.ThisPoint;
+				return ocx.ThisPoint;
 			}
 
 			set
@@ -2741,7 +2735,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("ThisSet", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.ThisSet;
+				return ocx.ThisSet;
 			}
 
 			set
@@ -2760,7 +2754,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("TickEvery", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.TickEvery;
+				return ocx.TickEvery;
 			}
 
 			set
@@ -2779,7 +2773,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("Ticks", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.TicksConstants)ocx.Ticks;
+				return ocx.Ticks;
 			}
 
 			set
@@ -2798,7 +2792,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("Toolbar", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.ToolbarConstants)ocx.Toolbar;
+				return ocx.Toolbar;
 			}
 
 			set
@@ -2817,7 +2811,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("ToolStat", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.ToolStatConstants)ocx.ToolStat;
+				return ocx.ToolStat;
 			}
 
 			set
@@ -2836,7 +2830,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("True3D", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.True3DConstants)ocx.True3D;
+				return ocx.True3D;
 			}
 
 			set
@@ -2855,7 +2849,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("True3DDepth", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.True3DDepth;
+				return ocx.True3DDepth;
 			}
 
 			set
@@ -2874,7 +2868,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("True3DXGap", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.True3DXGap;
+				return ocx.True3DXGap;
 			}
 
 			set
@@ -2893,7 +2887,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("True3DZGap", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.True3DZGap;
+				return ocx.True3DZGap;
 			}
 
 			set
@@ -2916,7 +2910,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("XAxisMax", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Single)ocx.XAxisMax;
+				return ocx.XAxisMax;
 			}
 
 			set
@@ -2935,7 +2929,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("XAxisMin", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Single)ocx.XAxisMin;
+				return ocx.XAxisMin;
 			}
 
 			set
@@ -2954,7 +2948,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("XAxisMinorTicks", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.XAxisMinorTicks;
+				return ocx.XAxisMinorTicks;
 			}
 
 			set
@@ -2973,7 +2967,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("XAxisPos", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.XAxisPosConstants)ocx.XAxisPos;
+				return ocx.XAxisPos;
 			}
 
 			set
@@ -2992,7 +2986,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("XAxisStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.XAxisStyleConstants)ocx.XAxisStyle;
+				return ocx.XAxisStyle;
 			}
 
 			set
@@ -3011,7 +3005,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("XAxisTicks", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.XAxisTicks;
+				return ocx.XAxisTicks;
 			}
 
 			set
@@ -3030,7 +3024,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("XPosData", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Object)ocx.XPosData;
+				return ocx.XPosData;
 			}
 
 			set
@@ -3049,7 +3043,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("YAxisMax", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Single)ocx.YAxisMax;
+				return ocx.YAxisMax;
 			}
 
 			set
@@ -3068,7 +3062,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("YAxisMin", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Single)ocx.YAxisMin;
+				return ocx.YAxisMin;
 			}
 
 			set
@@ -3087,7 +3081,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("YAxisMinorTicks", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.YAxisMinorTicks;
+				return ocx.YAxisMinorTicks;
 			}
 
 			set
@@ -3106,7 +3100,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("YAxisPos", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.YAxisPosConstants)ocx.YAxisPos;
+				return ocx.YAxisPos;
 			}
 
 			set
@@ -3125,7 +3119,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("YAxisStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.YAxisStyleConstants)ocx.YAxisStyle;
+				return ocx.YAxisStyle;
 			}
 
 			set
@@ -3144,7 +3138,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("YAxisTicks", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.YAxisTicks;
+				return ocx.YAxisTicks;
 			}
 
 			set
@@ -3163,7 +3157,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("YAxisUse", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.YAxisUseConstants)ocx.YAxisUse;
+				return ocx.YAxisUse;
 			}
 
 			set
@@ -3182,7 +3176,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("YLabelText", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Object)ocx.YLabelText;
+				return ocx.YLabelText;
 			}
 
 			set
@@ -3201,7 +3195,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("ZAxisMax", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Single)ocx.ZAxisMax;
+				return ocx.ZAxisMax;
 			}
 
 			set
@@ -3220,7 +3214,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("ZAxisMin", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Single)ocx.ZAxisMin;
+				return ocx.ZAxisMin;
 			}
 
 			set
@@ -3239,7 +3233,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("ZAxisStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.ZAxisStyleConstants)ocx.ZAxisStyle;
+				return ocx.ZAxisStyle;
 			}
 
 			set
@@ -3258,7 +3252,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("ZAxisTicks", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Int16)ocx.ZAxisTicks;
+				return ocx.ZAxisTicks;
 			}
 
 			set
@@ -3277,7 +3271,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("ZLabelText", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Object)ocx.ZLabelText;
+				return ocx.ZLabelText;
 			}
 			set
 			{
@@ -3295,7 +3289,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("ZPosData", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.Object)ocx.ZPosData;
+				return ocx.ZPosData;
 			}
 
 			set
@@ -3314,7 +3308,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("DataFields", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (System.String)ocx.DataFields;
+				return ocx.DataFields;
 			}
 
 			set
@@ -3338,7 +3332,7 @@ namespace AxGraphsLib
 			{
 				if (ocx == null )
 					throw new AxHost.InvalidActiveXStateException("DataSource", AxHost.ActiveXInvokeKind.PropertyGet);
-				return (GraphsLib.ICursor)ocx.DataSource;
+				return ocx.DataSource;
 			}
 			set
 			{
@@ -3356,7 +3350,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("GraphFile", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.GraphFile;
+                return ocx.GraphFile;
             }
             set
             {
@@ -3374,7 +3368,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("GraphName", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.GraphName;
+                return ocx.GraphName;
             }
             set
             {
@@ -3392,7 +3386,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LabelField", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.LabelField;
+                return ocx.LabelField;
             }
             set
             {
@@ -3410,7 +3404,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LegendField", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.LegendField;
+                return ocx.LegendField;
             }
             set
             {
@@ -3428,7 +3422,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("Bar2DGap", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.Bar2DGap;
+                return ocx.Bar2DGap;
             }
 
             set
@@ -3447,7 +3441,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ClipGraph", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.ClipGraphConstants)ocx.ClipGraph;
+                return ocx.ClipGraph;
             }
 
             set
@@ -3466,7 +3460,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("DataLabelFormat", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.DataLabelFormat;
+                return ocx.DataLabelFormat;
             }
             set
             {
@@ -3484,7 +3478,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LabelXFormat", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.LabelXFormat;
+                return ocx.LabelXFormat;
             }
             set
             {
@@ -3502,7 +3496,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LabelYFormat", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.LabelYFormat;
+                return ocx.LabelYFormat;
             }
             set
             {
@@ -3520,7 +3514,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LabelZFormat", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.LabelZFormat;
+                return ocx.LabelZFormat;
             }
             set
             {
@@ -3538,7 +3532,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LimitFillPattern", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.LimitFillPattern;
+                return ocx.LimitFillPattern;
             }
             set
             {
@@ -3556,7 +3550,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LimitHighLabel", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.LimitHighLabel;
+                return ocx.LimitHighLabel;
             }
             set
             {
@@ -3578,7 +3572,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LimitHighValue", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Single)ocx.LimitHighValue;
+                return ocx.LimitHighValue;
             }
             set
             {
@@ -3596,7 +3590,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LimitLinePattern", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.LimitLinePattern;
+                return ocx.LimitLinePattern;
             }
             set
             {
@@ -3614,7 +3608,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LimitLines", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.LimitLinesConstants)ocx.LimitLines;
+                return ocx.LimitLines;
             }
 
             set
@@ -3633,7 +3627,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LimitLowLabel", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.LimitLowLabel;
+                return ocx.LimitLowLabel;
             }
             set
             {
@@ -3651,7 +3645,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LimitLowValue", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Single)ocx.LimitLowValue;
+                return ocx.LimitLowValue;
             }
             set
             {
@@ -3669,7 +3663,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("NewLineChar", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.NewLineChar;
+                return ocx.NewLineChar;
             }
             set
             {
@@ -3690,7 +3684,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("RangeMax", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.RangeMax;
+                return ocx.RangeMax;
             }
             set
             {
@@ -3708,7 +3702,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("RangeMin", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.RangeMin;
+                return ocx.RangeMin;
             }
             set
             {
@@ -3726,7 +3720,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("SmartLabels", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.SmartLabelsConstants)ocx.SmartLabels;
+                return ocx.SmartLabels;
             }
 
             set
@@ -3745,7 +3739,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MissingData", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.MissingDataConstants)ocx.MissingData;
+                return ocx.MissingData;
             }
 
             set
@@ -3764,7 +3758,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ISVDataSource", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Object)ocx.ISVDataSource;
+                return ocx.ISVDataSource;
             }
             set
             {
@@ -3786,7 +3780,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LabelXDateInc", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.LabelXDateInc;
+                return ocx.LabelXDateInc;
             }
             set
             {
@@ -3804,7 +3798,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LabelXDateStart", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.LabelXDateStart;
+                return ocx.LabelXDateStart;
             }
             set
             {
@@ -3822,7 +3816,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("LabelXType", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.LabelXTypeConstants)ocx.LabelXType;
+                return ocx.LabelXType;
             }
 
             set
@@ -3841,7 +3835,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MapFile", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.MapFile;
+                return ocx.MapFile;
             }
             set
             {
@@ -3859,7 +3853,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MapFormat", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.MapFormatConstants)ocx.MapFormat;
+                return ocx.MapFormat;
             }
 
             set
@@ -3878,7 +3872,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MapName", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.MapName;
+                return ocx.MapName;
             }
             set
             {
@@ -3896,7 +3890,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MapRefStrings", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Object)ocx.MapRefStrings;
+                return ocx.MapRefStrings;
             }
             set
             {
@@ -3914,7 +3908,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("MissingLineMode", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.MissingLineModeConstants)ocx.MissingLineMode;
+                return ocx.MissingLineMode;
             }
 
             set
@@ -3933,7 +3927,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("OverlayExtraData", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Object)ocx.OverlayExtraData;
+                return ocx.OverlayExtraData;
             }
             set
             {
@@ -3951,7 +3945,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("OverlayTrendSets", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.OverlayTrendSets;
+                return ocx.OverlayTrendSets;
             }
             set
             {
@@ -3969,7 +3963,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("OverlayXPosData", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Object)ocx.OverlayXPosData;
+                return ocx.OverlayXPosData;
             }
             set
             {
@@ -3987,7 +3981,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("TickStyle", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (GraphsLib.TickStyleConstants)ocx.TickStyle;
+                return ocx.TickStyle;
             }
 
             set
@@ -4006,7 +4000,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("TrendSets", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.TrendSets;
+                return ocx.TrendSets;
             }
             set
             {
@@ -4024,7 +4018,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("XPosFields", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.XPosFields;
+                return ocx.XPosFields;
             }
             set
             {
@@ -4042,7 +4036,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("EnhancedFontBehavior", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.EnhancedFontBehavior;
+                return ocx.EnhancedFontBehavior;
             }
 
             set
@@ -4061,7 +4055,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("FontSizeEx", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.FontSizeEx;
+                return ocx.FontSizeEx;
             }
 
             set
@@ -4080,7 +4074,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ImageFileCompression", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.ImageFileCompression;
+                return ocx.ImageFileCompression;
             }
 
             set
@@ -4103,7 +4097,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ADODataSource", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.ADODataSource;
+                return ocx.ADODataSource;
             }
             set
             {
@@ -4121,7 +4115,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ADODataTable", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.ADODataTable;
+                return ocx.ADODataTable;
             }
             set
             {
@@ -4139,7 +4133,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("ADOWhereClause", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.String)ocx.ADOWhereClause;
+                return ocx.ADOWhereClause;
             }
             set
             {
@@ -4157,7 +4151,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("BarGradients", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.BarGradients;
+                return ocx.BarGradients;
             }
 
             set
@@ -4176,7 +4170,7 @@ namespace AxGraphsLib
             {
                 if (ocx == null)
                     throw new AxHost.InvalidActiveXStateException("GanttGradients", AxHost.ActiveXInvokeKind.PropertyGet);
-                return (System.Int16)ocx.GanttGradients;
+                return ocx.GanttGradients;
             }
 
             set
