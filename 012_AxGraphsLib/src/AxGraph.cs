@@ -122,8 +122,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_Tool", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = ocx.get_Tool(index);
-            return ret ;
+            return ocx.get_Tool(index);
         }
 
         public virtual void set_Extra(short index, System.Int16 param0)
@@ -137,8 +136,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_Extra", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = ocx.get_Extra(index);
-            return ret ;
+            return ocx.get_Extra(index);
         }
 
         /// <summary>
@@ -149,8 +147,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_FName", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.String ret  = ocx.get_FName(index);
-            return ret ;
+            return ocx.get_FName(index);
         }
 
         public virtual void set_FName(short index, System.String param0)
@@ -164,8 +161,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_FSize", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = ocx.get_FSize(index);
-            return ret ;
+            return ocx.get_FSize(index);
         }
 
         public virtual void set_FSize(short index, System.Int16 param0)
@@ -179,8 +175,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_FStyle", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = ocx.get_FStyle(index);
-            return ret ;
+            return ocx.get_FStyle(index);
         }
 
         public virtual void set_FStyle(short index, System.Int16 param0)
@@ -198,8 +193,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_Label", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.String ret  = ocx.get_Label(index);
-            return ret ;
+            return ocx.get_Label(index);
         }
 
         public virtual void set_Label(short index, System.String param0)
@@ -213,8 +207,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_Legend", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.String ret  = ocx.get_Legend(index);
-            return ret ;
+            return ocx.get_Legend(index);
         }
 
         public virtual void set_Legend(short index, System.String param0)
@@ -228,8 +221,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_OverlayData", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = ocx.get_OverlayData(index);
-            return ret ;
+            return ocx.get_OverlayData(index);
         }
 
         public virtual void set_OverlayData(short index, System.Single param0)
@@ -243,8 +235,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_Pattern", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = ocx.get_Pattern(index);
-            return ret ;
+            return ocx.get_Pattern(index);
         }
 
         public virtual void set_Pattern(short index, System.Int16 param0)
@@ -262,16 +253,14 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_SDKInfo", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = ocx.get_SDKInfo(index);
-            return ret ;
+            return ocx.get_SDKInfo(index);
         }
 
         public virtual System.Int16 get_Symbol(short index)
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_Symbol", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = ocx.get_Symbol(index);
-            return ret ;
+            return ocx.get_Symbol(index);
         }
 
         public virtual void set_Symbol(short index, System.Int16 param0)
@@ -285,8 +274,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_XPos", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = ocx.get_XPos(index);
-            return ret ;
+            return ocx.get_XPos(index);
         }
 
         public virtual void set_XPos(short index, System.Single param0)
@@ -300,8 +288,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_YLabel", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.String ret  = ocx.get_YLabel(index);
-            return ret ;
+            return ocx.get_YLabel(index);
         }
 
         public virtual void set_YLabel(short index, System.String param0)
@@ -315,8 +302,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_ZLabel", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.String ret  = ocx.get_ZLabel(index);
-            return ret ;
+            return ocx.get_ZLabel(index);
         }
 
         public virtual void set_ZLabel(short index, System.String param0)
@@ -330,8 +316,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_ZPos", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = ocx.get_ZPos(index);
-            return ret ;
+            return ocx.get_ZPos(index);
         }
 
         public virtual void set_ZPos(short index, System.Single param0)
@@ -349,8 +334,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_PrintInfo", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int32 ret  = ocx.get_PrintInfo(index);
-            return ret ;
+            return ocx.get_PrintInfo(index);
         }
 
         public virtual void set_PrintInfo(short index, System.Int32 param0)
@@ -368,8 +352,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_DataField", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.String ret  = ocx.get_DataField(index);
-            return ret ;
+            return ocx.get_DataField(index);
         }
 
         public virtual void set_DataField(short index, System.String param0)
@@ -383,8 +366,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_MapRefString", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.String ret  = ocx.get_MapRefString(index);
-            return ret ;
+            return ocx.get_MapRefString(index);
         }
 
         public virtual void set_MapRefString(short index, System.String param0)
@@ -398,8 +380,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_OverlayExtra", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = ocx.get_OverlayExtra(index);
-            return ret ;
+            return ocx.get_OverlayExtra(index);
         }
 
         public virtual void set_OverlayExtra(short index, System.Int16 param0)
@@ -413,8 +394,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_OverlayXPos", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = ocx.get_OverlayXPos(index);
-            return ret ;
+            return ocx.get_OverlayXPos(index);
         }
 
         public virtual void set_OverlayXPos(short index, System.Single param0)
@@ -428,8 +408,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_TrendSet", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = ocx.get_TrendSet(index);
-            return ret ;
+            return ocx.get_TrendSet(index);
         }
 
         public virtual void set_TrendSet(short index, System.Int16 param0)
@@ -443,8 +422,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_XPosField", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.String ret  = ocx.get_XPosField(index);
-            return ret ;
+            return ocx.get_XPosField(index);
         }
 
         public virtual void set_XPosField(short index, System.String param0)
@@ -458,8 +436,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_OverlayTrendSet", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = ocx.get_OverlayTrendSet(index);
-            return ret ;
+            return ocx.get_OverlayTrendSet(index);
         }
 
         public virtual void set_OverlayTrendSet(short index, System.Int16 param0)
@@ -473,8 +450,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_EnhFontBehavior", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = ocx.get_EnhFontBehavior(index);
-            return ret ;
+            return ocx.get_EnhFontBehavior(index);
         }
 
         public virtual void set_EnhFontBehavior(short index, System.Int16 param0)
@@ -488,8 +464,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_FSizeEx", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = ocx.get_FSizeEx(index);
-            return ret ;
+            return ocx.get_FSizeEx(index);
         }
 
         public virtual void set_FSizeEx(short index, System.Int16 param0)
@@ -503,8 +478,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_Color", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Int16 ret  = ocx.get_Color(index);
-            return ret ;
+            return ocx.get_Color(index);
         }
 
         public virtual void set_Color(short index, System.Int16 param0)
@@ -522,8 +496,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_Data", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = ocx.get_Data(index);
-            return ret ;
+            return ocx.get_Data(index);
         }
 
         public virtual void set_Data(short index, System.Single param0)
@@ -537,8 +510,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_DataLabel", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.String ret  = ocx.get_DataLabel(index);
-            return ret ;
+            return ocx.get_DataLabel(index);
         }
 
         public virtual void set_DataLabel(short index, System.String param0)
@@ -556,8 +528,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_EBarDataMinus", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = ocx.get_EBarDataMinus(index);
-            return ret ;
+            return ocx.get_EBarDataMinus(index);
         }
 
         public virtual void set_EBarDataMinus(short index, System.Single param0)
@@ -571,8 +542,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_EBarDataPlus", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = ocx.get_EBarDataPlus(index);
-            return ret ;
+            return ocx.get_EBarDataPlus(index);
         }
 
         public virtual void set_EBarDataPlus(short index, System.Single param0)
@@ -586,8 +556,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_EBarXPosMinus", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = ocx.get_EBarXPosMinus(index);
-            return ret ;
+            return ocx.get_EBarXPosMinus(index);
         }
 
         public virtual void set_EBarXPosMinus(short index, System.Single param0)
@@ -601,8 +570,7 @@ namespace AxGraphsLib
         {
             if( ocx == null )
                 throw new AxHost.InvalidActiveXStateException("get_EBarXPosPlus", AxHost.ActiveXInvokeKind.MethodInvoke);
-            System.Single ret  = ocx.get_EBarXPosPlus(index);
-            return ret ;
+            return ocx.get_EBarXPosPlus(index);
         }
 
         public virtual void set_EBarXPosPlus(short index, System.Single param0)
