@@ -37,7 +37,7 @@ namespace DDActiveReportsViewer2
 			// Throws if the component has no connection point for this interface ID. The calling
 			// add then leaves through its finally block, so nothing is stored.
 			this.m_ConnectionPointContainer.FindConnectionPoint(ref tmpGuid, out tempConnectionPoint);
-			this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) tempConnectionPoint;
+			this.m_ConnectionPoint = tempConnectionPoint;
 			this.m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 		/// <summary>
