@@ -6,15 +6,15 @@ namespace MidaVan {
     public sealed class DIsgGridEvents_SinkHelper : DIsgGridEvents {
         
         // Methods
-        public void BeforeGroupChange(sgGroupOperation operation, int group, int relCol, ref sgSortOrder sortOder, ref sgSortType sortType, ref bool cancel, ref bool sort) {
+        public void BeforeGroupChange(sgGroupOperation operation, int groupOrColIndex, int newIndex, ref sgSortOrder sortOrder, ref sgSortType sortType, ref bool showFooter, ref bool cancel) {
             // Every event method in this class follows the same rule. If no handler is assigned,
             // the call returns at once. Any ref arguments then go back to the grid with the values
             // the grid passed in, so cancel flags and sort settings stay unchanged.
             if (this.m_BeforeGroupChangeDelegate != null) {
                 // The ref parameters are passed straight through. Whatever the handler writes to
-                // sortOder, sortType, cancel or sort is what the grid receives when this method
-                // returns.
-                this.m_BeforeGroupChangeDelegate(operation, group, relCol, ref sortOder, ref sortType, ref cancel, ref sort);
+                // sortOrder, sortType, showFooter or cancel is what the grid receives when this
+                // method returns.
+                this.m_BeforeGroupChangeDelegate(operation, groupOrColIndex, newIndex, ref sortOrder, ref sortType, ref showFooter, ref cancel);
             }
         }
         
@@ -22,29 +22,29 @@ namespace MidaVan {
         /// This is a notification only. It has no ref parameters, so the handler's return state is
         /// ignored.
         /// </summary>
-        public void AfterGroupChange(sgGroupOperation operation, int group) {
+        public void AfterGroupChange(sgGroupOperation operation, int groupOrColIndex) {
             if (this.m_AfterGroupChangeDelegate != null) {
-                this.m_AfterGroupChangeDelegate(operation, group);
+                this.m_AfterGroupChangeDelegate(operation, groupOrColIndex);
             }
         }
         
         /// <summary>
-        /// arg and lParam are passed by value as object. Any change must be made through the
+        /// data1 and data2 are passed by value as object. Any change must be made through the
         /// objects themselves, not by reassigning the parameters.
         /// </summary>
-        public void PostMessageEvent(int commandID, object arg, object lParam) {
+        public void PostMessageEvent(int messageID, object data1, object data2) {
             if (this.m_PostMessageEventDelegate != null) {
-                this.m_PostMessageEventDelegate(commandID, arg, lParam);
+                this.m_PostMessageEventDelegate(messageID, data1, data2);
             }
         }
         
         /// <summary>
-        /// print is ref. A handler can set it to stop the print run. If no handler is assigned, the
+        /// cancelPrint is ref. A handler can set it to stop the print run. If no handler is assigned, the
         /// grid's value is kept.
         /// </summary>
-        public void PrintStart(ref bool print) {
+        public void PrintStart(ref bool cancelPrint) {
             if (this.m_PrintStartDelegate != null) {
-                this.m_PrintStartDelegate(ref print);
+                this.m_PrintStartDelegate(ref cancelPrint);
             }
         }
         
@@ -55,17 +55,17 @@ namespace MidaVan {
         }
         
         /// <summary>
-        /// ignorePageChange is ref. The value the handler leaves in it is what the grid reads back.
+        /// cancelPrint is ref. The value the handler leaves in it is what the grid reads back.
         /// </summary>
-        public void PageStart(int pageNum, ref bool ignorePageChange) {
+        public void PageStart(int pageNumber, ref bool cancelPrint) {
             if (this.m_PageStartDelegate != null) {
-                this.m_PageStartDelegate(pageNum, ref ignorePageChange);
+                this.m_PageStartDelegate(pageNumber, ref cancelPrint);
             }
         }
         
-        public void PageEnd(int pageNum) {
+        public void PageEnd(int pageNumber) {
             if (this.m_PageEndDelegate != null) {
-                this.m_PageEndDelegate(pageNum);
+                this.m_PageEndDelegate(pageNumber);
             }
         }
         
@@ -94,70 +94,71 @@ namespace MidaVan {
         }
         
         /// <summary>
-        /// cancel is returned to the grid. If it is not assigned, the grid's initial value is used.
+        /// cancelMove is returned to the grid. If it is not assigned, the grid's initial value is
+        /// used.
         /// </summary>
-        public void BeforeRowColChange(ref bool cancel) {
+        public void BeforeRowColChange(ref bool cancelMove) {
             if (this.m_BeforeRowColChangeDelegate != null) {
-                this.m_BeforeRowColChangeDelegate(ref cancel);
+                this.m_BeforeRowColChangeDelegate(ref cancelMove);
             }
         }
         
-        public void RowColChange(int lastRow, int lastCol) {
+        public void RowColChange(int lastRowKey, int lastColIndex) {
             if (this.m_RowColChangeDelegate != null) {
-                this.m_RowColChangeDelegate(lastRow, lastCol);
+                this.m_RowColChangeDelegate(lastRowKey, lastColIndex);
             }
         }
         
         /// <summary>
-        /// cancel is ref, the same as in BeforeRowColChange.
+        /// cancelSelect is ref, the same as cancelMove in BeforeRowColChange.
         /// </summary>
-        public void SelChange(ref bool cancel) {
+        public void SelChange(ref bool cancelSelect) {
             if (this.m_SelChangeDelegate != null) {
-                this.m_SelChangeDelegate(ref cancel);
+                this.m_SelChangeDelegate(ref cancelSelect);
             }
         }
         
         /// <summary>
-        /// height, width, text and backColor are ref parameters. A handler can replace the tip's
-        /// size, text and colour, and the new values go back to the grid. The style object is
+        /// width, height, scrollTipText and picture are ref parameters. A handler can replace the
+        /// tip's size, text and picture, and the new values go back to the grid. The style object is
         /// passed by reference type, so changes made to its members are also seen by the caller.
         /// </summary>
-        public void FetchScrollTip(sgScrollTip scrollTip, object position, ref float height, ref float width, ref string text, ref object backColor, SGStyle style) {
+        public void FetchScrollTip(sgScrollTip bar, object rowColIndex, ref float width, ref float height, ref string scrollTipText, ref object picture, SGStyle tipStyle) {
             if (this.m_FetchScrollTipDelegate != null) {
-                this.m_FetchScrollTipDelegate(scrollTip, position, ref height, ref width, ref text, ref backColor, style);
+                this.m_FetchScrollTipDelegate(bar, rowColIndex, ref width, ref height, ref scrollTipText, ref picture, tipStyle);
             }
         }
         
         /// <summary>
-        /// This has the same contract as the scroll tip. Changes to height, width, text and
-        /// backColor come back through the ref parameters. If no handler is assigned, all four keep
+        /// This has the same contract as the scroll tip. Changes to width, height, cellTipText and
+        /// picture come back through the ref parameters. If no handler is assigned, all four keep
         /// the values the grid supplied.
         /// </summary>
-        public void FetchCellTip(int row, int col, sgCellKind kind, ref float height, ref float width, ref string text, ref object backColor, SGStyle style) {
+        public void FetchCellTip(int rowKey, int colIndex, sgCellKind cellKind, ref float width, ref float height, ref string cellTipText, ref object picture, SGStyle tipStyle) {
             if (this.m_FetchCellTipDelegate != null) {
-                this.m_FetchCellTipDelegate(row, col, kind, ref height, ref width, ref text, ref backColor, style);
+                this.m_FetchCellTipDelegate(rowKey, colIndex, cellKind, ref width, ref height, ref cellTipText, ref picture, tipStyle);
             }
         }
         
-        public void FetchGroupHeaderStyle(short level, int position, SGStyle style) {
+        public void FetchGroupHeaderStyle(short groupIndex, int rowKey, SGStyle headerStyle) {
             if (this.m_FetchGroupHeaderStyleDelegate != null) {
-                this.m_FetchGroupHeaderStyleDelegate(level, position, style);
+                this.m_FetchGroupHeaderStyleDelegate(groupIndex, rowKey, headerStyle);
             }
         }
         
         /// <summary>
-        /// caption, font and color are ref parameters, so a handler can supply all three for the
-        /// group header at this level and position.
+        /// text, pictureExpanded and pictureCollapsed are ref parameters, so a handler can supply
+        /// all three for the header of this group at this row.
         /// </summary>
-        public void FetchGroupHeaderData(short level, int position, ref string caption, ref object font, ref object color) {
+        public void FetchGroupHeaderData(short groupIndex, int rowKey, ref string text, ref object pictureExpanded, ref object pictureCollapsed) {
             if (this.m_FetchGroupHeaderDataDelegate != null) {
-                this.m_FetchGroupHeaderDataDelegate(level, position, ref caption, ref font, ref color);
+                this.m_FetchGroupHeaderDataDelegate(groupIndex, rowKey, ref text, ref pictureExpanded, ref pictureCollapsed);
             }
         }
         
-        public void FetchGroupFooterStyle(short level, int position, SGStyle style) {
+        public void FetchGroupFooterStyle(short groupIndex, int rowKey, SGStyle footerStyle) {
             if (this.m_FetchGroupFooterStyleDelegate != null) {
-                this.m_FetchGroupFooterStyleDelegate(level, position, style);
+                this.m_FetchGroupFooterStyleDelegate(groupIndex, rowKey, footerStyle);
             }
         }
         
@@ -165,66 +166,66 @@ namespace MidaVan {
         /// The footer text is ref. If it is not assigned, the text the grid passed in is what comes
         /// back.
         /// </summary>
-        public void FetchGroupFooterText(short level, int position, ref string text) {
+        public void FetchGroupFooterText(short groupIndex, int rowKey, ref string text) {
             if (this.m_FetchGroupFooterTextDelegate != null) {
-                this.m_FetchGroupFooterTextDelegate(level, position, ref text);
+                this.m_FetchGroupFooterTextDelegate(groupIndex, rowKey, ref text);
             }
         }
         
-        public void AfterGroupExpand(short level, int position) {
+        public void AfterGroupExpand(short groupIndex, int rowKey) {
             if (this.m_AfterGroupExpandDelegate != null) {
-                this.m_AfterGroupExpandDelegate(level, position);
+                this.m_AfterGroupExpandDelegate(groupIndex, rowKey);
             }
         }
         
-        public void AfterGroupCollapse(short level, int position) {
+        public void AfterGroupCollapse(short groupIndex, int rowKey) {
             if (this.m_AfterGroupCollapseDelegate != null) {
-                this.m_AfterGroupCollapseDelegate(level, position);
+                this.m_AfterGroupCollapseDelegate(groupIndex, rowKey);
             }
         }
         
         /// <summary>
-        /// compareResult is the only output here. If no handler is assigned, it keeps the value the
+        /// result is the only output here. If no handler is assigned, it keeps the value the
         /// grid set before raising the event.
         /// </summary>
-        public void CompareCells(int row1, int row2, int col, int Flags, ref short compareResult) {
+        public void CompareCells(int rowKey1, int colIndex1, int rowKey2, int colIndex2, ref short result) {
             if (this.m_CompareCellsDelegate != null) {
-                this.m_CompareCellsDelegate(row1, row2, col, Flags, ref compareResult);
+                this.m_CompareCellsDelegate(rowKey1, colIndex1, rowKey2, colIndex2, ref result);
             }
         }
         
         /// <summary>
-        /// confirm is ref. A handler can change it before the click-sort goes ahead. If no handler
+        /// cancelSort is ref. A handler can set it to stop the click-sort. If no handler
         /// is assigned, the grid's initial value is used.
         /// </summary>
-        public void BeforeClickSort(int col, ref bool confirm) {
+        public void BeforeClickSort(int colIndex, ref bool cancelSort) {
             if (this.m_BeforeClickSortDelegate != null) {
-                this.m_BeforeClickSortDelegate(col, ref confirm);
+                this.m_BeforeClickSortDelegate(colIndex, ref cancelSort);
             }
         }
         
-        public void AfterClickSort(int col) {
+        public void AfterClickSort(int colIndex) {
             if (this.m_AfterClickSortDelegate != null) {
-                this.m_AfterClickSortDelegate(col);
+                this.m_AfterClickSortDelegate(colIndex);
             }
         }
         
         /// <summary>
-        /// origValue is passed by value and editedValue by ref. Only a change to editedValue
-        /// reaches the caller.
+        /// rowBookmark is passed by value and value by ref. Only a change to value reaches the
+        /// caller.
         /// </summary>
-        public void FetchColumnData(int row, int col, object origValue, ref object editedValue) {
+        public void FetchColumnData(int rowKey, int colIndex, object rowBookmark, ref object value) {
             if (this.m_FetchColumnDataDelegate != null) {
-                this.m_FetchColumnDataDelegate(row, col, origValue, ref editedValue);
+                this.m_FetchColumnDataDelegate(rowKey, colIndex, rowBookmark, ref value);
             }
         }
         
         /// <summary>
         /// All four scroll positions are inputs only, and nothing is returned to the grid.
         /// </summary>
-        public void AfterScroll(int prevTopRow, int newTopRow, int prevFirstCol, int newFirstCol) {
+        public void AfterScroll(int oldTopRow, int oldLeftCol, int newTopRow, int newLeftCol) {
             if (this.m_AfterScrollDelegate != null) {
-                this.m_AfterScrollDelegate(prevTopRow, newTopRow, prevFirstCol, newFirstCol);
+                this.m_AfterScrollDelegate(oldTopRow, oldLeftCol, newTopRow, newLeftCol);
             }
         }
         
@@ -234,9 +235,9 @@ namespace MidaVan {
             }
         }
         
-        public void ValueItemError(int editChoice) {
+        public void ValueItemError(int colIndex) {
             if (this.m_ValueItemErrorDelegate != null) {
-                this.m_ValueItemErrorDelegate(editChoice);
+                this.m_ValueItemErrorDelegate(colIndex);
             }
         }
         
@@ -304,12 +305,12 @@ namespace MidaVan {
         }
         
         /// <summary>
-        /// holdRows is passed by value. Any change the handler makes to the cell's style must go
+        /// cellValue is passed by value. Any change the handler makes to the cell's style must go
         /// through the cellStyle object.
         /// </summary>
-        public void FetchCellStyle(int row, int col, object holdRows, SGStyle cellStyle) {
+        public void FetchCellStyle(int rowKey, int colIndex, object cellValue, SGStyle cellStyle) {
             if (this.m_FetchCellStyleDelegate != null) {
-                this.m_FetchCellStyleDelegate(row, col, holdRows, cellStyle);
+                this.m_FetchCellStyleDelegate(rowKey, colIndex, cellValue, cellStyle);
             }
         }
         
@@ -317,18 +318,18 @@ namespace MidaVan {
         /// cancel is ref. If it is left as the grid passed it, including when no handler is
         /// assigned, the grid's own decision about the add stands.
         /// </summary>
-        public void VirtualAddRow(SGRowBuffer rowData, ref bool cancel) {
+        public void VirtualAddRow(SGRowBuffer rowBuffer, ref bool cancel) {
             if (this.m_VirtualAddRowDelegate != null) {
-                this.m_VirtualAddRowDelegate(rowData, ref cancel);
+                this.m_VirtualAddRowDelegate(rowBuffer, ref cancel);
             }
         }
         
         /// <summary>
-        /// bookmark is passed by value. Only cancel is returned to the grid.
+        /// rowBookmark is passed by value. Only cancel is returned to the grid.
         /// </summary>
-        public void VirtualDeleteRow(int relRow, object bookmark, ref bool cancel) {
+        public void VirtualDeleteRow(int rowIndex, object rowBookmark, ref bool cancel) {
             if (this.m_VirtualDeleteRowDelegate != null) {
-                this.m_VirtualDeleteRowDelegate(relRow, bookmark, ref cancel);
+                this.m_VirtualDeleteRowDelegate(rowIndex, rowBookmark, ref cancel);
             }
         }
         
@@ -336,9 +337,9 @@ namespace MidaVan {
         /// This event has no ref parameters. The handler fills in or reads the row buffer object
         /// itself.
         /// </summary>
-        public void VirtualReadData(SGRowBuffer rowData) {
+        public void VirtualReadData(SGRowBuffer rowBuffer) {
             if (this.m_VirtualReadDataDelegate != null) {
-                this.m_VirtualReadDataDelegate(rowData);
+                this.m_VirtualReadDataDelegate(rowBuffer);
             }
         }
         
@@ -346,25 +347,25 @@ namespace MidaVan {
         /// cancel is ref. The buffer object is shared with the grid, and cancel is the only value
         /// copied back.
         /// </summary>
-        public void VirtualWriteData(SGRowBuffer rowData, ref bool cancel) {
+        public void VirtualWriteData(SGRowBuffer rowBuffer, ref bool cancel) {
             if (this.m_VirtualWriteDataDelegate != null) {
-                this.m_VirtualWriteDataDelegate(rowData, ref cancel);
+                this.m_VirtualWriteDataDelegate(rowBuffer, ref cancel);
             }
         }
         
         /// <summary>
-        /// formattedText is ref and typed as object. A handler can return any value through it, and
+        /// value is ref and typed as object. A handler can return any value through it, and
         /// the grid decides how to use it.
         /// </summary>
-        public void FormatText(int row, int col, sgCellKind kind, ref object formattedText) {
+        public void FormatText(int rowKey, int colIndex, sgCellKind cellKind, ref object value) {
             if (this.m_FormatTextDelegate != null) {
-                this.m_FormatTextDelegate(row, col, kind, ref formattedText);
+                this.m_FormatTextDelegate(rowKey, colIndex, cellKind, ref value);
             }
         }
         
-        public void GroupByBoxHeaderClick(int col) {
+        public void GroupByBoxHeaderClick(int groupIndex) {
             if (this.m_GroupByBoxHeaderClickDelegate != null) {
-                this.m_GroupByBoxHeaderClickDelegate(col);
+                this.m_GroupByBoxHeaderClickDelegate(groupIndex);
             }
         }
         
@@ -381,12 +382,12 @@ namespace MidaVan {
         }
         
         /// <summary>
-        /// keyCode and shiftState are ref. A handler can change the key that the grid goes on to
+        /// keyCode and shift are ref. A handler can change the key that the grid goes on to
         /// process.
         /// </summary>
-        public void KeyDown(ref short keyCode, ref short shiftState) {
+        public void KeyDown(ref short keyCode, ref short shift) {
             if (this.m_KeyDownDelegate != null) {
-                this.m_KeyDownDelegate(ref keyCode, ref shiftState);
+                this.m_KeyDownDelegate(ref keyCode, ref shift);
             }
         }
         
@@ -400,12 +401,12 @@ namespace MidaVan {
         }
         
         /// <summary>
-        /// keyCode and shiftState are returned to the grid after the handler runs, the same as in
+        /// keyCode and shift are returned to the grid after the handler runs, the same as in
         /// KeyDown.
         /// </summary>
-        public void KeyUp(ref short keyCode, ref short shiftState) {
+        public void KeyUp(ref short keyCode, ref short shift) {
             if (this.m_KeyUpDelegate != null) {
-                this.m_KeyUpDelegate(ref keyCode, ref shiftState);
+                this.m_KeyUpDelegate(ref keyCode, ref shift);
             }
         }
         
@@ -430,52 +431,52 @@ namespace MidaVan {
         /// <summary>
         /// keyAscii is passed by value here. The only thing a handler can change is cancel.
         /// </summary>
-        public void BeforeEdit(int row, int col, short keyAscii, ref bool cancel) {
+        public void BeforeEdit(int rowKey, int colIndex, short keyAscii, ref bool cancel) {
             if (this.m_BeforeEditDelegate != null) {
-                this.m_BeforeEditDelegate(row, col, keyAscii, ref cancel);
+                this.m_BeforeEditDelegate(rowKey, colIndex, keyAscii, ref cancel);
             }
         }
         
-        public void AfterEdit(int row, int col) {
+        public void AfterEdit(int rowKey, int colIndex) {
             if (this.m_AfterEditDelegate != null) {
-                this.m_AfterEditDelegate(row, col);
+                this.m_AfterEditDelegate(rowKey, colIndex);
             }
         }
         
         /// <summary>
-        /// value is passed by value, so a handler cannot replace it. Setting cancel is the only way
+        /// oldValue is passed by value, so a handler cannot replace it. Setting cancel is the only way
         /// to reject the edit.
         /// </summary>
-        public void ValidateEdit(int row, int col, object value, ref bool cancel) {
+        public void ValidateEdit(int rowKey, int colIndex, object oldValue, ref bool cancel) {
             if (this.m_ValidateEditDelegate != null) {
-                this.m_ValidateEditDelegate(row, col, value, ref cancel);
+                this.m_ValidateEditDelegate(rowKey, colIndex, oldValue, ref cancel);
             }
         }
         
         /// <summary>
-        /// keycode and shift are ref. The row and col arguments are inputs only.
+        /// keycode and shift are ref. rowKey and colIndex are inputs only.
         /// </summary>
-        public void KeyDownEdit(int row, int col, ref short keycode, ref short shift) {
+        public void KeyDownEdit(int rowKey, int colIndex, ref short keycode, ref short shift) {
             if (this.m_KeyDownEditDelegate != null) {
-                this.m_KeyDownEditDelegate(row, col, ref keycode, ref shift);
+                this.m_KeyDownEditDelegate(rowKey, colIndex, ref keycode, ref shift);
             }
         }
         
         /// <summary>
         /// keyAscii is ref, so a handler can change the character typed into the cell being edited.
         /// </summary>
-        public void KeyPressEdit(int row, int col, ref short keyAscii) {
+        public void KeyPressEdit(int rowKey, int colIndex, ref short keyAscii) {
             if (this.m_KeyPressEditDelegate != null) {
-                this.m_KeyPressEditDelegate(row, col, ref keyAscii);
+                this.m_KeyPressEditDelegate(rowKey, colIndex, ref keyAscii);
             }
         }
         
         /// <summary>
         /// keycode and shift are ref, the same as in KeyDownEdit.
         /// </summary>
-        public void KeyUpEdit(int row, int col, ref short keycode, ref short shift) {
+        public void KeyUpEdit(int rowKey, int colIndex, ref short keycode, ref short shift) {
             if (this.m_KeyUpEditDelegate != null) {
-                this.m_KeyUpEditDelegate(row, col, ref keycode, ref shift);
+                this.m_KeyUpEditDelegate(rowKey, colIndex, ref keycode, ref shift);
             }
         }
         
@@ -485,15 +486,15 @@ namespace MidaVan {
             }
         }
         
-        public void ColHeadClick(int col) {
+        public void ColHeadClick(int colIndex) {
             if (this.m_ColHeadClickDelegate != null) {
-                this.m_ColHeadClickDelegate(col);
+                this.m_ColHeadClickDelegate(colIndex);
             }
         }
         
-        public void RowHeadClick(int row) {
+        public void RowHeadClick(int rowKey) {
             if (this.m_RowHeadClickDelegate != null) {
-                this.m_RowHeadClickDelegate(row);
+                this.m_RowHeadClickDelegate(rowKey);
             }
         }
         
@@ -504,22 +505,22 @@ namespace MidaVan {
         }
         
         /// <summary>
-        /// cancel is ref. If no handler is assigned, it keeps the value the grid passed along with
-        /// the error code.
+        /// showMessage is ref. If no handler is assigned, it keeps the value the grid passed along
+        /// with the error code.
         /// </summary>
-        public void Error(int dataError, ref bool cancel) {
+        public void Error(int errorCode, ref bool showMessage) {
             if (this.m_ErrorDelegate != null) {
-                this.m_ErrorDelegate(dataError, ref cancel);
+                this.m_ErrorDelegate(errorCode, ref showMessage);
             }
         }
         
         /// <summary>
-        /// cancel is ref. Its value after the handler returns is what the grid sees for this
+        /// cancelUpdate is ref. Its value after the handler returns is what the grid sees for this
         /// update.
         /// </summary>
-        public void BeforeUpdate(ref bool cancel) {
+        public void BeforeUpdate(ref bool cancelUpdate) {
             if (this.m_BeforeUpdateDelegate != null) {
-                this.m_BeforeUpdateDelegate(ref cancel);
+                this.m_BeforeUpdateDelegate(ref cancelUpdate);
             }
         }
         
@@ -530,11 +531,11 @@ namespace MidaVan {
         }
         
         /// <summary>
-        /// cancel is ref and is returned to the grid before the delete.
+        /// cancelDelete is ref and is returned to the grid before the delete.
         /// </summary>
-        public void BeforeDelete(ref bool cancel) {
+        public void BeforeDelete(ref bool cancelDelete) {
             if (this.m_BeforeDeleteDelegate != null) {
-                this.m_BeforeDeleteDelegate(ref cancel);
+                this.m_BeforeDeleteDelegate(ref cancelDelete);
             }
         }
         
@@ -545,11 +546,11 @@ namespace MidaVan {
         }
         
         /// <summary>
-        /// cancel is ref and is returned to the grid before the insert.
+        /// cancelInsert is ref and is returned to the grid before the insert.
         /// </summary>
-        public void BeforeInsert(ref bool cancel) {
+        public void BeforeInsert(ref bool cancelInsert) {
             if (this.m_BeforeInsertDelegate != null) {
-                this.m_BeforeInsertDelegate(ref cancel);
+                this.m_BeforeInsertDelegate(ref cancelInsert);
             }
         }
         
@@ -560,65 +561,65 @@ namespace MidaVan {
         }
         
         /// <summary>
-        /// cancel is ref. row and col are inputs only.
+        /// cancel is ref. rowKey and colIndex are inputs only.
         /// </summary>
-        public void ButtonClick(int row, int col, ref bool cancel) {
+        public void ButtonClick(int rowKey, int colIndex, ref bool cancel) {
             if (this.m_ButtonClickDelegate != null) {
-                this.m_ButtonClickDelegate(row, col, ref cancel);
+                this.m_ButtonClickDelegate(rowKey, colIndex, ref cancel);
             }
         }
         
         /// <summary>
-        /// Only cancel goes back to the grid. startCol and endCol are inputs only.
+        /// Only cancelMove goes back to the grid. colIndex and newPosition are inputs only.
         /// </summary>
-        public void ColMove(int startCol, int endCol, ref bool cancel) {
+        public void ColMove(int colIndex, int newPosition, ref bool cancelMove) {
             if (this.m_ColMoveDelegate != null) {
-                this.m_ColMoveDelegate(startCol, endCol, ref cancel);
+                this.m_ColMoveDelegate(colIndex, newPosition, ref cancelMove);
             }
         }
         
         /// <summary>
-        /// cancel is ref, so a handler can block the resize of this column.
+        /// cancelResize is ref, so a handler can block the resize of this column.
         /// </summary>
-        public void ColResize(int col, ref bool cancel) {
+        public void ColResize(int colIndex, ref bool cancelResize) {
             if (this.m_ColResizeDelegate != null) {
-                this.m_ColResizeDelegate(col, ref cancel);
+                this.m_ColResizeDelegate(colIndex, ref cancelResize);
             }
         }
         
         /// <summary>
-        /// cancel is ref, so a handler can block hiding this column.
+        /// cancelHide is ref, so a handler can block hiding this column.
         /// </summary>
-        public void ColHide(int col, ref bool cancel) {
+        public void ColHide(int colIndex, ref bool cancelHide) {
             if (this.m_ColHideDelegate != null) {
-                this.m_ColHideDelegate(col, ref cancel);
+                this.m_ColHideDelegate(colIndex, ref cancelHide);
             }
         }
         
         /// <summary>
-        /// Only cancel goes back to the grid. startRow and endRow are inputs only.
+        /// Only cancelMove goes back to the grid. rowKey and newPosition are inputs only.
         /// </summary>
-        public void RowMove(int startRow, int endRow, ref bool cancel) {
+        public void RowMove(int rowKey, int newPosition, ref bool cancelMove) {
             if (this.m_RowMoveDelegate != null) {
-                this.m_RowMoveDelegate(startRow, endRow, ref cancel);
+                this.m_RowMoveDelegate(rowKey, newPosition, ref cancelMove);
             }
         }
         
         /// <summary>
-        /// cancel is ref, so a handler can block the resize of this row.
+        /// cancelResize is ref, so a handler can block the resize of this row.
         /// </summary>
-        public void RowResize(int row, ref bool cancel) {
+        public void RowResize(int rowKey, ref bool cancelResize) {
             if (this.m_RowResizeDelegate != null) {
-                this.m_RowResizeDelegate(row, ref cancel);
+                this.m_RowResizeDelegate(rowKey, ref cancelResize);
             }
         }
         
         /// <summary>
-        /// cancel is ref, so a handler can block hiding this row.
+        /// cancelHide is ref, so a handler can block hiding this row.
         /// </summary>
-        public void RowHide(int row, ref bool cancel) {
+        public void RowHide(int rowKey, ref bool cancelHide) {
             if (this.m_RowHideDelegate != null) {
-                this.m_RowHideDelegate(row, ref cancel);
+                this.m_RowHideDelegate(rowKey, ref cancelHide);
             }
         }
         
