@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The ShowCase object import lives in SEQUEL.ShowCase.Import.dll beside the program; the explorer
-''' offers the menu only when that library is there in the program's version (frmExplorer.13). This
+''' offers the menu only when that library is there in the program's version (frmExplorer.FileMenu). This
 ''' dialog hands the connection to that library's dialog of the same name and shows it.
 ''' </summary>
 Public Class frmShowCaseObject

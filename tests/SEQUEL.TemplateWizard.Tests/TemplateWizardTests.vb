@@ -3,7 +3,7 @@ Imports SEQUEL.Data
 Imports SEQUEL.TemplateWizard
 Imports Xunit
 
-' Runs under xvfb: the wizard is started as 030's explorer starts it (frmExplorer.10), on a template
+' Runs under xvfb: the wizard is started as 030's explorer starts it (frmExplorer.TemplatesAndPaste), on a template
 ' view whose columns and SQL clauses are what the host describes for it.
 Public Class TemplateWizardTests
     Implements IDisposable
@@ -73,7 +73,7 @@ Public Class TemplateWizardTests
             {"get_SEQUELobjects", Function(a) objects}})
     End Function
 
-    ' As frmExplorer.10 does it: validate the template, then show the wizard.
+    ' As frmExplorer.TemplatesAndPaste does it: validate the template, then show the wizard.
     Private Sub Start()
         Dim view As SEQUELobject = Template()
         wizard.BaseSequelObject = view

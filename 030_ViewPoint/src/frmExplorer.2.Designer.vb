@@ -1,4 +1,0 @@
-Partial Class frmExplorer
-    Inherits System.Windows.Forms.Form
-
-End Class

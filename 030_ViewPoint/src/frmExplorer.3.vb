@@ -1,4 +1,0 @@
-Partial Friend Class frmExplorer
-    Inherits System.Windows.Forms.Form
-
-End Class
