@@ -1,4 +1,0 @@
-Partial Class frmViewer
-    Inherits System.Windows.Forms.Form
-
-End Class
