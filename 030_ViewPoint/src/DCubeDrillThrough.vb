@@ -126,7 +126,7 @@ Friend Class DCubeDrillThrough
                     DataItemAdded = DataItemAdded + 1
 
 
-                    AddFilterIN(DataItemFilter, Brackets(CStr(fld.Name)), DataValue(fld.DataType, CStr(dt.Name)))
+                    AddFilterIN(DataItemFilter, Brackets(fld.Name), DataValue(fld.DataType, dt.Name))
                 End If
             Next
             If fld.DataItems.Count <> DataItemAdded Then
@@ -170,8 +170,8 @@ Err:
         GetFieldWithPosition = Nothing
         Dim j As Integer
         For j = 0 To Fields.Count - 1
-            If depth = CType(Fields.Item(j), DynamiCubeLib.Field).Position Then
-                GetFieldWithPosition = CType(Fields.Item(j), DynamiCubeLib.Field)
+            If depth = Fields.Item(j).Position Then
+                GetFieldWithPosition = Fields.Item(j)
                 Exit For
             End If
         Next

@@ -145,7 +145,7 @@ err_Change:
                         ' example, length 7 with precision 2 is stored 9 wide.
                         RL = CShort(RL + sqlCol.ColumnDataLength + 1)
                     Case Else
-                        RL = CShort(RL + sqlCol.ColumnDataLength)
+                        RL = RL + sqlCol.ColumnDataLength
                 End Select
                 If sqlCol.ColumnDataPrecision > 0 Then
                     RL = CShort(RL + 1)
@@ -346,7 +346,7 @@ err_Change:
                             ' precision, length 5 gives ####0.
                             DataFrmCode = New String("#", CType(.ColumnDataLength - .ColumnDataPrecision, Integer)) + "." + New String("0", CType(.ColumnDataPrecision, Integer))
                         Else
-                            DataFrmCode = New String("#", CType((.ColumnDataLength - (.ColumnDataPrecision + 1)), Integer)) + "0"
+                            DataFrmCode = New String("#", .ColumnDataLength - (.ColumnDataPrecision + 1)) + "0"
                         End If
 
                     ' Matching Nothing in a string Select also catches an empty edit code.
@@ -822,7 +822,7 @@ reqdFieldNotFound:
         ' With no row fields, the width is 0.
         I = m_cube.GetMaxRowDepth() - 1
         For J = 0 To I
-            M = CInt(M + m_cube.RowFields.ItemByPosition(CType(J, Short)).Width)
+            M = M + m_cube.RowFields.ItemByPosition(CType(J, Short)).Width
         Next J
         GetRowAreaWidth = M
     End Function
@@ -1206,7 +1206,7 @@ reqdFieldNotFound:
             For D = 0 To UBound(sCurrentCubeDef)
                 sColSave = Split(sCurrentCubeDef(D), Chr(9), , CompareMethod.Binary)
                 If CBool(sColSave(DFldAttr.Calculated)) = False Then
-                    sf = m_cube.DataFields.Add(CStr(sColSave(DFldAttr.Name)), CStr(sColSave(DFldAttr.VarName)), DynamiCubeLib.OrientationConstants.orData)
+                    sf = m_cube.DataFields.Add(sColSave(DFldAttr.Name), sColSave(DFldAttr.VarName), DynamiCubeLib.OrientationConstants.orData)
                     UpdateCubeWithDataField(sf, sColSave)
                 End If
             Next
@@ -1218,7 +1218,7 @@ reqdFieldNotFound:
             For D = 0 To UBound(sCurrentCubeDef)
                 sColSave = Split(sCurrentCubeDef(D), Chr(9), , CompareMethod.Binary)
                 If CBool(sColSave(DFldAttr.Calculated)) = True Then
-                    sf = m_cube.DataFields.Add(CStr(sColSave(DFldAttr.Name)), CStr(sColSave(DFldAttr.VarName)), DynamiCubeLib.OrientationConstants.orData)
+                    sf = m_cube.DataFields.Add(sColSave(DFldAttr.Name), sColSave(DFldAttr.VarName), DynamiCubeLib.OrientationConstants.orData)
                     UpdateCubeWithDataField(sf, sColSave)
                 End If
             Next

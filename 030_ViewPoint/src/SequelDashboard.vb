@@ -468,7 +468,7 @@ ResetCursor:
 
     Private Sub _dashboardController_SequelObjectLoadChart(form As Form, vptfile As String, chartkey As String, handle As Integer) Handles _dashboardController.SequelObjectLoadChart
         Select Case form.Name
-            Case "frmViewer" : CType(form, frmViewer).loadChartFromDashboard(vptfile, chartkey, CType(handle, Integer))
+            Case "frmViewer" : CType(form, frmViewer).loadChartFromDashboard(vptfile, chartkey, handle)
         End Select
     End Sub
 

@@ -97,7 +97,7 @@ Public Class frmCrystal1
                         ' Character fields are capped at 255 because the descriptor stores the
                         ' field length in a single byte.
                         If thisCol.ColumnDataLength < 256 Then
-                            Offset = CType(Offset + thisCol.ColumnDataLength, Short)
+                            Offset = Offset + thisCol.ColumnDataLength
                         Else
                             Offset = CType(Offset + 255, Short)
                         End If
@@ -351,7 +351,7 @@ Public Class frmCrystal1
         i = 1
         Do
             rc = CType(InStr(Mid(vDataDir, i), "\"), Short)
-            i = CType(i + rc, Short)
+            i = i + rc
         Loop Until rc = 0
         ' The definition is built in a temp file and renamed over the chosen file only after it is
         ' complete, so an error part way through leaves any existing file as it was.
@@ -1382,7 +1382,7 @@ PCReportPrint_ERR:
     ''' </summary>
     Private Sub ascObject_RequestComplete(ByRef ReturnCode As SEQUEL.Data.RequestReturnCodes, ByRef returnData As String, ByRef EventTarget As Integer) Handles ascobject.RequestComplete
 
-        Dim temp As String = "frmCrystal1: ascObject_RequestComplete:  [RCode=" & CType(ReturnCode, String) & "] {RData=" & CType(returnData, String) & "} (EventTarget=" & EventTarget & ")"
+        Dim temp As String = "frmCrystal1: ascObject_RequestComplete:  [RCode=" & CType(ReturnCode, String) & "] {RData=" & returnData & "} (EventTarget=" & EventTarget & ")"
         DebugPrint(temp)
         CursorReset(False)
         Select Case ReturnCode

@@ -121,7 +121,7 @@ ErrorHandler:
 
             ' An empty list removes the value rather than storing an empty string.
             If Len(NewLibl) > 0 Then
-                Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\" + ActiveConnection.SystemName, True).SetValue("CustomLibl", CType(NewLibl, String))
+                Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\" + ActiveConnection.SystemName, True).SetValue("CustomLibl", NewLibl)
             Else
                 ' If the key or value is missing, the registry call throws. The Catch absorbs it,
                 ' and the explorer is then not told of the change.

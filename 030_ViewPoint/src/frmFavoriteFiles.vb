@@ -73,8 +73,8 @@ errorHandler:
         cmdApply.Enabled = True
 
         While Not ADOrs2.EOF
-            library = CStr(ADOrs2.Fields("FILELB").ToString)
-            file = CStr(ADOrs2.Fields("FILENM").ToString)
+            library = ADOrs2.Fields("FILELB").ToString
+            file = ADOrs2.Fields("FILENM").ToString
             addFile(library, file)
             ADOrs2.MoveNext()
         End While

@@ -59,7 +59,7 @@ Partial Friend Class frmOptions
         Else
             Me.chkKeepAlive.Checked = True
             Me.txtKeepAlive.Text = CStr(intKeepAlive)
-            Me.txtKeepAlive.Tag = CInt(intKeepAlive)
+            Me.txtKeepAlive.Tag = intKeepAlive
         End If
         Me.chkKeepAlive.Tag = Me.chkKeepAlive.Checked
 
@@ -147,7 +147,7 @@ Partial Friend Class frmOptions
         ' example, 2050 checks chkFieldProp(11) and chkFieldProp(1) and clears the rest.
         For i = 11 To 0 Step -1
             If FieldProp >= FieldPropVal Then
-                FieldProp = CShort(FieldProp - FieldPropVal)
+                FieldProp = FieldProp - FieldPropVal
                 chkFieldProp(i).CheckState = System.Windows.Forms.CheckState.Checked
             Else
                 chkFieldProp(i).CheckState = System.Windows.Forms.CheckState.Unchecked
@@ -431,18 +431,18 @@ Partial Friend Class frmOptions
         ' Tabs 0 and 1 share help keyword 48.
         Select Case SSTab1.SelectedIndex
             Case 0
-                HelpProvider1.SetHelpKeyword(CType(Me, Control), CStr(48))
+                HelpProvider1.SetHelpKeyword(Me, CStr(48))
 
             Case 1
-                HelpProvider1.SetHelpKeyword(CType(Me, Control), CStr(48))
+                HelpProvider1.SetHelpKeyword(Me, CStr(48))
 
             Case 2
-                HelpProvider1.SetHelpKeyword(CType(Me, Control), CStr(1543))
+                HelpProvider1.SetHelpKeyword(Me, CStr(1543))
 
         End Select
         ' The HelpProvider's own F1 handling is turned off. F1 is handled in ProcessCmdKey
         ' instead.
-        HelpProvider1.SetShowHelp(CType(Me, Control), False)
+        HelpProvider1.SetShowHelp(Me, False)
         PreviousTab = CType(Me.SSTab1.SelectedIndex, Short)
 
     End Sub
@@ -500,7 +500,7 @@ Partial Friend Class frmOptions
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.F1 Then
             Dim helpID As String = HelpProvider1.GetHelpKeyword(ActiveControl)
-            If helpID Is Nothing OrElse helpID.Trim.Length = 0 Then helpID = HelpProvider1.GetHelpKeyword(CType(Me, Control))
+            If helpID Is Nothing OrElse helpID.Trim.Length = 0 Then helpID = HelpProvider1.GetHelpKeyword(Me)
             ShowHelp(helpID)
             Return True
         Else

@@ -103,11 +103,11 @@ Partial Friend Class frmOptions
 		Dim LayoutString As String
 		' You can also use the Styles collection
 		
-		LayoutString = CType(grdView.Styles("Heading"), MidaVan.IsgStyle).GetDefinition
+		LayoutString = grdView.Styles("Heading").GetDefinition
 		With CType(grdView.Styles("Frozen"), MidaVan.IsgStyle)
 			.SetDefinition(LayoutString)
-			.BackColor = CType(grdView.Styles("Heading"), MidaVan.IsgStyle).BackColor
-			.BackColor2 = CType(grdView.Styles("Heading"), MidaVan.IsgStyle).BackColor2
+			.BackColor = grdView.Styles("Heading").BackColor
+			.BackColor2 = grdView.Styles("Heading").BackColor2
 		End With
 		
 		CompanyNames(1) = "Lilliput Microbrewery"
@@ -175,9 +175,9 @@ Partial Friend Class frmOptions
             ' The first two column positions stay in place while scrolling. Position 0 takes the
             ' Heading style, and position 1 takes the Frozen style copied above.
             .Columns.At(0).Frozen = True
-            .Columns.At(0).Style.Value = CType(.Styles("Heading"), MidaVan.IsgStyle).Value
+            .Columns.At(0).Style.Value = .Styles("Heading").Value
             .Columns.At(1).Frozen = True
-            .Columns.At(1).Style.Value = CType(.Styles("Frozen"), MidaVan.IsgStyle).Value
+            .Columns.At(1).Style.Value = .Styles("Frozen").Value
 
             For RowCnt = 2000 To 2003 'Populate with Random DATA
                 For ColCnt = 1 To 4
@@ -243,7 +243,7 @@ Partial Friend Class frmOptions
 			' Rows that came with the loaded layout are cleared so that only the sample data
 			' appears.
 			grdView.Rows.RemoveAll() 'Take out data added before layout
-			CType(grdView.Rows.At(0), MidaVan.IsgRow).AutoSize()
+			grdView.Rows.At(0).AutoSize()
 			LayoutLoad = True
 			' Leaving here keeps a successful load from falling through into the error handler
 			' below.

@@ -459,21 +459,21 @@ localerr:
 
         If Not zReportSection Is Nothing Then
             Value = txtMaxRecs.Text 'Max number of records to preview
-            zReportSection.SetValue("CRMaxRecsToPreview", CStr(Value))
+            zReportSection.SetValue("CRMaxRecsToPreview", Value)
 
             Value = lblFont.Font.Name 'Font name used to display reports
-            zReportSection.SetValue("CRFontName", CStr(Value))
+            zReportSection.SetValue("CRFontName", Value)
 
             Value = lblFont.Tag 'Font size used to display reports
-            zReportSection.SetValue("CRFontSize", CStr(Value))
+            zReportSection.SetValue("CRFontSize", Value)
 
             ' The combo is zero-based and the stored value is one-based: index 0 is saved as "1".
             ' No selection gives -1, which is saved as "0".
             Value = CStr(cboPaperOrientation.SelectedIndex + 1) 'Zero based combo box
-            zReportSection.SetValue("CRPaperOrient", CStr(Value))
+            zReportSection.SetValue("CRPaperOrient", Value)
 
             Value = cboPaperSize.Text 'Report paper size (Letter, A4, etc)
-            zReportSection.SetValue("CRPaperSize", CStr(Value))
+            zReportSection.SetValue("CRPaperSize", Value)
 
             If _optRptHdr_0.Checked Then 'Report header
                 Value = "Y"
@@ -481,14 +481,14 @@ localerr:
                 Value = "N"
             End If
 
-            zReportSection.SetValue("CRSuppressReportHdr", CStr(Value))
+            zReportSection.SetValue("CRSuppressReportHdr", Value)
 
             If _optGrpHdr_0.Checked Then 'Group header
                 Value = "Y"
             Else
                 Value = "N"
             End If
-            zReportSection.SetValue("CRSuppressGroupHdr", CStr(Value))
+            zReportSection.SetValue("CRSuppressGroupHdr", Value)
 
             '***************** SEQUEL/400 EXPORT OPTIONS ********************
 
@@ -496,7 +496,7 @@ localerr:
                 Value = "4" 'HTML
             End If
 
-            zReportSection.SetValue("CRExportHTML", CStr(Value))
+            zReportSection.SetValue("CRExportHTML", Value)
 
             ' Excel is saved as "5"; any other choice is saved as "8".
             If _optExcel_0.Checked Then
@@ -504,7 +504,7 @@ localerr:
             Else
                 Value = "8" 'comma delimited file
             End If
-            zReportSection.SetValue("CRExportXLS", CStr(Value))
+            zReportSection.SetValue("CRExportXLS", Value)
 
         End If
 

@@ -131,7 +131,7 @@ Friend Class frmPCdoc
                 Dim ifsFolder As String
                 ifsFolder = getLastIFSfolder(tmpViewObj.ObjectSystem)
                 If ifsFolder.Length > 0 Then
-                    If CStr(ifsFolder.Substring(0, 1)) <> "/" Then ifsFolder = Ucase400("/" & ifsFolder)
+                    If ifsFolder.Substring(0, 1) <> "/" Then ifsFolder = Ucase400("/" & ifsFolder)
                 End If
 
                 ' VB string equality treats Nothing and "" alike, so an empty name also becomes
@@ -148,7 +148,7 @@ Friend Class frmPCdoc
                 End Select
                 Dim ext As String = GetTypeExt(CStr(cboPCFmt.Text))
                 If ActiveConnections.Mode = SEQUELconnections.enum_mode.Repository Then
-                    tmpName = CStr(tmpViewObj.RepositoryFilePath & "/" & tmpName & ext)
+                    tmpName = tmpViewObj.RepositoryFilePath & "/" & tmpName & ext
                     ' The repository root is shown as "*REPOSITORY"; save, browse and validation
                     ' substitute it back. Root "/repo" turns "/repo/x/Q.ext" into
                     ' "*REPOSITORY/x/Q.ext".
@@ -186,7 +186,7 @@ Friend Class frmPCdoc
     Private Sub cboJobD_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboJobD.SelectedIndexChanged
         ' This placeholder comes from cboJobD_DropDown; it is cleared so it is never validated as
         ' a name.
-        If CStr(cboJobD.Text) = "<No Data Returned>" Then
+        If cboJobD.Text = "<No Data Returned>" Then
             cboJobD.SelectedIndex = -1
         Else
             ValidateQualifiedName(cboJobD, "", False, False)

@@ -88,7 +88,7 @@ Friend Class frmPage
         Dim sFont As System.Drawing.Font
         Dim tsFontStyle As System.Drawing.FontStyle
         ' The grid must have a style with this name, either PageHeader or PageFooter.
-        Dim o_sgFont As stdole.IFontDisp = CType(myFrmView.grdView.Styles(sStyle), MidaVan.SGStyle).Font
+        Dim o_sgFont As stdole.IFontDisp = myFrmView.grdView.Styles(sStyle).Font
 
         sFont = Me.Font
 
@@ -415,7 +415,7 @@ Friend Class frmPage
             'just set the topic number because a ctrl with the focus context sensitive help should override the form assigned help in this case
             Dim strTopicID As String = Me.HelpProvider1.GetHelpKeyword(Me.ActiveControl)
             If strTopicID Is Nothing OrElse strTopicID.Trim.Length = 0 Then
-                strTopicID = Me.HelpProvider1.GetHelpKeyword(CType(Me, Control))
+                strTopicID = Me.HelpProvider1.GetHelpKeyword(Me)
             End If
             ShowHelp(strTopicID)
             ProcessCmdKey = True

@@ -1398,7 +1398,7 @@ err_Init:
     Private Sub DCube_Error(ByVal eventSender As System.Object, ByVal eventArgs As AxDynamiCubeLib.IDCubeEvents_ErrorEvent) Handles DCube.Error
         Dim iErrNumb As Short
         Dim sError As String = ""
-        iErrNumb = CShort(eventArgs.number)
+        iErrNumb = eventArgs.number
         If iErrNumb = 1017 Then ' Selection would result in all rows being invisible
             MsgBox("Cannot filter out all items, try filtering all but one.", MsgBoxStyle.Information, My.Application.Info.AssemblyName)
             eventArgs.cancelDisplay.Value = True

@@ -71,7 +71,7 @@ Partial Public Class frmSplFile
             tStyle = CType(0, FontStyle)
             If vspSpool.Font.Bold Then tStyle = FontStyle.Bold
             If vspSpool.Font.Italic Then tStyle = tStyle Or FontStyle.Italic
-            .Font = New Font(vspSpool.Font.Name, CType(vspSpool.Font.SizeInPoints, Single), tStyle)
+            .Font = New Font(vspSpool.Font.Name, vspSpool.Font.SizeInPoints, tStyle)
             .LineSpacing = vspSpool.LineSpacing
             .StartDoc()
 
@@ -477,7 +477,7 @@ ErrorHandler:
                 tStyle = CType(0, FontStyle)
                 If vspSpool.Font.Bold Then tStyle = FontStyle.Bold
                 If vspSpool.Font.Italic Then tStyle = tStyle Or FontStyle.Italic
-                rtbSpool.Font = New Font(vspSpool.Font.Name, CType(vspSpool.Font.SizeInPoints, Single), tStyle)
+                rtbSpool.Font = New Font(vspSpool.Font.Name, vspSpool.Font.SizeInPoints, tStyle)
 
                 rtbSpool.Text = vbNullString
 

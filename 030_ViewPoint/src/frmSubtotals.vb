@@ -141,7 +141,7 @@ Public Class frmSubtotals
             tmpViewObj.Subtotals.GrandTotal = chkGrandTotals.Checked
             If chkSubtotals.Checked Then
                 ' Relies on the "(None)" offset: combo index c is SEQUELcolumns(c).
-                tmpViewObj.Subtotals.GroupField = tmpViewObj.SEQUELcolumns(CInt(cboGroupField.SelectedIndex)).ColumnName
+                tmpViewObj.Subtotals.GroupField = tmpViewObj.SEQUELcolumns(cboGroupField.SelectedIndex).ColumnName
             Else
                 tmpViewObj.Subtotals.GroupField = ""
             End If

@@ -390,7 +390,7 @@ Partial Public Class frmViewer
             'In the Grid 
             If (grdView.Visible) Then
 
-                ll = CInt(grdView.Selection.Ranges.Count)
+                ll = grdView.Selection.Ranges.Count
                 'If there is a selection in progress copy just that range only
                 If (ll > 0) Then
 

@@ -132,7 +132,7 @@ Partial Public Class frmViewer
             selCol = colNum + 1
             grdView.Col = selCol
 
-            j = CShort(j + intTmp)
+            j = j + intTmp
 
             intTmp = InStr(Mid(tmpStr, j), "|")
 
@@ -150,7 +150,7 @@ Partial Public Class frmViewer
 
                 End If
             End If
-            j = CShort(j + intTmp)
+            j = j + intTmp
             ' since values are stored in max length fields,
             ' affix is to make sure no decimals are in visual values
 

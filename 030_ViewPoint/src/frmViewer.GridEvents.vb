@@ -385,7 +385,7 @@ L1:
             If mlCurRow > 0 And .Rows.At(mlCurRow).Type = MidaVan.sgRowType.sgRowData Then
                 Dim retcode As Integer
                 Dim oCurCell As MidaVan.SGCell = grdView.CurrentCell
-                If CBool(oCurCell.Style.MousePointer.Equals(MidaVan.sgMousePointer.sgMousePointerHandPoint)) = True And oCurCell.Style.Font.Underline Then
+                If oCurCell.Style.MousePointer.Equals(MidaVan.sgMousePointer.sgMousePointerHandPoint) = True And oCurCell.Style.Font.Underline Then
                     oCurCell.Style.ForeColor = UpgradeSupport.ColorToUInt(System.Drawing.Color.Magenta)
                     If Len(oCurCell.Tag) > 0 Then
                         retcode = RunAppRequest(Me.Handle.ToInt32, oCurCell.Tag, 1)
@@ -444,7 +444,7 @@ L1:
 
             Dim retcode As Integer
             Dim oCurCell As MidaVan.SGCell = grdRow.CurrentCell
-            If CBool(oCurCell.Style.MousePointer.Equals(MidaVan.sgMousePointer.sgMousePointerHandPoint)) = True And oCurCell.Style.Font.Underline Then
+            If oCurCell.Style.MousePointer.Equals(MidaVan.sgMousePointer.sgMousePointerHandPoint) = True And oCurCell.Style.Font.Underline Then
                 oCurCell.Style.ForeColor = UpgradeSupport.ColorToUInt(System.Drawing.Color.Magenta)
                 If Len(oCurCell.Tag) > 0 Then
                     retcode = RunAppRequest(Me.Handle.ToInt32, oCurCell.Tag, 1)

@@ -71,7 +71,7 @@ Partial Public Class frmViewer
             End If
 
             If Not String.IsNullOrEmpty(tmpViewObj.DataAccessPath) Then
-                If CStr(tmpViewObj.DataAccessPath) <> "nokeypath" And Len(tmpViewObj.DataAccessPath) > 0 Then
+                If tmpViewObj.DataAccessPath <> "nokeypath" And Len(tmpViewObj.DataAccessPath) > 0 Then
                     If tmpViewObj.DataAccessPath <> "Record number" Then
                         sObjectStatus = "Starting at Key " & tmpViewObj.DataLowKeyValue.ToString()
                     Else
@@ -400,7 +400,7 @@ ExitRoutine:
             End If
         End If
         If inClassicDashboard Then
-            tmpClassicDashboard.dataChangedEvent(CStr(tmpViewObj.ObjectSystem & "/" & tmpViewObj.ObjectLibrary & "/" & tmpViewObj.ObjectName))
+            tmpClassicDashboard.dataChangedEvent(tmpViewObj.ObjectSystem & "/" & tmpViewObj.ObjectLibrary & "/" & tmpViewObj.ObjectName)
             If Not embedded Then
                 ' A form without a layout file is added directly, and one with a layout file is
                 ' loaded through WindowLoad.

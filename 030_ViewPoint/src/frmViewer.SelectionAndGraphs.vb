@@ -497,7 +497,7 @@ GetFile:
     Private Sub AddToGraphList(ByRef gph As frmGrapher)
         ' GraphList is not grown here, so it must already have a slot at GraphCnt.
         GraphList(GraphCnt) = gph
-        GraphCnt = CShort(GraphCnt + 1S)
+        GraphCnt = GraphCnt + 1S
     End Sub
 
     Public Function GetGraphData(ByVal Range As DataRangeStruct) As String(,,) Implements IGraphDataSource.GetGraphData

@@ -30,7 +30,7 @@ Partial Public Class frmViewer
             Else
                 ' Grids of 2000 rows or more are handed to tmrResize with its Tag reset to 0,
                 ' instead of being sized in one call.
-                tmrResize.Tag = CInt(0)
+                tmrResize.Tag = 0
                 tmrResize.Enabled = True
             End If
         End If
@@ -374,7 +374,7 @@ CancelErr:
         End If
 
         'Set the font we are using for the TextWidth measurements
-        txtResult.Font = cvtFont(CType(grdView.CellAt(1, iCol).Style, MidaVan.IsgStyle).Font)
+        txtResult.Font = cvtFont(grdView.CellAt(1, iCol).Style.Font)
 
         For iRecord = 1 To iRows
             'Use the text width of the row text to determine the required column width

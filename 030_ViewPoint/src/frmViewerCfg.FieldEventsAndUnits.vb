@@ -388,7 +388,7 @@ Partial Friend Class frmViewerCfg
             Dim HelpStr As String
             HelpStr = HelpProvider1.GetHelpKeyword(Me.ActiveControl)
             If HelpStr Is Nothing OrElse HelpStr.Trim.Length = 0 Then
-                HelpStr = CStr(HelpProvider1.GetHelpKeyword(Me))
+                HelpStr = HelpProvider1.GetHelpKeyword(Me)
             End If
             ShowHelp(HelpStr)
             Return True

@@ -28,7 +28,7 @@ Partial Friend Class frmViewerCfg
                 ' above the shown number. Merge choices start at 1. With 5 grid columns this gives
                 ' frozen 0 to 4 and merge 1 to 4.
                 Addcbo(cboFrozenCols, "0", 1)
-                Dim iColCnt As Short = CType(.Columns, MidaVan.IsgColumns).Count - 1
+                Dim iColCnt As Short = .Columns.Count - 1
                 For iCol As Short = 1 To iColCnt
                     Addcbo(cboMergeCells, CType(iCol, String), iCol)
                     Addcbo(cboFrozenCols, CType(iCol, String), iCol + 1)
@@ -47,7 +47,7 @@ Partial Friend Class frmViewerCfg
             Dim iMerge As Short = 0
             ' This counts the merged columns, and the count, not a column position, becomes the
             ' merge text. With none, it shows 1 and the box is unchecked.
-            For iCol As Short = 1 To CType(myFrmViewer.grdView.Columns, MidaVan.IsgColumns).Count - 1
+            For iCol As Short = 1 To myFrmViewer.grdView.Columns.Count - 1
                 If CType(CType(myFrmViewer.grdView.Columns(iCol), MidaVan.IsgColumn).MergeCells, MidaVan.sgCellMerge) = MidaVan.sgCellMerge.sgCMMerge Then iMerge = iMerge + 1
             Next iCol
             If iMerge > 0 Then
@@ -83,9 +83,9 @@ Partial Friend Class frmViewerCfg
                     ' Only bound columns (non-empty DBField) are offered, and Boolean and OLE
                     ' object columns are left out. Item text is "Caption | Key" and item data is
                     ' ColIndex.
-                    If VB.Len(CType(c, MidaVan.IsgColumn).DBField) > 0 Then
-                        If CType(c, MidaVan.IsgColumn).DataType <> MidaVan.sgDataType.sgBoolean And CType(c, MidaVan.IsgColumn).DataType <> MidaVan.sgDataType.sgObject Then
-                            Addcbo(cboNumericFields, GetCaption(CType(c, MidaVan.IsgColumn).Caption) & " | " & CType(c, MidaVan.IsgColumn).Key, CType(c, MidaVan.IsgColumn).ColIndex)
+                    If VB.Len(c.DBField) > 0 Then
+                        If c.DataType <> MidaVan.sgDataType.sgBoolean And c.DataType <> MidaVan.sgDataType.sgObject Then
+                            Addcbo(cboNumericFields, GetCaption(c.Caption) & " | " & c.Key, c.ColIndex)
                         End If
                     End If
                 Next
@@ -108,10 +108,10 @@ Partial Friend Class frmViewerCfg
             With myFrmViewer.grdView
                 ' Only the last group is checked for calculations. The field, calculation, mask
                 ' and footer text come from labels on the viewer form.
-                If CType(.Groups, MidaVan.IsgGroups).Count > 0 Then
+                If .Groups.Count > 0 Then
                     Dim iGrp As Short
-                    iGrp = CType(.Groups, MidaVan.IsgGroups).Count
-                    If CType(CType(CType(.Groups, MidaVan.IsgGroups).Item(iGrp), MidaVan.IsgGroup).Calculations, MidaVan.IsgCalculations).Count > 0 Then
+                    iGrp = .Groups.Count
+                    If .Groups.Item(iGrp).Calculations.Count > 0 Then
                         cboCalculations.Text = myFrmViewer.lblGrpCalc.Text
                         If VB.Len(myFrmViewer.lblGrpCol.Text) > 0 Then
                             For iCol As Short = 0 To cboNumericFields.Items.Count - 1
@@ -269,7 +269,7 @@ Partial Friend Class frmViewerCfg
     ''' </summary>
     Private Function PageHeaderFooterHeight(ByVal sStyle As String, ByVal sText As String) As Single
 
-        picSizer.Font = cvtFont(CType(myFrmViewer.grdView.Styles(sStyle), MidaVan.IsgStyle).Font)
+        picSizer.Font = cvtFont(myFrmViewer.grdView.Styles(sStyle).Font)
         PageHeaderFooterHeight = CType(UpgradeSupport.TextHeight(picSizer, sText) * 1.1, Single)
 
     End Function

@@ -2088,7 +2088,7 @@ zz:
          If X > 0 Then
             y = InStr(CInt(X), sXML, "|", CompareMethod.Text)
             If y > 0 Then
-               obj.HeaderText = CStr(Mid(sXML, X + 1, y - X - 1))
+               obj.HeaderText = Mid(sXML, X + 1, y - X - 1)
             End If
             X = InStr(CInt(y), sXML, "=", CompareMethod.Text)
             If X > 0 Then
@@ -2100,7 +2100,7 @@ zz:
                If X > 0 Then
                   y = InStr(CInt(X), sXML, "|", CompareMethod.Text)
                   If y > 0 Then
-                     obj.FooterText = CStr(Mid(sXML, X + 1, y - X - 1))
+                     obj.FooterText = Mid(sXML, X + 1, y - X - 1)
                   End If
                   X = InStr(CInt(y), sXML, "=", CompareMethod.Text)
                   If X > 0 Then
@@ -2857,7 +2857,7 @@ zz:
    Private Sub WhereResize()
       Dim wantExtra As Short = CShort(WANT_FREE_PERCENT * WhereLastItem)
       If wantExtra < MIN_FREE Then wantExtra = MIN_FREE
-      WhereSize = CShort(WhereLastItem + wantExtra)
+      WhereSize = WhereLastItem + wantExtra
       ReDim Preserve Where(WhereSize)
    End Sub
 

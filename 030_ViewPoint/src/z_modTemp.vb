@@ -213,7 +213,7 @@ err_getUpdateFile:
         Dim drillCount As Integer
         Dim drillTo, drillTo2, drillTo3 As ToolStripDropDownButton
         Dim flgDrillDownsAvailable As Boolean
-        Dim appObj As SEQUEL.Data.SEQUELobject = CType(frm.tmpViewObj, SEQUEL.Data.SEQUELobject)
+        Dim appObj As SEQUEL.Data.SEQUELobject = frm.tmpViewObj
         ' Both arrays are one larger than the option count, so option n lands at index n and index
         ' 0 stays empty.
         Dim appCmds(appObj.SEQUELoptions.Count) As String
@@ -506,7 +506,7 @@ hell:
 
         If slsh > 0 And slsh < par Then
             objlibr = Ucase400(Mid(optCmd, CInt(indx), CInt(slsh - indx)))
-            objName = Ucase400(Mid(optCmd, slsh + 1, CShort(par - slsh) - 1))
+            objName = Ucase400(Mid(optCmd, slsh + 1, (par - slsh) - 1))
         Else
             objlibr = ""
             objName = Ucase400(Mid(optCmd, CInt(indx), CInt(par - indx)))

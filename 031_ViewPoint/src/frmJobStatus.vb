@@ -80,7 +80,7 @@ Friend Class frmJobStatus
         ' The value is in tenths of a percent: 123 shows as "12.3%", and 5 shows as "00.5%".
         _lblStatus_8.Text = VB6.Format(sJobElapse.ProcUnitPcnt * 0.1, "0#.0") & "%" 'quotient
         _lblStatus_9.Text = VB6.Format(sJobElapse.ProcDbasePcnt * 0.1, "0#.0") & "%" 'quotient
-        _lblStatus_10.Text = modStatus.fmtSeconds(DateDiff(DateInterval.Second, CDate(ConnectionList(curJob).connectionTime), CDate(Now)))
+        _lblStatus_10.Text = modStatus.fmtSeconds(DateDiff(DateInterval.Second, CDate(ConnectionList(curJob).connectionTime), Now))
 
         'now get rest of the stats
         Call GetJobInfoData(filter.Value, True, True)
