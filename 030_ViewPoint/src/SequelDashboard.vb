@@ -708,7 +708,7 @@ ResetCursor:
 
         Try
             With ascdialog
-                .flags = CType(4, SEQUELdialog.dlgFlags)
+                .flags = SEQUELdialog.dlgFlags.dlgCenterDialog
                 .objectMustExist = True
                 .objType = "*USRSPC"
                 .objSubtype = "SQLDASH"

@@ -474,7 +474,7 @@ ErrHandler:
 
 
                 ' Sometimes this next statement fails in ActiveX ver of SG3
-                .LoadLayoutString(sLayoutString, CType(1, MidaVan.sgLayoutFormat))
+                .LoadLayoutString(sLayoutString, MidaVan.sgLayoutFormat.sgXML)
 
                 ' sSPS is Nothing when no marker was found.
                 sSPS = SharpGridPrintSettings("GET", grdView, sSPS)
@@ -925,12 +925,12 @@ ErrorHandler:
             .AllowDelete = False
             .AllowEdit = False
 
-            .ScrollBars = CType(3, MidaVan.sgScrollBar)
-            .UserDragging = CType(2, MidaVan.sgUserRowColDrag)
-            .DataMode = CType(0, MidaVan.sgDataMode)
+            .ScrollBars = MidaVan.sgScrollBar.sgScrollBarsBoth
+            .UserDragging = MidaVan.sgUserRowColDrag.sgBoth
+            .DataMode = MidaVan.sgDataMode.sgdmData
 
             .HeadingWordWrap = True
-            .AutoResize = CType(2, MidaVan.sgAutoResize)
+            .AutoResize = MidaVan.sgAutoResize.sgAutoResizeAll
 
             .AutoResizeHeadings = True
 
@@ -956,8 +956,8 @@ ErrorHandler:
             ' Column 0, set by HeadingColCount above, is a heading column. That is why the copy,
             ' export and sizing loops start at column 1.
             .SelectionMode = CType(5, MidaVan.sgSelectionMode)
-            .MultiSelect = CType(2, MidaVan.sgMultiSelect)
-            .UserHiding = CType(0, MidaVan.sgUserRowColHide)
+            .MultiSelect = MidaVan.sgMultiSelect.sgMultiExtended
+            .UserHiding = MidaVan.sgUserRowColHide.sgUserHideNone
             .FitLastColumn = True
         End With
     End Sub

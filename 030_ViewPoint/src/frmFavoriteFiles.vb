@@ -361,7 +361,7 @@ CancelErr:
 		'Get the file's description
         On Error GoTo ErrorGoTo0
         ' Any failure here is treated as a missing file.
-        objDet = ActiveConnection.GetObjectDescription(library, file, "*FILE", CType(1, SEQUEL.Data.SEQUELconnection.ObjectDetail))
+        objDet = ActiveConnection.GetObjectDescription(library, file, "*FILE", SEQUEL.Data.SEQUELconnection.ObjectDetail.objd0200)
         On Error GoTo ErrorGoTo2
 
 		fileAsText = objDet.Text

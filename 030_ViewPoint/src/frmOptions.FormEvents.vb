@@ -307,7 +307,7 @@ Partial Friend Class frmOptions
     ''' </summary>
     Private Sub grdView_AfterGroupChange(ByVal sender As Object, ByVal e As AxMidaVan.DIsgGridEvents_AfterGroupChangeEvent)
 
-        If e.operation = CType(1, MidaVan.sgGroupOperation) Then
+        If e.operation = MidaVan.sgGroupOperation.sgRemove Then
             Me.grdView.Columns.At(1).Width = Me.grdView.Columns.At(1).Width + UpgradeSupport.TextWidth(Me, "EX")
         ElseIf e.operation = CType(2, MidaVan.sgGroupOperation) Then
             Me.grdView.Columns.At(1).Width = Me.grdView.Columns.At(1).Width - UpgradeSupport.TextWidth(Me, "EX")
@@ -323,10 +323,10 @@ Partial Friend Class frmOptions
     Private Sub grdView_BeforeGroupChange(ByVal sender As Object, ByVal e As AxMidaVan.DIsgGridEvents_BeforeGroupChangeEvent)
 
 
-        If Me.grdView.BkgPictureAlignment = CType(1, MidaVan.sgPicAlignment) Then
+        If Me.grdView.BkgPictureAlignment = MidaVan.sgPicAlignment.sgAlignTile Then
             If e.operation = CType(2, MidaVan.sgGroupOperation) Then
                 Me.grdView.Columns.Item(Me.grdView.Groups.Item(CShort(e.groupOrColIndex)).GroupingColumn).Hidden = False
-            ElseIf e.operation = CType(1, MidaVan.sgGroupOperation) Then
+            ElseIf e.operation = MidaVan.sgGroupOperation.sgRemove Then
                 Me.grdView.Columns.Item(e.groupOrColIndex).Hidden = True
             End If
         End If
@@ -335,7 +335,7 @@ Partial Friend Class frmOptions
         ' doing both restores the original width.
         If e.operation = CType(2, MidaVan.sgGroupOperation) Then
             Me.grdView.Columns.Item(Me.grdView.Groups.Item(CShort(e.groupOrColIndex)).GroupingColumn).Width = Me.grdView.Columns.Item(Me.grdView.Groups.Item(CShort(e.groupOrColIndex)).GroupingColumn).Width - UpgradeSupport.TextWidth(Me, "W")
-        ElseIf e.operation = CType(1, MidaVan.sgGroupOperation) Then
+        ElseIf e.operation = MidaVan.sgGroupOperation.sgRemove Then
             Me.grdView.Columns.Item(e.groupOrColIndex).Width = Me.grdView.Columns.Item(e.groupOrColIndex).Width + UpgradeSupport.TextWidth(Me, "W")
         End If
 

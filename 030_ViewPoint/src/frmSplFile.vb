@@ -68,7 +68,7 @@ Partial Public Class frmSplFile
             .MarginBottom = vspSpool.MarginBottom
 
             Dim tStyle As FontStyle
-            tStyle = CType(0, FontStyle)
+            tStyle = FontStyle.Regular
             If vspSpool.Font.Bold Then tStyle = FontStyle.Bold
             If vspSpool.Font.Italic Then tStyle = tStyle Or FontStyle.Italic
             .Font = New Font(vspSpool.Font.Name, vspSpool.Font.SizeInPoints, tStyle)
@@ -474,7 +474,7 @@ ErrorHandler:
             Case "rtf"
 
                 Dim tStyle As FontStyle
-                tStyle = CType(0, FontStyle)
+                tStyle = FontStyle.Regular
                 If vspSpool.Font.Bold Then tStyle = FontStyle.Bold
                 If vspSpool.Font.Italic Then tStyle = tStyle Or FontStyle.Italic
                 rtbSpool.Font = New Font(vspSpool.Font.Name, vspSpool.Font.SizeInPoints, tStyle)
@@ -698,15 +698,15 @@ ErrorHandler:
         ' at the nearest lower menu step, for example 120 checks 100%. An unknown mode checks
         ' Whole Page.
         Select Case vspSpool.ZoomMode
-            Case CType(4, VSPrinter8Lib.ZoomModeSettings)
+            Case VSPrinter8Lib.ZoomModeSettings.zmPageWidth
                 miPageWidth.Checked = True
-            Case CType(1, VSPrinter8Lib.ZoomModeSettings)
+            Case VSPrinter8Lib.ZoomModeSettings.zmThumbnail
                 miThumbnail.Checked = True
-            Case CType(2, VSPrinter8Lib.ZoomModeSettings)
+            Case VSPrinter8Lib.ZoomModeSettings.zmTwoPages
                 miTwoPages.Checked = True
-            Case CType(3, VSPrinter8Lib.ZoomModeSettings)
+            Case VSPrinter8Lib.ZoomModeSettings.zmWholePage
                 miWholePage.Checked = True
-            Case CType(0, VSPrinter8Lib.ZoomModeSettings)
+            Case VSPrinter8Lib.ZoomModeSettings.zmPercentage
                 Select Case vspSpool.Zoom
                     Case Is >= 200
                         miZ200.Checked = True
@@ -767,7 +767,7 @@ ErrorHandler:
 		End If
 		Exit Sub
 ErrorHandler: 
-		vspSpool.ZoomMode = CType(3, VSPrinter8Lib.ZoomModeSettings)
+		vspSpool.ZoomMode = VSPrinter8Lib.ZoomModeSettings.zmWholePage
 		vspSpool.Zoom = 100
 	End Sub
 	
@@ -1014,7 +1014,7 @@ ErrorHandler:
                 tmpfrm.showtabs = 4
             Case SEQUELobject.ObjectTypeEnum.ClientReport
                 tmpfrm.showtabs = 4
-            Case SEQUELobject.ObjectTypeEnum.Table, CType(7, SEQUELobject.ObjectTypeEnum)
+            Case SEQUELobject.ObjectTypeEnum.Table, SEQUELobject.ObjectTypeEnum.ClientTable
                 tmpfrm.showtabs = 2
             Case SEQUELobject.ObjectTypeEnum.Unknown
                 tmpfrm.showtabs = 0
@@ -1097,7 +1097,7 @@ ErrorHandler:
 			Dim fName As String
 			Dim fSize As Single
 			Dim tStyle As FontStyle
-			tStyle = CType(0, FontStyle)
+			tStyle = FontStyle.Regular
 			If tmpVar(0) <> "" Then
 				fName = CStr(tmpVar(0))
 			Else
@@ -1336,7 +1336,7 @@ Err_Renamed:
 
         tmpZoom = CStr(vspSpool.Zoom)
         tmpZoomMode = CStr(vspSpool.ZoomMode)
-        If vspSpool.ZoomMode = CType(0, VSPrinter8Lib.ZoomModeSettings) Then
+        If vspSpool.ZoomMode = VSPrinter8Lib.ZoomModeSettings.zmPercentage Then
             findval = WritePrivateProfileString("Data" & varobjval, "Zoom", tmpZoom, strFile)
         Else
             findval = WritePrivateProfileString("Data" & varobjval, "ZoomMode", tmpZoomMode, strFile)

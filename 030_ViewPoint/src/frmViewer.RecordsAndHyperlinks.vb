@@ -337,7 +337,7 @@ Partial Public Class frmViewer
                 End If
 
                 If Len(msSortKey) > 0 And AllRecordsRetrieved Then
-                    grdView.Sort(-1, -1, New Object() {msSortKey, miSortDir, CType(0, MidaVan.sgSortType)})
+                    grdView.Sort(-1, -1, New Object() {msSortKey, miSortDir, MidaVan.sgSortType.sgSortTypeDefault})
                     If grdView.Groups.Count > 0 Then grdView.ExpandAll()
                 End If
 

@@ -646,7 +646,7 @@ Partial Public Class frmViewer
         Me.grdView.Selection.Ranges.RemoveAll()
 
         'add the range of values requested to the selection
-        Me.grdView.Selection.Ranges.Add(CType(0, sgRangeType), iCStart, iRStart, iCEnd, iREnd)
+        Me.grdView.Selection.Ranges.Add(sgRangeType.sgCellRange, iCStart, iRStart, iCEnd, iREnd)
 
         ' The graph is built while the requested cells are the only selection. The selection is
         ' cleared afterwards.

@@ -24,11 +24,11 @@ Partial Friend Class frmViewerCfg
 			.SuspendLayout()
 			iTopRow = .TopRow
 			If chkEvenOdd.CheckState = System.Windows.Forms.CheckState.Checked Then
-				.EvenOddStyle = CType(1, MidaVan.sgEvenOddStyle)
+				.EvenOddStyle = MidaVan.sgEvenOddStyle.sgEvenOddSolid
 				.ColorEven = clrEven.BackColor
 				.ColorOdd = clrOdd.BackColor
 			Else
-				.EvenOddStyle = CType(0, MidaVan.sgEvenOddStyle)
+				.EvenOddStyle = MidaVan.sgEvenOddStyle.sgEvenOddNone
 			End If
 			.GridLines = CType(cboGridLines.SelectedIndex, MidaVan.sgGridLineStyle)
 			.GridLinesColor = clrGridlines.BackColor
@@ -44,7 +44,7 @@ Partial Friend Class frmViewerCfg
 				For iCol = 1 To .Columns.Count - 1
 					If iCol < iTo Then
 						If chkMergeCells.CheckState = System.Windows.Forms.CheckState.Checked Then
-							.Columns(iCol).MergeCells = CType(1, MidaVan.sgCellMerge)
+							.Columns(iCol).MergeCells = MidaVan.sgCellMerge.sgCMMerge
 						Else
 							.Columns(iCol).MergeCells = CType(0, MidaVan.sgCellMerge)
 						End If
@@ -82,9 +82,9 @@ Partial Friend Class frmViewerCfg
 			.GroupByBoxVisible = (chkGroupByVisible.CheckState = System.Windows.Forms.CheckState.Checked)
 			.GroupByBoxText = txtGroupByText.Text
 			If Not .GroupByBoxVisible Then
-				.UserDragging = CType(0, MidaVan.sgUserRowColDrag)
+				.UserDragging = MidaVan.sgUserRowColDrag.sgDragNone
 			Else
-				.UserDragging = CType(2, MidaVan.sgUserRowColDrag)
+				.UserDragging = MidaVan.sgUserRowColDrag.sgBoth
 			End If
 			.BkgPictureAlignment = chkHideGroupCol.CheckState
 			If Not bFromOptions Then
@@ -93,7 +93,7 @@ Partial Friend Class frmViewerCfg
 					' Otherwise the type is the list index plus 1.
 					If cboCalculations.SelectedIndex = -1 Then
 						myFrmViewer.lblGrpCalc.Text = "Sum"
-						myFrmViewer.lblGrpCalc.Tag = CType(4, MidaVan.sgCalculationType)
+						myFrmViewer.lblGrpCalc.Tag = MidaVan.sgCalculationType.sgSUM
 					Else
 						myFrmViewer.lblGrpCalc.Text = cboCalculations.Text
 						myFrmViewer.lblGrpCalc.Tag = cboCalculations.SelectedIndex + 1

@@ -144,7 +144,7 @@ err_getUpdateFile:
                 prfSpl = "DSPSCRIPTD " & obj.ScriptLibrary & "/" & obj.ScriptName & " OUTPUT(*PRINT)"
             Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Dashboard
                 prfSpl = "DSPDASHD DASHBOARD(" & obj.ObjectLibrary.Trim() & "/" & obj.ObjectName.Trim() & ") TYPE(*ALL) OUTPUT(*PRINT)"
-            Case CType(5, SEQUEL.Data.SEQUELobject.ObjectTypeEnum)
+            Case SEQUEL.Data.SEQUELobject.ObjectTypeEnum.ClientReport
             Case Else
                 cmd = "ViewPoint can't display properties for this object type."
                 safeMsgBox(cmd, MsgBoxStyle.Exclamation, "Unknown type", Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
