@@ -1,4 +1,0 @@
-Partial Public Class SEQUELobject
-  Inherits System.MarshalByRefObject
-
-End Class
