@@ -380,30 +380,30 @@ Partial Friend Class ClsFormatSQL
 		newKey(1) = "RETUOLAITRAP"
 		newKey(2) = "TLUAFEDYLNO"
 		If clauseArr(3).clStart > 0 Then
-			Dim töken As String
-			Dim tökenInv As String
+			Dim letter As String
+			Dim reversedLetters As String
 			Dim cp As Int16
 			' Letters are collected walking backwards and spaces are skipped, so the keys are
 			' reversed and the words run together. They are compared at 5, 11 and 12 letters, and
 			' the search gives up at 13.
 			For cp = clauseArr(3).clStart - 1 To 1 Step -1
-				töken = Mid(SQLstmtCleared, cp, 1)
-				If Asc(töken) > 64 And Asc(töken) < 123 Then
+				letter = Mid(SQLstmtCleared, cp, 1)
+				If Asc(letter) > 64 And Asc(letter) < 123 Then
 					cp0 = cp0 + 1
-					tökenInv = tökenInv & töken
+					reversedLetters = reversedLetters & letter
 					Select Case cp0
 						Case 5
-							If StrComp(Left(tökenInv, 5), "RENNI", vbTextCompare) = 0 Then
+							If StrComp(Left(reversedLetters, 5), "RENNI", vbTextCompare) = 0 Then
 								clauseArr(3).clStart = cp
 								Exit For
 							End If
 						Case 11
-							If StrComp(Left(tökenInv, 11), "TLUAFEDYLNO", vbTextCompare) = 0 Then
+							If StrComp(Left(reversedLetters, 11), "TLUAFEDYLNO", vbTextCompare) = 0 Then
 								clauseArr(3).clStart = cp
 								Exit For
 							End If
 						Case 12
-							If StrComp(Left(tökenInv, 12), "RETUOLAITRAP", vbTextCompare) = 0 Then
+							If StrComp(Left(reversedLetters, 12), "RETUOLAITRAP", vbTextCompare) = 0 Then
 								clauseArr(3).clStart = cp
 								Exit For
 							End If
