@@ -258,7 +258,7 @@ Partial Public Class SEQUELobject
             Return Me.mvarObjectType
         End Get
         Set(ByVal value As ObjectTypeEnum)
-            Me.mvarObjectType = CType(value, ObjectTypeEnum)
+            Me.mvarObjectType = value
 
         End Set
     End Property

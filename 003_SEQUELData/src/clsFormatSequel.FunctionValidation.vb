@@ -373,7 +373,7 @@ Partial Friend Class clsFormatSequel
 		For ix = 0 To modCommon.safeUbound(listItems) - 1
 
 			' Comparison ignores case. The function returns False when nothing matches.
-			If StrComp(CStr(Str_Renamed), listItems(ix), CompareMethod.Text) = 0 Then
+			If StrComp(Str_Renamed, listItems(ix), CompareMethod.Text) = 0 Then
 				inList = True
 				Exit Function
 			End If

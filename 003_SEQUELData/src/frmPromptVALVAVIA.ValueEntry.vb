@@ -99,7 +99,7 @@ SubError:
 
             safeMsgBox(msgText, MsgBoxStyle.Information, MsgTitl, Nothing, Nothing, modCommon.Enum_msgType.StatusMsg)
 
-            .Tag = CStr(msgText)
+            .Tag = msgText
         End With
 	End Sub
 
