@@ -860,7 +860,6 @@ L0:
     End Property
 
     Private Function cvtFont(ByVal inFont As stdole.IFontDisp) As System.Drawing.Font
-        Dim newFont As System.Drawing.Font
         Dim newStyle As System.Drawing.FontStyle
         ' Each FontStyle flag is a separate bit, so adding them works like Or. With no flags set,
         ' the style stays Regular.
@@ -868,8 +867,7 @@ L0:
         If inFont.Bold Then newStyle += FontStyle.Bold
         If inFont.Strikethrough Then newStyle += FontStyle.Strikeout
         If inFont.Underline Then newStyle += FontStyle.Underline
-        newFont = New System.Drawing.Font(inFont.Name, inFont.Size, newStyle)
-        Return newFont
+        Return New System.Drawing.Font(inFont.Name, inFont.Size, newStyle)
 
     End Function
 

@@ -281,11 +281,9 @@ Public Class cSwsRepository
                     Using errorStream As New StreamReader(response.GetResponseStream())
                         text = errorStream.ReadToEnd()
                     End Using
-                    Dim swsEror As SwsErrorStruct
                     DebugPrint("Error occurred in " & functionName, True)
                     DebugPrint(text, True)
-                    swsEror = SwsServer.GetSwsError(text, True)
-                    Return swsEror
+                    Return SwsServer.GetSwsError(text, True)
                 Catch ex As Exception
                     ' Error occurred reading web response, just ignore this exception.
                 End Try

@@ -190,7 +190,6 @@ Public NotInheritable Class Utility
         If Not Directory.Exists(logDirectory) Then
           Directory.CreateDirectory(logDirectory)
         End If
-        Dim timeOfProcess = Now.ToString("MMddyyyy_HHmmssfff")
         ' The name is cached for the life of the process, so every message goes to one file, and
         ' cleanup runs only on this first access. The file name is VPlog_MMddyyyy_HHmmssfff.txt.
         _filePath = logDirectory & String.Format("\VPlog_{0}.txt", Now.ToString("MMddyyyy_HHmmssfff"))
@@ -364,7 +363,6 @@ Public NotInheritable Class Utility
   End Function
 
   Public Shared Function RemoveEditing(ByRef formatString As String) As String
-    Dim result As String = ""
     Dim currentChar As String
     Dim concatChars As String = ""
     Dim isNegativeValue As Boolean
@@ -411,8 +409,7 @@ Public NotInheritable Class Utility
       concatChars = $"-{concatChars}"
     End If
 
-    result = concatChars
-    Return result
+    Return concatChars
   End Function
 
   Public Shared Function GetTempDir() As String
