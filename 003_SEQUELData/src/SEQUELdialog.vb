@@ -413,7 +413,7 @@ Public Class SEQUELdialog
                         ' repeats the clearFlag and SendMessage steps itself. On this path frm is
                         ' not set to Nothing.
                         If COMFormHwnd <> 0 Then
-                            SendMessage(COMFormHwnd, 134, -1, 0)
+                            SendMessage(COMFormHwnd, WM_NCACTIVATE, -1, 0)
                         End If
                         Err.Raise(9999)
                     End If
@@ -427,7 +427,7 @@ Public Class SEQUELdialog
         frm = Nothing
         clearFlag = True
         If COMFormHwnd <> 0 Then
-            SendMessage(COMFormHwnd, 134, -1, 0)
+            SendMessage(COMFormHwnd, WM_NCACTIVATE, -1, 0)
         End If
     End Sub
 
@@ -457,7 +457,7 @@ Public Class SEQUELdialog
                     If mvarCancelled Then
                         clearFlag = True
                         If COMFormHwnd <> 0 Then
-                            SendMessage(COMFormHwnd, 134, -1, 0)
+                            SendMessage(COMFormHwnd, WM_NCACTIVATE, -1, 0)
                         End If
                         Err.Raise(9999, "SEQUELdialog", "Dialog cancelled, no SEQUEL object selected.")
                     End If
@@ -469,7 +469,7 @@ Public Class SEQUELdialog
         frm = Nothing
         clearFlag = True
         If COMFormHwnd <> 0 Then
-            SendMessage(COMFormHwnd, 134, -1, 0)
+            SendMessage(COMFormHwnd, WM_NCACTIVATE, -1, 0)
         End If
     End Sub
     Private Sub Class_Initialize_Renamed()

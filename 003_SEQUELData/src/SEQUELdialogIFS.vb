@@ -325,7 +325,7 @@ Public Class SEQUELdialogIFS
                     ' The message goes to the COM owner window before the raise, because the raise
                     ' ends the method. It is sent only on this cancel path.
                     If COMFormHwnd <> 0 Then
-                        CyvoTec.SendMessage(COMFormHwnd, 134, -1, 0)
+                        CyvoTec.SendMessage(COMFormHwnd, WM_NCACTIVATE, -1, 0)
                     End If
                     Err.Raise(9999, "SEQUELdialogIFS", "Dialog cancelled, no SEQUEL object selected.")
                 End If

@@ -109,7 +109,7 @@ Public Class SEQUELdialogLIB
         ' Unlike SEQUELdialogIFS.ShowSelect, this message is sent to the COM owner window after
         ' every show, whether or not the dialog was cancelled.
         If COMFormHwnd <> 0 Then
-            CyvoTec.SendMessage(COMFormHwnd, 134, -1, 0)
+            CyvoTec.SendMessage(COMFormHwnd, WM_NCACTIVATE, -1, 0)
         End If
     End Sub
 
