@@ -74,10 +74,7 @@ namespace OBTARIX.SEQUEL.DataQCom
 			}
 			finally
 			{
-				if (isConnected())
-				{
-					oAS400.Disconnect(cwbx.cwbcoServiceEnum.cwbcoServiceAll);
-				}
+				disconnectFromHost();
 			}
 		}
 		public string writeKeyedDataQueue(string qName, string qLib, string[] connectInfo, string dq_UniqueID, string dataQMessage)
@@ -120,10 +117,7 @@ namespace OBTARIX.SEQUEL.DataQCom
 			}
 			finally
 			{
-				if (isConnected())
-				{
-					oAS400.Disconnect(cwbx.cwbcoServiceEnum.cwbcoServiceAll);
-				}
+				disconnectFromHost();
 			}
 		}
 
@@ -161,10 +155,7 @@ namespace OBTARIX.SEQUEL.DataQCom
 			}
 			finally
 			{
-				if (isConnected())
-				{
-					oAS400.Disconnect(cwbx.cwbcoServiceEnum.cwbcoServiceAll);
-				}
+				disconnectFromHost();
 			}
 		}
 
@@ -191,6 +182,14 @@ namespace OBTARIX.SEQUEL.DataQCom
 			}
 
 			return true;
+		}
+		// Each call defines its own AS400System, so its connection ends with the call.
+		private void disconnectFromHost()
+		{
+			if (isConnected())
+			{
+				oAS400.Disconnect(cwbx.cwbcoServiceEnum.cwbcoServiceAll);
+			}
 		}
 		private bool isConnected()
 		{
