@@ -71,20 +71,22 @@ Friend Class BaseGaugePropertyAdaptor
         Dim mN As XmlNode
         Dim nKid As XmlNode
 
-        ' The indexer gives only the first child element with this name.
-        If Not (currentNode(removeTag) Is Nothing) Then
-            If String.IsNullOrEmpty(checkChild) Then
-                currentNode.RemoveChild(currentNode(removeTag))
-                Return True
-            End If
-
-            For Each nKid In currentNode(removeTag).ChildNodes
-                If nKid.Name = checkChild Then
-                    currentNode.RemoveChild(currentNode(removeTag))
+        ' Each child element with this name is checked in turn.
+        For Each mN In currentNode.ChildNodes
+            If mN.Name = removeTag Then
+                If String.IsNullOrEmpty(checkChild) Then
+                    currentNode.RemoveChild(mN)
                     Return True
                 End If
-            Next
-        End If
+
+                For Each nKid In mN.ChildNodes
+                    If nKid.Name = checkChild Then
+                        currentNode.RemoveChild(mN)
+                        Return True
+                    End If
+                Next
+            End If
+        Next
 
         For Each mN In currentNode.ChildNodes
             If (RemoveTagFromNodes(mN, removeTag, checkChild)) Then Return True
