@@ -130,7 +130,7 @@ Friend Class ConfigurationToViewPointGaugeTranslator
                     If currentGauge.Images(0).SizeMode = ImageSizeMode.Center Then
                         sizeToFit = True
                     End If
-                    currentGauge.Images.Clear()
+                    ClearImages(currentGauge)
                 End If
                 ' Existing images are already cleared here, so a missing file leaves the gauge
                 ' with no inside image.
@@ -147,9 +147,19 @@ Friend Class ConfigurationToViewPointGaugeTranslator
         Else
             Dim currentGauge As BaseGauge = gauge.CurrentGauge
             If  currentGauge IsNot Nothing Then
-                currentGauge.Images.Clear()
+                ClearImages(currentGauge)
             End If
         End If
+    End Sub
+
+    Private Shared Sub ClearImages(ByVal currentGauge As BaseGauge)
+        For index As Integer = 0 To currentGauge.Images.Count - 1
+            Dim disposableImage As IDisposable = TryCast(currentGauge.Images(index), IDisposable)
+            If disposableImage IsNot Nothing Then
+                disposableImage.Dispose()
+            End If
+        Next
+        currentGauge.Images.Clear()
     End Sub
 
     Private Sub SetupGaugeStyle(ByRef fromConfiguration As GaugeConfiguration, ByRef toGauge As ViewPointGauge)
