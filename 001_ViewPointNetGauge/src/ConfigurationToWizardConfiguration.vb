@@ -288,7 +288,7 @@ Friend Class ConfigurationToWizardConfiguration
                 Else
                     configuration.CustomCapColor = ColorListWithDefault.GetObject.Find(AddressOf SearchForColor)
                     If configuration.CustomCapColor Is Nothing Then
-                        Dim w As New ColorWrapper(.Cap.Color, .Cap.Color.Name)
+                        Dim w As New ColorWrapper(_findColor, _findColor.Name)
                         ColorListWithDefault.GetObject.Add(w)
                         configuration.CustomCapColor = w
                     End If
@@ -313,7 +313,7 @@ Friend Class ConfigurationToWizardConfiguration
         Else
             configuration.CustomBorderColor = ColorListWithDefault.GetObject.Find(AddressOf SearchForColor)
             If configuration.CustomBorderColor Is Nothing Then
-                Dim w As New ColorWrapper(border.Color, border.Color.Name)
+                Dim w As New ColorWrapper(_findColor, _findColor.Name)
                 ColorListWithDefault.GetObject.Add(w)
                 configuration.CustomBorderColor = w
             End If
@@ -326,7 +326,7 @@ Friend Class ConfigurationToWizardConfiguration
         Else
             configuration.CustomInsideColor = ColorListWithDefaultAndImage.GetObject.Find(AddressOf SearchForColor)
             If configuration.CustomInsideColor Is Nothing Then
-                Dim w As New ColorWrapper(border.InsideColor, border.InsideColor.Name)
+                Dim w As New ColorWrapper(_findColor, _findColor.Name)
                 ColorListWithDefaultAndImage.GetObject.Add(w)
                 configuration.CustomInsideColor = w
             End If
@@ -383,7 +383,7 @@ Friend Class ConfigurationToWizardConfiguration
         Else
             configuration.CustomBorderColor = ColorListWithDefault.GetObject.Find(AddressOf SearchForColor)
             If configuration.CustomBorderColor Is Nothing Then
-                Dim w As New ColorWrapper(border.Color, border.Color.Name)
+                Dim w As New ColorWrapper(_findColor, _findColor.Name)
                 ColorListWithDefault.GetObject.Add(w)
                 configuration.CustomBorderColor = w
             End If
@@ -396,7 +396,7 @@ Friend Class ConfigurationToWizardConfiguration
         Else
             configuration.CustomInsideColor = ColorListWithDefaultAndImage.GetObject.Find(AddressOf SearchForColor)
             If configuration.CustomInsideColor Is Nothing Then
-                Dim w As New ColorWrapper(border.InsideColor, border.InsideColor.Name)
+                Dim w As New ColorWrapper(_findColor, _findColor.Name)
                 ColorListWithDefaultAndImage.GetObject.Add(w)
                 configuration.CustomInsideColor = w
             End If
@@ -452,7 +452,7 @@ Friend Class ConfigurationToWizardConfiguration
         Else
             configuration.CustomBorderColor = ColorListWithDefault.GetObject.Find(AddressOf SearchForColor)
             If configuration.CustomBorderColor Is Nothing Then
-                Dim w As New ColorWrapper(border.Color, border.Color.Name)
+                Dim w As New ColorWrapper(_findColor, _findColor.Name)
                 ColorListWithDefault.GetObject.Add(w)
                 configuration.CustomBorderColor = w
             End If
@@ -465,7 +465,7 @@ Friend Class ConfigurationToWizardConfiguration
         Else
             configuration.CustomInsideColor = ColorListWithDefaultAndImage.GetObject.Find(AddressOf SearchForColor)
             If configuration.CustomInsideColor Is Nothing Then
-                Dim w As New ColorWrapper(border.InsideColor, border.InsideColor.Name)
+                Dim w As New ColorWrapper(_findColor, _findColor.Name)
                 ColorListWithDefaultAndImage.GetObject.Add(w)
                 configuration.CustomInsideColor = w
             End If
@@ -525,7 +525,7 @@ Friend Class ConfigurationToWizardConfiguration
             Else
                 configuration.CustomIndicatorColor = ColorListWithDefault.GetObject.Find(AddressOf SearchForColor)
                 If configuration.CustomIndicatorColor Is Nothing Then
-                    Dim w As New ColorWrapper(g.MainIndicator.Color, g.MainIndicator.Color.Name)
+                    Dim w As New ColorWrapper(_findColor, _findColor.Name)
                     ColorListWithDefault.GetObject.Add(w)
                     configuration.CustomIndicatorColor = w
                 End If
@@ -577,8 +577,8 @@ Friend Class ConfigurationToWizardConfiguration
                 Else
                     configuration.CustomInsideColor = ColorListWithDefaultAndImage.GetObject.Find(AddressOf SearchForColor)
                     If configuration.CustomInsideColor Is Nothing Then
-                        Dim w As New ColorWrapper(border.InsideColor, border.InsideColor.Name)
-                        ColorListWithDefault.GetObject.Add(w)
+                        Dim w As New ColorWrapper(_findColor, _findColor.Name)
+                        ColorListWithDefaultAndImage.GetObject.Add(w)
                         configuration.CustomInsideColor = w
                     End If
                 End If
