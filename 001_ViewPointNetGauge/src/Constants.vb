@@ -117,7 +117,7 @@ Class EditLabelsViewController
             If disposing Then
                 ' free other state (managed objects).
                 _customLabels = Nothing
-                _editLabelsView.Dispose()
+                If _editLabelsView IsNot Nothing Then _editLabelsView.Dispose()
                 _editLabelsView = Nothing
             End If
         End If
