@@ -92,7 +92,7 @@ Partial Friend Class CustomImageDoubleControl
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
 
-        Dim clientRectangle As Rectangle = Me.Bounds
+        Dim clientRectangle As Rectangle = Me.ClientRectangle
 
         PaintTransparentBackground(e.Graphics, e.ClipRectangle)
 
