@@ -132,6 +132,8 @@ Friend Class MainValueFormatter
 			toBeFormatted = Convert.ToDouble(argToBeFormatted, CultureInfo.CurrentCulture)
 		Catch fe as FormatException
 			Return If(formattable IsNot Nothing, formattable.ToString(formatString, formatProvider), argToBeFormatted.ToString())
+		Catch ice as InvalidCastException
+			Return If(formattable IsNot Nothing, formattable.ToString(formatString, formatProvider), argToBeFormatted.ToString())
 		End Try
 		
 		If formatString.StartsWith(DEFAULT_FORMAT) Then
