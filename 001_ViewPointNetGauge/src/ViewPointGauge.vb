@@ -321,12 +321,12 @@ Public Class ViewPointGauge
         RaiseEvent(ByRef button As Short, ByRef shift As Short, ByRef x As Single, ByRef y As Single)
             Dim handler As MouseDownEventArgs = TryCast(Me.Events("MouseDownEvent"), MouseDownEventArgs)
             If handler IsNot Nothing Then
-                ' Right-button handlers run through BeginInvoke on a thread-pool thread, not the
-                ' UI thread, and may still be running when RaiseEvent returns. Changes a handler
+                ' Right-button handlers are posted to the UI thread through BeginInvoke and run
+                ' after RaiseEvent returns. Changes a handler
                 ' makes to the ByRef arguments never reach this code. Other buttons call the
                 ' handlers synchronously on the current thread.
                 If button = 2 Then
-                    handler.BeginInvoke(button, shift, x, y, Nothing, Nothing)
+                    Me.BeginInvoke(handler, button, shift, x, y)
                 Else
                     handler.Invoke(button, shift, x, y)
                 End If
@@ -367,9 +367,14 @@ Public Class ViewPointGauge
         RaiseEvent(ByVal cancel As Boolean)
             Dim handler As OuterWizardFinishedEventArgs = TryCast(Me.Events("WizardFinishedEvent"), OuterWizardFinishedEventArgs)
             If handler IsNot Nothing Then
-                ' The host's handler runs on a thread-pool thread after RaiseEvent has already
-                ' returned, so nothing here can depend on it having finished.
-                handler.BeginInvoke(cancel, Nothing, Nothing)
+                ' The host's handler is posted to the UI thread and runs after RaiseEvent has already
+                ' returned, so nothing here can depend on it having finished. A gauge with no window
+                ' handle (not shown yet, or while it is recreated) calls it directly.
+                If Me.IsHandleCreated Then
+                    Me.BeginInvoke(handler, cancel)
+                Else
+                    handler.Invoke(cancel)
+                End If
             End If
         End RaiseEvent
     End Event
@@ -387,7 +392,7 @@ Public Class ViewPointGauge
         RaiseEvent(ByVal sender As Object, ByVal e As EventArgs)
             Dim handler As EventHandler = TryCast(Me.Events("MainValueKeyChangedEvent"), EventHandler)
             If handler IsNot Nothing Then
-                ' As with WizardFinished, delivery is asynchronous on a thread-pool thread. Sender
+                ' Delivery is asynchronous on a thread-pool thread. Sender
                 ' and args are passed through unchanged, and the args are always Nothing.
                 handler.BeginInvoke(sender, e, Nothing, Nothing)
             End If
@@ -1058,7 +1063,7 @@ Public Class ViewPointGauge
         End If
         ' Pixels become twips. At 96 DPI one pixel is 15 twips, so e.X = 10 becomes 150.
         X = CSng(VB6.PixelsToTwipsX(e.X))
-        Y = CSng(VB6.PixelsToTwipsX(e.Y))
+        Y = CSng(VB6.PixelsToTwipsY(e.Y))
     End Sub
 
 #Region "Configuration Events"
