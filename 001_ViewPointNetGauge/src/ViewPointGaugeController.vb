@@ -119,7 +119,7 @@ Friend Class ViewPointGaugeController
         mc = TryCast(sender, IGaugeConfiguration)
         If mc IsNot Nothing Then
             Try
-                If mc.MaxValueKey.Equals(Resources.AutoSelectValue, StringComparison.InvariantCultureIgnoreCase) Then
+                If String.Equals(mc.MaxValueKey, Resources.AutoSelectValue, StringComparison.InvariantCultureIgnoreCase) Then
                     _control.MaxValue = Resources.AutoSelectValue
                 ElseIf IsNumeric(mc.MaxValueKey) Then
                     _control.MaxValue = mc.MaxValueKey
@@ -140,7 +140,7 @@ Friend Class ViewPointGaugeController
         mc = TryCast(sender, IGaugeConfiguration)
         If mc IsNot Nothing Then
             Try
-                If mc.MinValueKey.Equals(Resources.AutoSelectValue, StringComparison.InvariantCultureIgnoreCase) Then
+                If String.Equals(mc.MinValueKey, Resources.AutoSelectValue, StringComparison.InvariantCultureIgnoreCase) Then
                     _control.MinValue = Resources.AutoSelectValue
                 ElseIf IsNumeric(mc.MinValueKey) Then
                     _control.MinValue = mc.MinValueKey
