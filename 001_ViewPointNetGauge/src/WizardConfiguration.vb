@@ -459,7 +459,9 @@ Public Class CustomImage
         Else
             ' Verify the image hasn't been moved
             If File.Exists(_imageLocation) Then
-                _bitmap = New Bitmap(Image.FromFile(_imageLocation))
+                Using fileImage As Image = Image.FromFile(_imageLocation)
+                    _bitmap = New Bitmap(fileImage)
+                End Using
                 ' The name is reset from the file name, so a file image's identity follows its
                 ' path.
                 _imageName = Path.GetFileNameWithoutExtension(_imageLocation)
@@ -512,7 +514,7 @@ Public Class CustomImage
             ' declared here.
             If disposing Then
                 ' dispose managed state (managed objects).
-                If Me._bitmap IsNot Nothing Then
+                If Me._bitmap IsNot Nothing AndAlso Not Me._isResourceImage Then
                     Me._bitmap.Dispose()
                 End If
             End If
