@@ -430,7 +430,7 @@ Partial Friend Class WizardView
                     ConfigurationValues.ShowMainValuePosition = New System.Drawing.PointF(0.5, 0.9)
                 End If
             Else
-                If (ConfigurationValues.ShowMainValuePosition.X = 0.5 And ConfigurationValues.ShowMainValuePosition.Y = 0.9) Then
+                If (ConfigurationValues.ShowMainValuePosition.X = 0.5 And ConfigurationValues.ShowMainValuePosition.Y = 0.9F) Then
                     ConfigurationValues.ShowMainValuePosition = New System.Drawing.PointF(0.5, 0.75)
                 End If
             End If
@@ -587,7 +587,7 @@ Partial Friend Class WizardView
 #Region " ValueColor "
 
     Private Sub RangesGrid_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles RangesGrid.CellClick
-        If (RangesGrid.Columns(e.ColumnIndex) Is PickColor) Then
+        If (e.ColumnIndex >= 0 AndAlso e.RowIndex >= 0 AndAlso RangesGrid.Columns(e.ColumnIndex) Is PickColor) Then
 
             Dim dlg As New ColorDialog()
             dlg.AllowFullOpen = True
@@ -667,8 +667,8 @@ Partial Friend Class WizardView
 
         Dim low As Double, high As Double
 
-        If Double.TryParse(lowCell.Value.ToString(), low) Then
-            If Double.TryParse(highCell.Value.ToString(), high) Then
+        If Double.TryParse(Convert.ToString(lowCell.Value), low) Then
+            If Double.TryParse(Convert.ToString(highCell.Value), high) Then
                 If (low > high) Then
                     lowCell.ErrorText = "Min value is greater than max value."
                     highCell.ErrorText = "Max value is less than min value."
@@ -765,6 +765,7 @@ Partial Friend Class WizardView
     Private Sub RangesGrid_EditingControlShowing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles RangesGrid.EditingControlShowing
         Dim box As ComboBox = TryCast(e.Control, ComboBox)
         If (Not box Is Nothing) Then
+            RemoveHandler box.SelectedIndexChanged, AddressOf RangesGrid_SelectedIndexChanged
             AddHandler box.SelectedIndexChanged, AddressOf RangesGrid_SelectedIndexChanged
         End If
     End Sub
