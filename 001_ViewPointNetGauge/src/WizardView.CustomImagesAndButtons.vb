@@ -147,6 +147,7 @@ Partial Friend Class WizardView
 
         ' Only combo box editors get the handler. Text box editors are left alone.
         If newComboBox IsNot Nothing Then
+            RemoveHandler newComboBox.SelectedIndexChanged, AddressOf CustomImageGrid_SelectedIndexChanged
             AddHandler newComboBox.SelectedIndexChanged, AddressOf CustomImageGrid_SelectedIndexChanged
         End If
     End Sub
