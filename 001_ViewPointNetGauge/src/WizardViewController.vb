@@ -820,7 +820,9 @@ Friend Class WizardViewController
         If ((ConfigurationValues.MaxValue.Equals(My.Resources.Resources.AutoSelectValue, StringComparison.InvariantCultureIgnoreCase)) OrElse _
             (IsNumeric(ConfigurationValues.MaxValue))) Then
 
-            _wizard.ShowValidMaxValue(True)
+            ConfigurationValues.MaxValueValid = True
+
+            _wizard.ShowValidMaxValue(ConfigurationValues.MaxValueValid)
 
             Return
         End If
