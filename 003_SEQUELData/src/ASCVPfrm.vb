@@ -60,6 +60,10 @@ Friend Class ASCVPfrm
 
         Top = 0
 
+        If tmpObject Is Nothing Then
+            InActivate = False
+            Exit Sub
+        End If
         currentFrameSize = tmpObject.SQLFrameSize
 
     End Sub
@@ -105,6 +109,7 @@ Friend Class ASCVPfrm
 
         ' This undoes frame sizes set by every resize, leaving the value as it was at first
         ' activation.
+        If tmpObject Is Nothing Then Exit Sub
         tmpObject.SQLFrameSize = CShort(currentFrameSize)
 
     End Sub
@@ -115,8 +120,10 @@ Friend Class ASCVPfrm
         Dim tabs(25) As Integer
 
         If ParseLocal Then
-            tmpObject.SQLfmtFont = rtbSQL.Font
-            tmpObject.SQLfmtWidth = VB6.PixelsToTwipsX(rtbSQL.Width)
+            If tmpObject IsNot Nothing Then
+                tmpObject.SQLfmtFont = rtbSQL.Font
+                tmpObject.SQLfmtWidth = VB6.PixelsToTwipsX(rtbSQL.Width)
+            End If
             ' Need to change the rtb so that it does not format words.
             ' To do this the option to auto format will need to be turned off.
             ' This is done by setting the MULTILINE option to false - BUT it can only be
