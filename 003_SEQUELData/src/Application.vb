@@ -143,7 +143,7 @@ Friend Module Services
     Public Declare Function cwbSV_CreateMessageTextHandle Lib "CWBSV" (ByRef productID As String, ByRef componentD As String, ByRef messageTextHandle As Integer) As Integer
     Public Declare Function cwbSV_CreateServiceRecHandle Lib "CWBSV" (ByRef serviceRecHandle As Integer) As Integer
     Public Declare Function cwbSV_CreateTraceAPIHandle Lib "CWBSV" (ByRef productID As String, ByRef componentID As String, ByRef traceAPIHandle As Integer) As Integer
-    Public Declare Function cwbSV_CreateTraceDataHandle Lib "CWBSV" (ByRef productID As String, ByVal componentID As Object, ByRef traceDataHandle As Integer) As Integer
+    Public Declare Function cwbSV_CreateTraceDataHandle Lib "CWBSV" (ByRef productID As String, ByRef componentID As String, ByRef traceDataHandle As Integer) As Integer
     Public Declare Function cwbSV_CreateTraceSPIHandle Lib "CWBSV" (ByRef productID As String, ByRef componentID As String, ByRef traceSPIHandle As Integer) As Integer
 
     Public Declare Function cwbSV_DeleteErrHandle Lib "CWBSV" (ByVal errorHandle As Integer) As Integer
@@ -214,7 +214,7 @@ Friend Module Services
     Public Declare Function cwbSV_LogAPIEntry Lib "CWBSV" (ByVal traceAPIHandle As Integer, ByVal apiID As Byte, ByRef apiData As String, ByVal apiDataLength As Integer) As Integer
     Public Declare Function cwbSV_LogAPIExit Lib "CWBSV" (ByVal traceAPIHandle As Integer, ByVal apiID As Byte, ByRef apiData As Byte, ByVal apiDataLength As Integer) As Integer
     Public Declare Function cwbSV_LogMessageText Lib "CWBSV" (ByVal messageTextHandle As Integer, ByRef messageText As String, ByVal messageTextLength As Integer) As Integer
-    Public Declare Function cwbSV_LogSPIEntry Lib "CWBSV" (ByVal traceSPIHandle As Integer, ByRef spiID As String, ByRef spiData As String, ByVal spiDataLength As Integer) As Integer
+    Public Declare Function cwbSV_LogSPIEntry Lib "CWBSV" (ByVal traceSPIHandle As Integer, ByVal spiID As Byte, ByRef spiData As String, ByVal spiDataLength As Integer) As Integer
     Public Declare Function cwbSV_LogSPIExit Lib "CWBSV" (ByVal traceSPIHandle As Integer, ByVal spiID As Byte, ByRef spiData As String, ByVal spiDataLength As Integer) As Integer
     Public Declare Function cwbSV_LogTraceData Lib "CWBSV" (ByVal traceDataHandle As Integer, ByRef traceData As Byte, ByVal traceDataLength As Integer) As Integer
 
