@@ -734,7 +734,13 @@ Partial Friend Class ClsFormatSQL
                                 commaRef = parser.GetNextSibling(commaRef)
 
                             End While
+                        Else
+                            'Not a comparison, stop looking for joins
+                            Exit Do
                         End If
+                    Else
+                        'Not a predicate, stop looking for joins
+                        Exit Do
                     End If
 
                 Case "boolean_factor_op"
