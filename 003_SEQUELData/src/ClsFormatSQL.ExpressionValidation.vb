@@ -324,7 +324,6 @@ error_Renamed:
                                                     Else
                                                         subExpType = expType.exptimestampduration
                                                     End If
-                                                    subExpType = expType.expdateduration
                                                     addOpSeen = False
                                                 Else
                                                     errorStr = "base"
@@ -333,7 +332,6 @@ error_Renamed:
                                             End If
                                         End If
                                     Case expType.expdouble, expType.expdateduration
-                                        subExpType = expType.expdate
                                         ' After a number or a duration, another duration is a
                                         ' "base" error and subtracting a date is a "nobase" error.
                                         If reftype = expType.expdateduration Then
@@ -344,6 +342,7 @@ error_Renamed:
                                             GoTo doneArith
 
                                         Else
+                                            subExpType = expType.expdate
                                             addOpSeen = True
                                         End If
                                     Case Else
