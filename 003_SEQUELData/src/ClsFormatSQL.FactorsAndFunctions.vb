@@ -287,6 +287,10 @@ Partial Friend Class ClsFormatSQL
                 msg = "Too many parameters supplied for this function."
                 trmnode = parmnode
             Else
+                If lastListParm = 0 Then
+                    lastParm = True
+                    validateAs = parmDefs(a)(0)(1)
+                End If
                 For k = 1 To lastListParm
 
                     'See if the node list exhausted and if not, req
