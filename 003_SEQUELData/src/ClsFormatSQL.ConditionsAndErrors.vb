@@ -309,7 +309,7 @@ Partial Friend Class ClsFormatSQL
                                 tempType = validatescalar_exp(parser.getChild(curnode, 0), expType.expunknown, sCurvalue, "", False)
                                 ' Child 1 is taken as the operator, so the right-hand side is
                                 ' child 2. Only a scalar right side is type-checked; null and
-                                ' subquery sides are accepted as they are.
+                                ' subquery sides only need a valid left side.
                                 Select Case parser.getLabel(parser.getChild(curnode, 2))
                                     Case "scalar_exp"
                                         tempType2 = validatescalar_exp(parser.getChild(curnode, 2), expType.expunknown, sTargvalue, "", False)
@@ -339,8 +339,12 @@ Partial Friend Class ClsFormatSQL
                                             validateSearch_Condition = False
                                             Exit Function
                                         End If
-                                    Case "null_tag"
-                                    Case "subquery"
+                                    Case "null_tag", "subquery"
+                                        If tempType = expType.expinvalid Then
+                                            'Invalid child, preproccess error
+                                            validateSearch_Condition = False
+                                            Exit Function
+                                        End If
                                 End Select
 
                             Case "quantified_comp_predicate"
