@@ -40,8 +40,8 @@ Partial Friend Class ClsFormatSQL
 
         Dim result As Integer
         Dim buffer As String = Space(2048)
-        Mid(buffer, 1, 1) = Chr(0)
-        Mid(buffer, 1, 1) = Chr(1)
+        Mid(buffer, 1, 1) = Chr(2048 And 255)
+        Mid(buffer, 2, 1) = Chr(2048 \ 256)
         Dim ind As Short = &HC4
         result = CyvoTec.SendMessage(aTextBox.Handle.ToInt32(), ind, lineNum, buffer)
         ' The message result is the number of characters written into buffer. Everything past that
