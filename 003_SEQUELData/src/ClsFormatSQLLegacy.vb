@@ -572,7 +572,7 @@ Partial Friend Class ClsFormatSQL
 		
 		pctUsed = CShort(Fix(actSize / tabsize))
 		
-		If actSize > pctUsed Then pctUsed = pctUsed + 1
+		If actSize > pctUsed * tabsize Then pctUsed = pctUsed + 1
 		
 		' Tabs needed to reach column TabStrtCnt, plus one for the tab before the "=" sign.
 		calcTabs = (TabStrtCnt - pctUsed) + 1 'add one for the last tab before the '=' sign
