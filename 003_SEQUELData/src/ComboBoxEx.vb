@@ -72,6 +72,7 @@ Friend Class ComboBoxEx
 		'     solve.
 		If Not ea.Index = -1 Then
 
+			Using brushFore As New SolidBrush(ea.ForeColor)
 			Try
 
 				item = CType(Me.Items(ea.Index), ComboBoxExItem)
@@ -88,28 +89,29 @@ Friend Class ComboBoxEx
 					Me.ImageList.Draw(ea.Graphics, rectItem.Left + intIndentation, rectItem.Top, item.ImageIndex)
 
 					' Leave border for the picture and then draw the text AWAY from the top; may crop descenders.
-					ea.Graphics.DrawString(item.Text, ea.Font, New SolidBrush(ea.ForeColor), rectItem.Left + intIndentation + sizeImage.Width, rectItem.Top)
+					ea.Graphics.DrawString(item.Text, ea.Font, brushFore, rectItem.Left + intIndentation + sizeImage.Width, rectItem.Top)
 
 				Else
 
 					' Leave boarder for the picture place holder and then draw the text centered
-					ea.Graphics.DrawString(item.Text, ea.Font, New SolidBrush(ea.ForeColor), rectItem.Left, rectItem.Top)
+					ea.Graphics.DrawString(item.Text, ea.Font, brushFore, rectItem.Left, rectItem.Top)
 
 				End If
 
 			Catch
 
 				' Falls back to the item's ToString, which for a ComboBoxExItem is its Text.
-				If Not ea.Index = -1 Then
+				If ea.Index < Me.Items.Count Then
 					' We were unable to retrieve our combobox item. We probably hit this event
 					' before the Items.Add method call added the item.  We can cheat a bit here
 					' by just showing the default Text property in the combobox.
-					ea.Graphics.DrawString(Me.Items(ea.Index).ToString, ea.Font, New SolidBrush(ea.ForeColor), rectItem.Left + intIndentation, rectItem.Top)
+					ea.Graphics.DrawString(Me.Items(ea.Index).ToString, ea.Font, brushFore, rectItem.Left + intIndentation, rectItem.Top)
 				Else
-					ea.Graphics.DrawString(Me.Text, ea.Font, New SolidBrush(ea.ForeColor), rectItem.Left, rectItem.Top)
+					ea.Graphics.DrawString(Me.Text, ea.Font, brushFore, rectItem.Left, rectItem.Top)
 				End If
 
 			End Try
+			End Using
 
 		End If
 
@@ -159,10 +161,10 @@ Friend Class ComboBoxExItem
 	Private _key As String
 	Private _text As String
 	''' <summary>
-	''' Defaults to 0 under the text-only constructors, so those items draw image 0, not the
-	''' text-only branch that needs -1.
+	''' Defaults to -1 under the text-only constructors, so those items take the text-only
+	''' branch.
 	''' </summary>
-	Private _imageIndex As Integer
+	Private _imageIndex As Integer = -1
 	Private _indentation As Integer
 
 	Public Property Key() As String
