@@ -4,10 +4,10 @@ Friend Module CyvoTec
     ''' Passed ByRef to GetWindowRect, which fills the four 32-bit fields in declaration order.
     ''' </summary>
     Public Structure RECTx
-        Dim Top As Integer
-        Dim Bottom As Integer
         Dim Left_Renamed As Integer
+        Dim Top As Integer
         Dim Right_Renamed As Integer
+        Dim Bottom As Integer
     End Structure
 
     ''' <summary>
