@@ -2,13 +2,12 @@ Imports System.String, System.Text.RegularExpressions
 Public Class DataTypeFacade
 
     Public Shared Function SetValidDate(ByVal tmpViewObj As SEQUELobject, ByVal sData As String) As String
-        ' These Static values are filled on the first call only and then reused for every later
-        ' call, whatever view object is passed in.
-        Static global_dataTypeDate As Boolean
-        Static table_dateformat As String = ""
-        Static table_dateseparator As String = ""
-        Static view_dateformat As String = ""
-        Static view_dateseparator As String = ""
+        ' These values are filled on every call from the view object that is passed in.
+        Dim global_dataTypeDate As Boolean
+        Dim table_dateformat As String = ""
+        Dim table_dateseparator As String = ""
+        Dim view_dateformat As String = ""
+        Dim view_dateseparator As String = ""
         Static cRight As String = ""
         Dim Retval As String = ""
         Dim fDateArray() As String
