@@ -187,7 +187,7 @@ Partial Public Class SEQUELobject
 		
 		'-- Get column format overrides from the data file related to
 		'   the object parsed (not the file)
-		If SQConnection.SEQUELVersion < "11.18.000000" Then
+		If SQConnection.SEQUELVersion >= "11.18.000000" Then
 			Exit Sub
 		End If
 		
@@ -524,7 +524,7 @@ GetColOvrErr:
 			dataLen = .DQDataReadBinAPI(callString, Temp, False)
 			
 			'-- If the target library is *libl then get the real library from the session assoc.
-			If mvarTableLibrary = "*LIBL" Then
+			If mvarTableLibrary = "*LIBL" AndAlso dataLen > 0 Then
 				TempVal = Trim(.ConvertEBCDICarray(Temp, 0, 10))
 				If TempVal <> "SQLEXEC" Then
 					mvarTableLibL = True
