@@ -307,7 +307,7 @@ Public Class SEQUELvariable
                 DefaultValueRunTime = mvarDefaultValueRunTime
             Else
                 tmpStr = UCase(Trim(mvarDefaultValue))
-                If Left(tmpStr & "    ", 4) = "SQL(" Or Left(tmpStr & "     ", 5) = "VIEW(" And Right(" " & tmpStr, 1) = ")" Then
+                If (Left(tmpStr & "    ", 4) = "SQL(" Or Left(tmpStr & "     ", 5) = "VIEW(") And Right(" " & tmpStr, 1) = ")" Then
                     tmpStr = getRunTimeDefaultValue(mvarDefaultValue, UseObjectServer)
                 Else
                     tmpStr = mvarDefaultValue
@@ -509,14 +509,19 @@ whooops:
             GoTo whoops
         End If
         gc = False
-        ' Only the success path removes the temporary object here. After an error it stays
-        ' registered until Class_Terminate removes it.
+        ' The temporary object is removed here on success, and in the error path below otherwise.
         mvarSEQUELObject.SEQUELconnection.SEQUELobjects.Remove(dftValObj.ObjectID)
+        dftValObj = Nothing
         Exit Function
 ' No result is assigned on this path, so the caller receives Nothing and the failure is only
 ' logged.
 whoops:
         gc = False
+        If Not dftValObj Is Nothing Then
+            Dim tmpObj As SEQUELobject = dftValObj
+            dftValObj = Nothing
+            mvarSEQUELObject.SEQUELconnection.SEQUELobjects.Remove(tmpObj.ObjectID)
+        End If
         VPConnector.DebugPrint("SEQUELvariable_getRunTimeDefaultValue error for " & VariableName & ": " & Err.Description, True)
         dft = ""
 
