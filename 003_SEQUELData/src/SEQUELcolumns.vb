@@ -152,7 +152,13 @@ Public Class SEQUELcolumns
 
 
     Public Sub Remove(ByRef vntIndexKey As Object)
+        Dim S As Integer
+        Dim col As SEQUELcolumn
         mCol.Remove(validKey(vntIndexKey))
+        For S = 1 To mCol.Count
+            col = mCol.Item(S)
+            col.ColumnIndex = S
+        Next S
     End Sub
 
     Private Sub Class_Initialize_Renamed()
