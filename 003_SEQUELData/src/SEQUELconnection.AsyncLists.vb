@@ -140,7 +140,9 @@ Partial Public Class SEQUELconnection
         Try
             ' OpenSubKey returns Nothing when the key does not exist. The resulting exception is
             ' caught, so the value is silently not saved.
-            Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", True).SetValue("RepositoryMode", strValue)
+            Using key As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", True)
+                key.SetValue("RepositoryMode", strValue)
+            End Using
         Catch e As Exception
             DebugPrint("modRegistry_SaveRepoMode failed", True)
         End Try
@@ -152,7 +154,9 @@ Partial Public Class SEQUELconnection
     ''' <param name="SwsUrl">URL to SEQUELSA SWS servlet - should be jdbc host url</param>
     Public Sub SaveSwsUrl(ByVal SwsUrl As String)
         Try
-            Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", True).SetValue("SWS_URL", SwsUrl)
+            Using key As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", True)
+                key.SetValue("SWS_URL", SwsUrl)
+            End Using
         Catch e As Exception
             DebugPrint("modRegistry_SaveSwsUrl failed", True)
         End Try
@@ -175,6 +179,7 @@ Partial Public Class SEQUELconnection
         SqlCommandBytes(0) = CommandStringLengthBytes(1)
         SqlCommandBytes(1) = CommandStringLengthBytes(0)
         CommandStringBytes.CopyTo(SqlCommandBytes, 2)
+        Dim lockTaken As Boolean = False
         Try
             Dim StartTime As DateTime = Now
             ' This waits for the shared call lock while pumping messages so the UI stays
@@ -186,6 +191,7 @@ Partial Public Class SEQUELconnection
                 Thread.Sleep(1)
                 System.Windows.Forms.Application.DoEvents()
             End While
+            lockTaken = True
             ' dx receives the program handle that the next calls use.
             rc = RemoteCommand.cwbRC_CreatePgm("CHKCMDSTRC", "*LIBL", dx)
             If rc <> 0 Then
@@ -199,7 +205,7 @@ Partial Public Class SEQUELconnection
             End If
         Finally
             Try
-                Monitor.Exit(_callPrmLock)
+                If lockTaken Then Monitor.Exit(_callPrmLock)
             Catch ex As Exception
                 System.Windows.Forms.MessageBox.Show("Error exiting thread in: RobotScheduleInstalled")
             End Try
@@ -264,7 +270,7 @@ ReportError:
     ''' functions that run synchronously and execute them asynchronously.
     ''' </remarks>
     Public Sub ExecuteAsyncConnectionFunction(ByVal threadParms As ThreadParms)
-        ' Every exception is swallowed, so a failed lookup raises no event at all.
+        ' Every exception is logged and not rethrown, so a failed lookup raises no event at all.
         Try
 
             With threadParms
@@ -308,6 +314,7 @@ ReportError:
                 End Select
             End With
         Catch ex As Exception
+            DebugPrint("Error in ExecuteAsyncConnectionFunction: " & ex.Message, True)
         End Try
     End Sub
 
