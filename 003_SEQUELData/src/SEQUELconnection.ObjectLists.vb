@@ -280,7 +280,13 @@ Partial Public Class SEQUELconnection
         ConvertToEBCDICBytes(sResponse, aDataParm, 0)
 
         Call CallPgm("Missing")
-		If aReturn(0) <> 0 Then Exit Sub ' Failed Security as of 13 June 2001
+		If aReturn(0) <> 0 Then
+			Try
+				If mvarHideProgress = False Then VPConnector.Connections.Progress.Hide()
+			Catch ex As Exception
+			End Try
+			Exit Sub ' Failed Security as of 13 June 2001
+		End If
 
         ' Ten request characters from position 22 plus "SCHEMA" form a 16-character key.
         sDQKey = Mid(sRequest, 22, 10) & "SCHEMA" ' Library Name + "SCHEMA"
