@@ -460,9 +460,10 @@ Partial Public Class SEQUELconnection
         End Try
 
         ' An exhausted count or empty reply resets the slot count and sends an all-empty entry as
-        ' the end marker. The slot stays bound to this target.
+        ' the end marker. The slot is then released for another target.
         If iReadQty = 0 Or lenb(sRtn) = 0 Then
             iFields(iSlice) = 0
+            iCurrQuery(iSlice) = 0
             Try
 
                 If (inBatch) Then
