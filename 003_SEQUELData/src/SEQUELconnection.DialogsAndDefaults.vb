@@ -105,6 +105,7 @@ Partial Public Class SEQUELconnection
         Catch ex As Exception
             msg = "SEQUEL_Data: Error in StartAdoConnection" & vbCrLf & ex.Message
             VPConnector.DebugPrint(msg, True)
+            Throw
         End Try
     End Sub
 
