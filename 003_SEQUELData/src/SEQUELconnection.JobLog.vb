@@ -252,7 +252,7 @@ Partial Public Class SEQUELconnection
                 If seq = JobLogSequence.Forward Then
                     ' Forward mode advances before reading, so entry 0 is never examined.
                     nL = nL + 1
-                Else
+                ElseIf nL > 0 Then
                     nL = nL - 1
                 End If
                 csLogLine = csPrms(nL) 'csPrms is array of log entried 25, starting at MrkValue, then 24 more in desired sequence
@@ -369,11 +369,12 @@ Partial Public Class SEQUELconnection
 		Dim i As Short
         Dim lFnd As Boolean
 		For i = 0 To UBound(VPConnector.CancelEventArray)
-			' Every free (zero) slot receives EventTarget. Only when none is free is slot 0
+			' The first free (zero) slot receives EventTarget. Only when none is free is slot 0
 			' overwritten.
 			If VPConnector.CancelEventArray(i) = 0 Then
 				VPConnector.CancelEventArray(i) = EventTarget
 				lFnd = True
+				Exit For
 			End If
 		Next 
 		If lFnd = False Then
@@ -487,7 +488,7 @@ Partial Public Class SEQUELconnection
             ' Overflow is recomputed as form length minus LPI unless it already equals form
             ' length. "066" with LPI "6" gives "060".
             If Not IsNumeric(sOverFL) Or sOverFL < "001" Or sOverFL <> sFormL Then
-                .OverFL = Right("000" & CStr(CInt(sFormL) - CInt(New String(.LPI))), 3)
+                .OverFL = Right("000" & CStr(CInt(New String(.FormL)) - CInt(New String(.LPI))), 3)
             End If
             .Summry = ConvertEBCDICarray(cReturn, 81, 4)
             .OutQNM = ConvertEBCDICarray(cReturn, 85, 10)
