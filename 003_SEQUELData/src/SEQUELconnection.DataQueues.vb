@@ -58,7 +58,7 @@ Partial Public Class SEQUELconnection
             Mid$(sDatParm, 177, 10) = .DFrmLb
             Mid$(sDatParm, 187, 10) = .DChgAu
             Mid$(sDatParm, 197, 1) = .DFLibl
-            Mid$(sDatParm, 197, 1) = .Audit
+            Mid$(sDatParm, 198, 1) = .Audit
             Mid$(sDatParm, 199, 1) = .RNPF3
             Mid$(sDatParm, 200, 1) = .RNPF5
             Mid$(sDatParm, 201, 1) = .RNPF11
@@ -155,7 +155,7 @@ Partial Public Class SEQUELconnection
     End Sub
     Public Sub DQSndRcv(ByVal sSndRcv As String, ByVal sKeyVal As String, ByRef sData As String, Optional ByVal IgnoreErrors As Boolean = False)
 
-        DQSndRcvAPI(sSndRcv, sKeyVal, sData, True)
+        DQSndRcvAPI(sSndRcv, sKeyVal, sData, IgnoreErrors)
 
     End Sub
     Public Sub DQSndRcvAPI(ByVal sSndRcv As String, ByVal sKeyVal As String, ByRef sData As String, Optional ByVal IgnoreErrors As Boolean = False)
@@ -289,19 +289,24 @@ Partial Public Class SEQUELconnection
         End If
 
         ' The name is padded or cut to 18 characters, giving a 28-character command.
+        Err.Clear()
         sStmt = "DBCONNECT " & Left$(connectServer & Space(28), 18)
         ConvertToEBCDICBytes(sStmt, aDataParm, 0)
         CallPgm("Missing")
+        Dim bCallFailed As Boolean = (Err.Number <> 0)
 
         If msgLevel = 0 Then
             Connections.Progress.Hide()
         End If
         ' A nonzero first return byte means the connect failed. False is returned and nothing is
         ' listed.
+        If bCallFailed Then Exit Function
         If aReturn(0) Then Exit Function
+        Err.Clear()
         i = 29
         ' Parameter 29 holds the platform (1-18), the schema term (19-28) and a case flag at 29.
         sStmt = GetPgmParm(i)
+        If Err.Number <> 0 Then Exit Function
 
         i = UBound(mvarConnectedDatabases) + 1
         ReDim Preserve mvarConnectedDatabases(i)
