@@ -43,6 +43,7 @@ Partial Public Class SEQUELconnection
             modCommon.RaiseEvent_(pdfOverlayEventEvent, New Object() {eventName, data1, data2, data3, data4})
         Catch ex As Exception
         End Try
+        Connections.COMFormHwnd = 0
     End Sub
 
     ''' <summary>
@@ -71,6 +72,7 @@ Partial Public Class SEQUELconnection
 
 CleanUp:
 
+            If Not rsDynamicFilters Is Nothing Then rsDynamicFilters.Close()
             DynamicFilterFields = Compatibility.VB6.CopyArray(DynamicFilterFields)
 
             Exit Property
@@ -292,6 +294,7 @@ DisplayCommandPrompterError:
             ' Tells the host the receiver is 572 bytes. This must match the length registered for
             ' the receiver parameter.
             toBin4(UBoolOutBuffer(0), 572)
+            Array.Clear(EntLongOutBuffer, 0, EntLongOutBuffer.Length)
 
             'check for and report warning/informational errormsg in errorHandle (18 character max)
             rc = RemoteCommand.cwbRC_CallPgm(hRCSystemHandle, hObjDescPgmHandle, Connections.errorHandle)
@@ -351,8 +354,8 @@ DisplayCommandPrompterError:
             rtnobj.SaveDateTime = ConvertEBCDICarray(EntLongOutBuffer, 193, 13)
             rtnobj.RestoreDateTime = ConvertEBCDICarray(EntLongOutBuffer, 206, 13)
             rtnobj.Creator = ConvertEBCDICarray(EntLongOutBuffer, 219, 10)
-            rtnobj.CreatorSystem = ConvertEBCDICarray(EntLongOutBuffer, 229, 10)
-            rtnobj.ResetDate = ConvertEBCDICarray(EntLongOutBuffer, 237, 10)
+            rtnobj.CreatorSystem = ConvertEBCDICarray(EntLongOutBuffer, 229, 8)
+            rtnobj.ResetDate = ConvertEBCDICarray(EntLongOutBuffer, 237, 7)
             rtnobj.Storage = ConvertEBCDICarray(EntLongOutBuffer, 252, 10)
             rtnobj.SaveCommand = ConvertEBCDICarray(EntLongOutBuffer, 262, 10)
             rtnobj.SaveVolume = ConvertEBCDICarray(EntLongOutBuffer, 272, 10)
@@ -398,7 +401,7 @@ ErrorExit:
         Catch e As Exception
             DebugPrint("Error exiting thread in: GetObjectDescription - 2", True)
         End Try
-        rc = RemoteCommand.cwbRC_DeletePgm(hObjDescPgmHandle)
+        RemoteCommand.cwbRC_DeletePgm(hObjDescPgmHandle)
         hObjDescPgmHandle = 0
         Err.Raise(vbObjectError + rc, , Connections.errorText)
     End Function
