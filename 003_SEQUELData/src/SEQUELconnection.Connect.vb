@@ -94,7 +94,9 @@ Partial Public Class SEQUELconnection
                 On Error Resume Next
                 If ret <> 4 Then
                     DebugPrint("Start ADO connection", True)
+                    Err.Clear()
                     StartAdoConnection()
+                    If Err.Number <> 0 Then errstr = Err.Description
                 End If
                 If String.IsNullOrEmpty(errstr) Then
                     DebugPrint("SEQUEL_Data: Connect cbwCO_CreateSystem", True)
@@ -440,6 +442,7 @@ lbl12:
                 End If
                 Connect()
                 If rc2 = MsgBoxResult.Retry Then
+                    Dim lockTaken As Boolean = False
                     Try
                         Dim LocaltimeStart As DateTime
                         LocaltimeStart = Now
@@ -454,6 +457,7 @@ lbl12:
                             System.Threading.Thread.Sleep(1)
                             System.Windows.Forms.Application.DoEvents()
                         End While
+                        lockTaken = True
                         If String.IsNullOrEmpty(sCmd) Then
                             PgmParm = sErr
                             rc1 = cwbRC_CallPgm(hRCSystemHandle, hRCProgramHandle, Connections.errorHandle)
@@ -462,7 +466,7 @@ lbl12:
                         End If
                     Finally
                         Try
-                            System.Threading.Monitor.Exit(_callPrmLock)
+                            If lockTaken Then System.Threading.Monitor.Exit(_callPrmLock)
                         Catch ex As Exception
                             System.Windows.Forms.MessageBox.Show("Error exiting thread in: ConnectRecovery")
                         End Try
