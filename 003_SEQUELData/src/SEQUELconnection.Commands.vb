@@ -302,6 +302,7 @@ DQReadError:
             Catch ex As Exception
                 DebugPrint("CheckAS400Cmd - error calling program QCAPCMD", True)
                 DebugPrint("CheckAS400Cmd - " & ex.Message, True)
+                rc = -1
             End Try
             If rc <> 0 Then GoTo errCheck
 
@@ -442,6 +443,7 @@ errCheck:
             'Robot Schedule program doesn't exist in this library.  Cannot check for user authority.
             RobotScheduleInstalled = False
             sScheduleLib = ""
+            rc = cwbRC_DeletePgm(hPgmRsl038)
             GoTo routineExit
         Else 'Library name is returned in xP3
             'ConvertEBCDICToString --> used when bytes are returned, not sent to the server
@@ -548,6 +550,8 @@ errCheck:
             If ConvertEBCDICToString(xFunc(0), 1) <> "X" Then
                 RobotScheduleInstalled = False
                 sScheduleLib = ""
+                rc = cwbRC_DeletePgm(hPgmRsl038)
+                rc = cwbRC_DeletePgm(hPgmRBT5004)
                 GoTo routineExit
             Else
                 'Else we have accessed the program properly and the user has authority
@@ -641,11 +645,11 @@ routineExit:
         ReDim bText(256)
         Dim intErrLen As Integer
         Try
-            ' Reads the first message of the connection's error handle. The whole 257-byte buffer
-            ' is decoded, so unused bytes come back as NUL characters. Any exception leaves the
+            ' Reads the first message of the connection's error handle. Only the returned length
+            ' is decoded, so unused buffer bytes are not included. Any exception leaves the
             ' result as "".
             cwbSV_GetErrTextIndexed(Connections.errorHandle, 1, bText(0), 256, intErrLen)
-            errText = Encoding.ASCII.GetString(bText)
+            errText = Encoding.ASCII.GetString(bText, 0, Math.Min(intErrLen, 256))
         Catch ex As Exception
 
         End Try
