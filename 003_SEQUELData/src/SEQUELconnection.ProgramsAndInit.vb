@@ -131,6 +131,7 @@ Partial Public Class SEQUELconnection
         pReq = pReq & sDataQueueName.PadRight(200)
         ConvertToEBCDICBytes(pReq, aDataParm, 0)
         CallPgm("Missing")
+        CopyPCfileToIFS = True
     End Function
     Function CopyIFSfileToPC(ByRef IFSfile As String, ByRef PCfile As String) As Boolean
         ' Make an as400 Job do this for us
@@ -185,7 +186,7 @@ Partial Public Class SEQUELconnection
 
             ' The loop ends on an empty read, or on a 2-byte message whose first byte maps below
             ' zero through toASCII6.
-            If iMessageLen > 2 Then
+            If Not (iMessageLen = 2 And toASCII6(devicedata(0)) < 0) Then
                 DQSndRcvBin("R", sDataQueueName, devicedata, iMessageLen, False)
             End If
         Loop Until iMessageLen = 0 Or (iMessageLen = 2 And toASCII6(devicedata(0)) < 0)
@@ -204,6 +205,7 @@ Boom:
     End Function
     Protected Sub ConnectRetry(ByVal sCmd As String, ByVal sMsg As String)
         Dim startTime = Now
+        Dim lockTaken As Boolean = False
         Try
             While Not Threading.Monitor.TryEnter(_callPrmLock)
                 If DateDiff(DateInterval.Minute, startTime, Now) > 2 Then
@@ -212,6 +214,7 @@ Boom:
                 Threading.Thread.Sleep(1)
                 System.Windows.Forms.Application.DoEvents()
             End While
+            lockTaken = True
 
             ' An empty command reruns the prepared program with sMsg as its parameter. The result
             ' is left in rc.
@@ -223,7 +226,7 @@ Boom:
             End If
         Finally
             Try
-                Threading.Monitor.Exit(_callPrmLock)
+                If lockTaken Then Threading.Monitor.Exit(_callPrmLock)
             Catch e As Exception
                 MessageBox.Show("Error exiting thread in: ConnectRetry")
             End Try
