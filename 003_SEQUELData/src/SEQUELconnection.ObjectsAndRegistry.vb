@@ -40,22 +40,32 @@ Partial Public Class SEQUELconnection
             Application.DoEvents()
         Loop
 
-        'call program to put object on lib list or create SEQUEL product library
-        VPTJMsgSetup(asErrorParm, aDataParm)
+        Try
+            'call program to put object on lib list or create SEQUEL product library
+            VPTJMsgSetup(asErrorParm, aDataParm)
 
-        ConvertToEBCDICBytes(sRequest, asErrorParm, 0)
-        DebugPrint("VPTJMsg - before callpgm", True)
-        rc = RemoteCommand.cwbRC_CallPgm(hRCSystemHandle, hVPTJMSG, Connections.errorHandle)
-        DebugPrint("VPTJMsg after callpgm", True)
-        DebugPrint("VPTJMsg - rc = " & rc, True)
+            ConvertToEBCDICBytes(sRequest, asErrorParm, 0)
+            DebugPrint("VPTJMsg - before callpgm", True)
+            rc = RemoteCommand.cwbRC_CallPgm(hRCSystemHandle, hVPTJMSG, Connections.errorHandle)
+            DebugPrint("VPTJMsg after callpgm", True)
+            DebugPrint("VPTJMsg - rc = " & rc, True)
+        Catch ex
+            Threading.Monitor.Exit(_callPrmLock)     'Release the lock.
+            Throw
+        End Try
         If rc = 0 Then
-            ' The first 20 characters of the returned parameter overwrite sRequest for the caller.
-            sRequest = ConvertEBCDICarray(asErrorParm, 0, 20)
-            ' Characters 16 to 20 hold the returned length as five digits. For example, "00120"
-            ' reads 120 bytes of aDataParm into sMsg.
-            lRtnLen = CInt(Mid(sRequest, 16, 5)) 'length of returned HO portion of joblog
-            sDataParm = Space(lRtnLen)
-            sMsg = ConvertEBCDICarray(aDataParm, 0, lRtnLen)
+            Try
+                ' The first 20 characters of the returned parameter overwrite sRequest for the caller.
+                sRequest = ConvertEBCDICarray(asErrorParm, 0, 20)
+                ' Characters 16 to 20 hold the returned length as five digits. For example, "00120"
+                ' reads 120 bytes of aDataParm into sMsg.
+                lRtnLen = CInt(Mid(sRequest, 16, 5)) 'length of returned HO portion of joblog
+                sDataParm = Space(lRtnLen)
+                sMsg = ConvertEBCDICarray(aDataParm, 0, lRtnLen)
+            Catch ex
+                Threading.Monitor.Exit(_callPrmLock)     'Release the lock.
+                Throw
+            End Try
             Try
                 Threading.Monitor.Exit(_callPrmLock)     'Release the lock.
             Catch ex
@@ -76,7 +86,7 @@ Partial Public Class SEQUELconnection
             End Try
             If Len(Err.Description) > 0 Then sErrorMsg = sErrorMsg & vbCrLf & Err.Description
             Connections.GetError(sErrorMsg, rc)
-            safeMsgBox(sErrorMsg, MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.MsgBoxSetForeground, "Error", Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
+            safeMsgBox(sErrorMsg, MsgBoxStyle.Critical + MsgBoxStyle.MsgBoxSetForeground, "Error", Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
             ' rc becomes the Err.Number the caller sees.
             Err.Raise(rc, , "Error acquiring joblog.")
         End If
@@ -269,11 +279,12 @@ ERROR_EXIT:
         errNum = Err.Number
         If errNum <> 0 Then DebugPrint(String.Format("SEQUELconnection_GetFunctionNames error: {0} {1}", errNum, Err.Description), True)
         ' When nothing was read, including after an error, the result is one element holding
-        ' Nothing. That array is cached below, so later calls with the same database and syntax
-        ' names return it without querying again.
+        ' Nothing. Unless an error occurred, that array is cached below, so later calls with the
+        ' same database and syntax names return it without querying again.
         If cnt > 0 Then ReDim Preserve container(cnt - 1) Else ReDim container(0)
         mvarFunctionNames = CopyArray(container)
         GetFunctionNames = mvarFunctionNames
+        If errNum <> 0 Then mvarFunctionNames = Nothing
         Cursor.Current = Cursors.Default
     End Function
     Public Function GetFunctionParms(ByRef FunctionName As String) As String()
@@ -324,7 +335,7 @@ ERROR_EXIT:
                 ' That row forms the head,
                 ' "specname;datatype;length;optional;repeat;values;helpid", followed by the tabbed
                 ' parameters.
-                Do Until rs.Fields("rowtype").ToString = "R" Or rs.Fields("rowtype").ToString = "C" Or rs.EOF
+                Do Until rs.EOF OrElse rs.Fields("rowtype").ToString = "R" OrElse rs.Fields("rowtype").ToString = "C"
                     lastValue = lastValue & vbTab & rs.Fields("parmName") & ";" &
                                                   rs.Fields("datatype") & ";" &
                                                   rs.Fields("Length") & ";" &
@@ -334,6 +345,7 @@ ERROR_EXIT:
                                                   rs.Fields("HELPID")
                     rs.MoveNext()
                 Loop
+                If rs.EOF Then Exit Do
                 lastValue = rs.Fields("specname") & ";" &
                                 rs.Fields("datatype") & ";" &
                                 rs.Fields("Length") & ";" &
@@ -457,6 +469,7 @@ ERROR_EXIT:
             loc_rk = Registry.CurrentUser.OpenSubKey(sKey)
             If Not (loc_rk Is Nothing) Then
                 val = loc_rk.GetValue(ValueKey)
+                loc_rk.Close()
                 If Not val Is Nothing Then
                     str = val.ToString
                     Return str
@@ -478,6 +491,7 @@ ERROR_EXIT:
             loc_rk = Registry.CurrentUser.OpenSubKey(sKey)
             If Not (loc_rk Is Nothing) Then
                 val = loc_rk.GetValue(ValueKey)
+                loc_rk.Close()
                 If Not val Is Nothing Then
                     ' The conversion is implicit. A value that cannot become an Integer is caught
                     ' and gives -1, the same as a missing one, so a stored -1 cannot be told
