@@ -922,7 +922,7 @@ CreateShortcut_Err:
 
 		If newHostFile.Length = 0 And
 			GalrinorFilePath.Length = 0 Then
-			Return True
+			Return String.Empty
 		End If
 
 		Dim rc As Int16
@@ -1033,12 +1033,12 @@ CreateShortcut_Err:
 		lstFiles = Split(fileList, "|")
 
 		Dim fieldFilter As String = "[A-Z\$\@#][A-Z0-9\$\@#\._]*"
-		Dim fixupPattern As String = "(?<fld1>{0})\.(?<fld2>{1})"
+		Dim fixupPattern As String = "(?<![A-Z0-9\$\@#_])(?<fld1>{0})\.(?<fld2>{1})(?![A-Z0-9\$\@#_])"
 
 		If FileFieldQualification Then
 			'had field.file, looking to replace with file.field
 			' "fld2" is valid file, "fld1" a subsequent field, to be swapped *for* the file
-			fixupPattern = String.Format(fixupPattern, fieldFilter, fileList)
+			fixupPattern = String.Format(fixupPattern, fieldFilter, String.Join("|", Array.ConvertAll(Of String, String)(lstFiles, AddressOf Regex.Escape)))
 			fixupRgx = New Regex(fixupPattern, RegexOptions.IgnoreCase)
 			Dim m As Match = fixupRgx.Match(sql)
 			Do While m.Success
@@ -1062,7 +1062,7 @@ CreateShortcut_Err:
 			Loop
 		Else
 			' "fld1" is valid file, "fld2" is field, to be swapped *for* the file
-			fixupPattern = String.Format(fixupPattern, fileList, fieldFilter)
+			fixupPattern = String.Format(fixupPattern, String.Join("|", Array.ConvertAll(Of String, String)(lstFiles, AddressOf Regex.Escape)), fieldFilter)
 			fixupRgx = New Regex(fixupPattern, RegexOptions.IgnoreCase)
 			Dim m As Match = fixupRgx.Match(sql)
 			Do While m.Success
