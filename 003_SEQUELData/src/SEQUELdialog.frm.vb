@@ -128,11 +128,10 @@ Partial Friend Class frmDialog
             listitem = lvwSaveIn.Items.Add(LibraryName & "      ", enum_imageKey.closedFolder)
             listitem.SubItems.Add("Library")
 
-            ' Selection is cleared before each add, so at most the one library matching preLib
-            ' (case-insensitive) ends up selected.
-            lvwSaveIn.SelectedItems.Clear()
-
+            ' Selection is cleared when the library matching preLib (case-insensitive) is added,
+            ' so at most that one library ends up selected.
             If StrComp(preLib, LibraryName, 1) = 0 Then
+                lvwSaveIn.SelectedItems.Clear()
                 listitem.Selected = True
             Else
                 listitem.Selected = False
@@ -195,6 +194,7 @@ Partial Friend Class frmDialog
                     End If
                     If StrComp(Trim(objListItem.Text), "QTEMP", 1) = 0 Then
                         objDesc.Text = "Temporary Objects"
+                        objListItem.SubItems.Item(2).Text = objDesc.Text
                     Else
                         objDesc.Text = tmpConnection.DatabaseInfo(objDatabase, SEQUELconnection.DBinfoEnum.DB_schemaTerm)
                         objListItem.SubItems.Item(1).Text = objDesc.Text
@@ -391,11 +391,11 @@ getExtendedObjectInfoErrorHandler:
 		' Even if everything below fails, we don't really care.
 		Dim Val As String = Str(VB6.PixelsToTwipsX(Width)) & "," & Str(VB6.PixelsToTwipsY(Height - saveFormModifier)) & "," & displaymode
 		Try
-			Dim Key As RegistryKey
 			' OpenSubKey returns Nothing when the key is missing; SetValue then throws, the error
 			' is logged and nothing is saved.
-			Key = Registry.CurrentUser.OpenSubKey(SubKey, True)  'This should already exist.
-			Key.SetValue("Opendialog", Val)
+			Using Key As RegistryKey = Registry.CurrentUser.OpenSubKey(SubKey, True)  'This should already exist.
+				Key.SetValue("Opendialog", Val)
+			End Using
 		Catch ex As Exception
 			DebugPrint("frmDialog_SaveFormDisplaySettings failed: " & ex.ToString, True)
 		End Try
@@ -413,13 +413,13 @@ getExtendedObjectInfoErrorHandler:
 		Const SubKey As String = "SOFTWARE\SEQUEL ViewPoint\General"
 
 		Try
-			Dim Key As RegistryKey
-			Key = Registry.CurrentUser.OpenSubKey(SubKey, False)
 			Dim FromReg As String
+			Using Key As RegistryKey = Registry.CurrentUser.OpenSubKey(SubKey, False)
 
-			' Registry value names are case-insensitive, so this reads the "Opendialog" value that
-			' is saved.
-			FromReg = CStr(Key.GetValue("OpenDialog"))
+				' Registry value names are case-insensitive, so this reads the "Opendialog" value that
+				' is saved.
+				FromReg = CStr(Key.GetValue("OpenDialog"))
+			End Using
 
 			If Not String.IsNullOrEmpty(FromReg) Then
 
