@@ -273,9 +273,11 @@ Public Class SEQUELdialogIFS
                     .ShowDialog(New WindowWrapper(CType(COMFormHwnd, IntPtr)))
                 End If
             Catch ex As Exception
-                ' Errors while showing are only logged. Execution still reaches the cancel check
-                ' below.
+                ' Errors while showing are logged and then passed on to the caller.
                 DebugPrint("Error in ShowSave. " & vbCrLf & ex.Message, True)
+                .Dispose()
+                frm = Nothing
+                Throw
             End Try
 
             ' An error is raised only when the caller set CancelError and the form reported a
@@ -283,13 +285,15 @@ Public Class SEQUELdialogIFS
             If mvarCancelError Then
                 If mvarCancelled Then
                     ' cancel selected
+                    .Dispose()
                     frm = Nothing
-                    ' The reference is cleared first because Err.Raise leaves the method and the
-                    ' line after End With never runs.
+                    ' The form is disposed and the reference cleared first because Err.Raise leaves
+                    ' the method and the lines after End With never run.
                     Err.Raise(9999)
                 End If
             End If
         End With
+        frm.Dispose()
         frm = Nothing
     End Sub
 
@@ -316,11 +320,15 @@ Public Class SEQUELdialogIFS
                 frm.BringToFront()
             Catch ex As Exception
                 DebugPrint("Error in ShowSelect. " & vbCrLf & ex.Message, True)
+                .Dispose()
+                frm = Nothing
+                Throw
             End Try
 
             If mvarCancelError Then
                 If mvarCancelled Then
                     ' cancel selected
+                    .Dispose()
                     frm = Nothing
                     ' The message goes to the COM owner window before the raise, because the raise
                     ' ends the method. It is sent only on this cancel path.
@@ -331,6 +339,7 @@ Public Class SEQUELdialogIFS
                 End If
             End If
         End With
+        frm.Dispose()
         frm = Nothing
     End Sub
 
