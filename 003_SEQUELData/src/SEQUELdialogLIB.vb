@@ -104,6 +104,7 @@ Public Class SEQUELdialogLIB
                 .ShowDialog(New WindowWrapper(CType(COMFormHwnd, IntPtr)))
             End If
         End With
+        frm.Dispose()
         frm = Nothing
 
         ' Unlike SEQUELdialogIFS.ShowSelect, this message is sent to the COM owner window after
