@@ -123,6 +123,7 @@ Public Class SEQUELnewRepoFolder
         End With
         ' A new form is built on every call, and the reference is dropped once the result has been
         ' copied.
+        frm.Dispose()
         frm = Nothing
     End Sub
 
