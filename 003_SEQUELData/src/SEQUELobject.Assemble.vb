@@ -144,12 +144,9 @@ Partial Public Class SEQUELobject
                             Try
                                 If (sString.Substring(1, sString.Length - 2)).Contains("'") Then
                                     VPConnector.DebugPrint("SEQUELobject_AssembleSetVar: Adding additional single qoutes when string containing apostrophe: " & sString, True)
-                                    ' InStr is 1-based within the inner text, so its result is the
-                                    ' zero-based index of that apostrophe in the full string.
-                                    ' Inserting there doubles it, e.g. 'O'Brien' becomes
-                                    ' 'O''Brien'. Only the first apostrophe is doubled.
-                                    iStart = InStr(sString.Substring(1, sString.Length - 2), "'")
-                                    sString = sString.Insert(iStart, "'")
+                                    ' Every apostrophe inside the enclosing quotes is doubled,
+                                    ' e.g. 'O'Brien' becomes 'O''Brien'.
+                                    sString = sString.Substring(0, 1) & sString.Substring(1, sString.Length - 2).Replace("'", "''") & sString.Substring(sString.Length - 1)
                                 End If
                             Catch ex As Exception
                                 'nop
@@ -166,14 +163,14 @@ Partial Public Class SEQUELobject
                         v = v.Trim()
                         Try
                             If (v.Substring(1, v.Length - 2)).Contains("'") Then
-                                iStart = InStr(v.Substring(1, v.Length - 2), "'")
-                                values(index) = v.Insert(iStart, "'")
+                                values(index) = v.Substring(0, 1) & v.Substring(1, v.Length - 2).Replace("'", "''") & v.Substring(v.Length - 1)
                             End If
                         Catch ex As Exception
                             'nop
                         End Try
                         index = index + 1
                     Next
+                    sString = String.Join(",", values)
                 End If
             End If
             
@@ -207,7 +204,7 @@ Partial Public Class SEQUELobject
             iLength_Renamed = InStr(1, vVar.IntegrityRule, "SST(", CompareMethod.Text)
             If iLength_Renamed > 0 Then
                 iMax = InStr(iLength_Renamed, vVar.IntegrityRule, ")", CompareMethod.Text)
-                sSST = Trim(Mid(vVar.IntegrityRule, iLength_Renamed + 4, iMax - 5))
+                sSST = Trim(Mid(vVar.IntegrityRule, iLength_Renamed + 4, iMax - iLength_Renamed - 4))
                 sData1 = Split(sSST, ",", -1, CompareMethod.Text)
                 ' Only a rule of exactly SST(*LDA,start,length) also writes the value into the
                 ' local data area. Apostrophes are doubled for the CL literal.
