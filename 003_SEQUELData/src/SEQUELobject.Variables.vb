@@ -9,7 +9,7 @@ Partial Public Class SEQUELobject
 
 
     Public Function MergeString(ByRef strVarString As String, Optional ByVal bTrimVars As Boolean = True, Optional ByVal bFlagEmptyDft As Boolean = False) As String
-        Static specialValues As String
+        Dim specialValues As String = ""
         Dim omitVar As Boolean
         Dim result As String
         Dim stmt As String
