@@ -185,10 +185,10 @@ Partial Public Class SEQUELobject
         ' the whole buffer length.
         While iCount > 0
             xStart = InStr(xPos, s, vbCr) - xPos
-            If xStart < 1 Then xStart = Len(s)
+            If xStart < 0 Then xStart = Len(s)
             sData = Mid(s, xPos, xStart)
             xPos = xPos + xStart + 1
-            If Trim(s) <> "" Then
+            If Trim(sData) <> "" Then
                 On Error Resume Next
                 RaiseEvent_(GotClauseItemEvent, New Object() {iclause, sData, EventTarget})
                 On Error GoTo L1
@@ -382,6 +382,7 @@ L1:
         ASCVPfrm.tmpObject = Me
         Dim frmWindow As New ASCVPfrm
         frmWindow.ShowDialog()
+        frmWindow.Dispose()
         mvarSQLstmt = CompressExpression(sExpText)
 
     End Function
