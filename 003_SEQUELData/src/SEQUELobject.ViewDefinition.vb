@@ -161,7 +161,7 @@ Partial Public Class SEQUELobject
 
                 ' Only an empty strError counts as success; otherwise the exit message for the
                 ' marker is raised.
-                If LenB(strError) = 0 Then
+                If LenB(strError) = 0 And LenB(strErrorText) = 0 Then
                     mvarViewName = RTrim(Left(strCmd, 10))
                     mvarViewLibrary = RTrim(Mid(strCmd, 11, 10))
                     mvarBaseObjectType = RTrim(Mid(strCmd, 21, 10))
@@ -448,7 +448,7 @@ Partial Public Class SEQUELobject
                     mvarSQLstmt = strSelect
                     If Not CrtView("QTEMP", fixTempView.Value, True) Then
                         DebugPrint("SEQUELobject_Error in DescribeView - unable to CrtView", True)
-                        mvarSQLstmt = tmpSQLstmt
+                        mvarSQLstmt = origSQLstmt
                         Exit Sub
                     Else
                         mvarSQLstmt = tmpSQLstmt
