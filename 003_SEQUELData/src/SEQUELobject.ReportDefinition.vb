@@ -66,6 +66,11 @@ Partial Public Class SEQUELobject
             GoTo ReadParms
 ErrorHandler:
             strParm = Space(50) & "001*NO *NO "
+            fv = ""
+            mvarRptCopies = 1
+            mvarRptHoldOnOutQueue = False
+            mvarRptSaveAfterPrint = False
+            GoTo ExitProc
 ReadParms:
 
             ' Definition layout: bytes 0-49 text, 50-52 copies, 53-56 hold, 57-60 save, 61 onward
@@ -180,7 +185,7 @@ ExitProc:
         On Error GoTo ErrorHandler
         Dim pgm As String
         Dim result As String
-        Dim QuitTime As Integer
+        Dim QuitTime As Date
         Dim retBuf(SQConnection.DQDataLength) As Byte
         Dim pRptViewNm As String
         Dim pRptView As String
@@ -229,9 +234,9 @@ ExitProc:
         ' ********************************************************************
 
         pRptViewNm = Left(mvarReportName & Space(10), 10) & "LODRPT"
-        QuitTime = VB.Timer + 60
+        QuitTime = DateTime.Now.AddSeconds(60)
         Dim k As Short
-        Do While QuitTime > VB.Timer And BufAddress = 0
+        Do While QuitTime > DateTime.Now And BufAddress = 0
             VPConnector.DebugPrint("SEQUELobject_LoadReportDB While QuitTime > Timer and lDQDLen = 0", True)
             ' DoEvents lets the UI run, so a cancel for this EventTarget can reach
             ' CancelEventArray between polls.
@@ -255,7 +260,7 @@ ExitProc:
             ' The first 10 bytes hold either "ERROR" or the member name.
             If Left(sDQData, 5) = "ERROR" Then
                 'call failed -- return error to client
-                result = pgmt.convertebcdicarray(retBuf(0), BufAddress)
+                result = pgmt.ConvertEBCDICarray(retBuf, 0, BufAddress)
                 RaiseEvent RequestComplete(RequestReturnCodes.ReportLoad, result, EventTarget)
             Else
                 ParseRptDS(retBuf)
