@@ -227,7 +227,7 @@ Xit:
         Dim Lib_ As New FixedLengthString(10)
         Dim KeySfx As String
         Dim buff() As Byte
-        ReDim buff(SQConnection.DQDataLength)
+        ReDim buff(SQConnection.DQDataLength - 1)
         Dim rtn As String
         Dim Tmp As String
         Dim Envl As String
@@ -269,6 +269,7 @@ Xit:
         If Err_ Then
             FileClose(fno)
         End If
+        If Err.Number <> 0 Then Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 
     Private ReadOnly Property xFmt() As IFormatSql
