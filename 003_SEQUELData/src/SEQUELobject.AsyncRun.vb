@@ -139,7 +139,7 @@ Partial Public Class SEQUELobject
         Dim SizeNum As Short
         Dim secs As Single
         Dim pciFS As String = ""
-        Dim pcFileName As String = PCFileName
+        Dim pcFileName As String = Me.PCFileName
 
         ' Zero-padded to 4 digits, so 7 gives "0007". Values above 9999 keep only their last four
         ' digits.
@@ -362,20 +362,22 @@ Partial Public Class SEQUELobject
             ' if the view or relative file has no records do nothing
         Else
 
-            ' Repeats Kill until it succeeds or fails with error 53 (file not found); any other
-            ' error, such as a locked file, retries without limit. recordLength is only scratch
+            ' Deletes the old file; error 53 (file not found) is ignored, and any other error,
+            ' such as a locked file, returns UnIdentified. recordLength is only scratch
             ' here.
-            On Error Resume Next
 0231:
-            Kill(pcFilePath)
-            recordLength = Err.Number
-            On Error GoTo 0
-            If recordLength > 0 And recordLength <> 53 Then GoTo 0231
+            Try
+                Kill(pcFilePath)
+            Catch
+                recordLength = Err.Number
+            End Try
+            If recordLength > 0 And recordLength <> 53 Then Return RequestReturnCodes.UnIdentified
 
             filePutObj = FreeFile()
             VPConnector.DebugPrint($"SEQUELObject_RunPCFile to {pcFilePath}", True)
             FileOpen(filePutObj, pcFilePath, OpenMode.Binary, OpenAccess.Write)
             filePutOK = True
+            Try
             Do
                 'ReturnBytes = amount of data returned.
                 'WrkBytes = length of next row
@@ -465,6 +467,10 @@ Partial Public Class SEQUELobject
                     bytes2downloadCopyDataMark = 0
                 End If
             Loop Until ReturnBytes = 0 Or (ReturnBytes = 2 And General.toASCII6(returnBuffer(0)) < 0)
+            Catch
+                If filePutOK Then FileClose(filePutObj)
+                Throw
+            End Try
             VPConnector.DebugPrint($"RunPCFile: file ({pcFilePath}) download complete. total bytes copied from server - {bytes2download}.", True)
             If filePutOK Then FileClose(filePutObj)
         End If
@@ -499,7 +505,7 @@ Partial Public Class SEQUELobject
         Dim selectStatement As String = $"SELECT * FROM TABLE(QSYS2.IFS_READ_BINARY(PATH_NAME => '{Replace(ifsFilePath, "'", "''")}'))  OPTIMIZE FOR 1 ROWS"
         Dim connection As iDB2Connection = SQConnection.IbmAdoConnection
         Dim command = New iDB2Command(selectStatement, connection)
-        Dim reader As iDB2DataReader
+        Dim reader As iDB2DataReader = Nothing
 
         Try
             reader = command.ExecuteReader()
@@ -554,6 +560,9 @@ Partial Public Class SEQUELobject
         Catch ex As Exception
             Console.WriteLine("An error occurred: " & ex.Message)
             Return RequestReturnCodes.UnIdentified
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            command.Dispose()
         End Try
 
     End Function
@@ -692,7 +701,7 @@ Partial Public Class SEQUELobject
         ' creates a new  reports Database for this connection
 
         Dim threadParms As New SEQUELconnection.ThreadParms With {
-            .AsyncFunction = SEQUELconnection.AsyncFunctionsEnum.GetSchemasBatchA,
+            .AsyncFunction = SEQUELconnection.AsyncFunctionsEnum.LoadReportDB,
             .EventTarget = EventTarget
         }
         Dim asyncThread As New Thread(AddressOf ExecuteAsyncObjectFunction)
