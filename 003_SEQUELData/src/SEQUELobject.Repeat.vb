@@ -65,9 +65,10 @@ Partial Public Class SEQUELobject
             sFileName = Me.RepositoryFilePath & "\" & Me.RepositoryFileName
             Dim FileInfo As System.IO.FileInfo = New System.IO.FileInfo(sFileName)
             ' The name is cut at the first ".", not the last: "SALES.Q1.DAT" gives "SALES". A name
-            ' with no "." makes IndexOf return -1, and Substring then throws
-            ' ArgumentOutOfRangeException.
-            RepositoryFileNameNoExt = UCase(FileInfo.Name.Substring(0, FileInfo.Name.IndexOf(".")))
+            ' with no "." is returned whole.
+            Dim iDot As Integer = FileInfo.Name.IndexOf(".")
+            If iDot < 0 Then iDot = FileInfo.Name.Length
+            RepositoryFileNameNoExt = UCase(FileInfo.Name.Substring(0, iDot))
         End Get
     End Property
     <ComVisible(True)> <System.ComponentModel.Category("SEQUELobject")> <System.Runtime.InteropServices.DispId(6)>
@@ -419,8 +420,7 @@ Partial Public Class SEQUELobject
             ExecOptimizeA = ExecCmdOptionA(Me.ExecOptimize)
         End Get
         Set(ByVal Value As String)
-            ' Unlike the other option setters here, there is no Case Else. "0", "" or any unknown
-            ' string leaves ExecOptimize as it was instead of resetting it to 0.
+            ' Any string other than "1" to "4", including "0" and "", resets ExecOptimize to 0.
             Select Case Value
                 Case "1"
                     Me.ExecOptimize = ExecOptimizeEnum.Optimize_for_1_io_operation
@@ -430,8 +430,8 @@ Partial Public Class SEQUELobject
                     Me.ExecOptimize = ExecOptimizeEnum.Optimize_for_allio_operations
                 Case "4"
                     Me.ExecOptimize = ExecOptimizeEnum.Optimize_for_records_retrieval
-
-
+                Case Else
+                    Me.ExecOptimize = ExecOptimizeEnum.NotUsed
             End Select
 
         End Set
