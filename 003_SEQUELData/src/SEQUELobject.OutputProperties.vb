@@ -534,7 +534,7 @@ Partial Public Class SEQUELobject
                     ITR = InStr(ThisMsg, " (*.") + 3
                     Dim ETR As Short = InStr(ITR, ThisMsg, ")")
                     ' A four-character format name expects a three-letter extension and any other
-                    ' length expects four letters. A mismatch yields ".TXT". If no format name
+                    ' length accepts three or four letters. A mismatch yields ".TXT". If no format name
                     ' matches, nothing is assigned.
                     If Len(mvarASoutFileType) = 4 Then
                         If ITR > 4 And ETR - ITR = 4 Then
@@ -543,8 +543,8 @@ Partial Public Class SEQUELobject
                             ASoutFileTypeExt = ".TXT"
                         End If
                     Else
-                        If ITR > 4 And ETR - ITR = 5 Then
-                            ASoutFileTypeExt = UCase(Mid(ThisMsg, ITR, 5))
+                        If ITR > 4 And (ETR - ITR = 4 Or ETR - ITR = 5) Then
+                            ASoutFileTypeExt = UCase(Mid(ThisMsg, ITR, ETR - ITR))
                         Else
                             ASoutFileTypeExt = ".TXT"
                         End If
