@@ -513,10 +513,11 @@ Partial Public Class SEQUELobject
             ' A record whose first 10 characters are digits starts a statement. It holds the
             ' number in 1-5, the line in 6-10, the type flag in 11 and the text from 12. Any other
             ' record appends its text to the current statement.
-            If IsNumeric(StmtData.Substring(0, 10)) Then
+            If StmtData.Length >= 10 AndAlso IsNumeric(StmtData.Substring(0, 10)) Then
                 Select Case Mid(StmtData, 11, 1)
                     Case "*" : StmtFlag = ScriptStatement.StmtTypeEnum.Comment
                     Case "C" : StmtFlag = ScriptStatement.StmtTypeEnum.Hostcommand
+                    Case Else : StmtFlag = ScriptStatement.StmtTypeEnum.EmptyLine
                 End Select
                 Stmtno = CType(Mid(StmtData, 1, 5), Short)
                 StmtDataF = Mid(StmtData, 12)
@@ -530,7 +531,7 @@ Partial Public Class SEQUELobject
             ' A statement is added only once all its continuation records are appended, when the
             ' next record starts a new one or the queue is empty. The length test must come first,
             ' because Substring needs 10 characters.
-            If StmtData.Length = 0 OrElse IsNumeric(StmtData.Substring(0, 10)) Then
+            If StmtData.Length = 0 OrElse (StmtData.Length >= 10 AndAlso IsNumeric(StmtData.Substring(0, 10))) Then
 
                 With mvarScriptStatements
                     .Add(Stmtno,
