@@ -222,7 +222,9 @@ Partial Public Class SEQUELobject
                         CopyMemory(outdata(0), outBuffer(0), rcvlen)
                         FilePut(filenum, outdata)
                     Else
-                        FilePut(filenum, outBuffer)
+                        ReDim outdata(SQConnection.DQDataLength - 1)
+                        CopyMemory(outdata(0), outBuffer(0), SQConnection.DQDataLength)
+                        FilePut(filenum, outdata)
                     End If
                     .DQSndRcvBin("R", outfileNameOnly, outBuffer, rcvlen, False)
                 Loop While rcvlen > 0
@@ -279,7 +281,7 @@ Partial Public Class SEQUELobject
         Dim outdata() As Byte
 
         ' The label is reached by falling through as well as by an error. Either way the file is
-        ' closed, and in this method errors are dropped without logging.
+        ' closed, and in this method errors are logged and not raised.
         On Error GoTo ErrorHandler
 
         FromReport.Value = mvarTableName
@@ -303,13 +305,18 @@ Partial Public Class SEQUELobject
                     CopyMemory(outdata(0), outBuffer(0), rcvlen)
                     FilePut(filenum, outdata)
                 Else
-                    FilePut(filenum, outBuffer)
+                    ReDim outdata(SQConnection.DQDataLength - 1)
+                    CopyMemory(outdata(0), outBuffer(0), SQConnection.DQDataLength)
+                    FilePut(filenum, outdata)
                 End If
                 .DQSndRcvBin("R", outfileNameOnly, outBuffer, rcvlen, False)
             Loop While rcvlen > 0
         End With
 
 ErrorHandler:
+        If Err.Number > 0 Then
+            DebugPrint($"SEQUELObject_LoadClientTableDef error: {Err.Number} {Err.Description} for {Trim(Library.Value)}/{FromReport.Value}", True)
+        End If
         If fileIsOpen Then
             FileClose(filenum)
         End If
@@ -540,7 +547,7 @@ ErrorHandler:
         Dim sName As New VB6.FixedLengthString(10)
         ReDim b(SQConnection.DQDataLength - 1)
 
-        ' Every exception in this method is swallowed, so callers get no sign that a save failed.
+        ' Every exception in this method is logged and not rethrown, so callers get no sign that a save failed.
         Try
             Select Case sInfoType
 
@@ -634,7 +641,7 @@ ErrorHandler:
             End With
 
         Catch ex As Exception
-
+            DebugPrint($"SEQUELObject_SaveObjectInfo error: {ex.Message} for {sObject} {sInfoType}", True)
         End Try
 
     End Sub
