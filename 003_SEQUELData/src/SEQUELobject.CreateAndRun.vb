@@ -48,16 +48,19 @@ Partial Public Class SEQUELobject
                 System.Threading.Thread.Sleep(1)
                 Application.DoEvents()
             Loop
-            'Get the object info as requested
-            .PgmParm = ipc
-            .CallPgm("Missing")
-            ipc = .PgmReturn
             Try
-                ' The lock is released right after the call, before the reply is parsed, so other
-                ' callers are not held up by the data queue reads below.
-                Threading.Monitor.Exit(SQConnection._callPrmLock)
-            Catch ex As Exception
-                MessageBox.Show("Error exiting thread in: GetObjectInfo")
+                'Get the object info as requested
+                .PgmParm = ipc
+                .CallPgm("Missing")
+                ipc = .PgmReturn
+            Finally
+                Try
+                    ' The lock is released right after the call, before the reply is parsed, so other
+                    ' callers are not held up by the data queue reads below.
+                    Threading.Monitor.Exit(SQConnection._callPrmLock)
+                Catch ex As Exception
+                    MessageBox.Show("Error exiting thread in: GetObjectInfo")
+                End Try
             End Try
 
             Select Case sInfoType
@@ -390,7 +393,9 @@ vbErrorHandler:
 			iplen = iplen - SQConnection.DQDataLength
 		Loop While NoData 'Until No types left.
 CloseFile:
+		Dim ex As Exception = Err.GetException()
 		If FileOpened Then FileClose(ifile)
+		If ex IsNot Nothing Then Throw ex
 	End Sub
 	
 	Public Overloads Function RunNow(ByVal sLib As String, ByVal sView As String, ByRef ReturnData As String) As Object
@@ -634,6 +639,10 @@ CloseFile:
         ' run still counts as finished.
         Try
             If OLEDB Then saveOLEDBinfo(ReturnCode, ReturnData)
+        Catch ex As Exception
+            DebugPrint("SEQUELObject_RunAsyncScript error: " & ex.Message, True)
+        End Try
+        Try
             RaiseRequestCompleteEvent(New Object() {ReturnCode, ReturnData, EventTarget})
         Catch ex As Exception
             'Ignore
