@@ -210,7 +210,7 @@ Partial Public Class SEQUELobject
                 CC = mvarEmailSubject
                 QuoteDouble(CC)
                 DQData = Mid(DQData, 1, DataLen) & " TEXT('" & CC & "')"
-                DataLen = DataLen + 9 + Len(Trim(CC))
+                DataLen = DataLen + 9 + Len(CC)
             End If
         End If
 
