@@ -364,6 +364,7 @@ Partial Public Class SEQUELobject
                 .UseShellExecute = True
             End With
             Process.Start(thePS)
+            PreviewResultsInBrowser = True
         Catch ex As Exception
             DebugPrint("Error in PreviewResultsInBrowser", True)
             DebugPrint(url, True)
