@@ -155,6 +155,7 @@ Imports System.Windows.Forms
             ShowPrompt = True
             SaveVals = frm.SaveVarVals
         End If
+        frm.Dispose()
 
 
     End Function
@@ -187,6 +188,7 @@ Imports System.Windows.Forms
         Else
             ShowPromptFromExcel = True
         End If
+        frm.Dispose()
 
     End Function
 
