@@ -78,6 +78,7 @@ Partial Class frmdialogIFS
         '
         'StatusStrip1
         '
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StatusLabel1})
         Me.StatusStrip1.Location = New System.Drawing.Point(0, 519)
         Me.StatusStrip1.Name = "StatusStrip1"
         Me.StatusStrip1.Size = New System.Drawing.Size(765, 22)
