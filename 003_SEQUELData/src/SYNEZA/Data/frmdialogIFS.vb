@@ -42,9 +42,10 @@ Friend Class frmdialogIFS
 
 
     Private Sub frmdialogIFS_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        ' Detaches the handler so GotIFSItem events from the connection no longer reach the closed
-        ' form.
+        ' Detaches the handlers so GotIFSItem and GotLibrary events from the connection no longer
+        ' reach the closed form.
         RemoveHandler tmpConnection.GotIFSItem, AddressOf tmpConnection_GotIFSItem
+        RemoveHandler tmpConnection.GotLibrary, AddressOf ActiveConnection_GotLibrary
     End Sub
 
     Private Sub frmdialogIFS_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -470,8 +471,6 @@ Friend Class frmdialogIFS
         ' next time this form is loaded.
         Call SaveFormPreference()
 
-        MyBase.Dispose()
-
         eventArgs.Cancel = Cancel
 
     End Sub
@@ -639,7 +638,7 @@ IFSerr:
                     ' e.g. 1234 becomes "0000001234", which sorts after "0000000999".
                     ITmSize = Format(CInt(ifsList(i).size), "000000000#")
                     iconIndex = SystemImageListManager.GetIconIndex(ifsList(i).fileName, iconType)
-                    If Len(sortkeyMod) = 0 Then
+                    If Len(Trim(ifsList(i).modtime)) = 0 Then
                         ITmMod = ""
                         sortkeyMod = "B"
                     Else
@@ -929,7 +928,7 @@ loadIFSlistErr:
         Next i
 
         If mvarDialogIFS.ShowAllFiles Then
-            cboPCFmt.Items.Add("All Files (*.*)")
+            idx = cboPCFmt.Items.Add("All Files (*.*)")
             ReDim Preserve filter(idx)
             filter(idx) = "*.*"
         End If
@@ -1013,7 +1012,7 @@ loadIFSlistErr:
                     Dim epochDate As New DateTime(1970, 1, 1, 0, 0, 0, 0, DateTimeKind.Utc)
                     epochDate = epochDate.AddMilliseconds(lastModified)
                     modDate = epochDate.AddHours(-6)
-                    ifsList(i).modtime = modDate     'Trying to make the lastmodified value match IFS. day->strGetChildrenResponse
+                    ifsList(i).modtime = CDate(modDate).ToString("MM/dd/yy HH:mm", System.Globalization.CultureInfo.InvariantCulture)     'Trying to make the lastmodified value match IFS. day->strGetChildrenResponse
                 Next
 
                 Call loadIFSlist()
@@ -1172,8 +1171,9 @@ loadIFSlistErr:
         Try
             ' The stored value is "width,height,view" with width and height in twips. A missing
             ' key or bad value is ignored, and the designer size is kept.
-            tmpstr =
-                CType(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SYNEZA ViewPoint\General", False).GetValue("IFSdialog"), String)
+            Using prefKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SYNEZA ViewPoint\General", False)
+                tmpstr = CType(prefKey.GetValue("IFSdialog"), String)
+            End Using
 
             If tmpstr = vbNullString Then tmpstr = ""
 
@@ -1222,7 +1222,9 @@ loadIFSlistErr:
                    Conversion.Str(Microsoft.VisualBasic.Compatibility.VB6.Support.PixelsToTwipsY(Me.Height)) & "," & view_pref
 
         Try
-            Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SYNEZA ViewPoint\General", True).SetValue("IFSdialog", strvalue)
+            Using prefKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SYNEZA ViewPoint\General", True)
+                prefKey.SetValue("IFSdialog", strvalue)
+            End Using
         Catch ex As Exception
             Dim errMsg As String = "SaveFormPreference failed for IFSdialog"
             DebugPrint(errMsg, True)
