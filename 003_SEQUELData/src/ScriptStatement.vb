@@ -47,6 +47,7 @@ Public Class ScriptStatement
             Dim vXValue As String
 
             vXValue = Trim(UCase(Value))
+            If vXValue = "" And Value = " " Then vXValue = " "
             ' Values matching no case leave the type unchanged.
             Select Case vXValue
                 Case " "
