@@ -58,6 +58,12 @@ Module UpgradeSupport
 			'Return width
 			TextWidth = CSng(rect.Width)
 		Catch
+		Finally
+			If Not g Is Nothing Then g.Dispose()
+			For Each rg As Region In r
+				If Not rg Is Nothing Then rg.Dispose()
+			Next
+			f.Dispose()
 		End Try
 		
 	End Function
@@ -68,9 +74,13 @@ Module UpgradeSupport
 		
 		g = ctl.CreateGraphics
 		' MeasureString returns a Single height, which is rounded to Integer on return. VB rounds
-		' halves to even, so 12.5 becomes 12 and 13.5 becomes 14. There is no Try here, so errors
-		' reach the caller.
-		TextHeight = g.MeasureString(s, System.Windows.Forms.Control.DefaultFont).Height
+		' halves to even, so 12.5 becomes 12 and 13.5 becomes 14. Errors are not caught here, so
+		' they reach the caller.
+		Try
+			TextHeight = g.MeasureString(s, ctl.Font).Height
+		Finally
+			g.Dispose()
+		End Try
 	End Function
 	
 End Module
