@@ -89,6 +89,7 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
         sChildKey = sKey & ".01"
         If Exists(sChildKey) Then
             Call CatWidthChildren(sKey & ".01")
+            Call CatWidthSiblings(sKey & ".01")
         Else
             'No children, so there's a leaf.  Add it to the accumulated width.
             If Val(Right(sKey, 2)) < 2 Then
