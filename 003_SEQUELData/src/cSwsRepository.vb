@@ -96,9 +96,10 @@ Public Class cSwsRepository
         If SwsServer.AuthToken.Length > 0 Then
             Dim url As String
             If ConnectedTo400 = False Then
-                ' Keeps prompting until sign-on succeeds. It stops only when the dialog ends with
-                ' Cancel, because only that result sets loginResult to "cancel".
+                ' Keeps prompting until sign-on succeeds. It stops when the dialog ends with Cancel,
+                ' which sets loginResult to "cancel", or when no dialog can be shown ("error").
                 Do While Show400login() = False
+                    If loginResult = "error" Then Return False
                     If loginResult = "cancel" Then
                         ' path is ByRef, so the caller gets "cancel" back and can tell a user
                         ' cancel apart from a failed load.
@@ -131,8 +132,12 @@ Public Class cSwsRepository
 
                 Return True
             Catch ex As Exception
-                Dim edata = ParseWebException(ex, "GetGalrinorInfo")
-                DebugPrint(edata.joblog, True)
+                If TypeOf ex Is WebException Then
+                    Dim edata = ParseWebException(ex, "GetGalrinorInfo")
+                    DebugPrint(edata.joblog, True)
+                Else
+                    DebugPrint(ex.Message, True)
+                End If
                 Return False
             End Try
         Else
@@ -361,7 +366,7 @@ Public Class cSwsRepository
 
             Dim dsCredentials = GetDsCredentials(ds.dsId)
 
-            Dim frm As New frmLoginRepository
+            Using frm As New frmLoginRepository
             frm.Text = "Access to " & ds.dsAlias
             If ds.isJde Then
                 frm.Text &= " (JDE)"
@@ -470,6 +475,7 @@ Public Class cSwsRepository
                 DebugPrint("User may have cancelled frmLoginRepository", True)
                 Return False
             End If
+            End Using
         Catch ex As Exception
             DebugPrint("Error occurred in PromptForDsCreds", True)
             DebugPrint(ex.Message, True)
@@ -486,7 +492,7 @@ Public Class cSwsRepository
     Private Function PromptForJdeEnvironmentAndRole(ByRef ds As DataSourceStruct, Optional ByVal owner As IWin32Window = Nothing) As Boolean
         DebugPrint("Calling PromptForJdeEnvironmentAndRole.", True)
         Try
-            Dim frmEnvRole As New frmLoginJde
+            Using frmEnvRole As New frmLoginJde
 
             If ds.jdeEnvironment = "" Then
                 jdeEnvRoleRegistryKey(ds, ds.jdeEnvironment, ds.jdeRole)
@@ -503,6 +509,7 @@ Public Class cSwsRepository
                 DebugPrint("User cancelled PromptForJdeEnvironmentAndRole.", True)
                 Return False
             End If
+            End Using
         Catch ex As Exception
             DebugPrint("Calling PromptForJdeEnvironmentAndRole - fail. " & ex.Message, True)
             Err.Raise(9999, , "Error in PromptForJdeEnvironmentAndRole. " & ex.Message)
@@ -620,11 +627,12 @@ Public Class cSwsRepository
 
         If mvarRepositoryCredentials Is Nothing Then
             If GetRepoCredentials() = False Then
+                loginResult = "error"
                 Return False
             End If
         End If
 
-        Dim frm As New frmLoginRepository
+        Using frm As New frmLoginRepository
         frm.Text = "Access to " & name
 
         ' Index 0 is always "Custom", and entry i + 1 maps to mvarRepositoryCredentials(i). The
@@ -701,6 +709,7 @@ Public Class cSwsRepository
                 loginResult = "cancel"
             End If
         End If
+        End Using
 
         If ConnectedTo400 Then
             SwsServer.CheckSwsRepoRegkey(name)
@@ -892,7 +901,7 @@ Public Class cSwsRepository
             url = SwsServer.SwsUrl
             url &= "?func=GETDATASOURCE"
             url &= "&authToken=" & SwsServer.AuthToken
-            url &= "&alias=" & ds.dsAlias
+            url &= "&alias=" & UrlEncode(ds.dsAlias)
 
 
             returnJson = SwsServer.WebClient.DownloadString(url)
@@ -1104,7 +1113,7 @@ Public Class cSwsRepository
     Private Sub jdeEnvRoleRegistryKey(ByVal ds As DataSourceStruct, Optional ByRef SelectedEnvironment As String = "", Optional ByRef SelectedRole As String = "")
         Dim jdeEnvRoleRegKey As String = "SOFTWARE\Sequel ViewPoint\SequelWebServer\" & SwsServer.SwsUrl & "\" & name
         Try
-            Dim swskey As RegistryKey = Registry.CurrentUser.OpenSubKey(jdeEnvRoleRegKey, writable:=True)
+            Using swskey As RegistryKey = Registry.CurrentUser.OpenSubKey(jdeEnvRoleRegKey, writable:=True)
             ' Throws when the base key does not exist, because swskey is Nothing, and the catch
             ' raises error 9999.
             Dim dsAlias As RegistryKey = swskey.OpenSubKey(ds.dsAlias, writable:=True)
@@ -1112,20 +1121,21 @@ Public Class cSwsRepository
             If dsAlias Is Nothing Then
                 If SelectedEnvironment <> "" And SelectedRole <> "" Then
                     dsAlias = swskey.CreateSubKey(ds.dsAlias)
-                    ' The new subkey is reopened by its full path, with write access, for each
-                    ' value.
-                    Registry.CurrentUser.OpenSubKey(jdeEnvRoleRegKey & "\" & ds.dsAlias, True).SetValue("SelectedEnvironment", SelectedEnvironment)
-                    Registry.CurrentUser.OpenSubKey(jdeEnvRoleRegKey & "\" & ds.dsAlias, True).SetValue("SelectedRole", SelectedRole)
+                    ' The values are written through the new subkey, which has write access.
+                    dsAlias.SetValue("SelectedEnvironment", SelectedEnvironment)
+                    dsAlias.SetValue("SelectedRole", SelectedRole)
                 End If
             Else
                 If SelectedEnvironment = "" And SelectedRole = "" Then
-                    SelectedEnvironment = CType(Registry.CurrentUser.OpenSubKey(jdeEnvRoleRegKey & "\" & ds.dsAlias).GetValue("SelectedEnvironment"), String)
-                    SelectedRole = CType(Registry.CurrentUser.OpenSubKey(jdeEnvRoleRegKey & "\" & ds.dsAlias).GetValue("SelectedRole"), String)
+                    SelectedEnvironment = CType(dsAlias.GetValue("SelectedEnvironment"), String)
+                    SelectedRole = CType(dsAlias.GetValue("SelectedRole"), String)
                 Else
-                    Registry.CurrentUser.OpenSubKey(jdeEnvRoleRegKey & "\" & ds.dsAlias, True).SetValue("SelectedEnvironment", SelectedEnvironment)
-                    Registry.CurrentUser.OpenSubKey(jdeEnvRoleRegKey & "\" & ds.dsAlias, True).SetValue("SelectedRole", SelectedRole)
+                    dsAlias.SetValue("SelectedEnvironment", SelectedEnvironment)
+                    dsAlias.SetValue("SelectedRole", SelectedRole)
                 End If
             End If
+            If dsAlias IsNot Nothing Then dsAlias.Close()
+            End Using
         Catch ex As Exception
             DebugPrint("Sub jdeEnvRoleRegistryKey failed: " & ex.Message, True)
             Err.Raise(9999, , "Error in EnvRole key registration. " & ex.Message)
