@@ -218,6 +218,8 @@ Public Class cSwsServer
 
             Return True
         Catch ex As Exception
+            mvarErrorMsg = ex.Message
+            Return False
         End Try
     End Function
 
@@ -245,6 +247,7 @@ Public Class cSwsServer
                 Return False
             End Try
 
+            mvarDatasources.Clear()
             For Each dsEntry As ListDatasourceStruct In slist
                 Try
                     Dim uid As String = ""
@@ -457,6 +460,7 @@ Public Class cSwsServer
         Dim msg As String = "Start KeepAlive timer - Ping Interval = " & interval & " milliseconds"
         VPConnector.DebugPrint(msg, True)
 
+        If keepAlive_Timer IsNot Nothing Then keepAlive_Timer.Dispose()
         keepAlive_Timer = New System.Windows.Forms.Timer
         keepAlive_Timer.Interval = interval
         keepAlive_Timer.Enabled = True
@@ -495,7 +499,9 @@ Public Class cSwsServer
         Dim swshost As String = ""
 
         Try
-            swshost = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False).GetValue("SWS_URL")
+            Using generalKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False)
+                swshost = generalKey.GetValue("SWS_URL")
+            End Using
             If swshost IsNot Nothing Then
                 Return swshost
             End If
@@ -529,6 +535,7 @@ Public Class cSwsServer
                 End If
 
                 mvarAuthToken = ""
+                If keepAlive_Timer IsNot Nothing Then keepAlive_Timer.Stop()
                 Return True
             End If
         Catch ex As Exception
@@ -549,6 +556,8 @@ Public Class cSwsServer
             If swsKey Is Nothing Then
                 swsKey = spvKey.CreateSubKey("SequelWebServer")
             End If
+            If swsKey IsNot Nothing Then swsKey.Close()
+            spvKey.Close()
         Catch ex As Exception
         End Try
     End Sub
@@ -561,6 +570,8 @@ Public Class cSwsServer
             If swsKey Is Nothing Then
                 swsKey = spvKey.CreateSubKey(swsurl)
             End If
+            If swsKey IsNot Nothing Then swsKey.Close()
+            spvKey.Close()
         Catch ex As Exception
         End Try
     End Sub
@@ -568,11 +579,13 @@ Public Class cSwsServer
     Friend Sub CheckSwsRepoRegkey(repo As String)
         'creates HKEY_CURRENT_USER\Software\Sequel ViewPoint\SequelWebServer\<sws URL value>\<repo name> if it not there.
         Try
-            Dim swsKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Sequel ViewPoint\SequelWebServer\" & Me.SwsUrl, True)
+            Dim swsKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Sequel ViewPoint\SequelWebServer\" & mvarSwsURL.OriginalString, True)
             Dim repoKey As Microsoft.Win32.RegistryKey = swsKey.OpenSubKey(repo, True)
             If repoKey Is Nothing Then
                 repoKey = swsKey.CreateSubKey(repo)
             End If
+            If repoKey IsNot Nothing Then repoKey.Close()
+            swsKey.Close()
         Catch ex As Exception
         End Try
     End Sub
