@@ -36,10 +36,14 @@ Public Class clsDisplayResultsPackager
 
         tmpObject.LoadDisplayXML(layoutTmpFile)
 
+        Dim reader As System.IO.StreamReader = Nothing
+        Dim layoutwriter As System.IO.StreamWriter = Nothing
+        Dim printwriter As System.IO.StreamWriter = Nothing
+
         Try
-            Dim reader As New System.IO.StreamReader(layoutTmpFile)
-            Dim layoutwriter As New System.IO.StreamWriter(layoutFile)
-            Dim printwriter As New System.IO.StreamWriter(printFile)
+            reader = New System.IO.StreamReader(layoutTmpFile)
+            layoutwriter = New System.IO.StreamWriter(layoutFile)
+            printwriter = New System.IO.StreamWriter(printFile)
 
             Dim layoutTmp As String = reader.ReadToEnd
 
@@ -66,6 +70,11 @@ Public Class clsDisplayResultsPackager
 
         Catch ex As Exception
             ' May be the case that layout and print definitions do not exist
+
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            If layoutwriter IsNot Nothing Then layoutwriter.Close()
+            If printwriter IsNot Nothing Then printwriter.Close()
 
         End Try
 
