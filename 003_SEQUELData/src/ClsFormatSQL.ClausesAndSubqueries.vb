@@ -68,13 +68,14 @@ Partial Friend Class ClsFormatSQL
                     If bDummy Then
                         addGroup()
                         aj = clauseArr(curClause).GroupCnt
+                        curGroup = aj
                     End If
                     s = fmtWhereHavingR(K, 0)
                     K = parser.GetNextSibling(K)
                     ' K = 0 here means the term just formatted was the last one.
                     If curnode > 3 And K = 0 Then
                         'assign the end node to the Group End array
-                        clauseArr(curClause).GroupEnd(aj) = UBound(clauseArr(curClause).ElemArr)
+                        clauseArr(curClause).GroupEnd(curGroup) = UBound(clauseArr(curClause).ElemArr)
                     End If
                     ' Reset after the first pass so only one framing group is opened per
                     ' condition.
@@ -622,7 +623,7 @@ Partial Friend Class ClsFormatSQL
             'search if column reference was previously recorded. If not, add it
             If Not found Then
                 For curMsg = 1 To UBound(expMsg)
-                    If StrComp(SourceText, expMsg(curMsg), CompareMethod.Text) = 0 Then
+                    If StrComp(SourceText, Split(expMsg(curMsg), vbTab)(3), CompareMethod.Text) = 0 Then
                         found = True
                         Exit For
                     End If
