@@ -168,7 +168,7 @@ nope:
                 End Select
             Case expType.explitBigInt
                 Select Case chkType
-                    Case expType.expbigint, expType.explitSmallInt, expType.explitInteger
+                    Case expType.expbigint, expType.explitBigInt, expType.explitSmallInt, expType.explitInteger
                         Return True
                     Case Else
                         errMsg = "should be a Literal Big Integer."
@@ -327,7 +327,6 @@ nope:
                 ' raises an overflow here.
                 delStart = CShort(i)
                 delimStr = curChar
-                i += 1
                 BrClosureLevel = 1
                 Do While Not (BrClosureLevel = 0 Or i >= stmtLen)
                     i += 1
@@ -444,7 +443,7 @@ nope:
             ' j6 becomes the position of the first later node that starts past the end of tmpNode.
             ' If no node does, the clause limit is used instead.
             For j = CShort(tmpNode + 1) To CShort(parser.GetNumNodes)
-                j6 = CShort(parser.GetValuePos(j))
+                j6 = CShort(parser.GetValuePos(j) + delimStart)
                 If j6 > j3 Then
                     Exit For
                 End If
@@ -606,9 +605,10 @@ Nope:
             If parser.GetNumChildren(nodePredicate) > 1 Then Exit Try
             nodeCompPred = parser.GetChild(nodePredicate, 0)
             If parser.GetLabel(nodeCompPred) <> "comp_predicate" Then Exit Try
-            ' The comparison must have exactly three children. Only children 0 and 2 are examined,
-            ' and each must lead down to a column_ref.
+            ' The comparison must have exactly three children. Child 1 must be "=", and children
+            ' 0 and 2 must each lead down to a column_ref.
             If parser.GetNumChildren(nodeCompPred) <> 3 Then Exit Try
+            If parser.GetValue(parser.GetChild(nodeCompPred, 1)) <> "=" Then Exit Try
             nodeExp1 = parser.GetChild(nodeCompPred, 0)
             nodeExp1 = parser.GetChild(nodeExp1, 0)
             If parser.GetNumChildren(nodeExp1) > 1 Then Exit Try
