@@ -103,10 +103,10 @@ Partial Friend Class ClsFormatSQL : Implements IFormatSql
                     fmtSQLstmt = "ERROR"
             End Select
         Catch ex As Exception
-            ' On an exception the message is only logged, and the function returns whatever result
-            ' was set before the failure.
+            ' On an exception the message is logged, and the function returns "ERROR".
             VPConnector.DebugPrint("An error was encountered in fmtSQLstmt " & _
                        "function of clsFormatSQL", True)
+            fmtSQLstmt = "ERROR"
         End Try
     End Function
 
@@ -203,6 +203,15 @@ Partial Friend Class ClsFormatSQL : Implements IFormatSql
       all_ref_col = ""
       elimStr = ""
       recast_string = ""
+      first_col_remark = ""
+      sec_col_remark = ""
+      prmdes = ""
+      secColRmk = ""
+      colRmk = ""
+      editRmk = ""
+      defaultRmk = ""
+      ccsidRmk = ""
+      alias_remark = ""
       badRefNode = False
       'get group index for adding to group array
       ind_array = addGroup()
@@ -369,7 +378,7 @@ Partial Friend Class ClsFormatSQL : Implements IFormatSql
         End If
         ' An alias longer than 30 characters is reported as an error but is still stored in the
         ' row.
-        If Len(aliasStr) > 30 Then
+        If Len(aliasStr) > 30 And StrComp(parser.GetLabel(tmpnode2), "alias_attr") = 0 Then
           addErrMsg(parser.GetChild(tmpnode2, 0), _
                   "An ALIAS attribute can only be 30 characters long.")
         End If
