@@ -253,7 +253,7 @@ Partial Friend Class ClsFormatSQL
 		Dim iteration As Integer
 
 
-		srchStr = "\b(select|from|where|group by|having|union|order by|fetch first(\bleft |\bright |\bpartial )?(\bouter )?\bjoin)\b"
+		srchStr = "\b(select|from|where|group by|having|union|order by|fetch first|(\bleft |\bright |\bpartial )?(\bouter )?\bjoin)\b"
 		' A line break is inserted before every matched keyword, ignoring case. Word boundaries
 		' keep words such as "selected" from matching.
 		sqlStmt = Regex.Replace(sqlStmt, srchStr, vbCrLf & "$1", RegexOptions.IgnoreCase)
@@ -525,9 +525,9 @@ errorHandler:
 											subQueryFmtUnion = New ClsFormatSQL(DataBase, Syntax, mvarSequelConnection)
 											clauseArr(curClause).ClauseInput = clQ
 										End If
-										' "UNION ALL " is 10 characters. Mid$ from 11 removes it,
-										' and Mid$ from 7 removes "UNION ".
-										If StrComp(Left$(clQ & Space(5), 10), "UNION ALL ", vbTextCompare) = 0 Then
+										' "UNION ALL" and the character after it are 10 characters.
+										' Mid$ from 11 removes them, and Mid$ from 7 removes "UNION ".
+										If StrComp(Left$(clQ & Space(5), 9), "UNION ALL", vbTextCompare) = 0 AndAlso Char.IsWhiteSpace(Mid$(clQ & Space(5), 10, 1), 0) Then
 											clQ = Mid$(clQ, 11)
 											ClauseStr = " UNION ALL "
 										Else
@@ -565,6 +565,8 @@ errorHandler:
 					' For clause 7, tell the clause class whether a union was processed.."
 					If UnionQuery = True Then
 						clauseArr(i).clEmpty = False
+					Else
+						clauseArr(i).clEmpty = True
 					End If
 				End If
 			Next i
