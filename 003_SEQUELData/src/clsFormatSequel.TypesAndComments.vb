@@ -423,6 +423,8 @@ getFldTypeErr:
                         typeCheck = True
                     Case expType.explitInteger
                         typeCheck = True
+                    Case expType.explitBigInt
+                        typeCheck = True
                     Case Else
                         errMsg = "should be a Literal Big Integer."
                 End Select
@@ -630,7 +632,6 @@ getFldTypeErr:
                 ' and commentLen = 4, both braces included.
                 Pos1 = i
                 vEndComment = vCurChar
-                i = i + 1
                 parens = 1
                 Do Until parens = 0 Or i >= vLen
                     i = i + 1
@@ -795,7 +796,7 @@ getFldTypeErr:
 
             ' Find next node position (in case it was a leftover)
             For i = tmpNode + 1 To CShort(parser.GetNumNodes())
-                vNextNodePos = parser.GetValuePos(i)
+                vNextNodePos = parser.GetValuePos(i) + vPos
                 If vNextNodePos > vCommentEnd Then
                     Exit For
                 End If
