@@ -21,12 +21,12 @@ Partial Friend Class clsFormatSequel
         Static lastStmt As String
         Dim newCl As Integer
 
-        ' Any runtime error is logged, and the function returns whatever value it holds then.
+        ' Any runtime error is logged, and the function returns "ERROR".
         On Error GoTo inFunctionError
 
-        ' On success this function returns this empty string, and the error handler leaves it too.
+        ' On success this function returns this empty string.
         ' The formatted rows go to clauseArr instead. It returns stmt when the parser can't start
-        ' and "ERROR" for an unknown clause.
+        ' and "ERROR" for an unknown clause or a runtime error.
         fmtSQLstmt = ""
         cl = Trim(cl)
         If Not (InitializeParser()) Then
@@ -115,6 +115,7 @@ inFunctionError:
 
         Dim msg As String = "An error was encountered in fmtSQLstmt function of clsFormatSequel"
         VPConnector.DebugPrint(msg, True)
+        fmtSQLstmt = "ERROR"
 
     End Function
 
@@ -224,6 +225,7 @@ inFunctionError:
             Dim attrValue As String = ""
             Dim selectAttr As String = ""
             Dim nextIsHost As Boolean = False
+            remark = "" : selectRemark = "" : attrRemark = "" : lenRemark = "" : nameRemark = "" : colhdgRemark = "" : editRemark = "" : defaultRemark = "" : ccsidRemark = "" : aliasRemark = "" : castRemark = ""
             lblIdx = addGroup()
 
             tmpIdx = parser.Find(".derived_column.scalar_exp", listIdx)
@@ -293,6 +295,7 @@ inFunctionError:
                                 nextIsHost = True
                                 Exit Do
                             End If
+                            castRemark = getComments(tmpChildIdx, True, 0, 0) & vbCr & getComments(tmpChildIdx, False, 0, 0)
                             tmpChildIdx = parser.GetChild(tmpChildIdx, 0)
                             selectAttr = parser.GetValue(parser.GetNextSibling(tmpChildIdx))
                             tmpChildIdx = parser.GetChild(tmpChildIdx, 0)
@@ -390,7 +393,9 @@ inFunctionError:
                 End If
                 ' A name longer than 10 is flagged only under *SEQUEL. A name starting with "&" is
                 ' a variable and may be 11 characters counting the "&", under any syntax.
-                If Len(nameAttr) > 10 Then
+                Dim attrLabel As String = parser.GetLabel(tmpChildIdx)
+                If StrComp(parser.GetLabel(tmpIdx), "column_name") = 0 Then attrLabel = "name_attr"
+                If Len(nameAttr) > 10 And (attrLabel = "ident" Or attrLabel = "name_attr") Then
                     If Left(nameAttr, 1) <> "&" Then
                         If Syntax = "*SEQUEL" Then
                             addErrMsg(parser.GetChild(tmpChildIdx, 0), "A NAME attribute can only be 10 characters long.")
@@ -403,7 +408,7 @@ inFunctionError:
                 End If
 
                 ' An alias may be up to 30 characters.
-                If Len(aliasAttr) > 30 Then
+                If Len(aliasAttr) > 30 And attrLabel = "alias_attr" Then
                     addErrMsg(parser.GetChild(tmpChildIdx, 0), "An ALIAS attribute can only be 30 characters long.")
                 End If
                 tmpIdx = parser.GetNextSibling(tmpIdx)
