@@ -83,6 +83,11 @@ Partial Friend Class clsFormatSequel
             tmpStr_alias1 = ""
             tmpStr_file2 = ""
             tmpStr_alias2 = ""
+            remarks = ""
+            Remark1 = ""
+            Remark2 = ""
+            Remark3 = ""
+            Remark4 = ""
             
             'Loop through child nodes and retrieve sub-nodes.
             While nodeNum2 > 0
@@ -200,6 +205,7 @@ Partial Friend Class clsFormatSequel
         ReDim Me.clauseArr(3).remarksArray(0)
         Dim i As Short
         Dim nextClauseArrayDim As Short = 1
+        Dim joinsCopied As Short = 0
         While thisNode > 0
             
             Dim file_info() As String = Me.parseTable_Ref(thisNode, nextClauseArrayDim)
@@ -215,13 +221,16 @@ Partial Friend Class clsFormatSequel
                 ' fields separated by tabs.
                 tmpRemarks(nextClauseArrayDim + i) = vbCr & vbTab & vbCr & vbTab & vbCr & vbTab & vbCr & vbTab & vbCr
             Next
-            ' Join entries in clauseArr(3) from index 1 up are appended after the file entries
+            ' Join entries in clauseArr(3) not yet copied are appended after the file entries
             ' just copied.
             Dim maxI As Short = UBound(Me.clauseArr(3).clauseArray)
-            For i = 1 To maxI
+            For i = joinsCopied + 1 To maxI
                 ReDim Preserve tmpClause(UBound(tmpClause) + 1)
                 tmpClause(UBound(tmpClause)) = Me.clauseArr(3).clauseArray(i)
+                ReDim Preserve tmpRemarks(UBound(tmpClause))
+                tmpRemarks(UBound(tmpClause)) = Me.clauseArr(3).remarksArray(i)
             Next
+            joinsCopied = maxI
             ' The next table_ref's entries go after the join entries just appended.
             nextClauseArrayDim = UBound(tmpClause) + 1
             
@@ -372,6 +381,8 @@ Partial Friend Class clsFormatSequel
                     End If
                     i2 = parser.GetNextSibling(i2)
                     joinCondition = parser.GetValue(i2)
+                    joinFld1 = vbNullString
+                    joinfld2 = vbNullString
                     Call parseJoinCondition(i2, joinFld1, joinOperator, joinfld2)
                     
                     ' Earlier entries are scanned from the back, so when several files match the
@@ -637,6 +648,10 @@ SkipJoinPredicate:
             [lib](0) = ""
             fileName(1) = ""
             [lib](1) = ""
+            fileRemarks(0) = ""
+            libRemarks(0) = ""
+            fileRemarks(1) = ""
+            libRemarks(1) = ""
             Dim col_op As String = ""
             
             'Loop through all child nodes of the join_predicate...
