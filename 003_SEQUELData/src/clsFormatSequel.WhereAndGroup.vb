@@ -212,7 +212,7 @@ Partial Friend Class clsFormatSequel
                         m = parser.GetChild(k, 0)
                         addNodes(m, 0)
                         m = parser.GetNextSibling(m)
-                        tmpstr = parser.GetLabel(m) & " "
+                        tmpstr = parser.GetLabel(m)
                         If StrComp(tmpstr, "not_tag", CompareMethod.Text) = 0 Then
                             m = parser.GetNextSibling(m)
                         End If
