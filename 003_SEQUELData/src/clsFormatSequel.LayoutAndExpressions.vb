@@ -243,7 +243,7 @@ Partial Friend Class clsFormatSequel
     Private Function calcTabs(ByRef Str_Renamed As String) As Short
         Dim strLen As Single = lineLen(Str_Renamed)
         calcTabs = CShort(Fix(strLen / tabsize))
-        If strLen > calcTabs Then calcTabs = calcTabs + 1
+        If strLen > calcTabs * tabsize Then calcTabs = calcTabs + 1
         calcTabs = (TabStrtCnt - calcTabs) + 1
     End Function
 
