@@ -167,7 +167,6 @@ Partial Friend Class clsFormatSequel
 													Else
 														intBaseType = expType.exptimestampduration
 													End If
-													intBaseType = expType.expdateduration
 													isBaseTypeSet = False
 												Else
 													strFixType = "base"
