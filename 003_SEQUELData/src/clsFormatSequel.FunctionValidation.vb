@@ -67,7 +67,7 @@ Partial Friend Class clsFormatSequel
 			If funcNode < 10 Then
 				' Fixed definition used in place of the connection lookup. It has one PARM
 				' parameter, repeatable in groups of 1.
-				scalarRes = New Object() {"WDATA;PARM;9999,9999;N;;;" & vbTab & "EXPRESSION;any;00000;N;;;"}
+				scalarRes = New Object() {"WDATA;PARM;9999,9999;N;;;" & vbTab & "EXPRESSION;any;00000;N;1;;"}
 			Else
 				addErrMsg(funcNode, "WDATA function must be the outermost function of an expression.")
 				validateFunction_Spec = expType.expinvalid
@@ -326,6 +326,7 @@ Partial Friend Class clsFormatSequel
 				Select Case s
 					Case "set_fct_type"
 						s = UCase(parser.GetValue(childnode))
+						fieldValue = s
 						Select Case s
 							' These start as unknown so typeCheck accepts any argument type and
 							' the result takes the argument's type. Other set functions require a
@@ -361,6 +362,7 @@ Partial Friend Class clsFormatSequel
                 End Select
                 childnode = parser.GetNextSibling(childnode)
             End While
+            If fieldValue = "COUNT" Then resultType = expType.expreal
             validateSet_fct_spec = resultType
         End If
     End Function
