@@ -257,8 +257,7 @@ Partial Friend Class clsFormatSequel
                 value += wordval(j) & highSpace() & vbCrLf
             Next j
         Next i
-        mvarSQLstmtFormatted = value
-        formatSQLwithoutSyntaxChecking = mvarSQLstmtFormatted
+        formatSQLwithoutSyntaxChecking = value
         subQueryCnt = 0 'don't need subquery indentation
     End Function
 
@@ -695,6 +694,13 @@ Err_Handler:
                             ' Length of the output so far plus a line break, marking where text
                             ' already shown ends.
                             curErrorOffset = CShort(Len(fmtOut & vbCrLf)) 'position in string to cut off stuff already viewed.
+                        Else
+                            If i > 1 Then
+                                fmtOut = fmtOut & vbCrLf
+                            End If
+                            Call addElArrToClause()
+                            fmtOut = fmtOut & ClauseStr
+                            curErrorOffset = CShort(Len(fmtOut & vbCrLf))
                         End If
                     End If
                 End If
@@ -707,9 +713,8 @@ Err_Handler:
                         clauseArr(i).clEmpty = True
                     End If
                 Else
-                    ' For the union slot, clEmpty is only ever set to False here, never back to
-                    ' True.
-                    If UnionQuery Then clauseArr(i).clEmpty = False
+                    ' For the union slot, clEmpty follows whether a union was found on this run.
+                    clauseArr(i).clEmpty = Not UnionQuery
                 End If
             Next i
             fmtStmt = fmtOut
