@@ -59,6 +59,8 @@ Partial Friend Class frmDialog
             End If
         Catch ex As Exception
             VPConnector.DebugPrint(String.Format("frmDialog_loadMembers error: {0}", ex.Message), True)
+            GettingMembersFlag = False
+            Call SetCursorDefault(Me)
         End Try
     End Function
 
@@ -241,6 +243,7 @@ Partial Friend Class frmDialog
         Catch ex As Exception
             VPConnector.DebugPrint("frmDialog_LoadSourceFilesArray error: " & ex.Message.ToString, True)
         Finally
+            If objectRecords IsNot Nothing Then objectRecords.Close()
             objectRecords = Nothing
         End Try
     End Sub
