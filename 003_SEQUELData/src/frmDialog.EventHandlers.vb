@@ -358,6 +358,7 @@ Partial Friend Class frmDialog
         Static dSubtype(100) As String
         Static dName(100) As String
         Static ln As Short
+        Static lnTarget As Integer
         Dim tItem As System.Windows.Forms.ListViewItem
         Dim FilterFlag As Boolean
         Dim index As Short
@@ -367,6 +368,11 @@ Partial Friend Class frmDialog
             ' The handle is checked again here because CheckRunningProcesses can replace it while
             ' the call waits to be marshalled.
             If EventTarget <> bogushandle Then Exit Sub
+            ' Rows still buffered from an abandoned listing are discarded.
+            If lnTarget <> EventTarget Then
+                ln = 0
+                lnTarget = EventTarget
+            End If
             SetLoadingObjects()
 
             ' An empty ObjectName marks the end of a listing. It adds no row, but it flushes the
