@@ -9,9 +9,11 @@ Private Sub lstValues_ItemCheck(ByVal sender As Object, ByVal e As System.Window
 		Exit Sub
 	End If
 	Try
-		' Exceptions from handlers are swallowed here.
+		' Exceptions from handlers are logged here and the check is not applied.
 		modCommon.RaiseEvent_(itemCheckEvent, New Object() {sender, e})
 	Catch ex As Exception
+		VPConnector.DebugPrint("frmPromptMultiselect_ItemCheck error: " & ex.Message, True)
+		e.NewValue = e.CurrentValue
 	End Try
 End Sub
 
