@@ -406,7 +406,7 @@ Partial Friend Class frmPromptVALVAVIA
                     Me.dteValue(PromptedVarCnt).Top = TwipsToPixelsY(i - FrameXwidth)
 
                     If cboValue(PromptedVarCnt).Tag = "visible" Then
-                        picExtHelp(PromptedVarCnt).Top = txtValue.Item(PromptedVarCnt).Top + (txtValue.Item(PromptedVarCnt).Height / 2 - picExtHelp(0).Height) / 2 - 2
+                        picExtHelp(PromptedVarCnt).Top = TwipsToPixelsY(PixelsToTwipsY(cboValue(PromptedVarCnt).Top) + (PixelsToTwipsY(cboValue(PromptedVarCnt).Height) - PixelsToTwipsY(picExtHelp(0).Height)) / 2)
                         ' A multi-select list keeps the combo only for its button. A drop-down
                         ' height of 1 leaves almost no list showing, and a read-only, borderless
                         ' text box covers the edit area but not the button, so the picked values
