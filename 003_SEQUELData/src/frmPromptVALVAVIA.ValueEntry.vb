@@ -264,7 +264,7 @@ SubError:
                     'Changing some error messages so they cannot be selected.
                     'Added two more checks so all of the non-return values cannot be selected.
                     If jstr = "<No Values Returned>" Then
-                        VB6.SetItemData(cboValue(cboValueIndex), 1, 0)
+                        VB6.SetItemData(cboValue(cboValueIndex), newItemIndex, 0)
 
                         ' 20 is the length of "<No Values Returned>".
                         If txtValue(cboValueIndex).MaxLength < 20 Then
@@ -386,7 +386,7 @@ SubError:
                         If checkMulti(cboValueIndex) And InStr(promptVar.DefaultValueRunTime(False), ",") > 0 Then
                         Else
                             newItemIndex = CShort(cboValue(cboValueIndex).Items.Add(stripQuotesIfNeeded(getSpecialVal(tmpViewObj.ObjectSystem, promptVar.DefaultValueRunTime(False)), cboValueIndex)))
-                            itemsReturned = CShort(UBound(varData(cboValueIndex).Data))
+                            itemsReturned = newItemIndex
                             ReDim Preserve varData(cboValueIndex).Data(itemsReturned)
                             varData(cboValueIndex).Data(itemsReturned) = cboValue(cboValueIndex).Items.Item(itemsReturned)
                         End If
