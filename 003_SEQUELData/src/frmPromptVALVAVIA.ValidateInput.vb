@@ -98,19 +98,21 @@ Partial Friend Class frmPromptVALVAVIA
             Case SEQUELvariable.ValidVariableTypes.Name
                 rf = False
                 fq = UCase(Strings.Left(CStr(tmpval), 1))
-                ' An unquoted name is checked here by its first character only.
+                ' An unquoted name is checked here by its first character, and by the rest below
+                ' unless it is a multi-value list, whose values are joined with ", ".
                 If fq <> """" And fq <> "" Then
                     If Not (fq >= "@" And fq <= "Z" Or InStr("*$#§ÆØÅÄÖ£¥ÃÕÑàÐ", fq) > 0) Then
                         rf = True
                         strError = String.Concat(strError, String.Format("A NAME type variable must start with A-Z, #, $, *, or @.{0}", vbCrLf))
                     End If
-                Else
+                End If
+                If fq <> "" And Not rf Then
                     If fq = """" Then
                         ' A name that opens with a double quote must also close with one.
                         If Strings.Right(CStr(tmpval), 1) <> """" Then
                             rf = True
                         End If
-                    Else
+                    ElseIf Not checkMulti(Index) Then
                         For retval = 2 To Len(tmpval)
                             If InStr(1, "ABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789@#$_§ÆØÅÄÖ£¥ÃÕÑàÐ", Mid(CStr(tmpval), retval, 1), CompareMethod.Text) = 0 Then
                                 rf = True
@@ -155,7 +157,7 @@ Partial Friend Class frmPromptVALVAVIA
             tmpval2 = tmpval2 - retval
             ' tmpLen counts the decimal point plus the decimal digits. For example, 123.45 gives 6
             ' - 3 = 3, which is 2 decimals after subtracting 1.
-            tmpLen = Len(tmpval.ToString) - Len(Int(tmpval).ToString)
+            tmpLen = Len(Math.Abs(tmpval).ToString) - Len(Fix(Math.Abs(tmpval)).ToString)
             If tmpLen - 1 > retval Then
                 strError = String.Concat(strError, CStr(String.Format("The value must not have more than {0} decimal places.{1}", retval, vbCrLf)))
             Else
@@ -224,7 +226,7 @@ Partial Friend Class frmPromptVALVAVIA
         If retval > 6 Then
             ' tmpval2 holds the SPCVAL list from "(" through ")".
             tmpval2 = Mid(tIR, retval, InStr(1, Mid(tIR, retval), ")", CompareMethod.Text))
-            If tmpval <> "" Then
+            If CStr(tmpval) <> "" Then
                 retval = InStr(1, CStr(tmpval2), CStr(tmpval), CompareMethod.Text)
             Else
                 retval = 0
@@ -232,7 +234,7 @@ Partial Friend Class frmPromptVALVAVIA
             If retval > 0 Then
                 ' A match counts only when the value is bounded by a space, comma, parenthesis or
                 ' quote on both sides. This stops a value from matching part of a longer entry.
-                If InStr(1, " ,(""", Mid(CStr(tmpval2), retval - 1, 1), CompareMethod.Text) = 0 Or InStr(1, " ,)""", Mid(CStr(tmpval2), retval + Len(tmpval), 1), CompareMethod.Text) = 0 Then
+                If InStr(1, " ,(""", Mid(CStr(tmpval2), retval - 1, 1), CompareMethod.Text) = 0 Or InStr(1, " ,)""", Mid(CStr(tmpval2), retval + Len(CStr(tmpval)), 1), CompareMethod.Text) = 0 Then
                     retval = 0
                 End If
             End If
@@ -356,7 +358,7 @@ Partial Friend Class frmPromptVALVAVIA
                     If tmpval.Length > 1 Then
                         aok = True
                     Else
-                        If hold.IndexOf(tmpval.ToString) > 0 Then
+                        If hold.IndexOf(tmpval.ToString) >= 0 Then
                             aok = True
                         Else
                             aok = False
