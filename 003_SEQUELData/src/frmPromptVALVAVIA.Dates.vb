@@ -292,9 +292,9 @@ L3:
 
     Public Function safeMid(ByVal Str_Renamed As String, ByVal Start As Integer, Optional ByVal Length As Integer = 0) As String
         If Length > 0 Then
-            safeMid = Mid(Str_Renamed & Space(Len(Start) + Length + 1), Start, Length)
+            safeMid = Mid(Str_Renamed & Space(Start + Length + 1), Start, Length)
         Else
-            safeMid = Mid(Str_Renamed & Space(Len(Start) + 1), Start)
+            safeMid = Mid(Str_Renamed & Space(Start + 1), Start)
         End If
     End Function
     Private Sub omitDate(ByRef Index As Short)
