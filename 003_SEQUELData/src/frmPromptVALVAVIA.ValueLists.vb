@@ -126,7 +126,7 @@ Partial Friend Class frmPromptVALVAVIA
             dblistObj.ExecUniqueKeyA = "*NONE"          ' make sure we don't conflict with potential existing exec
 
             ' Set flag if relative column numbers in SEQdblist object are used; we'll replace by actual column names
-            If (modCommon.IsInteger(descStr)) Then
+            If modCommon.IsInteger(descStr) Or modCommon.IsInteger(selStr) Then
                 dblistObj.sqlStmt = "select * FROM " & libName & chr17 & fileName
                 If lenb(listMember) > 0 Then
                     dblistObj.sqlStmt = dblistObj.sqlStmt & "(" & listMember & ")"
@@ -134,7 +134,7 @@ Partial Friend Class frmPromptVALVAVIA
                 dblistObj.sqlStmt = dblistObj.sqlStmt & " " & fileName
 
                 ' Replace relative column numbers by actual column names
-                If CDbl(descStr) > 0 And CDbl(descStr) <= dblistObj.SEQUELcolumns.Count(False) Then
+                If modCommon.IsInteger(descStr) AndAlso CDbl(descStr) > 0 AndAlso CDbl(descStr) <= dblistObj.SEQUELcolumns.Count(False) Then
                     descStr = dblistObj.SEQUELcolumns.Item(descStr, False).ColumnName
                 End If
             End If
@@ -290,8 +290,8 @@ Partial Friend Class frmPromptVALVAVIA
                 ltrs1 = Split(varListData, vbTab)
 
                 '                   Truncate the timestamp
-                If Sequel_s_ts Then ltrs1(fld2Idx) = ltrs1(fld2Idx).Substring(0, 10)
-                If Sequel_d_ts Then ltrs1(fld1Idx) = ltrs1(fld1Idx).Substring(0, 10)
+                If Sequel_s_ts Then ltrs1(fld2Idx) = Strings.Left(ltrs1(fld2Idx), 10)
+                If Sequel_d_ts Then ltrs1(fld1Idx) = Strings.Left(ltrs1(fld1Idx), 10)
 
                 '                   Remove commas from numbers *27208
                 If selIsItem Then If ltrs1(fld2Idx).Length > 0 Then ltrs1(fld2Idx) = modCommon.unformatNumericVal(ltrs1(fld2Idx))
