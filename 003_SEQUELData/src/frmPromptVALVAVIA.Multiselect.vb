@@ -63,6 +63,8 @@ Partial Friend Class frmPromptVALVAVIA
 			Exit Function
 		End If
 
+		setupMultiselectListFlag = True
+
 		' Load a Multiselect ListBox into PopupControl
 		popupForm = New frmPromptMultiselect
 		With popupForm.lstValues
@@ -82,8 +84,6 @@ Partial Friend Class frmPromptVALVAVIA
 				End If
 			Next
 		End With
-
-		setupMultiselectListFlag = True
 
 		Dim v2 As Short
 
@@ -183,6 +183,7 @@ Partial Friend Class frmPromptVALVAVIA
 		' nesting.
 		Static processing As Boolean
 
+		If setupMultiselectListFlag Then Exit Sub
 		If processing Then Exit Sub
 		processing = True
 
@@ -260,6 +261,7 @@ Partial Friend Class frmPromptVALVAVIA
 				MsgBox("This variable may be defined incorrectly.  You cannot use a numeric variable type in a multiselect.", MsgBoxStyle.Exclamation, "ViewPoint")
 			ElseIf Len(cboVal2) > txtValue(cboval).MaxLength Then
 				.SetItemChecked(e.Index, False)
+				tmpChecked.Remove(New Multiselect(cboval, e.Index))
 				MsgBox("Reached the max length for this variable.", MsgBoxStyle.OkOnly, "ViewPoint")
 				e.NewValue = CheckState.Unchecked
 			Else
@@ -339,7 +341,7 @@ Partial Friend Class frmPromptVALVAVIA
 				' A second drop-down on the variable already showing the popup closes it.
 				If popupForm.ShowingIndex = Index Then
 					If popupForm.Visible Then
-						cboValue(Index).DroppedDown = True
+						cboValue(Index).DroppedDown = False
 						popupHelper.ClosePopup()
 						roProcessing = False
 						Exit Sub
