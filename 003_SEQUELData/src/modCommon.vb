@@ -420,7 +420,7 @@ APIErrorHandler:
                     If StrComp(Mid(sTempExp & Space(5), i + 1, 8), "*USRLIBL", CompareMethod.Text) = 0 Then Continue For
                     If StrComp(Mid(sTempExp & Space(5), i + 1, 5), "*NONE", CompareMethod.Text) = 0 Then Continue For
                     If StrComp(Mid(sTempExp & Space(5), i + 1, 5), "*OMIT", CompareMethod.Text) = 0 Then Continue For
-                    If StrComp(Mid(sTempExp & Space(5), i + 1, 6), "*LAST", CompareMethod.Text) = 0 Then Continue For
+                    If StrComp(Mid(sTempExp & Space(5), i + 1, 5), "*LAST", CompareMethod.Text) = 0 Then Continue For
 
                     ' not if single line comment follows
                     If Mid(sTempExp & Space(2), i + 1, 2) = "/*" Then Continue For
@@ -927,7 +927,7 @@ APIErrorHandler:
         ' this was partly because the installation information is invariant
         ' to home directory and we can use home directories on user boxes
 
-        Dim sInstallationDirectory As String = Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\SEQUEL ViewPoint\CurrentVersion", "INSTALLPATH", "")
+        Dim sInstallationDirectory As String = If(Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\SEQUEL ViewPoint\CurrentVersion", "INSTALLPATH", ""), "")
         If sInstallationDirectory.Length > 0 Then
             ' at present there may be set variable called VIEWPOINT which overrides the local installation
             ' may need to change this when viewpoint is installed on a server and accessed as a terminal server application
@@ -1879,7 +1879,7 @@ APIErrorHandler:
         ' by other code to determine what image should be displayed, if any.
         ' Below '-1' is used to determine that nothing is to be shown.
 
-        hWndHeader = SendMessage(lvw.Handle, LVM_FIRST, 0, 0)
+        hWndHeader = SendMessage(lvw.Handle, LVM_GETHEADER, 0, 0)
 
         ' After we set the extended style we need to get the new header image list handle and set it.
         ' Not sure why it is not being set first try and then after the use.
