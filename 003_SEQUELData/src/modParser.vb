@@ -67,7 +67,7 @@ Module modParser
         ' EM_GETLINE reads the buffer size from the first word, low byte first. E.g. LineLen 300:
         ' byte 0 = 44, byte 1 = 1, and 1*256+44 = 300.
         buffer(0) = LineLen And 255
-        buffer(1) = (LineLen And 256) / 256
+        buffer(1) = (LineLen \ 256) And 255
         ' The return value is the count of characters copied; the string is cut to it.
         LineLen = CyvoTec.SendMessage(hwnd, EM_GETLINE, LineIndex, buffer(0))
         GetLine = VB.Left(StrConv(System.Text.Encoding.Unicode.GetString(buffer), VbStrConv.Wide), LineLen)
@@ -83,10 +83,10 @@ Module modParser
 	''' </summary>
 	Private Function DWord(ByRef wHi As Short, ByRef wLo As Short) As Integer
 		If (wHi And &H8000) Then
-			DWord = ((wHi And &H7FFF) * 65536) Or (wLo And &HFFFFS) Or (&H80000000)
+			DWord = ((wHi And &H7FFF) * 65536) Or (wLo And &HFFFF) Or (&H80000000)
 		Else
 			
-			DWord = (wHi * 65536) + wLo
+			DWord = (wHi * 65536) Or (wLo And &HFFFF)
 		End If
 	End Function
 	
@@ -114,7 +114,7 @@ Module modParser
         Dim tmp As String
 
         ' Character after the match; past the end counts as a space.
-        If VB.Len(UCaseStr) > (intStrBeg + VB.Len(UCaseVar)) Then
+        If VB.Len(UCaseStr) >= (intStrBeg + VB.Len(UCaseVar)) Then
             tmp = VB.Mid(UCaseStr, intStrBeg + VB.Len(UCaseVar), 1)
         Else
             tmp = " "
