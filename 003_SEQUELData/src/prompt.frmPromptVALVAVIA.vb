@@ -343,8 +343,8 @@ Partial Friend Class frmPromptVALVAVIA
                 If GetItemData(cboValue(Index), cboValue(Index).SelectedIndex) > 0 Then
                     myIdx = System.Convert.ToInt16(cboValue(Index).SelectedIndex)
                 Else
-                    ' Here row 1, not row 0, is the one that leaves myIdx at 0.
-                    If cboValue(Index).SelectedIndex = 1 Then
+                    ' Row 0 without item data leaves myIdx at 0.
+                    If cboValue(Index).SelectedIndex = 0 Then
 
                     Else
                         myIdx = System.Convert.ToInt16(cboValue(Index).SelectedIndex)
@@ -481,6 +481,8 @@ Partial Friend Class frmPromptVALVAVIA
         Dim myLeft, myTop As Integer
         Dim tmpViewSqlSTMT As String
         Dim valvaviaWindow As New ASCVPfrm
+        Dim sqlSwapped As Boolean
+        Dim posSaved As Boolean
 
         ' A True result from ValidateAllPrompts means a prompt failed, so no preview is shown.
         If ValidateAllPrompts() Then Exit Sub
@@ -492,6 +494,7 @@ Partial Friend Class frmPromptVALVAVIA
         ' The merged SQL stands in for sqlStmt only while the preview is open. The original
         ' text is restored once ShowDialog returns.
         tmpViewObj.sqlStmt = tmpViewObj.sqlStmtMerged
+        sqlSwapped = True
 
 
         'UPGRADE_NOTE: Object ASCVPfrm.tmpObject may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
@@ -501,6 +504,7 @@ Partial Friend Class frmPromptVALVAVIA
         ' restore.
         myLeft = CInt(PixelsToTwipsX(Me.Left))
         myTop = CInt(PixelsToTwipsY(Me.Top))
+        posSaved = True
 
         ' Moving the dialog to -10000 twips (about -667 pixels at 15 twips per pixel) hides it
         ' while the preview is modal. The saved position is put back afterwards.
@@ -508,6 +512,7 @@ Partial Friend Class frmPromptVALVAVIA
         Me.Top = CInt(VB6.TwipsToPixelsY(-10000))
 
         valvaviaWindow.ShowDialog(Me)
+        valvaviaWindow.Dispose()
 
         tmpViewObj.sqlStmt = tmpViewSqlSTMT
 
@@ -518,6 +523,12 @@ Partial Friend Class frmPromptVALVAVIA
 
 showSQL_err:
         VPConnector.DebugPrint("frmPromptVALVAVIA_cmdShowSQL error: " & Err.Number.ToString() & " " & Err.Description, True)
+        If sqlSwapped Then tmpViewObj.sqlStmt = tmpViewSqlSTMT
+        If posSaved Then
+            Me.Left = CInt(VB6.TwipsToPixelsX(myLeft))
+            Me.Top = CInt(VB6.TwipsToPixelsY(myTop))
+        End If
+        If valvaviaWindow IsNot Nothing Then valvaviaWindow.Dispose()
         Exit Sub
 
     End Sub
