@@ -108,8 +108,8 @@ Public NotInheritable Class Utility
 
     lret = ShellExecute(parent, "", progName, progParms, "", windowType)
 
-    ' Results below 32 are ShellExecute error codes. They are turned into a message and thrown.
-    If lret.ToInt32 < 32 Then
+    ' Results of 32 or below are ShellExecute error codes. They are turned into a message and thrown.
+    If lret.ToInt32 <= 32 Then
       Throw New ExternalException(GetShellError(lret))
     End If
 
@@ -118,12 +118,12 @@ Public NotInheritable Class Utility
   End Function
 
   ''' <summary>
-  ''' This maps ShellExecute codes below 32 to text. Any other value returns an empty string.
+  ''' This maps ShellExecute codes of 32 or below to text. Any other value returns an empty string.
   ''' </summary>
   Private Shared Function GetShellError(ByRef lErrCode As IntPtr) As String
     Dim sErrMsg As String = ""
 
-    If lErrCode.ToInt32 < 32 Then
+    If lErrCode.ToInt32 <= 32 Then
 
       Select Case lErrCode.ToInt32
         Case SE_ERR_FNF 'The specified file was not found
@@ -247,7 +247,7 @@ Public NotInheritable Class Utility
         If bDebugInit = False Then
           Dim os As OperatingSystem = System.Environment.OSVersion
 
-          ' The first call writes only the header. It opens with append False, so each process
+          ' The first call writes the header and then the message. It opens with append False, so each process
           ' starts its log file fresh.
           logOutput = New StreamWriter(LogPath, False)
           logOutput.WriteLine(String.Format(My.Application.Culture, "ViewPoint Debug Logging - {0}", Now))
@@ -257,6 +257,7 @@ Public NotInheritable Class Utility
           logOutput.WriteLine(String.Format(My.Application.Culture, "ClientAccessLevel: - {0} {1}", access, fixLevel))
           logOutput.WriteLine(String.Format(My.Application.Culture, "Windows Version: {0} {1}, {2}", My.Computer.Info.OSFullName, os.ServicePack.ToString(), os.Version.ToString()))
           logOutput.WriteLine(String.Format(My.Application.Culture, "Windows User Roles:" & GetUserRoles()))
+          logOutput.WriteLine($"{stringWithTime}{debugMsg}")
           ' This is set only after the whole header is written, so a failed header attempt is
           ' retried on the next call.
           bDebugInit = True
