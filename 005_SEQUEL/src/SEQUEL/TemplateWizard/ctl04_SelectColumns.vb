@@ -312,7 +312,7 @@ Public Class ctl04_SelectColumns
 
         For Each row As DataGridViewRow In selectedRows
             Dim iPos As Integer = row.Index
-            If iPos > 0 Then
+            If iPos > 0 AndAlso Not selectedRows.Contains(grdFieldsSelected.Rows(iPos - 1)) Then
                 grdFieldsSelected.Rows.Remove(row)
                 grdFieldsSelected.Rows.Insert(iPos - 1, row)
                 grdFieldsSelected.ClearSelection()
@@ -345,7 +345,7 @@ Public Class ctl04_SelectColumns
 
         For Each row As DataGridViewRow In selectedRows
             Dim iPos As Integer = row.Index
-            If iPos < grdFieldsSelected.Rows.Count - 1 Then
+            If iPos < grdFieldsSelected.Rows.Count - 1 AndAlso Not selectedRows.Contains(grdFieldsSelected.Rows(iPos + 1)) Then
                 grdFieldsSelected.Rows.Remove(row)
                 grdFieldsSelected.Rows.Insert(iPos + 1, row)
                 grdFieldsSelected.ClearSelection()
