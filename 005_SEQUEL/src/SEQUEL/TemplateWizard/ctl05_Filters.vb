@@ -122,6 +122,7 @@ Public Class ctl05_Filters
                     vfld.Filter.Selected = CBool(row.Cells("Selected").Value)
                     If vfld.Filter.Selected Then
                         vfld.Filter.AndOr = CStr(row.Cells("AndOr").Value)
+                        If vfld.Filter.AndOr = "" Then vfld.Filter.AndOr = "AND"
                         vfld.Filter.Condition = CStr(row.Cells("Condition").Value)
                         vfld.Filter.TestValue = CStr(row.Cells("TestValue").Value)
                     End If
