@@ -188,8 +188,11 @@ Public Class ctlFilterTestValue
         End If
 
 
-        ' A new popup is built on every show and released in toolDrop_VisibleChanged when it
-        ' hides.
+        ' A new popup is built on every show. The previous dropdown, with its hosted popup, is
+        ' disposed first.
+        If Me.toolDrop IsNot Nothing Then
+            Me.toolDrop.Dispose()
+        End If
         TestValuePopup = New ctlFilterTestValueDropdown(Me)
 
         Dim dgRow As DataGridViewRow = Me.dataGridViewControl.Rows(Me.dataGridViewControl.CurrentCell.RowIndex)
