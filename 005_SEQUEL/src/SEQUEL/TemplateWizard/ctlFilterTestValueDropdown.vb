@@ -97,7 +97,7 @@ Public Class ctlFilterTestValueDropdown
 
         For Each field As view_field In baseViewFieldsList
             If regexPattern.Length > 0 Then regexPattern = regexPattern & "|"
-            regexPattern = regexPattern & field.FieldName & "|" & field.FieldDisplayName
+            regexPattern = regexPattern & Regex.Escape(field.FieldName) & "|" & Regex.Escape(field.FieldDisplayName)
         Next
 
         ' Column names are tested before the variable pattern, so a name that also fits that
