@@ -633,7 +633,7 @@ Module modData
         tmpStr = ""
         For Each col In baseViewFieldsList
             If tmpStr.Length > 0 Then tmpStr = tmpStr & "|"
-            tmpStr = tmpStr & col.FieldName & "|" & col.FieldDisplayName
+            tmpStr = tmpStr & System.Text.RegularExpressions.Regex.Escape(col.FieldName) & "|" & System.Text.RegularExpressions.Regex.Escape(col.FieldDisplayName)
         Next
 
         'return column if appropriate
