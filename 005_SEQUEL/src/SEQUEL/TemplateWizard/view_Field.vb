@@ -95,9 +95,9 @@ Friend Class view_field
                 Case enum_dataType.COLUMN_DATE
                     Filter.TestValueDataType = "'<date>'"
                 Case enum_dataType.COLUMN_TIME
-                    Filter.TestValueDataType = "<time>"
+                    Filter.TestValueDataType = "'<time>'"
                 Case enum_dataType.COLUMN_TIMESTAMP
-                    Filter.TestValueDataType = "<timestamp>"
+                    Filter.TestValueDataType = "'<timestamp>'"
                 Case Else
                     Filter.TestValueDataType = "<number>"
             End Select
