@@ -129,7 +129,7 @@ Public Class ctlFilterTestValuePanel
 
     Private Sub tabFilterValueType_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles tabFilterValueType.SelectedIndexChanged
 
-        ' Value is recomputed only when focus is in one of the three inputs.
+        ' Value is recomputed only when focus is in one of the three inputs or the value type combo.
         If Me.ActiveControl IsNot Nothing Then
             If Me.ActiveControl Is txtLiteral Then
 
@@ -144,6 +144,12 @@ Public Class ctlFilterTestValuePanel
                 Exit Sub
 
             ElseIf Me.ActiveControl Is lstCol Then
+
+                UpdateValue()
+
+                Exit Sub
+
+            ElseIf Me.ActiveControl Is cboValueType Then
 
                 UpdateValue()
 
