@@ -29,6 +29,7 @@ Partial Public Class LabelMovable
     Private _stayWithinParent As Boolean = True
     Private _isMoveable As Boolean
     Private _relativePosition As PointF
+    Private _resizeParent As Control
 
     ''' <summary>
     ''' Gets or sets whether the control will stay within its 
@@ -83,7 +84,9 @@ Partial Public Class LabelMovable
         Try
             ' With no parent this throws NullReferenceException, which is swallowed so that handle
             ' teardown still completes.
-            RemoveHandler Parent.Resize, New EventHandler(AddressOf Parent_Resize)
+            If Not RecreatingHandle Then
+                RemoveHandler Parent.Resize, New EventHandler(AddressOf Parent_Resize)
+            End If
         Catch ex As NullReferenceException
         End Try
     End Sub
@@ -100,6 +103,10 @@ Partial Public Class LabelMovable
     Protected Overrides Sub OnParentChanged(ByVal e As EventArgs)
         MyBase.OnParentChanged(e)
         Try
+            If _resizeParent IsNot Nothing Then
+                RemoveHandler _resizeParent.Resize, AddressOf Parent_Resize
+            End If
+            _resizeParent = Parent
             If Parent IsNot Nothing Then
                 ' Subscribes to the new parent's Resize so the stored relative position is
                 ' reapplied whenever the parent changes size.
@@ -241,8 +248,8 @@ Partial Public Class LabelMovable
     End Sub
 
     Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
-        If _isMoveable Then
-            MyBase.OnMouseUp(e)
+        MyBase.OnMouseUp(e)
+        If _isMoveable AndAlso _moving Then
             ' Must happen before the event is raised, otherwise OnRelativePositionChanged would
             ' still suppress it; the event fires once per drag.
             _moving = False
