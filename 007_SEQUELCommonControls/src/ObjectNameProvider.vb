@@ -68,7 +68,7 @@ Public Class ObjectNameProvider
             'Don't validate if the user is backspacing or deleting. The methods don't quite handle this properly.
             '  This may possibly be handled later but for now just don't even try.
             If keyPressed = Chr(Keys.Back) OrElse _
-               keyPressed = CChar(Keys.Delete.ToString()) Then
+               keyPressed = Chr(127) Then
                 Exit Sub
             End If
 
@@ -175,7 +175,7 @@ Public Class ObjectNameProvider
 
         'shouldn't happen but just to be safe.
         If checkText.IndexOf(""""c) > -1 Then
-            checkText = checkText.Substring(0, checkText.Length - 1)
+            checkText = checkText.Replace("""", String.Empty)
         End If
 
         ' The key is uppercased with the same culture as the text before it is checked against
