@@ -81,6 +81,8 @@ Partial Public Class TabControlGradient
             backgroundBrush = New Drawing2D.LinearGradientBrush(tabArea, BackColorTop, BackColorBottom, Drawing2D.LinearGradientMode.Vertical)
             graph.FillRectangle(backgroundBrush, e.Bounds)
         End If
+        backgroundBrush.Dispose()
+        tabFormat.Dispose()
 
         'Paint Image
         PaintTabImage(graph, e.Index)
@@ -120,7 +122,7 @@ Partial Public Class TabControlGradient
 
 
             ' Draw the image on the left side of the tab.
-            graph.DrawImage(tabImage, rect.Left + 4, 4, 16, 16)
+            graph.DrawImage(tabImage, rect.Left + 4, rect.Top + 4, 16, 16)
         End If
     End Sub
 
