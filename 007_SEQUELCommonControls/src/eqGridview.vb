@@ -75,6 +75,7 @@ Public Class KeywordExtender
             If _ctrl Is value Then
                 Return
             End If
+            RemoveEvents()
             _ctrl = value
             WireUpEvents()
         End Set
@@ -155,6 +156,7 @@ Public Class KeywordExtender
             RemoveHandler Ctrl.KeyPress, AddressOf OnKeyPress
             RemoveHandler Ctrl.KeyUp, AddressOf OnKeyUp
         Else
+            RemoveEvents()
             AddHandler Ctrl.DragEnter, AddressOf OnDragEnter
             AddHandler Ctrl.DragDrop, AddressOf OnDragDrop
             AddHandler Ctrl.LostFocus, AddressOf OnLostFocus
@@ -165,6 +167,21 @@ Public Class KeywordExtender
             AddHandler Ctrl.KeyPress, AddressOf OnKeyPress
             AddHandler Ctrl.KeyUp, AddressOf OnKeyUp
         End If
+    End Sub
+
+    Private Sub RemoveEvents()
+        If Ctrl Is Nothing Then
+            Return
+        End If
+        RemoveHandler Ctrl.DragEnter, AddressOf OnDragEnter
+        RemoveHandler Ctrl.DragDrop, AddressOf OnDragDrop
+        RemoveHandler Ctrl.LostFocus, AddressOf OnLostFocus
+        RemoveHandler Ctrl.DragLeave, AddressOf OnDragLeave
+        RemoveHandler Ctrl.DragOver, AddressOf OnDragOver
+        RemoveHandler Ctrl.Click, AddressOf OnClick
+        RemoveHandler Ctrl.KeyDown, AddressOf OnKeyDown
+        RemoveHandler Ctrl.KeyPress, AddressOf OnKeyPress
+        RemoveHandler Ctrl.KeyUp, AddressOf OnKeyUp
     End Sub
 
     ''' <summary>
@@ -1073,7 +1090,9 @@ Public Class KeywordContainerTracker
     ' IDisposable
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
-            ' Only the two references are cleared here; TrackedControl is left as set.
+            ' The tracked tree is unhooked and the two references are cleared; TrackedControl
+            ' is left as set.
+            DisconnectTrackedControl(_trackedControl)
             _activeContainer = Nothing
             _activeControl = Nothing
         End If
