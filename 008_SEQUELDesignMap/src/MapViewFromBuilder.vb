@@ -102,10 +102,10 @@ Public Class MapViewFromBuilder
                     Int32.TryParse(derivedField.FileName, index)
 
                     If index > 0 Then
-                        ' The position is used as a zero-based index into the template list,
-                        ' so a position of 3 needs at least 4 entries.
-                        If fromClause.Count > index Then
-                            AddFile(fromClause(index).File, queryInfo, fromClause)
+                        ' The position counts from one into the template list,
+                        ' so a position of 3 needs at least 3 entries.
+                        If fromClause.Count >= index Then
+                            AddFile(fromClause(index - 1).File, queryInfo, fromClause)
                         Else
                             Throw New ArgumentOutOfRangeException("Numeric from clause was not found.")
                         End If
