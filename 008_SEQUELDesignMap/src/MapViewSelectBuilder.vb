@@ -136,7 +136,7 @@ Public Class MapViewSelectBuilder
             If field.FieldName.Equals(fieldInfo.FieldName, StringComparison.CurrentCultureIgnoreCase) Then
                 ' A template entry with no file name matches any requested file. The first
                 ' match in template order wins.
-                If field.FileName.Equals(fieldInfo.FileName, StringComparison.CurrentCultureIgnoreCase) OrElse String.IsNullOrEmpty(field.FileName) Then
+                If String.IsNullOrEmpty(field.FileName) OrElse field.FileName.Equals(fieldInfo.FileName, StringComparison.CurrentCultureIgnoreCase) Then
                     foundField = field
                     found = True
                     Exit For
