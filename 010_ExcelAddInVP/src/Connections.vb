@@ -218,20 +218,22 @@ Module Connections
             ' server process. When no object comes back, this returns Nothing.
             Dim res As UInt32 = CoCreateInstance(CLSID, Nothing, 4UI, as400Clsid, rReturnedComObject)
             If (rReturnedComObject Is Nothing) Then
+                StopViewpointWatcher()
                 Return Nothing
             End If
             rReturnedComObject.TaskVisible = True
             Return rReturnedComObject
         Catch x As Exception
-
+            StopViewpointWatcher()
+            Throw
         End Try
         Return Nothing
     End Function
 
     Private ReadOnly Property SequelConnections() As Object
         Get
-            ' Created lazily on first access. If creation fails, the property calls on Nothing
-            ' throw. The catch then shows a warning, leaves the field Nothing and _cleanUpNeeded
+            ' Created lazily on first access. If creation fails, creation or the property calls on
+            ' Nothing throw. The catch then shows a warning, leaves the field Nothing and _cleanUpNeeded
             ' False, and the next access tries again.
             If (_sequelConnections Is Nothing) Then
                 Try
@@ -296,6 +298,7 @@ Module Connections
         If RepoModeFlag = False Then Return False
         If ConnectToSwsServer() = False Then Return False
         Dim repo As Object = GetRepositoryByName(repositoryName)
+        If repo Is Nothing Then Return False
 
         ' A repository already connected to the IBM i system is reused without a prompt. Otherwise
         ' Show400login asks for credentials. In both cases later calls go through the repository's
@@ -344,8 +347,11 @@ Module Connections
         ' window while the connection is being added. BringExcelToFront then hands focus back to
         ' Excel.
         StartSignonWatcher("IBM i signon", Common.ExcelWindow.Handle)
-        ActiveConnection = SequelConnections.Add(systemName)
-        StopSignonWatcher()
+        Try
+            ActiveConnection = SequelConnections.Add(systemName)
+        Finally
+            StopSignonWatcher()
+        End Try
         BringExcelToFront()
         If ActiveConnection Is Nothing Then Return False
 
