@@ -79,6 +79,8 @@ Public Class ViewDisplayHandlerClass
                 Return False
             End If
         Catch ex As Exception
+            DebugPrint("Error in RunSelectedObject - loading the View definition", True, ex)
+            Return False
         Finally
             ' LoadingData is cleared as soon as the definition is loaded, before variables are
             ' prompted and the view is run.
@@ -110,6 +112,7 @@ Public Class ViewDisplayHandlerClass
                     sequelObject_RequestComplete(retValue, objSTR)
                 Catch ex As Exception
                     DebugPrint("Error in RunSelectedObject", True, ex)
+                    status = False
                 End Try
 
                 ' Status reflects only the return code. A run whose data the user chose to load
@@ -185,6 +188,12 @@ Public Class ViewDisplayHandlerClass
                             File.Delete(_newViewDef.SequelObject.PCFileName)
                             Exit Sub
                         End If
+                    Else
+                        Dim message = String.Format("An unidentified error occurred while running {0}. Check joblog for possible errors.", _newViewDef.ViewName)
+                        DebugPrint(message)
+                        MessageBox.Show(message, "Viewpoint - ExcelAddInVP", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        File.Delete(_newViewDef.SequelObject.PCFileName)
+                        Exit Sub
                     End If
 
                 ' IM164174: Add this return code as not available in the SEQUEL RequestReturnCode enum.
@@ -245,10 +254,12 @@ Public Class ViewDisplayHandlerClass
 
         For Each vd As ViewDefinition In viewList
             If vd.SequelObject Is Nothing Then
+                Dim savedColumns = vd.ColumnList
                 If Not LoadSequelObjectIntoViewDef(vd) Then
                     ' One view that fails to load stops the whole refresh before anything runs.
                     Exit Sub
                 End If
+                If vd.LoadedFromXml Then vd.ColumnList = savedColumns
             End If
             'Set all variables to "" so that the SW prompt isn't pre-filled
             For Each var In vd.SequelObject.SEQUELvariables
@@ -360,6 +371,7 @@ Public Class ViewDisplayHandlerClass
                         If String.IsNullOrEmpty(varInfo.ValueRangeAddress) Then Exit For
                         Dim value As Object
                         value = App.Range(FixAddress(varInfo.ValueRangeAddress)).Value
+                        Dim text As String = Convert.ToString(value)
                         ' Numbers, dates and expressions are passed unchanged. Text is wrapped in
                         ' double quotes unless it already contains a quote or an asterisk. For
                         ' example, ABC becomes "ABC" and AB* stays AB*.
@@ -368,12 +380,12 @@ Public Class ViewDisplayHandlerClass
                             var.VariableValue = value
                         ElseIf var.VariableType = Connections.ValidVariableTypes.Expr Then
                             var.VariableValue = value
-                        ElseIf value.contains("""") Then
+                        ElseIf text.Contains("""") Then
                             var.VariableValue = value
-                        ElseIf value.contains("*") Then
+                        ElseIf text.Contains("*") Then
                             var.VariableValue = value
                         Else
-                            var.VariableValue = """" + value + """"
+                            var.VariableValue = """" + text + """"
                         End If
                         Exit For
                     End If
@@ -858,7 +870,7 @@ Public Class ViewDisplayHandlerClass
         End If
 
         viewDef.SequelObject = ActiveConnection.SEQUELobjects.Add(viewDef.Library, viewDef.ViewName)
-        If viewDef Is Nothing Then Return False
+        If viewDef.SequelObject Is Nothing Then Return False
 
         ' Place sequel object properties into current definition
         viewDef.ViewType = viewDef.SequelObject.ObjectTypeA(CInt(viewDef.SequelObject.ObjectReturnType))
