@@ -161,9 +161,10 @@ Public Class FromTemplateJoinBuilder
 
             For excludeIndex As Integer = 0 To tickList.Count - 1
 
-                ' Skips any join touching a visited file, so the search cannot loop back.
-                If joinClause.LeftFileName.Equals(tickList(excludeIndex), StringComparison.CurrentCultureIgnoreCase) OrElse _
-                    joinClause.RightFileName.Equals(tickList(excludeIndex), StringComparison.CurrentCultureIgnoreCase) Then
+                ' Skips any join touching a visited file other than fromFile, so the search cannot loop back.
+                If Not tickList(excludeIndex).Equals(fromFile, StringComparison.CurrentCultureIgnoreCase) AndAlso _
+                    (joinClause.LeftFileName.Equals(tickList(excludeIndex), StringComparison.CurrentCultureIgnoreCase) OrElse _
+                    joinClause.RightFileName.Equals(tickList(excludeIndex), StringComparison.CurrentCultureIgnoreCase)) Then
                     include = True
                 End If
             Next
@@ -187,7 +188,7 @@ Public Class FromTemplateJoinBuilder
                         IncludeFromFile(joinClause.LeftFileName, queryInfo)
                         IncludeFromFile(joinClause.RightFileName, queryInfo)
                         result = True
-                    Else
+                    ElseIf Not leftFile.Equals(fromFile, StringComparison.CurrentCultureIgnoreCase) Then
                         tickList.Add(fromFile)
                         ' The join and both of its tables are added only when the rest of the
                         ' path reaches toFile, so each hop is added on the way back out.
