@@ -138,13 +138,13 @@ Public Class QueryBuilder : Implements IViewQueryBuilder
     ''' <param name="queryInfo">View information to use for the formatting.</param>
     ''' <returns>Formatted string of the join clause.</returns>
     Private Shared Function GetJoinClause(ByVal queryInfo As IQueryInformation) As String
-        ' This part is always written, even with no join conditions: a leading space, a line
-        ' break and JoinType.
+        ' This part is always written: a leading space, a line break and, only when there are
+        ' join conditions to follow it, JoinType.
         Dim joinClause As StringBuilder = New StringBuilder(" ")
         Dim firstJoin As Boolean = True
 
         joinClause.Append(ControlChars.CrLf)
-        joinClause.Append(queryInfo.JoinType)
+        If queryInfo.JoinClause.Count > 0 Then joinClause.Append(queryInfo.JoinType)
         joinClause.Append(" ")
 
         For Each singleJoinclause As IJoinClauseInformation In queryInfo.JoinClause
