@@ -83,6 +83,7 @@ Public Class frmMain
 
             'Add the new Listener, including commandlines to the the Windows Registry
             'then add servie to computer
+            errorProcessingFlag = False
             registerKey(textboxServiceName.Text)
             If errorProcessingFlag Then
                 Exit Sub
@@ -143,7 +144,7 @@ Public Class frmMain
     'This method check the value in the SOFTWARE\Sequel ViewPoint\VPTRMTCMD\ for installed service
     Private Function checkRegistry()
         Dim RegKey As String = ""
-        Dim pattern As String = "\d"
+        Dim pattern As String = "\d+"
         Dim matches As MatchCollection
         Dim numResult As String = ""
 
@@ -177,7 +178,7 @@ Public Class frmMain
                     For Each matcha In matches
                         'increment last number of set in service name
                         If i = matches.Count Then
-                            numResult = numResult + (CInt(matcha.Value) + 1).ToString
+                            numResult = numResult + (CInt(matcha.Value) + 1).ToString.PadLeft(matcha.Value.Length, "0"c)
                         Else
                             'only take first number and increment for name
                             numResult = numResult + matcha.Value
@@ -298,17 +299,20 @@ Public Class frmMain
             End If
 
             'check if key already exists. This should never happen 
-            If key.OpenSubKey(inServiceName, True) Is Nothing Then
+            Dim existingKey As RegistryKey = key.OpenSubKey(inServiceName, True)
+            If existingKey Is Nothing Then
                 Dim createRegistryID As RegistryKey = key.CreateSubKey(inServiceName)
-                Registry.LocalMachine.OpenSubKey(RegKey & inServiceName, True).SetValue("Host", cboHost.Text)
-                Registry.LocalMachine.OpenSubKey(RegKey & inServiceName, True).SetValue("UserID", textboxUserID.Text)
-                Registry.LocalMachine.OpenSubKey(RegKey & inServiceName, True).SetValue("Password", Encrypt(textboxPassword.Text, cboHost.Text + "_Sequel"))
-                Registry.LocalMachine.OpenSubKey(RegKey & inServiceName, True).SetValue("DataQLib", textboxDataQLib.Text)
-                Registry.LocalMachine.OpenSubKey(RegKey & inServiceName, True).SetValue("DataQName", textboxDataQName.Text)
-                Registry.LocalMachine.OpenSubKey(RegKey & inServiceName, True).SetValue("DebugLog", "True")
-                Registry.LocalMachine.OpenSubKey(RegKey & inServiceName, True).SetValue("ProdInstallLib", textboxInstallLib.Text)
+                createRegistryID.SetValue("Host", cboHost.Text)
+                createRegistryID.SetValue("UserID", textboxUserID.Text)
+                createRegistryID.SetValue("Password", Encrypt(textboxPassword.Text, cboHost.Text + "_Sequel"))
+                createRegistryID.SetValue("DataQLib", textboxDataQLib.Text)
+                createRegistryID.SetValue("DataQName", textboxDataQName.Text)
+                createRegistryID.SetValue("DebugLog", "True")
+                createRegistryID.SetValue("ProdInstallLib", textboxInstallLib.Text)
                 key.Close()
                 createRegistryID.Close()
+            Else
+                existingKey.Close()
             End If
         Catch ex As Exception
             MessageBox.Show("Error in Key registration" & vbCrLf & "Stopping Installation", "Windows Service Installer", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -332,6 +336,8 @@ Public Class frmMain
             oProcess.WaitForExit()
         Catch exception As Exception
             Return exception.Message
+        Finally
+            oProcess.Dispose()
         End Try
         Return cmdResults
     End Function
@@ -367,6 +373,8 @@ Public Class frmMain
        Catch ex As Exception
            errMsg = ex.Message
            Return False
+       Finally
+           oSystem.Disconnect(cwbcoServiceEnum.cwbcoServiceAll)
         End Try
        Return True
     End Function
@@ -504,8 +512,8 @@ Public Class frmMain
             Else
                 key.SetValue("DebugLog", "True")
             End If
+            key.Close()
         End If
-        key.Close()
         loadListenerGrid(g_galrinorListener.GetSubKeyNames, g_galrinorListener)
         gridView.CurrentCell = gridView.Rows(cellRowIndex).Cells(0)
         gridView.Rows(cellRowIndex).Selected = True
@@ -631,8 +639,8 @@ Public Class frmMain
             If Not key Is Nothing Then
                 key.SetValue("Password", login.encryptedPass)
                 key.SetValue("UserID", login.UsernameTextBox.Text)
+                key.Close()
             End If
-            key.Close()
         End If
 
         'Load the grid with the updated Registry information
