@@ -25,6 +25,7 @@ Friend Class frmSelectFromList
 	Dim m_objfilterlist() As Boolean
 	
 	Private _cancelAddFileFlag As Boolean 'flag used to indicating tha the use cancled the add file instance
+	Private _okClosing As Boolean 'set when the form is closed through the OK button
 	
 	Public Property CancelAddFileFlag() As Boolean
 		Get
@@ -53,7 +54,7 @@ Friend Class frmSelectFromList
 		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 		' This is the only place the flag is set, and the form never clears it; the close itself
 		' is never cancelled.
-		If UnloadMode = 0 Then
+		If UnloadMode = System.Windows.Forms.CloseReason.UserClosing AndAlso Not _okClosing Then
 			CancelAddFileFlag = True
 		End If
 		eventArgs.Cancel = Cancel
@@ -142,7 +143,9 @@ Friend Class frmSelectFromList
             Me.saveRegroupFields()
         End If
 
+		_okClosing = True
 		Me.Close()
+		_okClosing = False
 	End Sub
 	
 	Private Sub txtObject_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtObject.Enter
