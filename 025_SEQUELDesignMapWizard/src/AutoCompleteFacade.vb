@@ -46,7 +46,11 @@ Public NotInheritable Class AutoCompleteFacade
     Private Shared Sub ThreadPool_WaitCallback(ByVal state As Object)
         Dim myState As AutoCompleteResult = TryCast(state, AutoCompleteResult)
         ' A request canceled before a pool thread picks it up does no work.
-        If myState Is Nothing OrElse myState.Canceled Then
+        If myState Is Nothing Then
+            Return
+        End If
+        If myState.Canceled Then
+            myState.Complete()
             Return
         End If
 
@@ -74,6 +78,8 @@ Public NotInheritable Class AutoCompleteFacade
             ' end the pool thread. Here it is absorbed and reported as Canceled.
             Thread.ResetAbort()
             myState.FinishState.FinishResult = AutoCompleteResultType.Canceled
+        Catch ex As Exception
+            myState.FinishState.ErrorMessage = ex.Message
         Finally
             ' Cleared before Complete, so a Cancel arriving once the work is done has no
             ' thread to abort.
@@ -266,10 +272,11 @@ Public Class AutoCompleteResult
         'Signal that it should be canceled
         _canceled = True
 
-        If Not CurrentThread Is Nothing Then
+        Dim worker As Threading.Thread = CurrentThread
+        If Not worker Is Nothing Then
             ' The abort reaches the worker only while ThreadPool_WaitCallback has
             ' CurrentThread set.
-            CurrentThread.Abort()
+            worker.Abort()
         End If
 
         Return True
