@@ -537,7 +537,11 @@ Public Class CaseBuilder
         builder.Append(condition.Condition)
         builder.Append(" ")
         builder.Append(GetQualifier(field))
-        builder.Append(condition.Values)
+        If GetQualifier(field) = "'" Then
+            builder.Append((condition.Values & "").Replace("'", "''"))
+        Else
+            builder.Append(condition.Values)
+        End If
         builder.Append(GetQualifier(field))
         builder.Append(" ")
         builder.Append(" THEN ")
