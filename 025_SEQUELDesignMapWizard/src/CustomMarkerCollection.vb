@@ -25,6 +25,7 @@ Public Class CustomMarkerCollection
         Dim markerStream As Xml.XmlReader
         Me.Clear()
         markerStream = Xml.XmlReader.Create(xmlFileUrl)
+        Try
         markerStream.Read()
 
         ' Throws an XmlException when the first element is not markers.
@@ -35,7 +36,9 @@ Public Class CustomMarkerCollection
                 Me.Add(markerStream.Name)
             End If
         Loop
-        markerStream.Close()
+        Finally
+            markerStream.Close()
+        End Try
     End Sub
 
 #End Region
