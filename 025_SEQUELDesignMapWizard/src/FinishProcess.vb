@@ -35,6 +35,7 @@ Friend Class FinishProcess
         Dim result As FinishProcessAsyncResult = TryCast(ar, FinishProcessAsyncResult)
         If Not result Is Nothing Then
             result.AsyncWaitHandle.WaitOne()
+            result.AsyncWaitHandle.Close()
         Else
             Throw New ArgumentException(My.Resources.ExceptionInvalidArgument)
         End If
@@ -43,10 +44,16 @@ Friend Class FinishProcess
     Private Shared Sub ThreadPool_WaitCallback(ByVal state As Object)
         Dim myState As FinishProcessAsyncResult = TryCast(state, FinishProcessAsyncResult)
         ' A request canceled before a pool thread picks it up does no work.
-        If myState Is Nothing OrElse myState.Cancelled Then
+        If myState Is Nothing Then
+            Return
+        End If
+        If myState.Cancelled Then
+            myState.FinishState.FinishResult = FinishProcessResultType.Canceled
+            myState.Complete()
             Return
         End If
 
+        Try
         ' Recorded so Cancel can abort this thread.
         myState._currentThread = Thread.CurrentThread
         ' Success is the default; a failing step overwrites it with Failure and an abort with
@@ -74,8 +81,18 @@ Friend Class FinishProcess
             ' the pool thread carries on and Complete still runs.
             Thread.ResetAbort()
             myState.FinishState.FinishResult = FinishProcessResultType.Canceled
-        Finally
+        Catch ex As Exception
+            Utility.DebugPrint(ex, Utility.NotifyPolicy.LogOnlyPolicy)
+            myState.FinishState.FinishResult = FinishProcessResultType.Failure
+        End Try
+        ' Cleared under the lock Cancel holds while aborting, so no abort arrives after this block.
+        SyncLock myState
             myState._currentThread = Nothing
+        End SyncLock
+        Catch ex As Threading.ThreadAbortException
+            ' An abort that lands before the inner block or while the thread is being cleared.
+            Thread.ResetAbort()
+            myState.FinishState.FinishResult = FinishProcessResultType.Canceled
         End Try
         ' Sets the handle and invokes the callback on this pool thread.
         myState.Complete()
@@ -450,11 +467,13 @@ Friend Class FinishProcessAsyncResult
         'Signal that it should be canceled
         _cancelled = True
 
+        SyncLock Me
         If Not _currentThread Is Nothing Then
             ' The abort reaches the worker only while ThreadPool_WaitCallback has
             ' _currentThread set.
             _currentThread.Abort()
         End If
+        End SyncLock
 
         Return True
     End Function
