@@ -177,6 +177,9 @@ Friend Class FinishWizardController
     Public Sub ShowFinishResult(ByVal errorMessage As String, ByVal result As FinishProcessResultType)
         ' Same marshalling as ShowProgressMessage, since FinishCallback can run off the view's
         ' thread.
+        If _view Is Nothing OrElse _view.IsDisposed OrElse Not _view.IsHandleCreated Then
+            Exit Sub
+        End If
         If _view.InvokeRequired Then
             _view.Invoke(New FinishedProcessFinished(AddressOf InnerShowFinishResult), New Object() {errorMessage, result})
         Else
