@@ -132,7 +132,7 @@ Public Class ListViewFieldsItem
 		Me.Name = _SEQUELColumn.ColumnName
 		Me.SubItems.Add(getColumnName())
 		Me.SubItems.Add(_SEQUELColumn.ColumnTypeA)
-		Me.SubItems.Add(_SEQUELColumn.ColumnAlias)
+		Me.SubItems.Add(_SEQUELColumn.ColumnAltName)
 		Me.SubItems.Add(_SEQUELColumn.ColumnText)
 	End Sub
 
