@@ -60,8 +60,8 @@ Public Structure MarkerType
 #Region " Overrides "
 
     Public Overrides Function GetHashCode() As Int32
-        ' A default MarkerType has no Name, and hashing it throws.
-        Return Name.GetHashCode
+        ' A default MarkerType has no Name; it hashes like an empty name, as Equals treats them alike.
+        Return If(Name, String.Empty).GetHashCode
     End Function
 
     Public Overrides Function ToString() As String
