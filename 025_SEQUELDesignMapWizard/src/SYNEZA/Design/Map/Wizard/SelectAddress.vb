@@ -55,7 +55,9 @@ Public Class SelectAddress
                 ' VB string "=" treats Nothing and "" as equal, so assigning Nothing to an empty
                 ' field changes nothing and raises no event.
                 If Not (Me.AddressFields.Text = value) Then
+                    RemoveHandler Me.AddressFields.TextChanged, AddressOf AddressFields_TextChanged
                     Me.AddressFields.Text = value
+                    AddHandler Me.AddressFields.TextChanged, AddressOf AddressFields_TextChanged
                     OnAddressChanged(EventArgs.Empty)
                 End If
             End If
@@ -98,7 +100,9 @@ Public Class SelectAddress
         Set(ByVal value As String)
             If Not Me.LongitudeField Is Nothing Then
                 If Not (Me.LongitudeField.Text = value) Then
+                    RemoveHandler Me.LongitudeField.TextChanged, AddressOf LongitudeField_TextChanged
                     Me.LongitudeField.Text = value
+                    AddHandler Me.LongitudeField.TextChanged, AddressOf LongitudeField_TextChanged
                     OnLongitudeChanged(EventArgs.Empty)
                 End If
             End If
@@ -139,7 +143,9 @@ Public Class SelectAddress
         Set(ByVal value As String)
             If Not Me.LatitudeField Is Nothing Then
                 If Not (Me.LatitudeField.Text = value) Then
+                    RemoveHandler Me.LatitudeField.TextChanged, AddressOf LatitudeField_TextChanged
                     Me.LatitudeField.Text = value
+                    AddHandler Me.LatitudeField.TextChanged, AddressOf LatitudeField_TextChanged
                     OnLatitudeChanged(EventArgs.Empty)
                 End If
             End If
