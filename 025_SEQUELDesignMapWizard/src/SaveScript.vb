@@ -152,10 +152,13 @@ Public Class SaveScript
 	End Sub
 
 	Private Sub BrowseButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BrowseButton.Click
-		' ShowFree is raised only after the dialog returns.
+		' ShowFree is raised once the dialog returns or throws.
 		OnShowBusy(New MessageEventArgs("Browsing scripts..."))
-		ShowBrowseDialog(_systemInfo)
-		OnShowFree(EventArgs.Empty)
+		Try
+			ShowBrowseDialog(_systemInfo)
+		Finally
+			OnShowFree(EventArgs.Empty)
+		End Try
 	End Sub
 
 #Region " CheckBox Properties "
