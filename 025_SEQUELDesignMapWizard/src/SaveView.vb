@@ -55,8 +55,11 @@ Public Class SaveView
                 _libraryName = value
                 ' Setting the text box also fires its TextChanged handler, which keeps the field
                 ' in step.
+                Dim previousText As String = Me.LibraryNameText.Text
                 Me.LibraryNameText.Text = _libraryName
-                OnLibraryNameChanged(EventArgs.Empty)
+                If Me.LibraryNameText.Text = previousText Then
+                    OnLibraryNameChanged(EventArgs.Empty)
+                End If
             End If
         End Set
     End Property
@@ -68,8 +71,11 @@ Public Class SaveView
         Set(ByVal value As String)
             If _viewName <> value Then
                 _viewName = value
+                Dim previousText As String = Me.ViewText.Text
                 Me.ViewText.Text = _viewName
-                OnViewNameChanged(EventArgs.Empty)
+                If Me.ViewText.Text = previousText Then
+                    OnViewNameChanged(EventArgs.Empty)
+                End If
             End If
         End Set
     End Property
