@@ -107,8 +107,9 @@ Public Class ScriptMenu
             End If
         End Get
         Set(ByVal Value As Boolean)
-            'Do NOT trigger a repaint.
+            'Checked raises CreateXmlChanged only when the box state differs.
             _createXml = Value
+            Me.CreateXmlCheckBox.Checked = Value
         End Set
     End Property
     Protected Sub OnCreateXmlChanged(ByVal e As EventArgs)
@@ -135,8 +136,9 @@ Public Class ScriptMenu
             End If
         End Get
         Set(ByVal Value As Boolean)
-            'Do NOT trigger a repaint.
+            'Checked raises FtpXmlFileChanged only when the box state differs.
             _ftpXmlFile = Value
+            Me.FtpXmlFileCheckBox.Checked = Value
         End Set
     End Property
     Protected Sub OnFtpXmlFileChanged(ByVal e As EventArgs)
