@@ -33,7 +33,7 @@ Partial Public Class SelectColorMarker
             Return ColorField.AvailableFields
         End Get
         Set(ByVal value As SEQUELcolumns)
-            If ColorField IsNot value Then
+            If ColorField.AvailableFields IsNot value Then
                 ColorField.AvailableFields = value
                 ' A field is picked by default when one is available. This raises
                 ' SelectedIndexChanged, which sets the condition field used for suggestions.
@@ -107,6 +107,12 @@ Partial Public Class SelectColorMarker
         Set(ByVal value As String)
             If _colorConditionField <> value Then
                 _colorConditionField = value
+                For i As Integer = 0 To ColorField.Items.Count - 1
+                    If ColorField.Items(i).ToString = value Then
+                        ColorField.SelectedIndex = i
+                        Exit For
+                    End If
+                Next
             End If
         End Set
     End Property
@@ -123,8 +129,10 @@ Partial Public Class SelectColorMarker
     End Sub
 
     Private Sub MarkerColorField_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ColorField.SelectedIndexChanged
-        _colorConditionField = ColorField.SelectedItem.ToString
-        _conditionField = TryCast(ColorField.SelectedItem, ColumnWrapper).Column
+        If ColorField.SelectedItem IsNot Nothing Then
+            _colorConditionField = ColorField.SelectedItem.ToString
+            _conditionField = TryCast(ColorField.SelectedItem, ColumnWrapper).Column
+        End If
         OnColorFieldChanged(e)
 
         If ColorField.SelectedIndex = -1 Then
@@ -200,9 +208,9 @@ Partial Public Class SelectColorMarker
             _currentTextBox = textBox
 
             ' The current list is applied only if it was loaded for the selected field. Until that
-            ' field's list arrives, the editor keeps whatever settings it already had.
-            If _listField Is _conditionField Then
-                If _currentTextBox IsNot Nothing Then
+            ' field's list arrives, suggestions are turned off in the editor.
+            If _currentTextBox IsNot Nothing Then
+                If _listField Is _conditionField Then
                     SetAutoComplete(_currentTextBox)
                 Else
                     ClearAutoComplete(_currentTextBox)
