@@ -86,6 +86,14 @@ Friend Class SelectCustomMarker
 
                 ' Selecting the first field raises SelectedIndexChanged, which sets ConditionField
                 ' and CustomConditionField.
+                If Field.SelectedIndex = -1 AndAlso Not String.IsNullOrEmpty(_customConditionField) Then
+                    For i As Integer = 0 To Field.Items.Count - 1
+                        If Field.Items(i).ToString() = _customConditionField Then
+                            Field.SelectedIndex = i
+                            Exit For
+                        End If
+                    Next
+                End If
                 If Field.SelectedIndex = -1 AndAlso Field.Items.Count > 0 Then
                     Field.SelectedIndex = 0
                 End If
@@ -256,6 +264,10 @@ Friend Class SelectCustomMarker
 #End Region
 
     Private Sub Field_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Field.SelectedIndexChanged
+        If Field.SelectedItem Is Nothing Then
+            Field.Enabled = False
+            Exit Sub
+        End If
         _customConditionField = Field.SelectedItem.ToString()
         Dim wrapper As ColumnWrapper = TryCast(Field.SelectedItem, ColumnWrapper)
         ' The selected column decides which autocomplete lists InnerAutoCompleteLoaded accepts.
