@@ -154,6 +154,7 @@ Public Class SelectScriptOptions
                 ifsFile = String.Format(My.Application.Culture, "{0}.xml", ifsFile.Trim())
             End If
             XmlFileText.Text = ifsFile
+            ValidateXMLFile()
         End If
     End Sub
 
@@ -349,12 +350,14 @@ Public Class SelectScriptOptions
     Public Sub SetHtmlPageVisible(visibility As Boolean)
         _htmlPageVisible = visibility
         InnerContainer.Panel2Collapsed = Not visibility
+        InnerContainer.Panel1Collapsed = Not _ftpFileVisible
         SetOuterPanel2Visibility()
     End Sub
 
     Public Sub SetFtpFileVisible(visibility As Boolean)
         _ftpFileVisible = visibility
         InnerContainer.Panel1Collapsed = Not visibility
+        InnerContainer.Panel2Collapsed = Not _htmlPageVisible
         SetOuterPanel2Visibility()
     End Sub
 
