@@ -52,7 +52,7 @@ Public Class SelectStandardId
             Return MarkerIdField.AvailableFields
         End Get
         Set(ByVal value As SEQUELcolumns)
-            If (MarkerIdField IsNot value) Then
+            If (MarkerIdField.AvailableFields IsNot value) Then
                 MarkerIdField.AvailableFields = value
                 ' This selects the first field when none is selected. Setting SelectedIndex raises
                 ' SelectedIndexChanged, which fills _IdField and _conditionField.
@@ -143,10 +143,12 @@ Public Class SelectStandardId
 
     Private Sub MarkerIDField_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarkerIdField.SelectedIndexChanged
 
-        _IdField = MarkerIdField.SelectedItem.ToString
-        Dim wrapper As ColumnWrapper = TryCast(MarkerIdField.SelectedItem, ColumnWrapper)
+        If (MarkerIdField.SelectedItem IsNot Nothing) Then
+            _IdField = MarkerIdField.SelectedItem.ToString
+            Dim wrapper As ColumnWrapper = TryCast(MarkerIdField.SelectedItem, ColumnWrapper)
 
-        _conditionField = wrapper.Column
+            _conditionField = wrapper.Column
+        End If
 
         OnIdFieldChanged(e)
 
@@ -220,8 +222,8 @@ Public Class SelectStandardId
             Me._currentTextBox = textBox
 
             ' The stored list is applied only when it was loaded for the field selected now.
-            If (_listField Is _conditionField) Then
-                If (_currentTextBox IsNot Nothing) Then
+            If (_currentTextBox IsNot Nothing) Then
+                If (_listField Is _conditionField) Then
                     SetAutoComplete(_currentTextBox)
                 Else
                     ClearAutoComplete(_currentTextBox)
