@@ -56,6 +56,7 @@ Public Class SelectStandardSize
             If MarkerSizeField.AvailableFields IsNot value Then
 
                 MarkerSizeField.AvailableFields = value
+                SelectSizeField()
 
                 ' Setting the index raises SelectedIndexChanged, which records the field and
                 ' enables the grid.
@@ -90,8 +91,8 @@ Public Class SelectStandardSize
 
     Protected Sub OnMarkerSizeListChanged(ByVal e As EventArgs)
 
-        If DataBindings("MarkerSizeListChanged") IsNot Nothing Then
-            DataBindings("MarkerSizeListChanged").WriteValue()
+        If DataBindings("MarkerSizeList") IsNot Nothing Then
+            DataBindings("MarkerSizeList").WriteValue()
         End If
 
         RaiseEvent MarkerSizeListChanged(Me, e)
@@ -112,9 +113,19 @@ Public Class SelectStandardSize
         Set(ByVal value As String)
             If _sizeField <> value Then
                 _sizeField = value
+                SelectSizeField()
             End If
         End Set
     End Property
+
+    Private Sub SelectSizeField()
+        For i As Integer = 0 To MarkerSizeField.Items.Count - 1
+            If MarkerSizeField.Items(i).ToString = _sizeField Then
+                MarkerSizeField.SelectedIndex = i
+                Return
+            End If
+        Next
+    End Sub
 
     Protected Sub OnSizeFieldChanged(ByVal e As EventArgs)
 
@@ -227,9 +238,9 @@ Public Class SelectStandardSize
 
             ' This attaches only the list loaded for the current field, so suggestions never come
             ' from a previously selected field.
-            If _listField Is _conditionField Then
+            If _currentTextBox IsNot Nothing Then
 
-                If _currentTextBox IsNot Nothing Then
+                If _listField Is _conditionField Then
                     SetAutoComplete(_currentTextBox)
                 Else
                     ClearAutoComplete(_currentTextBox)
