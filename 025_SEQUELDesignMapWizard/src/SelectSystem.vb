@@ -61,8 +61,8 @@ Public Class SelectSystem
         End Get
         Set(ByVal newSystemName As String)
 
-            ' The stored name is read back from the combo, not taken from the argument: FindString
-            ' matches a case-insensitive prefix, so "SYS" can select and store "SYS1". Empty or
+            ' The stored name is read back from the combo, not taken from the argument: FindStringExact
+            ' ignores case, so "sys1" can select and store "SYS1". Empty or
             ' Nothing leaves the combo alone and stores whatever is selected. Changing the
             ' selection re-enters this setter through SelectedIndexChanged, so listeners may get
             ' the event twice.
@@ -243,9 +243,9 @@ Public Class SelectSystem
 
     Private Sub SetSystemNameToCombo(ByVal newSystemName As String)
         If (Not String.IsNullOrEmpty(newSystemName)) Then
-            ' FindString returns -1 when nothing matches, which clears the selection before the
+            ' FindStringExact returns -1 when nothing matches, which clears the selection before the
             ' fallback below adds a new item.
-            Me.SelectSystemCombo.SelectedIndex = Me.SelectSystemCombo.FindString(newSystemName)
+            Me.SelectSystemCombo.SelectedIndex = Me.SelectSystemCombo.FindStringExact(newSystemName)
 
             If Me.SelectSystemCombo.SelectedIndex = -1 Then
                 'Adding additional system which is not in the ini file, e.g. from the history info
