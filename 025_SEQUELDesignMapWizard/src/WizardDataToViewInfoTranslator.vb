@@ -158,7 +158,7 @@ Public Class WizardDataToViewInfoTranslator
         ' than one clause contains a field, such as a street and a city field.
         If mergedInfo.HasField AndAlso mergedInfo.ClauseCount > 1 AndAlso fromWizard.OriginalView.DataBase = "*SEQUEL" Then
             selectInfo.Derived = String.Format(My.Application.Culture, "CAT({0})", textValue)
-        ElseIf (Not mergedInfo.HasField) OrElse (mergedInfo.HasField AndAlso mergedInfo.HasFunction) Then
+        ElseIf (Not mergedInfo.HasField) OrElse (mergedInfo.HasField AndAlso mergedInfo.HasFunction) OrElse mergedInfo.ClauseCount > 1 Then
             selectInfo.Derived = textValue
         Else
             ' A single plain field: the adaptor's column info replaces the object created
