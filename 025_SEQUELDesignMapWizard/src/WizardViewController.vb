@@ -777,6 +777,10 @@ Public Class WizardViewController
     ''' only while SelectedViewChanged is False.
     ''' </summary>
     Private _allResults As IDictionary(Of Data.SEQUELcolumn, Windows.Forms.AutoCompleteStringCollection)
+    ''' <summary>
+    ''' Guards _allResults and _autoCompleteResult between the UI thread and completion callbacks.
+    ''' </summary>
+    Private ReadOnly _autoCompleteLock As New Object
 
     ''' <summary>
     ''' Any running load is cancelled first. Cached values are then raised at once, or a new
@@ -787,6 +791,7 @@ Public Class WizardViewController
         Dim selectField As iSeries.ISelectClauseInformation
 
         finishResult = New AutoCompleteFacadeFinishState()
+        SyncLock _autoCompleteLock
         CheckForCurrentRun()
         If WizardData.SelectedViewChanged = False AndAlso _
             _allResults IsNot Nothing AndAlso _
@@ -802,6 +807,7 @@ Public Class WizardViewController
                 QuerySEQUELForFieldValues(field, selectField, finishResult)
             End If
         End If
+        End SyncLock
 
     End Sub
 
@@ -856,20 +862,24 @@ Public Class WizardViewController
             Next
 
             'Store the results
-            If _allResults Is Nothing Then
-                _allResults = New Dictionary(Of Data.SEQUELcolumn, AutoCompleteStringCollection)
-            End If
-            _allResults.Add(asyncResult.Column, collection)
+            SyncLock _autoCompleteLock
+                If _allResults Is Nothing Then
+                    _allResults = New Dictionary(Of Data.SEQUELcolumn, AutoCompleteStringCollection)
+                End If
+                _allResults.Item(asyncResult.Column) = collection
+            End SyncLock
 
             OnAutoCompleteLoaded( _
                 New AutoCompleteEventArgs(asyncResult.Column, collection))
         End If
         ' Clears the handle only when this is the latest load, so an older load finishing late
         ' does not drop the handle of a newer one.
-        If result Is _autoCompleteResult Then
-            'mark results as complete
-            _autoCompleteResult = Nothing
-        End If
+        SyncLock _autoCompleteLock
+            If result Is _autoCompleteResult Then
+                'mark results as complete
+                _autoCompleteResult = Nothing
+            End If
+        End SyncLock
     End Sub
 
     Private Sub OnAutoCompleteLoaded(ByVal e As AutoCompleteEventArgs)
