@@ -149,6 +149,22 @@ Public Class ViewPointGaugeTests
     End Sub
 
     <Fact>
+    Public Sub WizardFinishedReachesEveryHostHandlerOnTheWindowThread()
+        Using host As New Form()
+            Dim gauge As ViewPointGauge = HostGauge(host)
+            Dim threads As New List(Of Integer)
+            AddHandler gauge.WizardFinished, Sub(cancel) threads.Add(Thread.CurrentThread.ManagedThreadId)
+            AddHandler gauge.WizardFinished, Sub(cancel) threads.Add(Thread.CurrentThread.ManagedThreadId)
+
+            gauge.ShowWizard()
+            Find(Of Button)(OpenWizard(), "Cancel").PerformClick()
+
+            Assert.True(WaitFor(Function() threads.Count = 2), "both handlers are called")
+            Assert.All(threads, Sub(id) Assert.Equal(Thread.CurrentThread.ManagedThreadId, id))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SavedConfigurationLoadsIntoANewGauge()
         Dim saved As String
         Using first As New ViewPointGauge()
