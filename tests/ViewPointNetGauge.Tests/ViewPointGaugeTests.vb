@@ -165,6 +165,32 @@ Public Class ViewPointGaugeTests
     End Sub
 
     <Fact>
+    Public Sub PropertiesKeepTheGaugesOwnColours()
+        Using host As New Form()
+            Dim gauge As ViewPointGauge = HostGauge(host)
+            gauge.GaugeTypeString = "Vertical"
+            Dim vertical As VerticalGauge = gauge.Controls.OfType(Of VerticalGauge)().Single()
+            Dim borderColor As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 1, 2, 3)
+            Dim insideColor As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 4, 5, 6)
+            vertical.Border.Color = borderColor
+            vertical.Border.InsideColor = insideColor
+            gauge.SaveConfiguration()
+            Dim finished As New ManualResetEvent(False)
+            AddHandler gauge.WizardFinished, Sub(cancel) finished.Set()
+
+            gauge.ShowProperties()
+            Dim okButton As Button = Find(Of Button)(OpenWizard(), "FinishButton")
+            Assert.True(WaitFor(Function() okButton.Enabled))
+            okButton.PerformClick()
+
+            Assert.True(WaitFor(Function() finished.WaitOne(0)), "WizardFinished is raised")
+            vertical = gauge.Controls.OfType(Of VerticalGauge)().Single()
+            Assert.Equal(borderColor.ToArgb(), vertical.Border.Color.ToArgb())
+            Assert.Equal(insideColor.ToArgb(), vertical.Border.InsideColor.ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SavedConfigurationLoadsIntoANewGauge()
         Dim saved As String
         Using first As New ViewPointGauge()
