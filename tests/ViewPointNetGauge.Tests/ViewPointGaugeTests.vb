@@ -191,6 +191,37 @@ Public Class ViewPointGaugeTests
     End Sub
 
     <Fact>
+    Public Sub DigitalGaugeShowsItsDecimalsUnderACommaCulture()
+        ' Mono runs posted window calls in the default thread culture, so both are set.
+        Dim culture As Globalization.CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = Thread.CurrentThread.CurrentCulture
+        Try
+            Using host As New Form()
+                Dim gauge As ViewPointGauge = HostGauge(host)
+                Dim finished As New ManualResetEvent(False)
+                AddHandler gauge.WizardFinished, Sub(cancel) finished.Set()
+
+                gauge.ShowWizard()
+                Dim wizard As Form = OpenWizard()
+                Find(Of RadioButton)(wizard, "optDigital").PerformClick()
+                Find(Of Button)(wizard, "NextButton").PerformClick()
+                Find(Of TextBox)(wizard, "MainValueText").Text = "Sheet/1/2:1|2|1|2"
+                Dim finishButton As Button = Find(Of Button)(wizard, "FinishButton")
+                Assert.True(WaitFor(Function() finishButton.Enabled))
+                finishButton.PerformClick()
+
+                Assert.True(WaitFor(Function() finished.WaitOne(0)), "WizardFinished is raised")
+                Dim digital As DigitalPanel = gauge.Controls.OfType(Of DigitalPanel)().Single()
+                Assert.Equal("42,00", 42.0.ToString(digital.ValueFormat))
+            End Using
+        Finally
+            Globalization.CultureInfo.DefaultThreadCurrentCulture = Nothing
+            Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SavedConfigurationLoadsIntoANewGauge()
         Dim saved As String
         Using first As New ViewPointGauge()
