@@ -190,7 +190,7 @@ Partial Friend Class ClsFormatSQL
             ' Only a function-name node numbered below 10 is accepted as the outermost function of
             ' the expression.
             If parmnode < 10 Then
-                functionParmLists = New Object() {"WDATA;PARM;9999,9999;N;;;" & vbTab & "EXPRESSION;any;00000;N;;;"}
+                functionParmLists = New Object() {"WDATA;PARM;9999,9999;N;;;" & vbTab & "EXPRESSION;any;00000;N;1;;"}
             Else
                 addErrMsg(parmnode, "WDATA function must be the outermost function of an expression.")
                 validateFunction_Spec = expType.expinvalid
