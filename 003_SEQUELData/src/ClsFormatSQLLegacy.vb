@@ -49,6 +49,8 @@ Partial Friend Class ClsFormatSQL
 				End Select
 				child = parser.GetNextSibling(child)
 			End While
+			' COUNT gives a number whatever the argument's type.
+			If validateSet_fct_spec <> expType.expinvalid And VB.StrComp(parser.GetValue(parser.GetChild(curnode, 0)), "COUNT", CompareMethod.Text) = 0 Then validateSet_fct_spec = expType.expreal
 		End If
 	End Function
 	Private Sub addNodes(ByRef strtNode As Integer, Optional ByRef endNode As Integer = 0)
