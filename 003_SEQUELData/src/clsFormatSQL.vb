@@ -450,6 +450,7 @@ Partial Friend Class ClsFormatSQL : Implements IFormatSql
     Dim table_name As String
     Dim stringTabs As String
     Dim all_table_ref(), all_table_ref_remark() As String
+    Dim joinsCopied As Short
 
     ' The file count starts again at zero for each FROM clause.
     fileCount = 0
@@ -465,7 +466,7 @@ Partial Friend Class ClsFormatSQL : Implements IFormatSql
         parser.StartSearch(".table_ref", 2)
     tmpnode = parser.FindNext(start_table)
     end_function = True
-    ' clauseArr(3) is emptied before the loop. Its rows from index 1 up are appended after each
+    ' clauseArr(3) is emptied before the loop. Its rows not yet copied are appended after each
     ' table's rows.
     ReDim clauseArr(3).clauseArray(0)
     ReDim clauseArr(3).remarksArray(0)
@@ -484,11 +485,14 @@ Partial Friend Class ClsFormatSQL : Implements IFormatSql
                                             & vbCr & vbTab & vbCr & vbTab _
                                             & vbCr
       Next
-      For cnt2 = 1 To UBound(clauseArr(3).clauseArray)
+      For cnt2 = joinsCopied + 1 To UBound(clauseArr(3).clauseArray)
         ReDim Preserve all_table_ref(UBound(all_table_ref, 1) + 1)
         all_table_ref(UBound(all_table_ref)) = _
             clauseArr(3).clauseArray(cnt2)
+        ReDim Preserve all_table_ref_remark(UBound(all_table_ref))
+        all_table_ref_remark(UBound(all_table_ref)) = clauseArr(3).remarksArray(cnt2)
       Next
+      joinsCopied = UBound(clauseArr(3).clauseArray)
       'increment the size for the next table_ref
       ind2 = UBound(all_table_ref) + 1
       'Find the next table_ref in the SQL statement
