@@ -368,7 +368,7 @@ Partial Friend Class ClsFormatSQL : Implements IFormatSql
         ' This only limits variables: a name starting with "&" may have at most 10 characters
         ' after it. "&ABCDEFGHIJK" (12 characters) is flagged, while a plain name of any length is
         ' not.
-        If Len(secColStr) > 10 Then
+        If Len(secColStr) > 10 And (StrComp(parser.GetLabel(tmpnode), "column_name") = 0 Or StrComp(parser.GetLabel(tmpnode2), "ident") = 0 Or StrComp(parser.GetLabel(tmpnode2), "name_attr") = 0) Then
           If Left(secColStr, 1) = "&" Then
             If Len(secColStr) > 11 Then
               addErrMsg(parser.GetChild(tmpnode2, 0), _
