@@ -265,9 +265,7 @@ Partial Friend Class ClsFormatSQL
 				localstr = localstr + tb(iteration) & highSpace() & vbCrLf
 			Next
 		Next
-		mvarSQLstmtFormatted = localstr
-
-		formatSQLwithoutSyntaxChecking = mvarSQLstmtFormatted
+		formatSQLwithoutSyntaxChecking = localstr
 		subQueryCnt = 0
 	End Function
 
