@@ -669,10 +669,10 @@ Err_Handler:
                                             clauseArr(curClause).ClauseInput = clhold ' Save the clause for next diff check
                                         End If
                                         ' The padding lets a short clause be compared without
-                                        ' error. "UNION ALL " is 10 characters, so the select text
-                                        ' starts at 11; "UNION " is 6 characters, so it starts at
-                                        ' 7.
-                                        If StrComp(Left(clhold & Space(5), 10), "UNION ALL ", vbTextCompare) = 0 Then
+                                        ' error. "UNION ALL" and the blank after it are 10
+                                        ' characters, so the select text starts at 11; "UNION " is
+                                        ' 6 characters, so it starts at 7.
+                                        If StrComp(Left(clhold & Space(5), 9), "UNION ALL", vbTextCompare) = 0 AndAlso Char.IsWhiteSpace(Mid(clhold & Space(5), 10, 1), 0) Then
                                             clhold = Mid(clhold, 11)
                                             ClauseStr = " UNION ALL "
                                         Else
