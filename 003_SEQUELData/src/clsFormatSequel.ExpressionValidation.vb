@@ -178,7 +178,6 @@ Partial Friend Class clsFormatSequel
 									' second duration stops with "base", and "number - date" stops
 									' with "nobase".
 									Case expType.expdouble, expType.expdateduration
-										intBaseType = expType.expdate
 										If childType = expType.expdateduration Then
 											strFixType = "base"
 											Exit Do
@@ -186,6 +185,7 @@ Partial Friend Class clsFormatSequel
 											strFixType = "nobase"
 											Exit Do
 										Else
+											intBaseType = expType.expdate
 											isBaseTypeSet = True
 										End If
 									Case Else
