@@ -180,6 +180,10 @@ Partial Friend Class clsFormatSequel
                 Else
 
                     'UPGRADE_WARNING: Upper bound of functionDetail has changed between initialization and use. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htmlkeyword="0CCF3D6C-3F71-476C-BD5D-9EC72E4E5CB3"'
+                    If numRows = 0 Then
+                        paramRequired = True
+                        paramTypeSet = functionDetail(rowNum)(0)(1)
+                    End If
                     For colNum = 1 To numRows
                         ' Get the next node which should be the parameter.
                         curnode = parser.GetNextSibling(curnode)
