@@ -329,8 +329,8 @@ Partial Friend Class clsFormatSequel
                             Case "comp_predicate"
                                 exp1Type = validatescalar_exp(parser.GetChild(curnode, 0), expType.expunknown, expr1, "", False)
                                 ' Child 2 is the right-hand side. Only a scalar_exp there is
-                                ' type-checked; null_tag and subquery are accepted as they
-                                ' stand.
+                                ' type-checked; null_tag and subquery only need a valid left
+                                ' side.
                                 Select Case parser.GetLabel(parser.GetChild(curnode, 2))
                                     'if this is a scalar_exp, then there is nothing we can really do
                                     'unless this is from a JOIN using ON and we have COLUMNS...not yet
@@ -363,10 +363,10 @@ Partial Friend Class clsFormatSequel
                                             addErrMsg(parser.GetChild(curnode, 2), "Comparison data types must be the same.")
                                             Return (False)
                                         End If
-                                    Case "null_tag"
-
-                                    Case "subquery"
-
+                                    Case "null_tag", "subquery"
+                                        If exp1Type = expType.expinvalid Then
+                                            Return (False)
+                                        End If
                                 End Select
                             ' Only the left value is validated here; the subquery on the right
                             ' is not examined.
