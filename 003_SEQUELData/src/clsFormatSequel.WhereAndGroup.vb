@@ -83,8 +83,7 @@ Partial Friend Class clsFormatSequel
                                                 exp += 1
                                                 ' A comparison side that is not a field reference
                                                 ' ends the whole scan, not just this predicate.
-                                                ' Predicates other than comparisons are skipped
-                                                ' without stopping it.
+                                                ' Predicates other than comparisons end it too.
                                                 If Not isExpFieldRef(l, Left(exp), Right(exp)) Then
                                                     exitfor = True
                                                 End If
@@ -100,7 +99,11 @@ Partial Friend Class clsFormatSequel
                                     If exitfor Then
                                         Exit Do
                                     End If
+                                Else
+                                    Exit Do
                                 End If
+                            Else
+                                Exit Do
                             End If
                         Case "boolean_factor_op"
                     End Select
