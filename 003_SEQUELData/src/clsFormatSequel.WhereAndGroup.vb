@@ -173,11 +173,12 @@ Partial Friend Class clsFormatSequel
                     If bInsert Then
                         addGroup()
                         bcurGroup = clauseArr(curClause).GroupCnt
+                        predGroup = bcurGroup
                     End If
                     tmpstr = fmtWhereHavingR(k)
                     k = parser.GetNextSibling(k)
                     If curnode > 3 And k = 0 Then
-                        clauseArr(curClause).GroupEnd(bcurGroup) = UBound(clauseArr(curClause).ElemArr)
+                        clauseArr(curClause).GroupEnd(predGroup) = UBound(clauseArr(curClause).ElemArr)
                     End If
                     ' Only the first operand opens the group; later operands extend it.
                     bInsert = False
