@@ -326,7 +326,7 @@ Partial Friend Class clsFormatSequel
             End While
             If Not skipField Then
                 For i = 1 To UBound(expMsg)
-                    If StrComp(fx, expMsg(i), CompareMethod.Text) = 0 Then
+                    If StrComp(fx, Split(expMsg(i), vbTab)(3), CompareMethod.Text) = 0 Then
                         skipField = True
                         Exit For
                     End If
