@@ -114,8 +114,8 @@ Friend Partial Class clsFormatSequel
         CurrentLineNum = lineNum
 
         currLine = Space(2048)
-        Mid(currLine, 1, 1) = Chr(0)
-        Mid(currLine, 1, 1) = Chr(1)
+        Mid(currLine, 1, 1) = Chr(2048 And 255)
+        Mid(currLine, 2, 1) = Chr(2048 \ 256)
 
         'UPGRADE_WARNING: SendMessage has a new behavior. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6BA9B8D2-2A32-4B6E-8D36-44949974A5B4"'
         CurrentLen = CShort(CyvoTec.SendMessage(aTextBox.Handle.ToInt32, EM_GETLINE, CurrentLineNum, currLine))
