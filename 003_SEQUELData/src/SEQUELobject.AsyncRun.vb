@@ -682,7 +682,11 @@ Partial Public Class SEQUELobject
             wrk = $"SEQUELobject.RUN ERROR! Function:{AsynchFunction} RCode:{RCode} RData:{RData} Error:{RData}"
             VPConnector.DebugPrint(wrk, True)
 
-            If OLEDB Then saveOLEDBinfo(RCode, RData)
+            Try
+                If OLEDB Then saveOLEDBinfo(RCode, RData)
+            Catch exSave As Exception
+                VPConnector.DebugPrint("SEQUELobject.RUN error saving OLEDB info: " & exSave.Message, True)
+            End Try
             RaiseRequestCompleteEvent(New Object() {RequestReturnCodes.UnIdentified, RData, EventTarget})
 
         Finally
