@@ -415,6 +415,7 @@ Public Class SEQUELdialog
                         If COMFormHwnd <> 0 Then
                             SendMessage(COMFormHwnd, WM_NCACTIVATE, -1, 0)
                         End If
+                        .Dispose()
                         Err.Raise(9999)
                     End If
                 End If
@@ -424,6 +425,7 @@ Public Class SEQUELdialog
                 VPConnector.DebugPrint("Couldn't show save object dialog", True)
             End If
         End With
+        frm.Dispose()
         frm = Nothing
         clearFlag = True
         If COMFormHwnd <> 0 Then
@@ -459,6 +461,7 @@ Public Class SEQUELdialog
                         If COMFormHwnd <> 0 Then
                             SendMessage(COMFormHwnd, WM_NCACTIVATE, -1, 0)
                         End If
+                        .Dispose()
                         Err.Raise(9999, "SEQUELdialog", "Dialog cancelled, no SEQUEL object selected.")
                     End If
                 End If
@@ -466,6 +469,7 @@ Public Class SEQUELdialog
                 VPConnector.DebugPrint("SEQUELdialog_ShowOpen error: Couldn't show open object dialog", True)
             End If
         End With
+        frm.Dispose()
         frm = Nothing
         clearFlag = True
         If COMFormHwnd <> 0 Then
