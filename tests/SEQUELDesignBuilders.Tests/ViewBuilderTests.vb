@@ -64,6 +64,40 @@ Public Class ViewBuilderTests
     End Sub
 
     <Fact>
+    Public Sub FromTemplateJoinBuilder_FollowsTheTemplateJoinsPastADeadEndToTheViewFiles()
+        Dim host As HostView = OrdersByRegionAndState()
+        host.Clauses(SQLClauseType.clfrom) = "FROM QGPL/ORDERS, QGPL/NOTES, QGPL/CUST, QGPL/REGIONS"
+        host.Clauses(SQLClauseType.cljoin) = "JOIN ORDNO.ORDERS=ORDNO.NOTES AND CUSNO.ORDERS=CUSNO.CUST AND RGN.CUST=RGN.REGIONS"
+        host.Records(SQLClauseType.clfrom) = {"ORDERS", "NOTES", "CUST", "REGIONS"}.Select(Function(f) String.Join(vbTab, {"QGPL", f, "", "", ""})).ToArray()
+        host.Records(SQLClauseType.cljoin) = {String.Join(vbTab, {"ORDNO", "ORDERS", "=", "ORDNO", "NOTES"}),
+                                              String.Join(vbTab, {"CUSNO", "ORDERS", "=", "CUSNO", "CUST"}),
+                                              String.Join(vbTab, {"RGN", "CUST", "=", "RGN", "REGIONS"})}
+        Dim design As New ViewInformation() With {.TemplateView = host.View(), .UseTemplate = True}
+        ' The files a map view's columns come from, as its from builder leaves them.
+        Dim query As New QueryInformation()
+        For Each file As String In {"ORDERS", "REGIONS"}
+            query.FromClause.Add(New FromClauseInformationSEQUEL() With {.Library = "QGPL", .File = file, .Correlation = ""})
+        Next
+
+        Call New FromTemplateJoinBuilder().Build(design, query)
+
+        ' The join to NOTES leads nowhere; the path to REGIONS goes on through CUST.
+        Assert.Equal({"ORDERS", "REGIONS", "CUST"}, query.FromClause.Select(Function(f) f.File))
+        Assert.Equal({"CUSNO.ORDERS = CUSNO.CUST", "RGN.CUST = RGN.REGIONS"}, query.JoinClause.Select(Function(j) j.ToString()).OrderBy(Function(j) j))
+    End Sub
+
+    <Fact>
+    Public Sub QueryBuilder_WritesTheJoinTypeOnlyBeforeJoinConditions()
+        Dim query As New QueryInformation() With {.JoinType = "JOIN"}
+        query.SelectClause.Add(Column(Nothing, "NAME", "CUST"))
+        query.FromClause.Add(New FromClauseInformationSEQUEL() With {.Library = "QGPL", .File = "CUST", .Correlation = ""})
+
+        Call New QueryBuilder().Build(Nothing, query)
+
+        Assert.DoesNotContain("JOIN", query.QueryText)
+    End Sub
+
+    <Fact>
     Public Sub QueryBuilder_JoinsConditionsWithAndOnlyAfterAJoinAndNeedsAFile()
         Dim query As New QueryInformation()
         query.SelectClause.Add(Column(Nothing, "NAME", "CUST"))
