@@ -39,6 +39,16 @@ Public Class ObjectNameProviderTests
     End Sub
 
     <Fact>
+    Public Sub TextTypedBeforeTheOpeningQuoteLosesTheQuote()
+        Using box As New TypedObjectNameBox()
+            box.Type("""abc""")
+            box.SelectionStart = 0
+            box.Type("x")
+            Assert.Equal("XABC", box.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub QuoteOnlyFirstOpensAQuotedNameOfTenAndTheClosingQuote()
         Using box As New TypedObjectNameBox()
             box.Type("ab""c")
