@@ -103,6 +103,14 @@ Public Class ListenerInstallerTests
     End Sub
 
     <Fact>
+    Public Sub NextListenerName_CountsOnFromTheLastListenersWholeNumber()
+        Registry.LocalMachine.CreateSubKey(Listeners & "Galrinor_Listener_09").SetValue("Host", "LOCALHOST")
+        Using form As RaldeTec.frmMain = Installer()
+            Assert.Equal("Galrinor_Listener_10", form.textboxServiceName.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UpdateUserIDPassword_WritesTheNewSignOn_ThatGetUserPasswordReadsBack()
         Dim service As String
         Using form As RaldeTec.frmMain = Installer()
