@@ -167,6 +167,23 @@ Public Class TemplateWizardTests
     End Sub
 
     <Fact>
+    Public Sub UpAndDown_LeaveASelectedBlockAtTheEdgeInItsOrder()
+        Start()
+        Find(Of Button)(Page(), "cmdAllRight").PerformClick()
+        Dim selected = Find(Of DataGridView)(Page(), "grdFieldsSelected")
+        Dim order = Function() selected.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells("SelFieldName").Value)).ToArray()
+        Dim fields As String() = order()
+        For Each block In {New With {.Rows = {0, 1}, .Button = "cmdUp"}, New With {.Rows = {1, 2}, .Button = "cmdDown"}}
+            selected.ClearSelection()
+            For Each i As Integer In block.Rows
+                selected.Rows(i).Selected = True
+            Next
+            Find(Of Button)(Page(), block.Button).PerformClick()
+            Assert.Equal(fields, order())
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Finish_BuildsTheViewSqlFromColumnsFiltersAndSort()
         Start()
         Dim available = Find(Of DataGridView)(Page(), "grdFieldsAvailable")
