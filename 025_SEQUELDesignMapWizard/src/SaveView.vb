@@ -167,9 +167,11 @@ Public Class SaveView
 
         ' display the file open dialog box
 
-        ShowBrowseDialog(_systemInfo)
-
-        OnShowFree(EventArgs.Empty)
+        Try
+            ShowBrowseDialog(_systemInfo)
+        Finally
+            OnShowFree(EventArgs.Empty)
+        End Try
     End Sub
 
 #End Region
