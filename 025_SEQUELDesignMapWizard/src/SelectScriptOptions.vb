@@ -161,8 +161,11 @@ Public Class SelectScriptOptions
     Private Sub BrowseButton_Click(sender As Object, e As EventArgs) Handles BrowseButton.Click
         ' Listeners get ShowBusy before the dialog opens and ShowFree after it closes.
         OnShowBusy(New MessageEventArgs("Browsing IFS..."))
-        ShowBrowseDialog(_systemInfo)
-        OnShowFree(EventArgs.Empty)
+        Try
+            ShowBrowseDialog(_systemInfo)
+        Finally
+            OnShowFree(EventArgs.Empty)
+        End Try
     End Sub
 
     Private Sub OnShowBusy(e As MessageEventArgs)
