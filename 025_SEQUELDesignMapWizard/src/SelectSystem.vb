@@ -181,23 +181,25 @@ Public Class SelectSystem
 
     Private Sub BrowseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseButton.Click
         Dim systemInfo As ISystemInfo = TryCast(Me.SelectSystemCombo.SelectedItem, ISystemInfo)
-        If (systemInfo IsNot Nothing) Then
-            ' The connection call runs on the UI thread, so this message stays up until it
-            ' returns.
-            OnShowBusy(New MessageEventArgs("Connecting to server..."))
+        Try
+            If (systemInfo IsNot Nothing) Then
+                ' The connection call runs on the UI thread, so this message stays up until it
+                ' returns.
+                OnShowBusy(New MessageEventArgs("Connecting to server..."))
 
-            If ConnectToServer(systemInfo) Then
-                OnShowBusy(New MessageEventArgs("Browsing views..."))
+                If ConnectToServer(systemInfo) Then
+                    OnShowBusy(New MessageEventArgs("Browsing views..."))
 
-                ShowBrowseDialog(systemInfo)
+                    ShowBrowseDialog(systemInfo)
+                End If
+            Else
+                RtlAwareMessageBox.Show(Me, Resources.ExceptionSelectValidSystem)
             End If
-        Else
-            RtlAwareMessageBox.Show(Me, Resources.ExceptionSelectValidSystem)
-        End If
-
-        ' Raised on every path that returns normally, including a failed connection or no selected
-        ' system.
-        OnShowFree(EventArgs.Empty)
+        Finally
+            ' Raised on every path, including a failed connection, no selected system or a
+            ' connection or dialog call that throws.
+            OnShowFree(EventArgs.Empty)
+        End Try
     End Sub
 
     Private Sub ShowBrowseDialog(ByVal systemInfo As ISystemInfo)
