@@ -71,7 +71,6 @@ Public Class SaveScript
 			If Not _libraryName = value Then
 				_libraryName = value
 				Me.LibraryNameText.Text = _libraryName
-				OnLibraryNameChanged(EventArgs.Empty)
 			End If
 		End Set
 	End Property
@@ -84,7 +83,6 @@ Public Class SaveScript
 			If Not _scriptName = value Then
 				_scriptName = value
 				Me.ScriptNameText.Text = _scriptName
-				OnScriptNameChanged(EventArgs.Empty)
 			End If
 		End Set
 	End Property
