@@ -47,7 +47,6 @@ Public Class SelectMoreText
             ' The comparison skips the write-back and the event when the text is unchanged.
             If FlyoverText IsNot Nothing AndAlso Me.FlyoverText.Text <> value Then
                 Me.FlyoverText.Text = value
-                Me.OnFlyoverChanged(EventArgs.Empty)
             End If
         End Set
     End Property
@@ -82,7 +81,6 @@ Public Class SelectMoreText
         Set(ByVal value As String)
             If TabText IsNot Nothing AndAlso Me.TabText.Text <> value Then
                 Me.TabText.Text = value
-                Me.OnTabChanged(EventArgs.Empty)
             End If
         End Set
     End Property
