@@ -164,8 +164,9 @@ Public Class ScriptMenu
             End If
         End Get
         Set(ByVal Value As Boolean)
-            'Do NOT trigger a repaint.
+            'Checked raises FtpMapPageChanged only when the box state differs.
             _ftpMapPage = Value
+            Me.FtpMapPageCheckBox.Checked = Value
         End Set
     End Property
     Protected Sub OnFtpMapPageChanged(ByVal e As EventArgs)
