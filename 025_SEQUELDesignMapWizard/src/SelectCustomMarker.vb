@@ -81,7 +81,7 @@ Friend Class SelectCustomMarker
             Return Field.AvailableFields
         End Get
         Set(ByVal value As SEQUELcolumns)
-            If (Not Field Is value) Then
+            If (Not Field.AvailableFields Is value) Then
                 Field.AvailableFields = value
 
                 ' Selecting the first field raises SelectedIndexChanged, which sets ConditionField
