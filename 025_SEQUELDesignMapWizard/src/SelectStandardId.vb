@@ -128,6 +128,12 @@ Public Class SelectStandardId
         Set(ByVal value As String)
             If _IdField <> value Then
                 _IdField = value
+                For i As Integer = 0 To MarkerIdField.Items.Count - 1
+                    If MarkerIdField.Items(i).ToString = value Then
+                        MarkerIdField.SelectedIndex = i
+                        Exit For
+                    End If
+                Next
             End If
         End Set
     End Property
