@@ -347,10 +347,9 @@ Friend Class SelectCustomMarker
             Dim control As TextBox = TryCast(e.Control, TextBox)
             _currentTextBox = control
             ' Suggestions are applied only when the cached list belongs to the current field.
-            ' Otherwise the grid's editing TextBox keeps whatever autocomplete settings it last
-            ' had.
-            If _listField Is _conditionField Then
-                If _currentTextBox IsNot Nothing Then
+            ' Otherwise they are turned off in the grid's editing TextBox.
+            If _currentTextBox IsNot Nothing Then
+                If _listField Is _conditionField Then
                     SetAutoComplete(_currentTextBox)
                 Else
                     ClearAutoComplete(_currentTextBox)
