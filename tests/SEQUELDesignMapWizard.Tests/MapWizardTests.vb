@@ -56,6 +56,33 @@ Public Class MapWizardTests
     End Sub
 
     <Fact>
+    Public Sub FinishProcess_EndsAsFailureWhenRunningTheSavedScriptThrows()
+        ' The test's system is no SystemAdaptor, so running the saved script throws on the pool thread.
+        Dim system As New HostSystem()
+        Dim data As New WizardData() With {
+            .OriginalView = Customers().View(), .SystemAdaptor = system, .SystemName = "HOST",
+            .LibraryName = "QGPL", .ViewName = "CUST", .NewLibraryName = "MAPS", .NewViewName = "CUSTMAP",
+            .Address = "<ADDR>", .CreateXml = True, .XmlFileLocation = "/maps/cust.xml", .RunScript = True,
+            .NewScriptLibrary = "MAPS", .NewScriptName = "CUSTMAP"}
+        Dim state As New FinishProcess.FinishState()
+
+        Dim run As IAsyncResult = FinishProcess.BeginInvoke(data, Sub(m, c) Console.Write(""), Nothing, state)
+
+        Assert.True(run.AsyncWaitHandle.WaitOne(30000), "The run never completed.")
+        Assert.Equal(FinishProcessResultType.Failure, state.FinishResult)
+        Assert.Equal(2, system.Saved.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CaseBuilder_DoublesAnApostropheInACharacterValue()
+        Dim conditions As New List(Of ICaseCondition) From {
+            New MarkerIdCondition() With {.Condition = Condition.Equality, .Values = "O'BRIEN", .Id = "B"}}
+
+        Assert.Equal("CASE  WHEN NAME.CUST = 'O''BRIEN'  THEN 'B' ELSE '' END ",
+                     New CaseBuilder().GetCaseStatement(FieldTextParser.FindField(Customers().View(), "NAME"), conditions))
+    End Sub
+
+    <Fact>
     Public Sub CaseBuilder_QuotesOnlyCharacterValuesAndGivesAnEmptyLiteralWithoutConditions()
         Dim view As SEQUELobject = Customers().View()
         Dim byCity As New List(Of ICaseCondition) From {
