@@ -9,17 +9,25 @@ Module UpgradeSupport
 	Public Function TextWidth(ByRef ctl As System.Windows.Forms.Control, ByRef S As String) As Integer
 		' MeasureString returns a Single, and assigning it to an Integer rounds to the nearest
 		' whole pixel.
-		TextWidth = ctl.CreateGraphics.MeasureString(S, ctl.Font).Width
+		Using g As System.Drawing.Graphics = ctl.CreateGraphics
+			TextWidth = g.MeasureString(S, ctl.Font).Width
+		End Using
 	End Function
 	Public Function TextWidth(ByRef ctl As System.Windows.Forms.Control, ByRef F As System.Drawing.Font, ByRef S As String) As Integer
-		TextWidth = ctl.CreateGraphics.MeasureString(S, F).Width
+		Using g As System.Drawing.Graphics = ctl.CreateGraphics
+			TextWidth = g.MeasureString(S, F).Width
+		End Using
 	End Function
 	
 	Public Function TextHeight(ByRef ctl As System.Windows.Forms.Control, ByRef S As String) As Integer
-		TextHeight = ctl.CreateGraphics.MeasureString(S, ctl.Font).Height
+		Using g As System.Drawing.Graphics = ctl.CreateGraphics
+			TextHeight = g.MeasureString(S, ctl.Font).Height
+		End Using
 	End Function
 	Public Function TextHeight(ByRef ctl As System.Windows.Forms.Control, ByRef F As System.Drawing.Font, ByRef S As String) As Integer
-		TextHeight = ctl.CreateGraphics.MeasureString(S, F).Height
+		Using g As System.Drawing.Graphics = ctl.CreateGraphics
+			TextHeight = g.MeasureString(S, F).Height
+		End Using
 	End Function
 	
 	' Calculate the height required to display a string given the width of the control.
@@ -27,7 +35,9 @@ Module UpgradeSupport
 		' The control's width forces wrapping, and 5000 is the height available to the layout
 		' area.
 		Dim SF As New System.Drawing.SizeF(ctl.Width, 5000)
-		TextHeightWrapped = ctl.CreateGraphics.MeasureString(S, ctl.Font, SF).Height
+		Using g As System.Drawing.Graphics = ctl.CreateGraphics
+			TextHeightWrapped = g.MeasureString(S, ctl.Font, SF).Height
+		End Using
 	End Function
 	
 	
