@@ -462,7 +462,9 @@ L1:
 
     Private Function TextWidthGDI(ByRef ctl As System.Windows.Forms.Control, ByRef S As String) As Integer
         Dim textSize As System.Drawing.Size
-        textSize = TextRenderer.MeasureText(ctl.CreateGraphics(), S, ctl.Font, textSize, TextFormatFlags.NoPadding)
+        Using g As System.Drawing.Graphics = ctl.CreateGraphics()
+            textSize = TextRenderer.MeasureText(g, S, ctl.Font, textSize, TextFormatFlags.NoPadding)
+        End Using
         Return textSize.Width
     End Function
 End Class

@@ -34,7 +34,9 @@ Partial Public Class frmViewer
 
     Private Function TextHeightGDI(ByRef ctl As Control, ByRef S As String) As Integer
         Dim sz As Size
-        sz = TextRenderer.MeasureText(ctl.CreateGraphics(), S, ctl.Font, sz, TextFormatFlags.NoPadding)
+        Using g As System.Drawing.Graphics = ctl.CreateGraphics()
+            sz = TextRenderer.MeasureText(g, S, ctl.Font, sz, TextFormatFlags.NoPadding)
+        End Using
         Return sz.Height
     End Function
 
