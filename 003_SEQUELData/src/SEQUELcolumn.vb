@@ -237,7 +237,7 @@ Public Class SEQUELcolumn
 
     ''' <summary>
     ''' This is the 1-based position in the owning collection, counting hidden columns. Add sets it
-    ''' from the count after insertion. Remove does not renumber the other columns.
+    ''' from the count after insertion. Remove renumbers the columns that remain.
     ''' </summary>
     Public Property ColumnIndex() As Short
         Get
