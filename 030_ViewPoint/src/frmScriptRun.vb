@@ -355,7 +355,7 @@ err_cmdBrowse_1:
 
                     Case "VPSHELL"
                         ShellRc = modDesignCommon.RunAppRequest(Me.Handle.ToInt32, Mid(returnData, 9), 1)
-                        If ShellRc < 32 Then
+                        If ShellRc <= 32 Then
                             ShowShellError(ShellRc, Mid(returnData, 9))
                         End If
                         Exit Sub

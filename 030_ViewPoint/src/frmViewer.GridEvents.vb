@@ -51,7 +51,7 @@ Partial Public Class frmViewer    'Form implements IFrmViewer so contains need t
 
             Case 30 'Run an program need to shell to program
                 retVal = RunAppRequest(Handle.ToInt32(), ReturnData, 1)
-                If retVal < 32 Then
+                If retVal <= 32 Then
                     ShowShellError(retVal, ReturnData)
                 End If
             Case 40 'RUN AN EXTERNAL PROGRAM
@@ -80,7 +80,7 @@ Partial Public Class frmViewer    'Form implements IFrmViewer so contains need t
                         fSplFile = Nothing
                     Case "VPSHELL"
                         retVal = RunAppRequest(Handle.ToInt32(), Mid(sCmd, 9), 1)
-                        If retVal < 32 Then
+                        If retVal <= 32 Then
                             sCmd = Mid(sCmd, 9)
                             ShowShellError(retVal, sCmd)
                         End If
@@ -114,7 +114,7 @@ Partial Public Class frmViewer    'Form implements IFrmViewer so contains need t
                     Case "VPSHELL"
                         sCmd = Mid$(ReturnData, 9)
                         retVal = RunAppRequest(Handle.ToInt32(), sCmd, 1)
-                        If retVal < 32 Then
+                        If retVal <= 32 Then
                             sCmd = Mid$(ReturnData, 9)
                             ShowShellError(retVal, sCmd)
                         End If
@@ -392,7 +392,7 @@ L1:
                     Else
                         retcode = RunAppRequest(Me.Handle.ToInt32, oCurCell.Value, 1)
                     End If
-                    If retcode < 32 Then
+                    If retcode <= 32 Then
                         ShowShellError(retcode, oCurCell.Value)
                     End If
                 End If
@@ -451,7 +451,7 @@ L1:
                 Else
                     retcode = RunAppRequest(Me.Handle.ToInt32, oCurCell.Value, 1)
                 End If
-                If retcode < 32 Then
+                If retcode <= 32 Then
                     ShowShellError(retcode, oCurCell.Value)
                 End If
             End If

@@ -2442,13 +2442,13 @@ zz:
    End Function
 
    ''' <summary>
-   ''' Shows a message for a ShellExecute result below 32; other values show nothing. sRequest is
+   ''' Shows a message for a ShellExecute result of 32 or below; other values show nothing. sRequest is
    ''' included so the user sees which request failed.
    ''' </summary>
    Public Sub ShowShellError(ByRef lErrCode As Integer, ByRef sRequest As String)
       Dim strErrMsg As String, strMsg As String
 
-      If lErrCode < 32 Then
+      If lErrCode <= 32 Then
          Select Case lErrCode
             Case SE_ERR_FNF
                strErrMsg = "File not found"
