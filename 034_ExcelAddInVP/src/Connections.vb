@@ -205,6 +205,7 @@ Module Connections
 
         '   - Then we set the SwsRepo object
         Dim hostRepo = GetRepositoryByName(repositoryName)
+        If hostRepo Is Nothing Then Return False
 
         ' Both success paths point ActiveConnection at the repository's own connection. On cancel
         ' the previous ActiveConnection is kept.
@@ -269,11 +270,13 @@ Module Connections
         ' Excel's monitor. Its title must equal "IBM i signon" exactly.
         StartSignonWatcher("IBM i signon", ExcelWindow.Handle)
 
-        ActiveConnection = SequelConnections.Add(systemName)
-
-        ' Stopped as soon as Add returns, whether the user signed on or cancelled, so the watcher
-        ' does not keep polling after the dialog is gone.
-        StopSignonWatcher()
+        ' Stopped as soon as Add returns or throws, whether the user signed on or cancelled, so the
+        ' watcher does not keep polling after the dialog is gone.
+        Try
+            ActiveConnection = SequelConnections.Add(systemName)
+        Finally
+            StopSignonWatcher()
+        End Try
 
         '   - ActiveConnection = nothing if the user clicks the cancel button; in that case return false.
         If ActiveConnection Is Nothing Then
