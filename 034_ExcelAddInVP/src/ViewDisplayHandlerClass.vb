@@ -203,6 +203,12 @@ Public Class ViewDisplayHandlerClass
                         File.Delete(_newViewDef.SequelObject.PCFileName)
                         Exit Sub
                     End If
+                Else
+                    Dim msg As String = String.Format("An unidentified error occurred while running {0}. Check joblog for possible errors.", _newViewDef.ViewName)
+                    TraceLog.DebugPrint(msg, True, Nothing)
+                    MessageBox.Show(msg, "Viewpoint - ExcelAddInVP", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    File.Delete(_newViewDef.SequelObject.PCFileName)
+                    Exit Sub
                 End If
 
             Case RequestReturnCodes.NoRecordsAvailable
