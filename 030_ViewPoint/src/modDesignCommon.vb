@@ -145,9 +145,9 @@ Public Module modDesignCommon
 		If Length > 0 Then
 			' Padding keeps a short source from giving a short result: safeMid("AB", 2, 3) gives
 			' "B  ".
-			sResult = Mid(strVal & Space(Len(Start) + Length + 1), Start, Length)
+			sResult = Mid(strVal & Space(Start + Length + 1), Start, Length)
 		Else
-			sResult = Mid(strVal & Space(Len(Start) + 1), Start)
+			sResult = Mid(strVal & Space(Start + 1), Start)
 		End If
 		Return sResult
 	End Function
