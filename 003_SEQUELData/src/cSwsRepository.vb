@@ -1111,7 +1111,7 @@ Public Class cSwsRepository
     ''' written. A new subkey is created only when both values are non-empty.
     ''' </summary>
     Private Sub jdeEnvRoleRegistryKey(ByVal ds As DataSourceStruct, Optional ByRef SelectedEnvironment As String = "", Optional ByRef SelectedRole As String = "")
-        Dim jdeEnvRoleRegKey As String = "SOFTWARE\Sequel ViewPoint\SequelWebServer\" & SwsServer.SwsUrl & "\" & name
+        Dim jdeEnvRoleRegKey As String = "SOFTWARE\Sequel ViewPoint\SequelWebServer\" & SwsServer.GetSwsUrl() & "\" & name
         Try
             Using swskey As RegistryKey = Registry.CurrentUser.OpenSubKey(jdeEnvRoleRegKey, writable:=True)
             ' Throws when the base key does not exist, because swskey is Nothing, and the catch
