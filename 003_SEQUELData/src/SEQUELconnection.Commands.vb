@@ -310,7 +310,7 @@ DQReadError:
             Try
                 ' Exit raises when the lock was never taken, as after the timeout, hence the inner
                 ' Try.
-                Threading.Monitor.Exit(_callPrmLock)
+                If Threading.Monitor.IsEntered(_callPrmLock) Then Threading.Monitor.Exit(_callPrmLock)
             Catch ex As Exception
                 MessageBox.Show("Error exiting thread in: CheckAS400Cmd")
             End Try
@@ -428,7 +428,7 @@ errCheck:
             rc = cwbRC_CallPgm(hRCSystemHandle, hPgmRsl038, Connections.errorHandle)
         Finally
             Try
-                Threading.Monitor.Exit(_callPrmLock)
+                If Threading.Monitor.IsEntered(_callPrmLock) Then Threading.Monitor.Exit(_callPrmLock)
             Catch ex As Exception
                 MessageBox.Show("Error exiting thread in: RobotScheduleInstalled")
             End Try
@@ -532,7 +532,7 @@ errCheck:
                 rc = cwbRC_CallPgm(hRCSystemHandle, hPgmRBT5004, Connections.errorHandle)
             Finally
                 Try
-                    Threading.Monitor.Exit(_callPrmLock)
+                    If Threading.Monitor.IsEntered(_callPrmLock) Then Threading.Monitor.Exit(_callPrmLock)
                 Catch ex As Exception
                     MessageBox.Show("Error exiting thread in: RobotScheduleInstalled")
                 End Try
@@ -628,7 +628,7 @@ routineExit:
         Catch ex As Exception
             DebugPrint("SEQUELconnection_RunAS400Command error: " & Err.Number & " " & Err.Description, True)
             Try
-                Threading.Monitor.Exit(_callPrmLock)
+                If Threading.Monitor.IsEntered(_callPrmLock) Then Threading.Monitor.Exit(_callPrmLock)
             Catch ea As Exception
                 MessageBox.Show("Error exiting thread in: RunAS400Command (2)")
             End Try
