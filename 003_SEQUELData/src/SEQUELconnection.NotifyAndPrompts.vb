@@ -300,7 +300,7 @@ DisplayCommandPrompterError:
             rc = RemoteCommand.cwbRC_CallPgm(hRCSystemHandle, hObjDescPgmHandle, Connections.errorHandle)
         Finally
             Try
-                System.Threading.Monitor.Exit(_callPrmLock)
+                If System.Threading.Monitor.IsEntered(_callPrmLock) Then System.Threading.Monitor.Exit(_callPrmLock)
             Catch e As Exception
                 System.Windows.Forms.MessageBox.Show("Error exiting thread in: GetObjectDescription - 1")
             End Try
@@ -509,7 +509,7 @@ ErrorExit:
             rc = RemoteCommand.cwbRC_CallPgm(hRCSystemHandle, hRCProgramHandle, Connections.errorHandle)
         Finally
             Try
-                System.Threading.Monitor.Exit(_callPrmLock)
+                If System.Threading.Monitor.IsEntered(_callPrmLock) Then System.Threading.Monitor.Exit(_callPrmLock)
             Catch ex As Exception
                 System.Windows.Forms.MessageBox.Show("Error exiting thread in: CallPgm")
             End Try
