@@ -431,7 +431,7 @@ lbl12:
             sErr = sErr & vbCrLf & "Press Ignore to attempt to reconnect but ignore the most recent request."
             sErr = sErr & vbCrLf & "Press Abort to terminate ViewPoint." & vbCrLf
 
-            rc2 = safeMsgBox(sErr, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.MsgBoxSetForeground, "Error", Nothing, Nothing, Enum_msgType.ErrorMsg)
+            rc2 = safeMsgBox(sErr, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.MsgBoxSetForeground, "Error", Nothing, Nothing, Enum_msgType.ErrorMsg)
 
             If rc2 = MsgBoxResult.Retry Or rc2 = MsgBoxResult.Ignore Then
                 'reconnect
