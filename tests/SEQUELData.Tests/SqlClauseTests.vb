@@ -16,6 +16,11 @@ Public Class SqlClauseTests
     End Sub
 
     <Fact>
+    Public Sub CompressExpression_KeepsTheSpaceBeforeSpecialValues()
+        Assert.Equal("WHERE a IN(*FIRST, *LAST)", modCommon.CompressExpression("WHERE a IN (*FIRST, *LAST)"))
+    End Sub
+
+    <Fact>
     Public Sub ClearQuotedStrings_MasksLiteralsAndParenthesesInPlace()
         Dim sql As String = "WHERE a = 'it''s' AND f(b(c)) > 0"
         Dim masked As String = modCommon.ClearQuotedStrings(sql, "#", True)

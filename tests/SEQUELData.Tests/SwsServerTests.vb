@@ -74,4 +74,16 @@ Public Class SwsServerTests
         Assert.Equal("SALES", server.DataSources.Single().alias)
     End Sub
 
+    <Fact>
+    Public Sub Login_AgainListsEachDataSourceOnce()
+        replies("REMOTELOGIN") = "{""success"":true,""authToken"":""T1"",""errorCode"":0}"
+        replies("LISTDATASOURCES") = HttpUtility.UrlEncode("[{""id"":2,""alias"":""SALES"",""driver"":""com.microsoft.sqlserver.jdbc.SQLServerDriver"",""defCredId"":0}]")
+        replies("GETABOUTINFO") = HttpUtility.UrlEncode("{""product"":""SWS"",""version"":""1.0""}")
+        Dim server As New cSwsServer()
+        server.ConnectToSwsServer(url)
+        Assert.True(server.Login("USER1", "secret", "ibmi_SYS1"))
+        Assert.True(server.Login("USER1", "secret", "ibmi_SYS1"))
+        Assert.Equal("SALES", server.DataSources.Single().alias)
+    End Sub
+
 End Class
