@@ -420,7 +420,7 @@ APIMakeDirectory_Error:
                         StrComp(Mid(C & Space(5), I + 1, 8), "*USRLIBL", CompareMethod.Text) = 0 OrElse
                         StrComp(Mid(C & Space(5), I + 1, 5), "*NONE", CompareMethod.Text) = 0 OrElse
                         StrComp(Mid(C & Space(5), I + 1, 5), "*OMIT", CompareMethod.Text) = 0 OrElse
-                        StrComp(Mid(C & Space(5), I + 1, 6), "*LAST", CompareMethod.Text) = 0 OrElse
+                        StrComp(Mid(C & Space(5), I + 1, 5), "*LAST", CompareMethod.Text) = 0 OrElse
                         Mid(C & Space(2), I + 1, 2) = "/*") Then
 
                             ' Don't eliminate *..., FUNC(*), ALL *, minus sign or /* after SELECT, FROM, WHERE, UNION, OR, NOT, LIKE, ORDER BY...
@@ -1486,7 +1486,7 @@ returnback:
         Next
 
         Dim iffy As IntPtr
-        iffy = SendMessage(lvw.Handle, LVM_FIRST, 0, 0)
+        iffy = SendMessage(lvw.Handle, LVM_GETHEADER, 0, 0)
         SendMessage(iffy, HDM_SETIMAGELIST, 0, img.Handle.ToInt32)
         Dim sInfo As LVITEM
         For i = 0 To lvw.Columns.Count - 1
