@@ -1637,13 +1637,12 @@ APIErrorHandler:
     ''' is forced False and the result is False.
     ''' </summary>
     Public Function WaitForBoolean(ByRef Var As Boolean, ByRef timeToWait As Short) As Boolean
-        ' Timer is seconds since midnight. Storing the sum in an Integer rounds it to whole
-        ' seconds.
-        Dim endTime As Integer = DateAndTime.Timer + timeToWait  'add time to wait to current time
+        ' A clock time, not Timer's seconds since midnight, so a wait across midnight still ends.
+        Dim endTime As DateTime = DateTime.Now.AddSeconds(timeToWait)  'add time to wait to current time
 
         WaitForBoolean = True
         While Var
-            If DateAndTime.Timer < endTime Then  'check timer
+            If DateTime.Now < endTime Then  'check timer
                 Thread.Sleep(1)
                 Application.DoEvents()
             Else
