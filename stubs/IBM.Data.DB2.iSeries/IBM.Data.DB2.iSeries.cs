@@ -116,7 +116,8 @@ namespace IBM.Data.DB2.iSeries
             var text = new StringBuilder(512);
             string message = rc != 0 && cwbSV_GetErrText(errors, text, text.Capacity, out _) == 0 ? text.ToString() : "";
             cwbSV_DeleteErrHandle(errors);
-            if (rc != 0) throw new InvalidOperationException(("Sign-on to " + system + " failed, return code " + rc + ". " + message).Trim());
+            // The host's message comes first: 003's Connect tells sign-on errors apart by its leading message id (CWBSY0002...).
+            if (rc != 0) throw new InvalidOperationException(message != "" ? message : "Sign-on to " + system + " failed, return code " + rc + ".");
         }
     }
 }
