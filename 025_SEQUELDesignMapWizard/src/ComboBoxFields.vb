@@ -32,4 +32,16 @@ Public Class ComboBoxFields
         End If
     End Sub
 
+    ''' <summary>
+    ''' Selects the item whose text is fieldName. With no such item the selection is kept.
+    ''' </summary>
+    Public Sub SelectField(ByVal fieldName As String)
+        For i As Integer = 0 To Items.Count - 1
+            If Items(i).ToString = fieldName Then
+                SelectedIndex = i
+                Return
+            End If
+        Next
+    End Sub
+
 End Class

@@ -107,12 +107,7 @@ Partial Public Class SelectColorMarker
         Set(ByVal value As String)
             If _colorConditionField <> value Then
                 _colorConditionField = value
-                For i As Integer = 0 To ColorField.Items.Count - 1
-                    If ColorField.Items(i).ToString = value Then
-                        ColorField.SelectedIndex = i
-                        Exit For
-                    End If
-                Next
+                ColorField.SelectField(value)
             End If
         End Set
     End Property

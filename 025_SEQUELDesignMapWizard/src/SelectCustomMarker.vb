@@ -87,12 +87,7 @@ Friend Class SelectCustomMarker
                 ' Selecting the first field raises SelectedIndexChanged, which sets ConditionField
                 ' and CustomConditionField.
                 If Field.SelectedIndex = -1 AndAlso Not String.IsNullOrEmpty(_customConditionField) Then
-                    For i As Integer = 0 To Field.Items.Count - 1
-                        If Field.Items(i).ToString() = _customConditionField Then
-                            Field.SelectedIndex = i
-                            Exit For
-                        End If
-                    Next
+                    Field.SelectField(_customConditionField)
                 End If
                 If Field.SelectedIndex = -1 AndAlso Field.Items.Count > 0 Then
                     Field.SelectedIndex = 0

@@ -128,12 +128,7 @@ Public Class SelectStandardId
         Set(ByVal value As String)
             If _IdField <> value Then
                 _IdField = value
-                For i As Integer = 0 To MarkerIdField.Items.Count - 1
-                    If MarkerIdField.Items(i).ToString = value Then
-                        MarkerIdField.SelectedIndex = i
-                        Exit For
-                    End If
-                Next
+                MarkerIdField.SelectField(value)
             End If
         End Set
     End Property

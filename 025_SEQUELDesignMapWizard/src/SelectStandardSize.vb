@@ -56,7 +56,7 @@ Public Class SelectStandardSize
             If MarkerSizeField.AvailableFields IsNot value Then
 
                 MarkerSizeField.AvailableFields = value
-                SelectSizeField()
+                MarkerSizeField.SelectField(_sizeField)
 
                 ' Setting the index raises SelectedIndexChanged, which records the field and
                 ' enables the grid.
@@ -113,19 +113,10 @@ Public Class SelectStandardSize
         Set(ByVal value As String)
             If _sizeField <> value Then
                 _sizeField = value
-                SelectSizeField()
+                MarkerSizeField.SelectField(_sizeField)
             End If
         End Set
     End Property
-
-    Private Sub SelectSizeField()
-        For i As Integer = 0 To MarkerSizeField.Items.Count - 1
-            If MarkerSizeField.Items(i).ToString = _sizeField Then
-                MarkerSizeField.SelectedIndex = i
-                Return
-            End If
-        Next
-    End Sub
 
     Protected Sub OnSizeFieldChanged(ByVal e As EventArgs)
 
