@@ -145,18 +145,8 @@ Public Class KeywordExtender
         End If
         ' Every handler, the keyboard ones included, is attached only while an adaptor is set.
         ' Assigning Nothing removes them all.
-        If _dragAndDropAdaptor Is Nothing Then
-            RemoveHandler Ctrl.DragEnter, AddressOf OnDragEnter
-            RemoveHandler Ctrl.DragDrop, AddressOf OnDragDrop
-            RemoveHandler Ctrl.LostFocus, AddressOf OnLostFocus
-            RemoveHandler Ctrl.DragLeave, AddressOf OnDragLeave
-            RemoveHandler Ctrl.DragOver, AddressOf OnDragOver
-            RemoveHandler Ctrl.Click, AddressOf OnClick
-            RemoveHandler Ctrl.KeyDown, AddressOf OnKeyDown
-            RemoveHandler Ctrl.KeyPress, AddressOf OnKeyPress
-            RemoveHandler Ctrl.KeyUp, AddressOf OnKeyUp
-        Else
-            RemoveEvents()
+        RemoveEvents()
+        If _dragAndDropAdaptor IsNot Nothing Then
             AddHandler Ctrl.DragEnter, AddressOf OnDragEnter
             AddHandler Ctrl.DragDrop, AddressOf OnDragDrop
             AddHandler Ctrl.LostFocus, AddressOf OnLostFocus
