@@ -684,24 +684,18 @@ Err_Handler:
                                     End If
                                 End If
                             End If
-                            If i > 1 Then
-                                fmtOut = fmtOut & vbCrLf
-                            End If
-                            If i <> 7 Then
-                                Call addElArrToClause()
-                            End If
-                            fmtOut = fmtOut & ClauseStr
-                            ' Length of the output so far plus a line break, marking where text
-                            ' already shown ends.
-                            curErrorOffset = CShort(Len(fmtOut & vbCrLf)) 'position in string to cut off stuff already viewed.
-                        Else
-                            If i > 1 Then
-                                fmtOut = fmtOut & vbCrLf
-                            End If
-                            Call addElArrToClause()
-                            fmtOut = fmtOut & ClauseStr
-                            curErrorOffset = CShort(Len(fmtOut & vbCrLf))
                         End If
+                        ' A clause that is unchanged is still added from its elements.
+                        If i > 1 Then
+                            fmtOut = fmtOut & vbCrLf
+                        End If
+                        If i <> 7 Then
+                            Call addElArrToClause()
+                        End If
+                        fmtOut = fmtOut & ClauseStr
+                        ' Length of the output so far plus a line break, marking where text
+                        ' already shown ends.
+                        curErrorOffset = CShort(Len(fmtOut & vbCrLf)) 'position in string to cut off stuff already viewed.
                     End If
                 End If
                 If i <> 7 Then
