@@ -1031,6 +1031,8 @@ CreateShortcut_Err:
 		Dim fixupRgx As Regex
 		Dim lstFiles As String()
 		lstFiles = Split(fileList, "|")
+		' The listed files as a pattern alternation, each matched as written.
+		Dim escapedFiles As String = String.Join("|", Array.ConvertAll(Of String, String)(lstFiles, AddressOf Regex.Escape))
 
 		Dim fieldFilter As String = "[A-Z\$\@#][A-Z0-9\$\@#\._]*"
 		Dim fixupPattern As String = "(?<![A-Z0-9\$\@#_])(?<fld1>{0})\.(?<fld2>{1})(?![A-Z0-9\$\@#_])"
@@ -1038,7 +1040,7 @@ CreateShortcut_Err:
 		If FileFieldQualification Then
 			'had field.file, looking to replace with file.field
 			' "fld2" is valid file, "fld1" a subsequent field, to be swapped *for* the file
-			fixupPattern = String.Format(fixupPattern, fieldFilter, String.Join("|", Array.ConvertAll(Of String, String)(lstFiles, AddressOf Regex.Escape)))
+			fixupPattern = String.Format(fixupPattern, fieldFilter, escapedFiles)
 			fixupRgx = New Regex(fixupPattern, RegexOptions.IgnoreCase)
 			Dim m As Match = fixupRgx.Match(sql)
 			Do While m.Success
@@ -1062,7 +1064,7 @@ CreateShortcut_Err:
 			Loop
 		Else
 			' "fld1" is valid file, "fld2" is field, to be swapped *for* the file
-			fixupPattern = String.Format(fixupPattern, String.Join("|", Array.ConvertAll(Of String, String)(lstFiles, AddressOf Regex.Escape)), fieldFilter)
+			fixupPattern = String.Format(fixupPattern, escapedFiles, fieldFilter)
 			fixupRgx = New Regex(fixupPattern, RegexOptions.IgnoreCase)
 			Dim m As Match = fixupRgx.Match(sql)
 			Do While m.Success
