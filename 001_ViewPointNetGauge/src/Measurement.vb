@@ -130,9 +130,7 @@ Friend Class MainValueFormatter
 			' Conversion uses the current culture, so a string argument such as "1,5" is read
 			' by the thread's culture rules.
 			toBeFormatted = Convert.ToDouble(argToBeFormatted, CultureInfo.CurrentCulture)
-		Catch fe as FormatException
-			Return If(formattable IsNot Nothing, formattable.ToString(formatString, formatProvider), argToBeFormatted.ToString())
-		Catch ice as InvalidCastException
+		Catch fe as Exception When TypeOf fe Is FormatException OrElse TypeOf fe Is InvalidCastException
 			Return If(formattable IsNot Nothing, formattable.ToString(formatString, formatProvider), argToBeFormatted.ToString())
 		End Try
 		

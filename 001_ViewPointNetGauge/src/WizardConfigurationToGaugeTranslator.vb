@@ -635,9 +635,9 @@ Friend Class WizardConfigurationToGaugeTranslator
                 decimals = 99
             End If
             'only display decimal if requested
-            DigitalPanel.ValueFormat = String.Format("#{0}{1}", ".", "".PadRight(decimals, "0"c))
+            DigitalPanel.ValueFormat = String.Format("#.{0}", "".PadRight(decimals, "0"c))
         Else
-            DigitalPanel.ValueFormat = String.Format("#{0}{1}", ".", "".PadRight(2, "0"c))
+            DigitalPanel.ValueFormat = String.Format("#.{0}", "".PadRight(2, "0"c))
         End If
     End Sub
 
@@ -649,9 +649,9 @@ Friend Class WizardConfigurationToGaugeTranslator
                 decimals = 99
             End If
             'only display decimal if requested
-            DigitalPanel.ValueFormat = String.Format("{0}#{1}{2}", Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencySymbol, ".", "".PadRight(decimals, "0"c))
+            DigitalPanel.ValueFormat = String.Format("{0}#.{1}", Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencySymbol, "".PadRight(decimals, "0"c))
         Else
-            DigitalPanel.ValueFormat = String.Format("{0}#{1}{2}", Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencySymbol, ".", "".PadRight(2, "0"c))
+            DigitalPanel.ValueFormat = String.Format("{0}#.{1}", Globalization.CultureInfo.CurrentCulture.NumberFormat.CurrencySymbol, "".PadRight(2, "0"c))
         End If
 
     End Sub
