@@ -48,15 +48,14 @@ Public Class MainFrm
         Dim queryInfo As New DBQInfo
 
         modUtility.DebugPrint("Starting migration process...")
-        excel = New Excel.ApplicationClass
-        modUtility.DebugPrint("Excel Application started.")
-
         ' In Visual Basic an empty string also compares equal to Nothing, so a cleared text box is
         ' caught here too.
         If txtFileName.Text = Nothing Then
             MsgBox("No Spreadsheet has be selected")
             Exit Sub
         End If
+        excel = New Excel.ApplicationClass
+        modUtility.DebugPrint("Excel Application started.")
 
         Try
 
@@ -153,7 +152,7 @@ Public Class MainFrm
             Catch ex As Exception
                 modUtility.DebugPrint("Error processing Query: " & arrayQueryNames(cntr) & " - " & ex.Message)
                 MsgBox(ex.Message)
-                workbook.Close()
+                gErrorFlag = True
                 Exit For
             End Try
 
@@ -188,15 +187,18 @@ Public Class MainFrm
                 modUtility.DebugPrint("Error deleting original spreadsheet: " & ex.Message)
             End Try
 
+            Dim migratedCopied As Boolean = False
             Try
                 ' Copy the migrated workbook to original workbook name
                 modUtility.DebugPrint("Copying new migrated spreadsheet to: " & wk_filePath & wk_safeFileName)
                 System.IO.File.Copy(wk_tempFile, wk_filePath & wk_safeFileName)
+                migratedCopied = True
                 modUtility.DebugPrint("New migrated spreadsheet copied successfully.")
             Catch ex As Exception
                 modUtility.DebugPrint("Error copying new migrated spreadsheet: " & ex.Message)
             End Try
 
+            If migratedCopied Then
             Try
                 ' Delete the just saved migrated workbook (temporary name), so it can be migrated later
                 modUtility.DebugPrint("Deleting temporary migrated spreadsheet: " & wk_tempFile)
@@ -211,6 +213,10 @@ Public Class MainFrm
 
             MessageBox.Show("A copy Of the original spreadsheet has been saved With the prefix, 'SAVE_’" & vbCrLf & "A new migrated spreadsheet has been saved with name of the original spreadsheet.", _
                "Migration Completed", MessageBoxButtons.OK)
+            Else
+                MessageBox.Show("The migrated spreadsheet could not be copied to the original name. It has been kept as '" & wk_tempFile & "'.", _
+                   "Migration", MessageBoxButtons.OK)
+            End If
 
         Else
             modUtility.DebugPrint("Migration process encountered errors. Rolling back changes...")
@@ -221,6 +227,9 @@ Public Class MainFrm
             System.IO.File.Delete(save_FileName)
 
         End If
+        excel.Quit()
+        If Marshal.IsComObject(excel) Then Marshal.ReleaseComObject(excel)
+        excel = Nothing
 
     End Sub
 
@@ -370,7 +379,7 @@ Public Class MainFrm
                 If v.Substring(0, 10) = "LinkedArea" Then
                     all_ranges = getRangeSplit(wk_range)
                     modUtility.DebugPrint("getRef: Processing LinkedArea at xcounter=" & n2)
-                    fromColumn = GetExcelColumnNumber(all_ranges.FromColumn)
+                    fromColumn = GetExcelColumnNumber(all_ranges.FromColumn) + showcaseDataCounter
                     ' The field reference is a letter followed by a number, and the number is the
                     ' field's 1-based position in the view. "F3" gives 3.
                     refNumber = reference.Substring(1, reference.Length - 1)
@@ -393,9 +402,9 @@ Public Class MainFrm
                     Do Until refNumber = counter + 1
                         Dim str As String
                         str = sheet.Range("T" & (n2 + 11).ToString).Text.ToString
-                        ' Every occurrence of the old column letter in the address is swapped.
+                        ' Every $-bounded occurrence of the old column letter in the address is swapped.
                         ' "Sheet1!$C$5:$C$20" becomes "Sheet1!$D$5:$D$20" when fromColumn is 4.
-                        str = str.Replace(all_ranges.FromColumn, GetExcelColumnName(fromColumn))
+                        str = str.Replace("$" & all_ranges.FromColumn & "$", "$" & GetExcelColumnName(fromColumn) & "$")
                         Dim NameRange_String2 As String = "LC_" & g_objName & "_" & timeStamp & "_" & GetExcelColumnName(fromColumn) 'Originally from column 'G' instead of "G". This is being changed so it is similar to other nameboxes
                         g_colRefRanges = g_colRefRanges & NameRange_String2 & "@" & str & "/"
                         modUtility.DebugPrint("getRef: Inserting missing column, NameRange_String2=" & NameRange_String2 & ", sheetRange=" & str)
@@ -413,7 +422,7 @@ Public Class MainFrm
                     newColRange = sheet.Range("T" & (n2 + 11).ToString).Text.ToString
                     ' Once columns have been inserted before this field, its stored address is
                     ' stale and is moved to the shifted column letter.
-                    If showcaseDataCounter > 0 Then newColRange = newColRange.Replace(all_ranges.FromColumn, GetExcelColumnName(fromColumn))
+                    If showcaseDataCounter > 0 Then newColRange = newColRange.Replace("$" & all_ranges.FromColumn & "$", "$" & GetExcelColumnName(fromColumn) & "$")
                     NameRange_String = "LC_" & g_objName & "_" & timeStamp & "_" & GetExcelColumnName(fromColumn)
                     g_colRefRanges = g_colRefRanges & NameRange_String & "@" & newColRange & "/"
                     modUtility.DebugPrint("getRef: Adding NameRange_String=" & NameRange_String & ", newColRange=" & newColRange)
@@ -450,7 +459,7 @@ Public Class MainFrm
                         If saveLastColRange <> String.Empty Then
                             fromColumn = fromColumn + 1
                             all_ranges = getRangeSplit(saveLastColRange)
-                            saveLastColRange = saveLastColRange.Replace(all_ranges.FromColumn, GetExcelColumnName(fromColumn))
+                            saveLastColRange = saveLastColRange.Replace("$" & all_ranges.FromColumn & "$", "$" & GetExcelColumnName(fromColumn) & "$")
                             If qryExtendable > 0 Then
                                 workbook.Application.Range(saveLastColRange).Resize(, 1).EntireColumn.Insert()
                             End If
@@ -488,6 +497,7 @@ Public Class MainFrm
                         Next
 
                         extendableRangeArray(counterArrayPosition_Ext) = wk_range_old
+                        counterArrayPosition_Ext = counterArrayPosition_Ext + 1
                         ' Only the last character of the old name is kept. "ExtendArea1" becomes
                         ' "ExArea_" & g_objName & "_1".
                         workbook.Names.Add(Name:="ExArea_" & g_objName & "_" & wk_name.Substring(wk_name.Length - 1), RefersTo:=wk_range_old)
@@ -512,7 +522,7 @@ Public Class MainFrm
             If saveLastColRange <> String.Empty Then
                 fromColumn = fromColumn + 1
                 all_ranges = getRangeSplit(saveLastColRange)
-                saveLastColRange = saveLastColRange.Replace(all_ranges.FromColumn, GetExcelColumnName(fromColumn))
+                saveLastColRange = saveLastColRange.Replace("$" & all_ranges.FromColumn & "$", "$" & GetExcelColumnName(fromColumn) & "$")
                 NameRange_String = "LC_" & g_objName & "_" & timeStamp & "_" & GetExcelColumnName(fromColumn)
                 workbook.Names.Add(Name:=NameRange_String, RefersTo:=saveLastColRange)
                 g_colRefRanges = g_colRefRanges & NameRange_String & "@" & saveLastColRange & "/"
@@ -565,7 +575,7 @@ Public Class MainFrm
         Catch ex As Exception
 
             modUtility.DebugPrint("getRef: Exception in final Try: " & ex.Message)
-            MsgBox(ex.Message)
+            Throw
         End Try
 
         If qryExtendable > 0 Then
@@ -575,7 +585,7 @@ Public Class MainFrm
             Dim wk_saveName_ext As String
             For Each nm As Name In workbook.Application.ActiveWorkbook.Names
                 ' Unlike the loop above, this check has no per-name Try.
-                If nm.Name.Substring(0, 10) = "ExtendArea" Then
+                If nm.Name.StartsWith("ExtendArea") Then
                     wk_saveName_ext = nm.RefersTo.ToString
                     workbook.Names.Add(Name:="ExArea_" & g_objName & "_" & nm.Name.Substring(nm.Name.Length - 1), RefersTo:=wk_saveName_ext)
 
@@ -700,8 +710,8 @@ Public Class MainFrm
               "<object><migration></migration>" & _
               "<system>" & g_system & "</system>" & _
               "<library>" & g_lib & "</library>" & _
-              "<view>" & g_objName & "</view>" & _
-              "<viewDesc>" & g_ViewDesc & "</viewDesc>" & _
+              "<view>" & System.Security.SecurityElement.Escape(g_objName) & "</view>" & _
+              "<viewDesc>" & System.Security.SecurityElement.Escape(g_ViewDesc) & "</viewDesc>" & _
               "<viewType>" & g_viewType & "</viewType>" & _
               "<repoName>" & DBQInfo.dbqRepoName & "</repoName><repoFilePath>" & DBQInfo.dbqRepoPath & "</repoFilePath>" & _
               "<repoFileName>" & DBQInfo.dbqRepoFile & "| </repoFileName>" & _

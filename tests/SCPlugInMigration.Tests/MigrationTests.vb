@@ -135,8 +135,8 @@ Public Class MigrationTests
     End Sub
 
     ' With no earlier migration the query's view is looked for on LOCALHOST, where the user has signed on (VPUSER) and
-    ' whose host refuses the product authorization; the code then closes the workbook and goes on to its success
-    ' branch, which the closed workbook refuses: the original workbook stays as it was, beside its SAVE_ copy.
+    ' whose host refuses the product authorization; the code then abandons the run: the original workbook stays as it
+    ' was and its SAVE_ copy is removed.
     <Fact>
     Public Sub RefusedMigrationLeavesTheOriginalWorkbookAsItWas()
         If Directory.Exists(folder) Then Directory.Delete(folder, True)
@@ -148,9 +148,9 @@ Public Class MigrationTests
         system.Connect(cwbx.cwbcoServiceEnum.cwbcoServiceDataQueues)
         Dim file As String = ShowCaseWorkbook()
         Dim original As Byte() = IO.File.ReadAllBytes(file)
-        Migrate(file, Sub(click) Assert.ThrowsAny(Of Exception)(click))
+        Migrate(file, Sub(click) click())
 
         Assert.Equal(original, IO.File.ReadAllBytes(file))
-        Assert.True(IO.File.Exists(Path.Combine(folder, "SAVE_Book.xlsm")))
+        Assert.False(IO.File.Exists(Path.Combine(folder, "SAVE_Book.xlsm")))
     End Sub
 End Class
