@@ -86,6 +86,8 @@ Public Class selectView
                     If Not FoundRepositoryFlag Then
                         ' Repository name not found: try to match on host name to set combo box index
                         DebugPrint("FoundRepositoryFlag = False")
+                        cboRepositories.Items.Clear()
+                        j = 0
                         Dim repoCount As Integer = 0
                         For Each repo As cSwsRepository In allConnections.SwsServer.Repositories
                             ' we found either a single repo for the system or we found a few repos: user must select
@@ -119,6 +121,7 @@ Public Class selectView
                     End If
                 Catch ex As Exception
                     DebugPrint("Error while setting repository info: " & ex.Message)
+                    resetView()
                 End Try
             Else
                 DebugPrint("Don't display repository dropdown box")
@@ -198,6 +201,7 @@ Public Class selectView
         If bErr Then
             MainFrm.gErrorFlag = True
         Else
+            MainFrm.gErrorFlag = False
             MainFrm.g_system = cboSystem.Text
             MainFrm.g_lib = cboLibraries.Text
             MainFrm.g_objName = txtObject.Text
@@ -357,7 +361,7 @@ Public Class selectView
         Dim requestJson As String
         Dim dload As New ExtendedWebClient
 
-        If cboRepositories.Visible Then
+        If cboRepositories.Visible OrElse Not showForm Then
             ' This resets the flag before each check. It stays False when there is no auth token,
             ' when the reply reports failure, or when the request throws a WebException.
             DBQInfo.dbqIsJDE = False
