@@ -1,3 +1,5 @@
+Imports System.Text.RegularExpressions
+
 Public Class ExpressionHelper
     Implements IExpressionHelper
 
@@ -61,19 +63,19 @@ Public Class ExpressionHelper
         ' The qualifier is 1-based: "2" selects fromClause(1).
         Integer.TryParse(reference.FileName, referenceFileOption)
         '1. Check to see if table is in current FROM clause
-        If queryInfo.FromClause.Contains(fromClause(referenceFileOption - 1)) Then
+        If fromClause(referenceFileOption - 1) IsNot Nothing Then
             '2. If found, update reference based on query FROM clause.
             referenceFileIndex = queryInfo.FromClause.IndexOf(fromClause(referenceFileOption - 1)) + 1
-            If referenceFileIndex = (-1) Then
+            If referenceFileIndex = 0 Then
                 queryInfo.FromClause.Add(fromClause(referenceFileOption - 1))
                 referenceFileIndex = queryInfo.FromClause.IndexOf(fromClause(referenceFileOption - 1)) + 1
             End If
-            If referenceFileIndex = (-1) Then Throw New ArgumentOutOfRangeException("Could not find from clause.")
+            If referenceFileIndex = 0 Then Throw New ArgumentOutOfRangeException("Could not find from clause.")
             If referenceFileOption = referenceFileIndex Then Return 'They are the same, don't change.
             ' Renumbers the qualifier to the table's 1-based position in the query's own FROM
-            ' list. Example: ".2" becomes ".1" when that table is first there. Replace changes
-            ' every ".2" in the text.
-            expressionClause.ExpressionText = expressionClause.ExpressionText.Replace(String.Concat(".", reference.FileName), String.Concat(".", referenceFileIndex.ToString(My.Application.Culture)))
+            ' list. Example: ".2" becomes ".1" when that table is first there. Only a whole
+            ' ".2" qualifier is changed; ".25" and "3.2" are left as they are.
+            expressionClause.ExpressionText = Regex.Replace(expressionClause.ExpressionText, String.Concat("(?<!\b\d+)\.", Regex.Escape(reference.FileName), "(?!\d)"), String.Concat(".", referenceFileIndex.ToString(My.Application.Culture)))
         End If
     End Sub
 
