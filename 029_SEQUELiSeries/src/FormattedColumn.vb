@@ -218,6 +218,7 @@ Public Class FormattedColumn
         ' Length is stored before the type is chosen because GetBinaryDataType and the mask
         ' builders read _length.
         _length = _SEQUELColumn.ColumnDataLength
+        _editWord = _SEQUELColumn.ColumnEditWord
         If _parentView Is Nothing OrElse _parentView.DataBase = SequelDatabase Then
             _dataType = GetDataTypeSEQUEL()
         Else
@@ -655,7 +656,7 @@ Public Class FormattedColumn
         Dim ret As String
         ' A four-digit year is used only when the pattern holds YYYY. Anything else gives two
         ' digits.
-        If sShortDate.IndexOf(STR_YYYY, StringComparison.CurrentCulture) > -1 Then
+        If sShortDate.IndexOf(STR_YYYY, StringComparison.OrdinalIgnoreCase) > -1 Then
             ret = STR_YYYY.ToLower
         Else
             ret = STR_Yy
@@ -678,9 +679,9 @@ Public Class FormattedColumn
 
     Private Function GetDay(ByVal sShortDate As String) As String
         Dim ret As String
-        If sShortDate.IndexOf(STR_DDDD, StringComparison.CurrentCulture) > -1 OrElse _
-            sShortDate.IndexOf(STR_DDD, StringComparison.CurrentCulture) > -1 OrElse _
-              sShortDate.IndexOf(STR_DD, StringComparison.CurrentCulture) > -1 Then
+        If sShortDate.IndexOf(STR_DDDD, StringComparison.OrdinalIgnoreCase) > -1 OrElse _
+            sShortDate.IndexOf(STR_DDD, StringComparison.OrdinalIgnoreCase) > -1 OrElse _
+              sShortDate.IndexOf(STR_DD, StringComparison.OrdinalIgnoreCase) > -1 Then
             ret = STR_DD.ToLower
         Else
             ret = STR_D
@@ -816,8 +817,7 @@ Public Class FormattedColumn
 
     Private Sub SetSpecialFlagPercentMark()
         If Not String.IsNullOrEmpty(_editWord) Then
-            ' For other databases _editWord is only set through the property, so this flag depends
-            ' on the SEQUEL path having read the edit word.
+            ' SetDataType reads the edit word for every database before this runs.
             If _editWord.IndexOf("%") > -1 Then
                 SpecialFormatFlag = SpecialFormatFlag Or SpecialFormatFlags.Percent
             End If
