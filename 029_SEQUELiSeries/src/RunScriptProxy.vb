@@ -47,7 +47,13 @@ Public Class RunScriptProxy
 
                 _result.Complete()
                 _result._currentThread = Nothing
+            Catch ex As Exception
+                _result.AddErrorMessage(ex.Message)
+                _result.Complete()
+                _result._currentThread = Nothing
             End Try
+        ElseIf _result IsNot Nothing Then
+            _result.Complete()
         End If
     End Sub
 
@@ -88,7 +94,7 @@ Public Class RunScriptProxy
     Private Sub _script_RequestComplete(ByRef ReturnCode As RequestReturnCodes, ByRef ReturnData As String, ByRef EventTarget As Integer) Handles _script.RequestComplete
         Select Case ReturnCode
             Case RequestReturnCodes.ScriptStep
-                If ReturnData.Substring(0, 7) = "VPSHELL" Then
+                If ReturnData.Length > 7 AndAlso ReturnData.Substring(0, 7) = "VPSHELL" Then
 
                     Try
                         Utility.RunAppRequest(IntPtr.Zero, ReturnData.Substring(8), 1)
@@ -120,7 +126,7 @@ Public Class RunScriptProxy
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
-                _result.Dispose()
+                If _result IsNot Nothing Then _result.Dispose()
                 _result = Nothing
             End If
 
