@@ -265,7 +265,8 @@ Public MustInherit Class SelectClauseInformationBase
     End Function
 
     Public Overrides Function GetHashCode() As Integer Implements ISelectClauseInformation.GetHashCode
-        Return MyBase.GetHashCode()
+        Dim comparer As StringComparer = StringComparer.CurrentCultureIgnoreCase
+        Return comparer.GetHashCode(If(Me._fieldAlias, "")) Xor comparer.GetHashCode(If(Me._name, "")) Xor comparer.GetHashCode(If(Me._derived, ""))
     End Function
 
     ''' <summary>
