@@ -85,6 +85,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
         Try
             connection = _activeConnections.Add(serverName, "", "", "*SEQUEL")
         Catch exception As Exception
+            Utility.DebugPrint(exception, Utility.NotifyPolicy.LogOnlyPolicy)
             connection = Nothing
         End Try
 
@@ -290,7 +291,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
 
         connection = FindConnection(system)
         If connection Is Nothing Then
-            connection = CreateConnection(system.SystemName)
+            connection = _activeConnections.Add(system.SystemName, "", "", "*SEQUEL")
         End If
 
         With connection.SEQUELdialog
@@ -340,7 +341,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
 
         connection = FindConnection(system)
         If connection Is Nothing Then
-            connection = CreateConnection(system.SystemName)
+            connection = _activeConnections.Add(system.SystemName, "", "", "*SEQUEL")
         End If
 
         With connection.SEQUELdialog
@@ -392,7 +393,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
 
         connection = FindConnection(system)
         If connection Is Nothing Then
-            connection = CreateConnection(system.SystemName)
+            connection = _activeConnections.Add(system.SystemName, "", "", "*SEQUEL")
         End If
 
         With connection.SEQUELdialog
@@ -438,7 +439,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
 
         connection = FindConnection(system)
         If connection Is Nothing Then
-            connection = CreateConnection(system.SystemName)
+            connection = _activeConnections.Add(system.SystemName, "", "", "*SEQUEL")
         End If
 
         With connection.SEQUELdialog
@@ -505,7 +506,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
 
         connection = FindConnection(system)
         If connection Is Nothing Then
-            connection = CreateConnection(system.SystemName)
+            connection = _activeConnections.Add(system.SystemName, "", "", "*SEQUEL")
         End If
 
         With connection.SEQUELdialogIFS
@@ -558,7 +559,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
 
         connection = FindConnection(system)
         If connection Is Nothing Then
-            connection = CreateConnection(system.SystemName)
+            connection = _activeConnections.Add(system.SystemName, "", "", "*SEQUEL")
         End If
         ' Doubling quotes keeps the name inside the quoted parameter, e.g. a'b becomes 'a''b'.
         Dim ifsCmd As String = "cpy OBJ('" + Replace(objName, "'", "''") + "') toobj('" + Replace(objName, "'", "''") + "')"
@@ -581,7 +582,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
 
         connection = FindConnection(system)
         If connection Is Nothing Then
-            connection = CreateConnection(system.SystemName)
+            connection = _activeConnections.Add(system.SystemName, "", "", "*SEQUEL")
         End If
         Dim ifsCmd As String = "chgcurdir dir('" + Replace(objName, "'", "''") + "') "
         cwbRetCode = connection.RunAS400Command(ifsCmd, False)
@@ -641,7 +642,7 @@ Public Class SystemAdaptor : Implements ISystemAdaptor, IDisposable
         Dim connection As SEQUELconnection
         connection = FindConnection(system)
         If connection Is Nothing Then
-            connection = CreateConnection(system.SystemName)
+            connection = _activeConnections.Add(system.SystemName, "", "", "*SEQUEL")
         End If
 
         ' Note the order here: object name first, then library, the reverse of this method's
