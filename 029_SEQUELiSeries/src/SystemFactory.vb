@@ -36,9 +36,10 @@ Public NotInheritable Class SystemFactory
         If (_forceConnections IsNot Nothing) AndAlso (_forceConnections IsNot activeConnections) Then
             Throw New NotImplementedException(My.Resources.ExceptionRepeatForce)
         End If
+        _forceConnections = activeConnections
         Dim adaptor As SystemAdaptor = SystemAdaptor.GetObject()
-        ' Binds to the shared singleton, so each call replaces the active connections for
-        ' every holder of the adaptor; the last caller wins.
+        ' Binds to the shared singleton, so every holder of the adaptor shares the same
+        ' active connections; only the first connections object passed is accepted.
         adaptor._activeConnections = activeConnections
         Return adaptor
     End Function
