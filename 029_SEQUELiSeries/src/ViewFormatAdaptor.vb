@@ -17,7 +17,7 @@ Imports SEQUEL.Common.Utilities
     ''' A random number tags this object's field-list requests. The connection can be shared, so
     ''' GotFileField ignores any event whose EventTarget does not carry this value.
     ''' </summary>
-    Private _bogusHandle As Integer = New Random().Next(0, Integer.MaxValue)
+    Private _bogusHandle As Integer = Guid.NewGuid().GetHashCode() And Integer.MaxValue
     Public Sub New()
     End Sub
 
@@ -40,6 +40,7 @@ Imports SEQUEL.Common.Utilities
                 _joins = Nothing
                 _whereConditions = Nothing
                 _groupBy = Nothing
+                _havingClause = Nothing
                 _orderBy = Nothing
                 _fldList = New List(Of ISelectClauseInformation)
             End If
@@ -413,7 +414,7 @@ Imports SEQUEL.Common.Utilities
                         Dim fromClause As IFromClauseInformation = ClauseFactory.GetFromClauseInformation(_formatObject.DataBase)
                         Dim fromArray() As String = files(f).Split(ControlChars.Tab)
                         'Split to get join type
-                        If fromArray.Length > 6 AndAlso fromArray(7) = "<JOIN>" Then
+                        If fromArray.Length > 7 AndAlso fromArray(7) = "<JOIN>" Then
                             If _fromFiles.Count > 0 Then
                                 Dim newJoin As IJoinClauseInformation = New JoinClauseInformation()
                                 'Get the previous fromClause info.
@@ -990,7 +991,7 @@ Imports SEQUEL.Common.Utilities
     End Sub
 
     Private Function checkFieldDependency(ByVal expression As String, ByRef boolExp As Boolean) As Boolean
-        Return checkFieldDependency(expression, boolExp, Nothing)
+        Return checkFieldDependency(expression, boolExp, -1)
     End Function
 
     ''' <summary>Checks whether the fields contained in the expression are required to be modified using the regroup field or not.
@@ -1008,7 +1009,7 @@ Imports SEQUEL.Common.Utilities
                     ' check.
                     If fieldInfo.FieldName.Equals(syncInfo.FieldName, StringComparison.CurrentCultureIgnoreCase) Then
                         If syncInfo.FileName.Equals(fieldInfo.FileName, StringComparison.CurrentCultureIgnoreCase) Then
-                            If Not IsNothing(lstIndex) AndAlso _
+                            If lstIndex >= 0 AndAlso _
                              _selectFields(lstIndex).Grouping AndAlso Not syncInfo.Required AndAlso _
                              IsFieldInFile(_regroupFields, syncInfo) Then
                                 syncInfo.Required = True
