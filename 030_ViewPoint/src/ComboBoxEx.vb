@@ -37,6 +37,7 @@ Friend Class ComboBoxEx
         Dim imageSize As Size = ImageList.ImageSize
         Dim bounds As Rectangle = ea.Bounds
         Dim ind As Integer = 0
+        Dim textBrush As New SolidBrush(ea.ForeColor)
         Try
             'get the combobox item
             ci = CType(Items(ea.Index), ComboBoxExItem)
@@ -52,19 +53,21 @@ Friend Class ComboBoxEx
                 ImageList.Draw(ea.Graphics, bounds.Left + ind, bounds.Top, ci.ImageIndex)
                 ' The text starts after the indent and image. For example, an indent of 16 and a
                 ' 16-wide image put it at Left+32.
-                ea.Graphics.DrawString(ci.Text, ea.Font, New SolidBrush(ea.ForeColor), bounds.Left + ind + imageSize.Width, bounds.Top)
+                ea.Graphics.DrawString(ci.Text, ea.Font, textBrush, bounds.Left + ind + imageSize.Width, bounds.Top)
             Else
-                ea.Graphics.DrawString(ci.Text, ea.Font, New SolidBrush(ea.ForeColor), bounds.Left, bounds.Top)
+                ea.Graphics.DrawString(ci.Text, ea.Font, textBrush, bounds.Left, bounds.Top)
             End If
         Catch
             'if control was empty
             If ea.Index <> -1 Then
                 ea.Graphics.DrawString(Items(ea.Index).ToString(), ea.Font, _
-                New SolidBrush(ea.ForeColor), bounds.Left + ind, bounds.Top)
+                textBrush, bounds.Left + ind, bounds.Top)
             Else
                 ea.Graphics.DrawString(Me.Text, ea.Font, _
-                New SolidBrush(ea.ForeColor), bounds.Left, bounds.Top)
+                textBrush, bounds.Left, bounds.Top)
             End If
+        Finally
+            textBrush.Dispose()
         End Try
         ' The DrawItem event is raised after the custom drawing.
         MyBase.OnDrawItem(ea)
