@@ -162,6 +162,8 @@ Friend Class DCubeExports
 
                         If j <= m_cube.GetColDepth(i) Then
                             sDataLine = sDataLine & GetColCaption(i, j) & delimiter
+                        Else
+                            sDataLine = sDataLine & delimiter
                         End If
 
                     End If
@@ -193,9 +195,9 @@ Friend Class DCubeExports
                     sDataLine = sDataLine & GetColCaption(i, iD) & delimiter
                     i = m_cube.GetNextCol(i)
                 End While
+                sDataLine = Left(sDataLine, Len(sDataLine) - 1)
             End If
 
-            sDataLine = Left(sDataLine, Len(sDataLine) - 1)
             sDataLine = sDataLine & vbCrLf
         End If
 
