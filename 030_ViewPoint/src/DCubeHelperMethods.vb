@@ -600,7 +600,9 @@ NoItem:
         Try
             ' When the key or value is missing, the exception is caught and the default FP stays
             ' in use. A value of one character or less is ignored.
-            sClientTableADO = CType(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False).GetValue("ClientTableADO"), String)
+            Using regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False)
+                sClientTableADO = CType(regKey.GetValue("ClientTableADO"), String)
+            End Using
             If sClientTableADO.Length > 1 Then
                 ADOobject = sClientTableADO
                 DebugPrint("GetDCubeConnect ADO default from registry: " & ADOobject)
@@ -982,6 +984,7 @@ reqdFieldNotFound:
 
         ' The layout bytes go to a fixed temp file name, so every call reuses the same file.
         sPath = GetTempDir() & "SavedCubeLayoutX.cub"
+        z_DeleteFile(sPath)
         DebugPrint("ReadCubeDef: write cube def to " & sPath)
         FileOpen(sd, sPath, OpenMode.Binary)
         FilePut(sd, b)
