@@ -74,6 +74,9 @@ Module DQ
         'The cwbDQ_PEEK verb is used to get the length of the next message waiting on the queue, or zero if
         'there is no message.
         rc = cwbDQ_Peek(hDataQueue, hData, 0, 0)
+        If CShort(rc) <> 0 Then
+            Exit Sub
+        End If
         ' The message is copied into retName, which must hold the 2048 bytes set as the data
         ' length.
         rc = cwbDQ_GetDataB(hData, retName(0))
