@@ -150,6 +150,8 @@ Partial Public Module ParseParameters
                                     tmpDashboard.inDesignMode = False
                                 End If
                                 ParmString = "ERROR:SWS Error!"
+                                modViewPoint.CursorReset(False)
+                                inParseParms = 0
                                 Exit Sub
                             End If
                         End If  'CM01 - this needs to be retired.....but what if the shortcut file has an error in it (bad system or view name)
@@ -273,6 +275,7 @@ Partial Public Module ParseParameters
                 Case "/E"
                     If Not bEmail Then Action = "ASemailSEQUELobject"
                     CurArg = Split(strParVal, ",")
+                    ' safeUbound gives the element count: one field (the address alone) gives 1.
                     su1 = safeUbound(CurArg)
                     If su1 > 0 Then EmailAddress = CurArg(0)
                     If su1 > 1 Then EmailSubject = CurArg(1)
@@ -323,8 +326,9 @@ Partial Public Module ParseParameters
                             'detect if the printer is configured on the workstation
                             Dim query As New Management.SelectQuery("Win32_Printer")
                             Dim search As New Management.ManagementObjectSearcher(query)
+                            Dim printers As Management.ManagementObjectCollection = search.Get
 
-                            For Each printer As Management.ManagementObject In search.Get
+                            For Each printer As Management.ManagementObject In printers
                                 Dim name As String = printer.Item("Name").ToString()
                                 ' The match is a case-insensitive substring, so "HP" accepts the
                                 ' first installed printer whose name contains HP. gsPCPrinter
@@ -335,6 +339,8 @@ Partial Public Module ParseParameters
                                 End If
                             Next
                             query = Nothing
+                            printers.Dispose()
+                            search.Dispose()
                             search = Nothing
                             If foundPrinter Then
                                 ActionPrompt = False
@@ -531,10 +537,13 @@ Partial Public Module ParseParameters
                     If dashConnection Is Nothing Then
                         ShowProcessing(False, 0, 0)
                         If startupFormLoaded Then frmStart.Close()
+                        inParseParms = 0
                         Exit Sub
                     End If
                     Dim theDashboard As New SequelDashboard(dashConnection)
                     theDashboard.OpenDashboardPcFile(dashFile, designMode)
+                    modViewPoint.CursorReset(False)
+                    inParseParms = 0
                     Exit Sub
                 End If
                 If designMode Then 'Dashboard contained in a galrinor file with parse parameters /v&/n to open into design mode 
