@@ -319,6 +319,10 @@ Partial Public Module ParseParameters
 
         ' The connection is taken from the first system named in the file if possible. Otherwise
         ' the first active connection is used; the collection is indexed from 1.
+        If tmpDashboard Is Nothing Then
+            galrinorFile = ""
+            Exit Sub
+        End If
         If tmpDashboard.SEQUELconnection Is Nothing Then
             tmpDashboard.SEQUELconnection = ConnectToFirstSystemInGALRINOR(galrinorFile)
         End If
