@@ -319,9 +319,9 @@ Partial Public Module ParseParameters
         tmpDashboard.loadControl("DONE")
 
         'reset loaded data sources
-        For Each ds As SEQUEL.Data.DataSourceStruct In SEQUELconnection.SwsRepository.DataSources
+        For Each ds As SEQUEL.Data.DataSourceStruct In tmpDashboard.SEQUELconnection.SwsRepository.DataSources
             ' Clears the skip flags so the next dashboard prompts for credentials again. This uses
-            ' the connection captured on entry, not one assigned by the fallback above.
+            ' the dashboard's connection, including one assigned by the fallback above.
             ds.jdeSkipPrompt = False
         Next ds
 
@@ -442,6 +442,7 @@ Err_Renamed:
                     Exit Sub
                 End If
 
+                oSEQUELobj1.SEQUELconnection.SEQUELobjects.Remove(oSEQUELobj1.ObjectID)
                 oSEQUELobj1 = CreateSEQUELobject(OLESystem, OLElib, OLEobj, , , repositoryFilePath, RepositoryFileName)
                 If oSEQUELobj1 Is Nothing Then
                     Exit Sub
@@ -453,6 +454,7 @@ Err_Renamed:
 
         ' Objects without variables add nothing to the shared prompt.
         If oSEQUELobj1.SEQUELvariables.count = 0 Then
+            oSEQUELobj1.SEQUELconnection.SEQUELobjects.Remove(oSEQUELobj1.ObjectID)
             Exit Sub
         End If
 
