@@ -59,14 +59,14 @@ Partial Public Module ParseParameters
                         tmpDashboard.Caption = sTmp
                     End If
                     sTmp = Space(3)
-                    apiStatus = GetPrivateProfileString("Dashboard", "Logging", "", sTmp, 255, galrinorFileName)
+                    apiStatus = GetPrivateProfileString("Dashboard", "Logging", "", sTmp, 3, galrinorFileName)
                     If apiStatus > 0 Then
                         If UCase(Left(sTmp, 1)) = "Y" Then
                             gbDebugLogging = True
                             Utility.gbDebugLogging = True
                         End If
                     End If
-                    sTmp = Space(11)
+                    sTmp = Space(255)
                     apiStatus = GetPrivateProfileString("Dashboard", "Backcolor", "", sTmp, 255, galrinorFileName)
                     If apiStatus = 0 Then
                         'setting to -1 will use the window background color
@@ -145,11 +145,15 @@ Partial Public Module ParseParameters
                             Dim iWinOrder As Short
                             sTmp = Space(5)
                             apiStatus = GetPrivateProfileString("Data" & sObjNbr, "Order", "", sTmp, 5, galrinorFileName)
-                            iWinOrder = CShort(Left(sTmp, apiStatus))
+                            If apiStatus > 0 Then
+                                iWinOrder = CShort(Left(sTmp, apiStatus))
+                            End If
                             Dim iLoadOrder As Short
                             sTmp = Space(5)
                             apiStatus = GetPrivateProfileString("Data" & sObjNbr, "LoadOrder", "", sTmp, 5, galrinorFileName)
-                            iLoadOrder = CShort(Left(sTmp, apiStatus))
+                            If apiStatus > 0 Then
+                                iLoadOrder = CShort(Left(sTmp, apiStatus))
+                            End If
                             tmpDashboard.addProgram(sFileSpec, sArg, "Data" & sObjNbr, iWinOrder, iLoadOrder)
                         End If
                     End If
