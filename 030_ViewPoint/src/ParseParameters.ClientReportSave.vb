@@ -365,9 +365,10 @@ Partial Public Module ParseParameters
                     ValidateGalrinorPath(tmpObj.SEQUELconnection, newRepoPath)
 
                     tmpObj.SEQUELconnection.CopyPCfileToIFS(tempFile, newRepoPath)
-                    ' The temp file is deleted only after a successful copy.
+                    ' The temp file is deleted after the copy, or when any step fails.
                     System.IO.File.Delete(tempFile)
                 Catch ex As Exception
+                    System.IO.File.Delete(tempFile)
 
                     DebugPrint("Error in SaveCrystalReport.")
                     DebugPrint(ex.Message)
@@ -421,8 +422,9 @@ Partial Public Module ParseParameters
 
         Dim TempPath As String = System.IO.Path.GetTempPath & "ViewPoint\"
         Dim diTemp As New DirectoryInfo(TempPath)
-        ' GetFiles throws if the ViewPoint temp folder does not exist, and nothing here catches
-        ' it.
+        ' GetFiles throws if the ViewPoint temp folder does not exist, so a missing folder
+        ' means there is nothing to clean.
+        If Not diTemp.Exists Then Exit Sub
         Dim fiAllTempFiles() As FileInfo = diTemp.GetFiles("*.*", SearchOption.TopDirectoryOnly)
 
         Dim fiTempFile As FileInfo
