@@ -131,7 +131,7 @@ Public Class SequelDashboard
                 .FilePath = _sequelConnection.SwsRepository.path
                 .DialogTitle = "Select SEQUEL object"
                 .FilterLabelText = "File type:"
-                .filter = "ViewPoint files (*.vptview;*.vptreport;*.vptreporth;*.vptscript;*.vptscriptv;*.vpttablec;*.vpttableh;*.vptapp)|*.vptview;*.vptreport;*.vptreporth;*.vptscript;*.vptscriptv;*.vpttablec;*.vpttableh;*.vptapp" & Chr(34)
+                .filter = "ViewPoint files (*.vptview;*.vptreport;*.vptreporth;*.vptscript;*.vptscriptv;*.vpttablec;*.vpttableh;*.vptapp)|*.vptview;*.vptreport;*.vptreporth;*.vptscript;*.vptscriptv;*.vpttablec;*.vpttableh;*.vptapp"
                 .filter &= "|Views (*.vptview)|*vptview"
                 .filter &= "|Reports (*.vptreport;*.vptreporth)|*.vptreport;*.vptreporth"
                 .filter &= "|Script (*.vptscript;*.vptscriptv)|*vptscript;*.vptscriptv"
@@ -384,6 +384,7 @@ ResetCursor:
             WorkspaceColor = ColorTranslator.FromOle(key.GetValue("DashboardWorkspaceColor", oleColor))
             GridSpacing = key.GetValue("DashboardGridSpacing", GridSpacing)
             SnapToGrid = key.GetValue("DashboardSnapToGrid", SnapToGrid)
+            key.Close()
         End If
     End Sub
 
@@ -399,6 +400,7 @@ ResetCursor:
             key.SetValue("DashboardWorkspaceColor", oleColor.ToString)
             key.SetValue("DashboardGridSpacing", GridSpacing.ToString)
             key.SetValue("DashboardSnapToGrid", SnapToGrid)
+            key.Close()
         End If
     End Sub
 
@@ -651,6 +653,7 @@ ResetCursor:
             ' the existing library/name is overwritten.
             If StrComp(ObjectLibrary, ascdialog.RepositoryLibrary, CompareMethod.Text) Or StrComp(RepositoryFileName, ascdialog.FileName, CompareMethod.Binary) Or StrComp(RepositoryFilePath, ascdialog.FilePath, CompareMethod.Text) Then
                 ObjectName = _sequelConnection.CreateUniqueName(ascdialog.FileName, ascdialog.RepositoryLibrary)
+                ObjectLibrary = ascdialog.RepositoryLibrary
                 tmpObject = _sequelConnection.SEQUELobjects.Add("", "")
                 tmpObject.PublicAuthority = ascdialog.objPublicAuthority
             Else
