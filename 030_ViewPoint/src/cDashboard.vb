@@ -73,7 +73,7 @@ Public Class cDashboard
     End Property
     Public ReadOnly Property isLoaded() As Boolean
         Get
-            If dashboard Is Nothing Then
+            If _dashboard Is Nothing Then
                 Return False
             Else
                 Return True
@@ -136,12 +136,13 @@ Public Class cDashboard
         ' A Nothing result means no connection to that system, and the method returns without
         ' opening anything.
         If connections.Add(SystemName, "", "", "*SEQUEL") Is Nothing Then
+            CursorReset(False)
             Exit Sub
         Else
             newSEQUELobject = CreateSEQUELobject(SystemName, LibraryName, ObjectName, Nothing, "", RepoFilePath, RepoFileName)
 
             'see if this is a dashboard
-            newSEQUELobject.DashboardHwnd = dashboard.hwnd 'so we don't have VB and VBa choking'
+            If newSEQUELobject IsNot Nothing Then newSEQUELobject.DashboardHwnd = dashboard.hwnd 'so we don't have VB and VBa choking'
             If Not newSEQUELobject Is Nothing Then
                 ' A template is swapped for its parent view. The option file and app settings are
                 ' copied across, the template is saved to recent items, and it is removed from the
@@ -416,24 +417,24 @@ Public Class cDashboard
                         frmStart.Close()
                     End If
 
-                    Me.Close()
                     BogusTimer.Enabled = False
+                    Me.Close()
                 End If
             Else
                 If startupFormLoaded Then
                     frmStart.Close()
                 End If
 
-                Me.Close()
                 BogusTimer.Enabled = False
+                Me.Close()
             End If
         Catch ex As Exception
             If startupFormLoaded Then
                 frmStart.Close()
             End If
 
+            If BogusTimer IsNot Nothing Then BogusTimer.Enabled = False
             Me.Close()
-            BogusTimer.Enabled = False
         End Try
 
     End Sub
@@ -511,6 +512,7 @@ Public Class cDashboard
         If shortCutForm.DashboardAction <> "" Then
             ReturnAction = shortCutForm.DashboardAction
         End If
+        shortCutForm.Dispose()
         shortCutForm = Nothing
         If tmpHwnd Then
             'when we show a window, and the parent is a Native window, we need activate the parent for mouse focus
