@@ -13,6 +13,7 @@ Public Class cDesignerClientReport
 
   Private WithEvents dsnObject As SEQUELobject
   Private LoadingClientDataFlag As Boolean = False
+  Private LoadClientDataFailed As Boolean = False
 
   Private Sub dsnObject_RequestComplete(ByRef ReturnCode As SEQUEL.Data.RequestReturnCodes, ByRef ReturnData As String, ByRef EventTarget As Integer) Handles dsnObject.RequestComplete
     DebugPrint("cDesignerClientReport: ascObject_RequestComplete:  [RCode=" & ReturnCode & "] {RData=" & ReturnData & "} (EventTarget=" & EventTarget & ")")
@@ -22,18 +23,20 @@ Public Class cDesignerClientReport
       Case RequestReturnCodes.Normal
       Case RequestReturnCodes.MissingVariableValue
       Case Else
+        LoadClientDataFailed = True
         If Len(ReturnData) > 0 Then
         End If
     End Select
 
-    ' Cleared for every return code, failures included, so the wait loops always end. Callers
-    ' cannot tell a failed load from a successful one.
+    ' Cleared for every return code, failures included, so the wait loops always end. A failed
+    ' load is recorded in LoadClientDataFailed.
     LoadingClientDataFlag = False
   End Sub
 
   Public Sub OpenReportInCrystal(ByRef tmpObject As SEQUEL.Data.SEQUELobject)
 
     LoadingClientDataFlag = True
+    LoadClientDataFailed = False
 
     ' Assigning the WithEvents field routes this object's RequestComplete to the handler above.
     dsnObject = tmpObject
@@ -49,6 +52,12 @@ Public Class cDesignerClientReport
       Sleep(100)
       Application.DoEvents()
     Loop While LoadingClientDataFlag
+
+    If LoadClientDataFailed Then
+      ShowProcessing(False)
+      safeMessageBox("ViewPoint was unable to load the client report data.", MsgBoxStyle.OkOnly, "Client Report", Nothing, Nothing, MessageBoxIcon.Information)
+      Exit Sub
+    End If
 
     dsnObject.LoadClientReportDef()
 
@@ -75,6 +84,8 @@ Public Class cDesignerClientReport
     Catch ex As Exception
       DebugPrint("Error in SetMaxRecords")
       DebugPrint(ex.Message)
+    Finally
+      If ServerRegKey IsNot Nothing Then ServerRegKey.Close()
     End Try
 
     tmpObject.MaxRecords = MaxRecordsStr
@@ -271,6 +282,8 @@ Public Class cDesignerClientReport
 
     DebugPrint(String.Format("Save modified report to {0}", NewReportFileName))
     rpt.SaveAs(NewReportFileName)
+    rpt.Close()
+    rpt.Dispose()
 
     Try
       File.Delete(ReportDefFile)
