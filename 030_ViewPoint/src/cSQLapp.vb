@@ -39,6 +39,8 @@ Public Class cSQLapp
         Catch ex As Exception
             Call DebugPrint("Error in editSQLapp")
             Call DebugPrint(ex.Message)
+            Call Close()
+            Call ShowErrorMessage(ex.Message, Con.SystemName)
         End Try
     End Sub
     Public Sub ShowSQLappProperties(ByRef Con As SEQUEL.Data.SEQUELconnection, ByRef obj As SEQUEL.Data.SEQUELobject)
@@ -261,7 +263,7 @@ ErrorHandler:
                     End Select
                     ' New rows get 17 subitems after the item text, which matches indexes 1-17 in
                     ' the Else branch.
-                    If .SubItems.Count = 0 Then
+                    If .SubItems.Count <= 1 Then
                         Call .SubItems.Add(ObjectSubtype)
                         Call .SubItems.Add(ObjectText)
                         Call .SubItems.Add(" ")
