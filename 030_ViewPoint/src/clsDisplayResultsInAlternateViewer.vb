@@ -68,6 +68,7 @@ Public Class clsDisplayResultsInAlternateViewer
     Catch ex As Exception
       DebugPrint("Error in DisplayResultsInExcel")
       DebugPrint(ex.Message)
+      safeMsgBox(ex.Message, MsgBoxStyle.Exclamation, "Display Results", Nothing, Nothing, Enum_msgType.ErrorMsg)
     End Try
   End Sub
 
@@ -111,7 +112,7 @@ Public Class clsDisplayResultsInAlternateViewer
     tmpObject.Run()
 
     ' Ends on any return code, so the file may not exist when OpenTempFile runs. That failure is
-    ' only logged.
+    ' logged and shown to the user.
     Do While CreatingTempFile
       Sleep(100)
       Application.DoEvents()
