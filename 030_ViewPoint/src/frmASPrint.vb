@@ -66,9 +66,14 @@ Friend Class frmASPrint
         If Me.chkSchedule.CheckState <> System.Windows.Forms.CheckState.Checked Then tmpViewObj.SchedDate = "*CURRENT"
         SaveRecent(tmpViewObj, 0, False)
 
-        ' From here on, errors are skipped, so CursorReset and Close still run if Run raises.
-        On Error Resume Next
-        tmpViewObj.Run(0, False)
+        ' If Run raises, the cursor is reset, the error is shown and the form stays open.
+        Try
+            tmpViewObj.Run(0, False)
+        Catch ex As Exception
+            CursorReset(False)
+            ShowErrorMessage(ex.Message, tmpViewObj.ObjectSystem, Me, False)
+            Exit Sub
+        End Try
         CursorReset(False)
         Me.Close()
 
