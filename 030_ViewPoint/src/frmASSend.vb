@@ -70,10 +70,9 @@ Private Sub BtnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs 
                     .EmailMessage = txtMsg.Text
 
                     .ASoutFileName = txtFileName.Text
-                    ' The combo index is used as an array index, which only lines up while no
-                    ' blank description comes before the chosen one, since Load skips blank
-                    ' entries.
-                    .ASoutFileTypeStr = arrFormatName(cboFileType.SelectedIndex)
+                    ' The combo text is looked up in the description array, since Load skips
+                    ' blank entries and the combo index need not match the array index.
+                    .ASoutFileTypeStr = arrFormatName(Array.IndexOf(arrFormatDesc, cboFileType.Text))
                 End With
                 CursorWait()
 
@@ -91,7 +90,7 @@ Private Sub BtnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs 
                     selectedFileType2Save = "EmailAsTypeRptAS400"
                 End If
 
-                SaveLastSaveAsType(selectedFileType2Save, arrFormatDesc(cboFileType.SelectedIndex))
+                SaveLastSaveAsType(selectedFileType2Save, cboFileType.Text)
                 CursorReset(False)
                 Me.Close()
 
@@ -266,14 +265,14 @@ Private Sub frmASSend_Load(ByVal eventSender As System.Object, ByVal eventArgs A
                         Me.cboFileType.Items.Add(arrFormatDesc(idx))
                         'If this is recent then set it as the default
                         If StrComp(arrFormatName(idx), tmpViewObj.ASoutFileTypeStr, CompareMethod.Text) = 0 Then
-                            cboFileType.SelectedIndex = idx
+                            cboFileType.SelectedIndex = cboFileType.Items.Count - 1
                         End If
                         'if this is the last target file type image selected
                         'then set that as the default (unless one is already
                         'marked recent)
                         If StrComp(arrFormatDesc(idx), lastTargetFileStype, CompareMethod.Text) = 0 Then
                             If cboFileType.SelectedIndex = -1 Then
-                                cboFileType.SelectedIndex = idx
+                                cboFileType.SelectedIndex = cboFileType.Items.Count - 1
                             End If
                         End If
                     End If
@@ -317,8 +316,9 @@ Private Sub frmASSend_Load(ByVal eventSender As System.Object, ByVal eventArgs A
                 End If
                 Dim tmpExt As String
                 tmpExt = GetTypeExt(cboFileType.Text)
-                ' The stored name gets the type's extension appended and is upper-cased, so
-                ' "Sales" plus ".pdf" becomes "SALES.PDF".
+                If InStr(Me.txtFileName.Text, ".") > 0 Then Me.txtFileName.Text = Strings.Left(Me.txtFileName.Text, InStr(Me.txtFileName.Text, ".") - 1)
+                ' The stored name, less any extension, gets the type's extension appended and is
+                ' upper-cased, so "Sales" plus ".pdf" becomes "SALES.PDF".
                 Me.txtFileName.Text = UCase(Me.txtFileName.Text & tmpExt)
                 checkFormat(tmpExt)
 
@@ -402,6 +402,8 @@ Private Sub frmASSend_Load(ByVal eventSender As System.Object, ByVal eventArgs A
         Dim cmd As String
         Dim tmpSystem As String
 		Dim tmpTo As String
+		Dim overrideSet As Boolean = False
+		Dim logHeld As Boolean = False
 		
 		'***************************************************
 		'** Send joblog
@@ -424,21 +426,22 @@ Private Sub frmASSend_Load(ByVal eventSender As System.Object, ByVal eventArgs A
 		' current user, which lets ESNDFILE attach it.
 		cmd = "OVRPRTF FILE(QPJOBLOG) SPLFOWN(*CURUSRPRF) HOLD(*YES) OVRSCOPE(*JOB)"
         ActiveConnection.RunAS400Command(cmd, False)
+        overrideSet = True
 
         cmd = "DSPJOBLOG OUTPUT(*PRINT) JOB(*)"
         ActiveConnection.RunAS400Command(cmd, False)
+        logHeld = True
 
         cmd = ActiveConnection.EmailLibrary
         If cmd <> "" Then cmd = cmd & "/"
 		
 		cmd = cmd & "ESNDFILE RECIPIENT('" & tmpTo.Replace("'", "''") & "') "
-		' The escaped text is written back into the message box, so doubled quotes show there
-		' afterwards.
-		txtMsg.Text = txtMsg.Text.Replace("'", "''")
-		cmd = cmd & "MSG('" & txtMsg.Text & " ') "
+		' The escaped text is kept apart from the message box, which still shows what was typed.
+		Dim escMsg As String = txtMsg.Text.Replace("'", "''").Replace("{", "{{").Replace("}", "}}")
+		cmd = cmd & "MSG('" & escMsg & " ') "
 		cmd = cmd & "SUBJECT('" & ActiveConnection.SystemName
-		' {0}, {1} and {2} are filled by String.Format below, so any brace in the message or
-		' system name is also read as a format item; a FormatException lands in err_Renamed.
+		' {0}, {1} and {2} are filled by String.Format below, so braces in the message are
+		' doubled; a brace in the system name is still read as a format item.
 		cmd = cmd & " ViewPoint JobLog') ATTFILE('Viewpoint_JobLog_{0}_QZRCSRVS_{1}_{2}') TYPE(*SPL) SPLF(QPJOBLOG) JOB(*)"
 
         cmd = String.Format(cmd, ActiveConnection.SystemName, ActiveConnection.UserID, ActiveConnection.JobNumber.ToString)
@@ -450,10 +453,12 @@ Private Sub frmASSend_Load(ByVal eventSender As System.Object, ByVal eventArgs A
         ' attachment is gone before it is read.
         cmd = "DLTSPLF FILE(QPJOBLOG) SPLNBR(*LAST) JOB(*N/" & getSpecialVal(ActiveConnection.SystemName, "*USER") & "/QPRTJOB)"
         ActiveConnection.RunAS400Command(cmd, False)
+        logHeld = False
 
 
         cmd = "DLTOVR FILE(QPJOBLOG) LVL(*JOB)"
         ActiveConnection.RunAS400Command(cmd, False)
+        overrideSet = False
 
 		CursorReset(False)
 		Me.Close()
@@ -462,6 +467,12 @@ Private Sub frmASSend_Load(ByVal eventSender As System.Object, ByVal eventArgs A
         
 err_Renamed: 
 		CursorReset(False)
+		Dim errText As String = Err.Description
+		On Error GoTo -1
+		On Error Resume Next
+		If logHeld Then ActiveConnection.RunAS400Command("DLTSPLF FILE(QPJOBLOG) SPLNBR(*LAST) JOB(*N/" & getSpecialVal(ActiveConnection.SystemName, "*USER") & "/QPRTJOB)", False)
+		If overrideSet Then ActiveConnection.RunAS400Command("DLTOVR FILE(QPJOBLOG) LVL(*JOB)", False)
+		safeMsgBox("An error was encountered trying to email the joblog" & vbCrLf & errText, MsgBoxStyle.Exclamation, "Email Joblog", Nothing, Nothing, modCommon.Enum_msgType.WarningMsg)
 		
 	End Sub
 
