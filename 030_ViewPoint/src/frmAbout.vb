@@ -70,6 +70,8 @@ Friend Class frmAbout
         Catch
             ' Registry or launch errors give the same message as a missing file.
             safeMsgBox("System Information Is Unavailable At This Time", MsgBoxStyle.OkOnly, "", Nothing, Nothing, modCommon.Enum_msgType.StatusMsg)
+        Finally
+            If rk IsNot Nothing Then rk.Close()
         End Try
     End Sub
 
