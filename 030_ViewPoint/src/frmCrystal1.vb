@@ -77,6 +77,7 @@ Public Class frmCrystal1
 
         Call DebugPrint("frmCrystal1_CreateDBF: No data returned from view. Create empty DBF table.")
         FileOpen(f, sFile, OpenMode.Binary) 'Open file
+        Try
 
         ColCount = 0
         Offset = 0
@@ -203,7 +204,9 @@ Public Class frmCrystal1
         ' The 0x0D byte ends the field descriptor array and is the one byte counted in the 33
         ' added to the header length.
         FilePut(f, CByte(13))
-        FileClose(f)
+        Finally
+            FileClose(f)
+        End Try
         thisCol = Nothing
         Call WherePop()
     End Sub
@@ -681,8 +684,8 @@ IsDiff_Err:
         sEXCELFlag = "8"
         ' Registry values override the defaults: anything other than "4" selects HTML 3.2, and
         ' anything other than "8" selects data-only Excel.
-        sHTMLFlag = CStr(My.Computer.Registry.CurrentUser.GetValue("SOFTWARE\SEQUEL ViewPoint\" & ascobject.ObjectSystem & "\CRExportHTML", sHTMLFlag, Microsoft.Win32.RegistryValueOptions.None))
-        sEXCELFlag = CStr(My.Computer.Registry.CurrentUser.GetValue("SOFTWARE\SEQUEL ViewPoint\" & ascobject.ObjectSystem & "\CRExportXLS", sEXCELFlag, Microsoft.Win32.RegistryValueOptions.None))
+        sHTMLFlag = CStr(If(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\SEQUEL ViewPoint\" & ascobject.ObjectSystem, "CRExportHTML", sHTMLFlag), sHTMLFlag))
+        sEXCELFlag = CStr(If(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\SEQUEL ViewPoint\" & ascobject.ObjectSystem, "CRExportXLS", sEXCELFlag), sEXCELFlag))
 
         '*****  >> Make sure the directory is valid for this file
         'Modify "/" to "\" for generality.
@@ -1188,6 +1191,7 @@ PCReportPrint_ERR:
                     Next
                 Catch ex As Exception
                     DebugPrint("frmCrystal1_SetToDftPrinter find default error: " & ex.Message)
+                    Call WherePop()
                     Exit Sub
                 Finally
                     query = Nothing
