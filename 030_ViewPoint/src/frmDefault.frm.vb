@@ -149,6 +149,7 @@ Partial Friend Class frmDefault
             GrpHdrStr = pKey.GetValue("CRSuppressGroupHdr", GrpHdrStr)
             HtmlStr = pKey.GetValue("CRExportHTML", HtmlStr)
             XlsStr = pKey.GetValue("CRExportXLS", XlsStr)
+            pKey.Close()
         End If
 
         DebugPrint("LoadDefaults -36")
