@@ -379,6 +379,18 @@ ErrHandler:
             End Select
             Call safeMsgBox(ErrorToString(Err.Number), MsgBoxStyle.Exclamation, My.Application.Info.Title)
         End If
+        If bBlankColsConverted Then
+            For iCol = 1 To grdView.ColCount - 1
+                For iRow = 1 To grdView.RowCount - 1
+                    If grdView.Rows.At(iRow).Type = MidaVan.sgRowType.sgRowData Then
+                        If grdView.CellAt(iRow, iCol).Tag = "n/a" Then
+                            grdView.CellAt(iRow, iCol).Value = "n/a"
+                            grdView.CellAt(iRow, iCol).Tag = ""
+                        End If
+                    End If
+                Next
+            Next
+        End If
         CursorReset(False)
 
     End Sub
@@ -530,6 +542,7 @@ ErrorHandler:
 
         Catch ex As Exception
             ' Error: probaly a VFP table.
+            If Not New_cnADOX Is Nothing AndAlso New_cnADOX.State <> ADODB.ObjectStateEnum.adStateClosed Then New_cnADOX.Close()
             sTxt = "frmDrillCT_OpenRecordset Jet OLEDB error: " & ex.Message.ToString & vbNewLine & _
                 Space(15) & "SQL=" & sSQL
             Call DebugPrint(sTxt)
@@ -559,6 +572,7 @@ ErrorHandler:
                     Space(15) & "SQL=" & sSQL
                 Call DebugPrint(sTxt)
 
+                If Not New_cnADOX Is Nothing AndAlso New_cnADOX.State <> ADODB.ObjectStateEnum.adStateClosed Then New_cnADOX.Close()
                 OpenRecordset = Nothing
             End Try
         End Try
