@@ -120,10 +120,11 @@ Partial Friend Class frmExplorer
             Case "BlankView"
                 Call newSEQUELview(True)
             Case "OldTemplateWizard"
-                newViewFromTemplate(MyTemplateWizard.BaseSequelObject)
+                Dim oldBaseObj As SEQUELobject = MyTemplateWizard.BaseSequelObject
                 ' BaseSequelObject is read before the field is cleared. Setting a WithEvents field
                 ' to Nothing also stops this form handling that wizard's events.
                 MyTemplateWizard = Nothing
+                newViewFromTemplate(oldBaseObj)
             Case Else
                 ' Display, Excel and Email work on a copy of the wizard's object added to the
                 ' connection. Save and SaveBaseViewToRecent use the wizard's own objects. An
@@ -372,13 +373,6 @@ Partial Friend Class frmExplorer
             Exit Sub
         End If
 
-        ' Without DftChgDft, pasting is limited to the default view creation library. This runs
-        ' before an empty toLib is resolved from the tree, so "" is what gets compared.
-        If ActiveConnection.DftChgDft = False And toLib <> ActiveConnection.DftViewCrtLib Then
-            safeMsgBox("You do not have authority to copy SEQUEL objects to this library.", MsgBoxStyle.Exclamation, "", Nothing, Nothing, Enum_msgType.ErrorMsg)
-            Exit Sub
-        End If
-
         'a library or root UDFS folder must be selected
         If Len(CutCopyFromList(0).objLib) <= 0 Then
             Exit Sub
@@ -402,6 +396,13 @@ Partial Friend Class frmExplorer
                     Exit Sub
                 End If
             End If
+        End If
+
+        ' Without DftChgDft, pasting is limited to the default view creation library. This runs
+        ' after an empty toLib is resolved from the tree, so the resolved library is compared.
+        If ActiveConnection.DftChgDft = False And toLib <> ActiveConnection.DftViewCrtLib Then
+            safeMsgBox("You do not have authority to copy SEQUEL objects to this library.", MsgBoxStyle.Exclamation, "", Nothing, Nothing, Enum_msgType.ErrorMsg)
+            Exit Sub
         End If
 
         'Cut Copy Paste and save an existing SEQUELobject
