@@ -73,6 +73,11 @@ Partial Friend Class frmExplorer
                 DebugPrint(String.Format("frmExplorer_ProcessExplorerObjectItem: {0} (application)", strAction))
                 TempObj = newSEQUELobject
                 newSEQUELobject = CreateSEQUELobject(TempObj.ObjectSystem, TempObj.ViewLibrary, TempObj.viewName, Nothing, _SelObjRepoName, _SelObjRepoFilePath, _SelObjRepoFileName)
+                If newSEQUELobject Is Nothing Then
+                    DebugPrint(String.Format("frmExplorer_ProcessExplorerObjectItem: {0} (application view is Nothing)", strAction))
+                    ActiveConnection.SEQUELobjects.Remove(TempObj.ObjectID)
+                    GoTo BadSelection2
+                End If
                 newSEQUELobject.OptFileLibrary = TempObj.OptFileLibrary
                 newSEQUELobject.OptFileName = TempObj.OptFileName
                 newSEQUELobject.OptFileMember = TempObj.OptFileMember
@@ -529,7 +534,7 @@ Jmped:
             Case 0 'Library
                 selLV = lvwObjects
                 selectedItem = selLV.FocusedItem
-                selObjLibrary = SystemNode.Text
+                selObjLibrary = LibraryNode.Text
                 Call CheckActiveConnection()
             Case 1 'Recent
         End Select
