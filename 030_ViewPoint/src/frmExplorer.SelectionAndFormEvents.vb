@@ -293,7 +293,7 @@ Partial Friend Class frmExplorer
             Object_Renamed.SubItems.Add(ObjectTexts(idx))
         Next idx
         ' With exactly one object listed, the focused item is deselected.
-        If lvwObjects.Items.Count = 1 Then lvwObjects.FocusedItem.Selected = False
+        If lvwObjects.Items.Count = 1 AndAlso lvwObjects.FocusedItem IsNot Nothing Then lvwObjects.FocusedItem.Selected = False
     End Sub
 
     Private Sub frmExplorer_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
@@ -554,8 +554,8 @@ Partial Friend Class frmExplorer
                     lvwRecent.Columns.Item(e.ColumnIndex).Width = 4
                 End If
                 ColumnResizeRecent()
-                resizing = False
             End If
+            resizing = False
         End If
 
     End Sub
