@@ -142,6 +142,11 @@ Partial Friend Class frmExplorer
             If ActiveConnections.Mode = SEQUELconnections.enum_mode.host Then
                 ' In Design mode the target is the selected library, so LibraryNode must be set
                 ' here.
+                If LibraryNode Is Nothing Then
+                    CursorReset(True)
+                    safeMsgBox("Select a library to import into.", Exclamation, "", Nothing, Nothing, Enum_msgType.ErrorMsg)
+                    Exit Sub
+                End If
                 CutCopyToLibrary = LibraryNode.Text
             Else
                 'Select pfr file and library 
@@ -406,7 +411,8 @@ User_Cancelled: CursorReset(False)
         If ub > 0 Then  'Library List found
             ' Nodes with image 6 are placeholders under the system and are replaced by the real
             ' list.
-            For Each libnode In SystemNode.Nodes
+            For n As Integer = SystemNode.Nodes.Count - 1 To 0 Step -1
+                libnode = SystemNode.Nodes(n)
                 If libnode.ImageIndex = 6 Then
                     libnode.Remove()
                 End If
