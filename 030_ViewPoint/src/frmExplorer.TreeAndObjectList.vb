@@ -249,7 +249,7 @@ Partial Friend Class frmExplorer
         GettingObjectsFlag = True
 
         'add the objects
-        ActiveConnection.GetAS400objects(library, locFilter, "*USRSPC", cboType.Tag, MyHandle + LibraryNode.Index)
+        ActiveConnection.GetAS400objects(library, locFilter, "*USRSPC", cboType.Tag, MyHandle + LibNode.Index)
         txtExplorerMessage.Visible = True
         txtExplorerMessage.Text = "Loading SEQUEL objects"
         libFilter = locFilter
@@ -337,6 +337,7 @@ Partial Friend Class frmExplorer
             Dim loc_ListViewTag As ListViewColumnTag = Nothing
             loc_ListViewTag = TryCast(lvwObjects.Columns(e.ColumnIndex).Tag, ListViewColumnTag)
             If loc_ListViewTag Is Nothing Then
+                lvwObjects_ColumnAdjusting = False
                 Exit Sub
             End If
             If Not loc_ListViewTag.Visible Then
@@ -351,6 +352,7 @@ Partial Friend Class frmExplorer
             ColumnResize()
             lvwObjects_ColumnAdjusting = False
         Catch ex As Exception
+            lvwObjects_ColumnAdjusting = False
             DebugPrint(String.Format("frmExplorer lvwObjects_ColumnWidthChanged error: {0}", ex.Message))
         End Try
     End Sub
