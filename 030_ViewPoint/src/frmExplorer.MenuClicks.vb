@@ -151,7 +151,9 @@ Partial Friend Class frmExplorer
                         PasteSelectedObjects("")
                     End If
                 End If
-            Catch
+            Catch ex As Exception
+                DebugPrint(String.Format("frmExplorer tvwAS400_DragDrop error: {0}", ex.Message))
+                MsgBox(String.Format("The objects could not be moved.{0}{1}", vbNewLine, ex.Message), MsgBoxStyle.Exclamation, "Move Objects")
             End Try
         End If
     End Sub
