@@ -103,7 +103,8 @@ Partial Friend Class frmExplorer
             Exit Sub
         Catch ex As System.Exception
 
-            modViewPoint.DebugPrint("Error in LoadRepoFilesIntoUI.")
+            modViewPoint.DebugPrint("Error in LoadRepoFilesIntoUI: " & ex.Message)
+            MsgBox("The folder contents could not be fully loaded." & vbCrLf & ex.Message, MsgBoxStyle.Exclamation)
 
         End Try
 
@@ -522,6 +523,7 @@ Partial Friend Class frmExplorer
             'Add Buttons option menu
             tvwRepo.ContextMenuStrip = Nothing
             If e.Button = Windows.Forms.MouseButtons.Right Then
+                If tvwRepo.HitTest(e.Location).Node Is Nothing Then Exit Sub
                 _repoFldSelNode = New System.Windows.Forms.TreeNode
                 ' The right-clicked node is remembered so that expendChildFolder can re-open the
                 ' child with the same text after create or paste.
@@ -720,6 +722,9 @@ Partial Friend Class frmExplorer
         End If
 
         repopath = tvwRepo.SelectedNode.Name
+        If tvwRepo.SelectedNode.Parent Is Nothing Then
+            repopath = CStr(tvwRepo.SelectedNode.Tag)
+        End If
         fileName = lvwObjectsRepo.SelectedItems(0).Text
         folderName = tvwRepo.SelectedNode.Text
         parentNode = tvwRepo.SelectedNode.Parent
