@@ -203,7 +203,7 @@ Partial Friend Class frmExplorer
                 ' If either name has no extension, the file is neither renamed nor opened, and no
                 ' message is shown.
                 If OriginalObjectExtension <> "" And DownLoadObjectExtension <> "" Then
-                    NewName = Replace(WindowsFileName, OriginalObjectExtension, DownLoadObjectExtension, , , CompareMethod.Text)
+                    NewName = WindowsFileName.Substring(0, InStrRev(WindowsFileName, ".")) & DownLoadObjectExtension
                     ' RenameFile takes only the new name, not a path, so the text after the last
                     ' backslash is passed.
                     OffsetLocal = InStrRev(NewName, "\")
