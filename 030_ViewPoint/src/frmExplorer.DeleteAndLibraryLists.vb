@@ -223,6 +223,7 @@ Partial Friend Class frmExplorer
                                     tmp &= ", "
                                 End If
                                 tmp &= i.Text
+                                ObjectCount = 0
                             Else
                                 'remove from recent
                                 RemoveRecent(i.Text, CutCopyFromList(0).objLib, ActiveConnection.SystemName)
