@@ -136,7 +136,9 @@ GetLibrariesError:
 
       ' If the key is missing, OpenSubKey returns Nothing and GetValue throws; the catch then
       ' leaves the result empty.
-      lastObjectType = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False).GetValue("LastObjectFilter")
+      Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False)
+        lastObjectType = key.GetValue("LastObjectFilter")
+      End Using
 
     Catch ex As Exception
       Dim sMsg As String = "frmExplorer_GetLastObjectFilter error: " & ex.ToString
@@ -683,7 +685,7 @@ MyCustomLibLoader:
     cboRecentHost.Items.Clear()
 
     J = UBound(ActiveConnections.ConfiguredSystems) + 1
-    If J < 0 Then
+    If J < 1 Then
       sLastLib = String.Format("No host systems have been configured. Use Client Access {0}to configure a connection, then try ViewPoint again.",
                                vbCr)
       safeMsgBox(sLastLib, vbCritical, "ViewPoint", Nothing, Nothing, Enum_msgType.ErrorMsg)
