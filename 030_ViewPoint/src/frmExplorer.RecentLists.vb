@@ -38,6 +38,8 @@ Partial Friend Class frmExplorer
             ' With no stored settings, the extended size and date columns are off.
             ExtendedObjectInfo = False
 
+            allowColResizing = True
+
             Exit Sub
 
         End If
