@@ -54,6 +54,7 @@ Partial Friend Class frmExplorer
         CheckActiveConnection()
 
         If ActiveConnection Is Nothing Then
+            CursorReset()
             Exit Sub
         End If
 
@@ -62,6 +63,7 @@ Partial Friend Class frmExplorer
 
         If RestrictMsg.Length > 0 Then
             Dim M As String = "You cannot design a Client Report because " + RestrictMsg
+            CursorReset()
             safeMsgBox(M, vbExclamation, "",,, Enum_msgType.ErrorMsg)
             Exit Sub
         End If
@@ -88,6 +90,7 @@ Partial Friend Class frmExplorer
 
             If mView Is Nothing Then
                 ShowJobLogMessage("Invalid SEQUEL object!", ActiveConnection.SystemName)
+                CursorReset()
                 Exit Sub
             Else
                 ' Or evaluates both sides, so the licence lookup runs even when design is not
@@ -199,6 +202,7 @@ Partial Friend Class frmExplorer
 
 
         If ActiveConnection Is Nothing Then
+            CursorReset()
             Exit Sub
         End If
 
@@ -214,6 +218,7 @@ Partial Friend Class frmExplorer
         ' while both sides keep the same zero-padded width: "08.04.000288" sorts before
         ' "08.05.000313".
         If ActiveConnection.SEQUELVersion < "08.05.000313" Then
+            CursorReset()
             safeMsgBox(String.Format("You must have SEQUEL version 8.05.000313 or greater to create a client table on {0}!", ActiveConnection.SystemName), vbExclamation, "", , , Enum_msgType.WarningMsg)
             Exit Sub
         End If
@@ -224,6 +229,7 @@ Partial Friend Class frmExplorer
             Dim mTbl As SEQUELobject = CreateSEQUELObject(existingSystems(selExistingSystem), cboLibrary.Text, _SelObjName, Nothing, _SelObjRepoName, _SelObjRepoFilePath, _SelObjRepoFileName)
             If mTbl Is Nothing Then
                 ShowJobLogMessage("Invalid SEQUEL object!", ActiveConnection.SystemName)
+                CursorReset()
                 Exit Sub
             Else
                 Select Case mTbl.ObjectReturnType
@@ -318,6 +324,7 @@ Partial Friend Class frmExplorer
 
 
         If ActiveConnection Is Nothing Then
+            CursorReset()
             Exit Sub
         End If
 
@@ -565,6 +572,7 @@ ErrorHandler:
         CheckActiveConnection()
 
         If ActiveConnection Is Nothing Then
+            CursorReset()
             Exit Sub
         End If
 
@@ -581,6 +589,7 @@ ErrorHandler:
 
             Dim mTbl As SEQUELobject = CreateSEQUELObject(existingSystems(selExistingSystem), cboLibrary.Text, _SelObjName, Nothing, _SelObjRepoName, _SelObjRepoFilePath, _SelObjRepoFileName)
             If mTbl Is Nothing Then
+                CursorReset()
                 Exit Sub
 
 
