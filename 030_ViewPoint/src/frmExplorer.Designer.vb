@@ -2206,6 +2206,7 @@ Partial Class frmExplorer
         'lvwRecentRepo_f
         '
         Me.lvwRecentRepo_f.Text = "NumericDateAccessed"
+        Me.lvwRecentRepo_f.Width = 0
         '
         'pnlRecent
         '
