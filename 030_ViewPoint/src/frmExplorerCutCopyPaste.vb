@@ -100,6 +100,7 @@ Friend Class frmExplorerCutCopyPaste
 
             If updateProgressDialog() Then
                 MessageBox.Show("user cancelled")
+                Me.Close()
                 Return
             End If
 
@@ -171,6 +172,7 @@ Friend Class frmExplorerCutCopyPaste
 
             If updateProgressDialog() Then
                 MessageBox.Show("user cancelled")
+                Me.Close()
                 Return
             End If
 
@@ -227,6 +229,7 @@ Friend Class frmExplorerCutCopyPaste
             If PasteConnection.RunAS400Command(strCmdLine) Then
                 cProb = "Failed to copy object " & modViewPoint.CutCopyFromList(CurObjNumber).objName
                 modViewPoint.ShowJobLogMessage(cProb, PasteConnection.SystemName)
+                Exit Sub
             ElseIf FormFunction = 2 Then
                 AddObjName()
             End If
@@ -307,6 +310,8 @@ Friend Class frmExplorerCutCopyPaste
 
         If updateProgressDialog() Then
             MessageBox.Show("user cancelled")
+            CursorReset(True)
+            Me.Close()
             Return
         End If
 
@@ -504,7 +509,7 @@ err_import:
                 Next lvwOldItem
             ElseIf .tabExplorer.SelectedIndex = 1 Then
                 'part of recent objects list
-                RemoveRecent(modViewPoint.CutCopyFromList(1).objName, modViewPoint.CutCopyFromList(0).objLib, PasteConnection.SystemName)
+                RemoveRecent(objName, modViewPoint.CutCopyFromList(0).objLib, PasteConnection.SystemName)
             End If
         End With
 
@@ -654,7 +659,7 @@ err_import:
         ' The Static flag makes the chosen operation start only once per form instance.
         Static bFirstTime As Boolean
 
-        CursorWait()
+        If FormFunction <> 2 Or bFirstTime = False Then CursorWait()
 
         If bFirstTime = False Then
             bFirstTime = True
