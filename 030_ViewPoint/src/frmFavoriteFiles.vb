@@ -57,6 +57,7 @@ errorHandler:
         prodLibrary = GetProductLibrary(ActiveConnection.SystemName)
         If Not ObjectExists(ActiveConnection, "VPTFAVFILE", prodLibrary, "*FILE", "", False) Then
             MsgBox("There is no favorites file in the SEQUEL product library." & vbNewLine & "Please install the most current version of SEQUEL to access this feature", MsgBoxStyle.ApplicationModal Or MsgBoxStyle.Exclamation, "ViewPoint Favorites")
+            CursorReset(True)
             Return False
         End If
 
@@ -205,7 +206,10 @@ CancelErr:
 			For Each item In lvwFav.Items
 				If item.Checked Then
 					item.Checked = False
-					addFavorite(item.Text, item.SubItems(2).Text)
+					If Not addFavorite(item.Text, item.SubItems(2).Text) Then
+						Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+						Return False
+					End If
 				End If
 			Next 
 			
