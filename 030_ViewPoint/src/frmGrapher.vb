@@ -92,11 +92,13 @@ Public Class frmGrapher
     ''' -1 asks flipgraph to swap the label and legend text along with the values.
     ''' </summary>
     Friend Sub ChartSeriesCol()
+        If SeriesOrder = SeriesOrderEnum.Column Then Exit Sub
         SeriesOrder = SeriesOrderEnum.Column
         Dim tmp_text As Short = -1
         flipgraph(tmp_text)
     End Sub
     Friend Sub ChartSeriesRow()
+        If SeriesOrder = SeriesOrderEnum.Row Then Exit Sub
         SeriesOrder = SeriesOrderEnum.Row
         Dim tmp_text As Short = -1
         flipgraph(tmp_text)
@@ -194,8 +196,8 @@ Public Class frmGrapher
         On Error GoTo ErrorHandler
         Dim Printer As Object
         Printer = CreateObject("SEQUEL_Printer.ClassicPrint")
-        CursorWait()
         If Not PrinterIsInstalled() Then Exit Sub
+        CursorWait()
         Printer.PrintString("")
         Printer.ScaleMode = 5
         Graph1.PrintInfo(1) = Printer.hdc
