@@ -16,7 +16,7 @@ Friend Class frmJobLog
 	Private mvarFormType As modDesignCommon.Enum_LogType
 	
 	Private Sub cmd2ndLevel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd2ndLevel.Click
-		' Any failure jumps to the end silently, and the steps that already ran stay applied.
+		' Any failure jumps to the end and is reported, and the steps that already ran stay applied.
 		On Error GoTo cmd2ndLevel_Click_Err
 		
 		Dim MsgMsg As String
@@ -56,7 +56,9 @@ Friend Class frmJobLog
 		lblSecondLevel.Visible = True
 		Me.Height = Me.Height + i
 		
+		Exit Sub
 cmd2ndLevel_Click_Err: 
+		MsgBox(Err.Description, MsgBoxStyle.Exclamation)
 	End Sub
 	
 	Private Sub cmdIgnore_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdIgnore.Click
@@ -674,6 +676,10 @@ GetJobLog_Err:
             e.HasMorePages = False
             bw = 0
         End If
+        aStringFormat.Dispose()
+        printFont.Dispose()
+        Regfont.Dispose()
+        smallfont.Dispose()
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
