@@ -31,6 +31,7 @@ Friend Class frmLibl
         btnAdd(1) = _btnAdd_1
         btnAdd(2) = _btnAdd_2
         For i As Integer = 0 To 2
+            RemoveHandler btnAdd(i).Click, AddressOf BtnAdd_Click
             AddHandler btnAdd(i).Click, AddressOf BtnAdd_Click
         Next
 
@@ -38,6 +39,7 @@ Friend Class frmLibl
         btnRmv(1) = _btnRmv_1
         btnRmv(2) = _btnRmv_2
         For i As Integer = 0 To 2
+            RemoveHandler btnRmv(i).Click, AddressOf BtnRmv_Click
             AddHandler btnRmv(i).Click, AddressOf BtnRmv_Click
         Next
 
@@ -46,6 +48,9 @@ Friend Class frmLibl
         lstLibl(2) = _lstLibl_2
         lstLibl(3) = _lstLibl_3
         For i As Integer = 0 To 3
+            RemoveHandler lstLibl(i).MouseDown, AddressOf LstLibl_MouseDown
+            RemoveHandler lstLibl(i).DragEnter, AddressOf LstLibl_DragEnter
+            RemoveHandler lstLibl(i).Leave, AddressOf LstLibl_Leave
             AddHandler lstLibl(i).MouseDown, AddressOf LstLibl_MouseDown
             AddHandler lstLibl(i).DragEnter, AddressOf LstLibl_DragEnter
             AddHandler lstLibl(i).Leave, AddressOf LstLibl_Leave
@@ -102,6 +107,7 @@ Friend Class frmLibl
 		CurList = 0
 		LibraryCnt = 0
 		ReDim Libraries(40)
+		colChgSysLibl.Clear()
         SelectedIndex = -1
 
         CursorReset(False)
@@ -129,8 +135,9 @@ ShowLibl_Error:
 		UpdateLibl = True
 
         ' Queued CHGSYSLIBL commands run in the order they were made. A True result is treated as
-        ' failure. The first failure stops the update and leaves the queue uncleared.
-        For Each vnt In colChgSysLibl
+        ' failure. The first failure stops the update and leaves it and later commands queued.
+        Do While colChgSysLibl.Count > 0
+            vnt = colChgSysLibl(1)
             cmd = vnt
             If ActiveConnection.RunAS400Command(cmd, False) Then
                 Beep()
@@ -140,7 +147,8 @@ ShowLibl_Error:
                 UpdateLibl = False
                 Exit Function
             End If
-        Next
+            colChgSysLibl.Remove(1)
+        Loop
 
         colChgSysLibl.Clear()
 
@@ -449,7 +457,7 @@ ShowLibl_Error:
             If lstLibl(Index).Items(lstLibl(Index).SelectedIndex) <> "QSYS" Then
                 If Not SecurityFlag Then
                     If eventArgs.Button = System.Windows.Forms.MouseButtons.Left Then
-                        CurList = Index
+                        DragList = Index
                         Dim dragDataObject As New DataObject(DataFormats.Text, lstLibl(Index).SelectedIndex.ToString)
                         lstLibl(Index).DoDragDrop(dragDataObject, DragDropEffects.Move)
 
