@@ -309,13 +309,13 @@ Partial Friend Class frmObjAtr
         txtFormLength.Text = CStr(atrViewObj.ReportFormLength)
         txtFormWidth.Text = CStr(atrViewObj.ReportFormWidth)
         txtFormOverflow.Text = CStr(atrViewObj.ReportFormOverflow)
-        For i = 1 To cboFormLPI.Items.Count
+        For i = 0 To cboFormLPI.Items.Count - 1
             If atrViewObj.ReportLPI = CDbl(cboFormLPI.Items(i)) Then
                 cboFormLPI.SelectedIndex = i  ' Set control's text to retrieved value
                 Exit For
             End If
         Next
-        For i = 1 To cboFormCPI.Items.Count
+        For i = 0 To cboFormCPI.Items.Count - 1
             ' CPI matches on the integer part only. A stored 16.7 selects an item whose whole part
             ' is 16.
             If Fix(atrViewObj.ReportCPI) = Fix(cboFormCPI.Items(i)) Then
