@@ -564,8 +564,8 @@ Partial Friend Class frmObjAtr
 		End If
 		Dim sNewName As String = ""
 		Dim db2DbName As String
-		' The new database name is not stored on the object here. It only marks a change and is
-		' passed to the designer.
+		' The new database name marks a change. It is stored on the object for an explorer save
+		' and passed to the designer otherwise.
 		If atrViewObj.DataBase <> cboDatabase.Text Then
 			sNewName = cboDatabase.Text
 			bDetailChanged = True
@@ -581,6 +581,8 @@ Partial Friend Class frmObjAtr
 		If txtRemarks.Tag = "Changed" Then bDetailChanged = True
 		If bDetailChanged Then
 			If mbExplorerAttributes Then
+				If sNewName.Length > 0 Then atrViewObj.DataBase = sNewName
+				If db2DbName.Length > 0 Then atrViewObj.Syntax = db2DbName
 				' The whole view is re-created on the server with all of its current attributes.
 				atrViewObj.CrtView((atrViewObj.ViewLibrary), (atrViewObj.viewName), False)
 				SaveRecent(atrViewObj, 0, False)
