@@ -134,7 +134,7 @@ Partial Friend Class frmObjAtr
                     Case 0
                         cboUNIQUE.SelectedIndex = 0
                     Case Else
-                        If atrViewObj.ExecUniqueKey + 1 <= cboUNIQUE.Items.Count Then
+                        If atrViewObj.ExecUniqueKey + 1 < cboUNIQUE.Items.Count Then
                             cboUNIQUE.SelectedIndex = atrViewObj.ExecUniqueKey + 1
                         Else
                             cboUNIQUE.SelectedIndex = 1
@@ -268,8 +268,8 @@ Partial Friend Class frmObjAtr
         ShowHelp(rethelpLink)
     End Sub
     Private Sub cmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOK.Click
-        ' Any error below is only written to debug output. Me.Close is skipped, so the dialog
-        ' stays open, and tabs saved before the error keep their changes.
+        ' Any error below is written to debug output and shown to the user. Me.Close is skipped,
+        ' so the dialog stays open, and tabs saved before the error keep their changes.
         On Error GoTo UpdateErr
 
         If Me.CanMakeChanges Then
@@ -315,6 +315,7 @@ Partial Friend Class frmObjAtr
         Exit Sub
 UpdateErr:
         DebugPrint("frmObjAtr_cmdOK Error: " & Err.Description)
+        ShowErrorMessage(Err.Description, atrConnection.SystemName, Me, False)
     End Sub
     Private Sub cmdPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdPrint.Click
         Call printObjectProperties(atrViewObj)
