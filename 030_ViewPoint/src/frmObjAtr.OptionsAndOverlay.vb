@@ -155,6 +155,7 @@ Partial Friend Class frmObjAtr
             End If
 
             If Not cboSyntax.Visible Then
+                oldValue = cboDatabase.Text
                 updateAvailableOptions()
                 Exit Sub
             End If
