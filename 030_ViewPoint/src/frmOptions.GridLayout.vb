@@ -71,7 +71,7 @@ Partial Friend Class frmOptions
         optQualifier(0) = _optQualifier_0
         optQualifier(1) = _optQualifier_1
         optQualifier(2) = _optQualifier_2
-        For index As Integer = 0 To 1
+        For index As Integer = 0 To 2
             AddHandler optQualifier(index).CheckedChanged, AddressOf optQualifier_CheckedChanged
         Next
         optSort(0) = _optSort_0
