@@ -217,6 +217,7 @@ Partial Friend Class frmOptions
             CrystalSuppressGroupHdr = CStr(regKey.GetValue("CRSuppressGroupHdr", CrystalSuppressGroupHdr))
             CrystalExportHTML = CStr(regKey.GetValue("CRExportHTML", CrystalExportHTML))
             CrystalExportXLS = CStr(regKey.GetValue("CRExportXLS", CrystalExportXLS))
+            regKey.Close()
 
         End If
 
