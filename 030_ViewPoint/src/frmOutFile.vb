@@ -128,12 +128,12 @@ PROC_ERR:
         curSelStart = cboFileName.SelectionStart
         curSelLength = cboFileName.SelectionLength
 
+        ' A new file name resets the member to *FIRST, which also raises cboMbrName_TextChanged.
+        cboMbrName.Text = "*FIRST"
+
         ' This sends a CHKOBJ to the host on every text change.
         CheckIfExistingFile()
         FormatObjectName(cboFileName, 0)
-
-        ' A new file name resets the member to *FIRST, which also raises cboMbrName_TextChanged.
-        cboMbrName.Text = "*FIRST"
 
         For i = 0 To cboFileName.Items.Count - 1
             If cboFileName.Text = cboFileName.Items.Item(i) Then
@@ -277,9 +277,9 @@ PROC_ERR:
         ' second item is the placeholder.
         If cboJobD.Items.Count = 0 OrElse (cboJobD.Items.Count > 1 AndAlso CStr(cboJobD.Items(1)) = "<No Data Returned>") Then
 
-            cboJobD.Items.Insert(0, "*USRPRF")
+            If cboJobD.Items.Count > 1 Then cboJobD.Items.RemoveAt(1) Else cboJobD.Items.Insert(0, "*USRPRF")
 
-            If cboJobD.SelectedIndex = -1 Then cboJobD.SelectedIndex = 0
+            If cboJobD.SelectedIndex = -1 AndAlso cboJobD.Text = "" Then cboJobD.SelectedIndex = 0
 
             CursorWait()
 
@@ -294,7 +294,7 @@ PROC_ERR:
             Loop
 
             'Let's make sure we have some items.
-            If cboJobD.Items.Count = 0 Then
+            If cboJobD.Items.Count = 1 Then
                 cboJobD.Items.Add("<No Data Returned>")
             End If
         End If
@@ -310,7 +310,7 @@ PROC_ERR:
             ' A qualified name is at most 21 characters: a 10-character library, "/" and a
             ' 10-character name. The slash, and any text holding a quote, skip the character
             ' check.
-            If Len(cboJobD.Text) < 21 Then
+            If Len(cboJobD.Text) < 21 OrElse KeyAscii = 8 Then
                 If CStr(Chr(KeyAscii)) <> "/" AndAlso InStr(cboJobD.Text, """") = 0 Then CheckNameChr(KeyAscii)
             Else
                 Beep()
