@@ -71,7 +71,7 @@ Friend Class frmOutTable
             Exit Sub
         End If
 
-        If tmpViewObj.DataBase.ToString = "*SEQUEL" AndAlso Trim(cboTableName.Text) = vbNullString Then
+        If tmpViewObj.DataBase.ToString = "*SEQUEL" AndAlso Trim(cboFileName.Text) = vbNullString Then
             safeMsgBox("You must enter a valid intermediate file name.", MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, Me.Text, Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
             cboFileName.Focus()
             Exit Sub
@@ -108,6 +108,9 @@ Friend Class frmOutTable
 ' reset.
 OldError_Renamed:
         CursorReset(False)
+        If Err.Number <> 0 Then
+            safeMsgBox(Err.Description, MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, Me.Text, Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
+        End If
     End Sub
 
     Private Sub btnSchedule_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnSchedule.Click
@@ -246,7 +249,7 @@ OldError_Renamed:
             ' successful one enables the schema and table drop-downs and fetches schemas.
             If Not tmpConnection.dbconnect(cboDatabase.Text, Nothing, False) Then
                 msg = "Unable to connect to " + cboDatabase.Text
-                safeMsgBox(msg, MsgBoxStyle.OkCancel Or MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, "", Nothing, Nothing, modCommon.Enum_msgType.StatusMsg)
+                safeMsgBox(msg, MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "", Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
                 eventArgs.Cancel = True
                 Exit Sub
             Else
@@ -353,7 +356,7 @@ OldError_Renamed:
         If cboJobD.Items.Count = 0 Then
             ' "*USRPRF" is always the first entry and is preselected when nothing else is chosen.
             cboJobD.Items.Insert(0, "*USRPRF")
-            If cboJobD.SelectedIndex = -1 Then cboJobD.SelectedIndex = 0
+            If cboJobD.SelectedIndex = -1 AndAlso Trim(cboJobD.Text) = vbNullString Then cboJobD.SelectedIndex = 0
             CursorWait()
             ' This request uses the plain handle, so its replies fill cboJobD through the second
             ' branch of InnerGotAS400object.
@@ -374,7 +377,7 @@ OldError_Renamed:
             If Chr(KeyAscii) <> "/" Then
                 If InStr(cboJobD.Text, """") = 0 Then CheckNameChr(KeyAscii)
             End If
-        Else
+        ElseIf KeyAscii <> System.Windows.Forms.Keys.Back Then
             Beep()
             KeyAscii = 0
         End If
@@ -506,6 +509,7 @@ OldError_Renamed:
         If tmpViewObj.DataBase.ToString.Substring(0, 1) <> "*" Then
             Me.cboDatabase.Items.Add(tmpViewObj.DataBase)
             Me.cboDatabase.SelectedIndex = 0
+            connectedToDB = tmpConnection.dbconnect(Me.cboDatabase.Text, Nothing, False)
             FillSchemaList()
         End If
 
@@ -666,7 +670,7 @@ OldError_Renamed:
         rstRows = tmpViewObj.SEQUELconnection.ADOConnection2.Execute(strSQL)
         cboDatabase.Items.Clear()
 
-        Do While rstRows.EOF = False
+        Do While rstRows IsNot Nothing AndAlso rstRows.EOF = False
             strSQL = rstRows.Fields("SERVER")
             ' Server names beginning with "*" are special entries and are left out of the list.
             If Strings.Left(strSQL, 1) <> "*" Then cboDatabase.Items.Add(strSQL)
@@ -823,7 +827,7 @@ OldError_Renamed:
             Else 'final notice always has a null library name
                 Call CursorReset(True)
                 If Me.cboSchema.Items.Count > 0 Then
-                    Me.cboSchema.SelectedIndex = 1
+                    Me.cboSchema.SelectedIndex = 0
                     sPrevLib = Me.cboSchema.Text
 
                 End If
