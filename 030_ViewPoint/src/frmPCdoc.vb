@@ -112,13 +112,13 @@ Friend Class frmPCdoc
                         TypeFilter = TypeFilter & FormatDesc(i) & "|" & formatName(i)
                         ' UPGRADE_WARNING: Couldn't resolve default property of object formatName(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                         If StrComp(formatName(i), tmpViewObj.ASoutFileTypeStr, CompareMethod.Text) = 0 Then
-                            cboPCFmt.SelectedIndex = i
+                            cboPCFmt.SelectedIndex = cboPCFmt.Items.Count - 1
                         End If
                         ' UPGRADE_WARNING: Couldn't resolve default property of object FormatDesc(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                         If StrComp(FormatDesc(i), lastType, CompareMethod.Text) = 0 Then
                             ' The remembered type is only applied when the object's own type
                             ' selected nothing beyond index 0.
-                            If cboPCFmt.SelectedIndex <= 0 Then cboPCFmt.SelectedIndex = i
+                            If cboPCFmt.SelectedIndex <= 0 Then cboPCFmt.SelectedIndex = cboPCFmt.Items.Count - 1
                         End If
                     End If
                 Next
@@ -247,7 +247,6 @@ Friend Class frmPCdoc
                 .txtPCFile.Text = ifsFilePath
                 .gsFileType = CStr(cboPCFmt.Items(cboPCFmt.SelectedIndex))
             End With
-            frmShortCut.Dispose()
         Else
             Dim arrayOfNames() As String
             Dim arrayOfDesc() As String
@@ -259,7 +258,7 @@ Friend Class frmPCdoc
             arrayOfNames = CType(tmpViewObj.GetPCFormatNames.Clone, String())
             arrayOfDesc = CType(tmpViewObj.GetPCFormatDesc.Clone, String())
             ' The format is stored by its name, not the description shown in the combo.
-            tmpViewObj.ASoutFileTypeStr = arrayOfNames(cboPCFmt.SelectedIndex)
+            tmpViewObj.ASoutFileTypeStr = arrayOfNames(FormatArrayIndex(arrayOfDesc))
             tmpViewObj.ObjectAction = SEQUELobject.ObjectActionEnum.ASOutDoc
             tmpViewObj.ASoutReplaceRecords = True
 
@@ -276,7 +275,7 @@ Friend Class frmPCdoc
             Else
                 lastKeyType = "SaveAsTypeRptAS400"
             End If
-            SaveLastSaveAsType(lastKeyType, arrayOfDesc(cboPCFmt.SelectedIndex))
+            SaveLastSaveAsType(lastKeyType, arrayOfDesc(FormatArrayIndex(arrayOfDesc)))
 
             ' This stores the existing directory found by getIFSpath, not the typed path.
             saveLastIFSfolder(tmpViewObj.ObjectSystem, returnPath)
@@ -348,8 +347,8 @@ ErrorPtr:
 		If KeyAscii = 13 Then
 			cboJobD_Leave(cboJobD, New System.EventArgs())
 		Else
-            ' At 21 characters or more, every key except Enter is refused with a beep.
-            If Len(cboJobD.Text) >= 21 Then
+            ' At 21 characters or more, every key except Enter and Backspace is refused with a beep.
+            If Len(cboJobD.Text) >= 21 AndAlso KeyAscii <> 8 Then
                 Call Beep()
                 KeyAscii = 0
             Else
@@ -378,12 +377,13 @@ ErrorPtr:
     Private Sub cboPCFmt_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPCFmt.SelectedIndexChanged
         If Trim(txtFileName.Text) <> "" Then
             Dim ext As String = GetTypeExt(CStr(cboPCFmt.Text))
-            ' Everything from the first dot in the whole text is replaced, and the result is
+            ' Everything from the last dot in the file name is replaced, and the result is
             ' uppercased; "/DIR/REPORT.TXT" keeps "/DIR/REPORT".
-            If InStr(txtFileName.Text, ".") = 0 Then
+            Dim dotPos As Integer = InStrRev(txtFileName.Text, ".")
+            If dotPos <= InStrRev(txtFileName.Text, "/") Then
                 txtFileName.Text = UCase(Trim(txtFileName.Text) & ext)
             Else
-                txtFileName.Text = UCase(Microsoft.VisualBasic.Left(txtFileName.Text, InStr(txtFileName.Text, ".") - 1) & ext)
+                txtFileName.Text = UCase(Microsoft.VisualBasic.Left(txtFileName.Text, dotPos - 1) & ext)
             End If
         End If
     End Sub
@@ -480,7 +480,7 @@ ErrHand:
                 fName = Replace(fName, "*REPOSITORY", tmpViewObj.SEQUELconnection.SwsRepository.path, 1, -1, CompareMethod.Text)
                 fName = Replace(fName, "//", "/")
                 getIFSpath(fName, fName, dummy)
-                fName = "/" & fName
+                If Not fName.StartsWith("/") Then fName = "/" & fName
                 .DialogTitle = "Save to Repository"
                 .OKbuttonText = "Save"
                 .RepositoryOnly = True
@@ -533,6 +533,18 @@ errPtr:
             If StrComp(GetTypeExt(cboPCFmt.Items(i).ToString), type, CompareMethod.Text) = 0 Then cboPCFmt.SelectedIndex = i
         Next
     End Sub
+
+    Private Function FormatArrayIndex(ByVal arrayOfDesc() As String) As Integer
+        Dim i As Integer
+        Dim n As Integer = -1
+        For i = 0 To UBound(arrayOfDesc)
+            If Len(Trim(arrayOfDesc(i))) > 0 Then
+                n = n + 1
+                If n = cboPCFmt.SelectedIndex Then Return i
+            End If
+        Next
+        Return cboPCFmt.SelectedIndex
+    End Function
 
     Private ReadOnly Property IScheduleForm_chkSchedule() As CheckBox Implements IScheduleForm.chkSchedule
         Get
