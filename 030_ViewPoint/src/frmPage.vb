@@ -37,7 +37,7 @@ Friend Class frmPage
 
 	''' <summary>
 	''' This strips the trailing inch mark that TwipToInch appends, so the text can round-trip. For
-	''' example, 0.75" becomes 0.75 * 1440 = 1080 twips. Empty or non-numeric text makes CDbl throw,
+	''' example, 0.75" becomes 0.75 * 1440 = 1080 twips. Empty or non-numeric text gives 0,
 	''' and CDbl reads the text in the current culture.
 	''' </summary>
 	Private Function InchToTwip(ByVal sInch As String) As Single
@@ -45,7 +45,9 @@ Friend Class frmPage
         If Strings.Right(sInch, 1) = Chr(34) Then
             sInch = Strings.Left(sInch, Len(sInch) - 1)
         End If
-        InchToTwip = (CDbl(sInch) * CDbl(1440))
+        If IsNumeric(sInch) Then
+            InchToTwip = (CDbl(sInch) * CDbl(1440))
+        End If
 		
 	End Function
 
@@ -167,7 +169,7 @@ Friend Class frmPage
         Next
 
         'UPGRADE_WARNING: Couldn't resolve default property of object myFrmView. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-        Dim oPrintSettings As MidaVan.SGPrintSettings = IIf(myFrmView.grdView.Visible, myFrmView.grdView, myFrmView.grdRow).PrintSettings
+        Dim oPrintSettings As MidaVan.SGPrintSettings = myFrmView.grdView.PrintSettings
 
         txtHeader.Text = oPrintSettings.HeaderText
         txtFooter.Text = oPrintSettings.FooterText
