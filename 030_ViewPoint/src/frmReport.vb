@@ -48,13 +48,18 @@ Friend Class frmReport
 		
 		SaveRecent(tmpViewObj, 0, False)
 		
-		' From here on, run errors are ignored so that the cursor is always reset and the form
-		' always closes. The outcome is reported later through RequestComplete.
+		' From here on, run errors are trapped so that the cursor is always reset. A run that
+		' starts closes the form, and its outcome is reported later through RequestComplete.
 		On Error Resume Next
 		
 		tmpViewObj.Run(0, False)
 		
 		CursorReset(False)
+		
+		If Err.Number <> 0 Then
+			ShowErrorMessage(Err.Description, tmpViewObj.ObjectSystem, Me, False)
+			Exit Sub
+		End If
 		
 		Close()
 		
@@ -75,7 +80,7 @@ Friend Class frmReport
             ' Adding the special value first makes the count nonzero, so a second drop-down does
             ' not request the list again while it is still arriving.
             cboJobD.Items.Insert(0, "*USRPRF")
-            If cboJobD.SelectedIndex = -1 Then cboJobD.SelectedIndex = 0
+            If cboJobD.SelectedIndex = -1 AndAlso cboJobD.Text = "" Then cboJobD.SelectedIndex = 0
             CursorWait()
 
             ' Names arrive one at a time through GotAS400object. A blank name ends the list.
@@ -96,7 +101,7 @@ Friend Class frmReport
 			
 			' Names are capped at 21 characters. A slash, or any text already holding a double
 			' quote, skips the character check.
-			If Len(cboJobD.Text()) < 21 Then
+			If Len(cboJobD.Text()) < 21 OrElse KeyAscii = 8 Then
 				If Chr(KeyAscii) <> "/" Then
 					If InStr(cboJobD.Text, Chr(34)) = 0 Then
 						Call CheckNameChr(KeyAscii)
@@ -133,7 +138,7 @@ Friend Class frmReport
 		If cboOutQ.Items.Count = 0 Then
 			StatusLabel1.Text = "Acquiring name list..."
 			cboOutQ.Items.Insert(0, "*JOB")
-            If cboOutQ.SelectedIndex = -1 Then cboOutQ.SelectedIndex = 0
+            If cboOutQ.SelectedIndex = -1 AndAlso cboOutQ.Text = "" Then cboOutQ.SelectedIndex = 0
             CursorWait()
 			
             tmpConnection.GetAS400objects("*ALLUSR", "*ALL", "*OUTQ", "", 0)
@@ -149,7 +154,7 @@ Friend Class frmReport
 			cboOutQ_Leave(cboOutQ, New System.EventArgs())
 		Else
 			
-			If Len(cboOutQ.Text()) < 21 Then
+			If Len(cboOutQ.Text()) < 21 OrElse KeyAscii = 8 Then
 				If Chr(KeyAscii) <> "/" Then
 					If InStr(cboOutQ.Text, Chr(34)) = 0 Then
 						Call CheckNameChr(KeyAscii)
