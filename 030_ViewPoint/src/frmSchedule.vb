@@ -27,6 +27,9 @@ Friend Class frmSchedule
         chkMonthDay(0) = _chkMonthDay_0
         chkMonthDay(1) = _chkMonthDay_1
         Dim i As Short
+        For i = 0 To 6
+            AddHandler chkDay(i).CheckStateChanged, AddressOf chkDay_CheckStateChanged
+        Next i
         For i = 0 To 1
             AddHandler chkMonthDay(i).CheckStateChanged, AddressOf chkMonthDay_CheckStateChanged
         Next i
@@ -345,8 +348,11 @@ Friend Class frmSchedule
                         .SchedWeek(index) = chkRelDay(index).CheckState = CheckState.Checked
                     Next index
                     ' CheckState is read as a Boolean here, so any state other than Unchecked
-                    ' counts as set. When begin or end of month is set, only that one SchedDay
-                    ' slot is written, and the other slots keep the values they already held.
+                    ' counts as set. Both month-day slots are cleared first. When begin or end of
+                    ' month is set, only that slot is then set, and the weekday slots keep the
+                    ' values they already held.
+                    .SchedDay(0) = False
+                    .SchedDay(1) = False
                     If chkMonthDay(0).CheckState Then
                         .SchedDay(0) = True
                     ElseIf chkMonthDay(1).CheckState Then
@@ -367,6 +373,8 @@ Friend Class frmSchedule
                     ' is -1 when nothing is selected.
                     .SchedRecovery = cboRecovery.SelectedIndex
                 End With
+            Else
+                Exit Sub
             End If
             'Else clause is for Robot/Schedule
         Else
