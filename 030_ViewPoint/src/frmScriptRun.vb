@@ -74,6 +74,9 @@ Friend Class frmScriptRun
             KeyCode = 0
             ShowProcessing(Cancel, KeyCode, 0)
             DebugPrint("frmScriptRun_btnOK error: " & ex.ToString)
+            NoLongerActive()
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            Me.Close()
         End Try
 
     End Sub
