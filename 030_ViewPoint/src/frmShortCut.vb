@@ -415,7 +415,7 @@ ErrorHandler:
             tempString = ""
             FirstPart = ""
             typ = ""
-            i = WritePrivateProfileString(x, tempString, FirstPart, typ)
+            i = WritePrivateProfileString(vbNullString, vbNullString, vbNullString, File)
         Catch ex As Exception
             typ = "Error occurred in CreateShortCutGALRINOR"
             DebugPrint(typ)
@@ -660,7 +660,7 @@ ErrorHandler:
 		End If
 
 		i = cboPCFileType.SelectedIndex
-		txtPCFile.Text = tempString & UCase(GetTypeExt(arr400FormatDesc(i)))
+		txtPCFile.Text = tempString & UCase(GetTypeExt(arrFormatDesc(i)))
 
 	End Sub
 
