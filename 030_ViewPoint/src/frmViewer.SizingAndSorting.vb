@@ -147,10 +147,11 @@ Partial Public Class frmViewer
       If Not HideDataView Then
 
         Try
-          lPrintAdj = CType( _
-              Microsoft.Win32.Registry.CurrentUser.OpenSubKey( _
-              "SOFTWARE\SEQUEL ViewPoint\General", False).GetValue( _
-              "ViewResultsPrintAdj"), String)
+          Using regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey( _
+              "SOFTWARE\SEQUEL ViewPoint\General", False)
+            lPrintAdj = CType(regKey.GetValue( _
+                "ViewResultsPrintAdj"), String)
+          End Using
         Catch ex As Exception
         End Try
 
