@@ -547,13 +547,14 @@ WindowLoad_Error:
     End Sub
 
     Private Sub FormActivate()
-        ' This flag is set after the first full pass and is never reset, so the body below runs
-        ' once per form instance. A call that exits at the minimized check does not set it, so the
+        ' This flag is set after the first full pass and is never reset, so outside a classic
+        ' dashboard the body below runs once per form instance. In a classic dashboard, later
+        ' activations refresh the item size. A call that exits at the minimized check does not set it, so the
         ' next activation tries again. Activated and Shown both land here, and whichever gets past
         ' that check first does the work.
         Static inFormActivation As Boolean
         On Error Resume Next
-        If inFormActivation Then Return
+        If inFormActivation AndAlso Not inClassicDashboard Then Return
         DebugPrint("frmViewer_FormActivate")
         If Not PrintThisView And Not PrintVPTobjects And GraphColumn = 0 Then
             tmrView.Enabled = True
