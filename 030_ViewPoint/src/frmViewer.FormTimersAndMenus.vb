@@ -192,6 +192,7 @@ Partial Public Class frmViewer
                 If tmpClassicDashboard.inDesignMode = False Then
                     tmpClassicDashboard.Close()
                     Cancel = True
+                    eventArgs.Cancel = Cancel
                     Return
                 End If
             End If
@@ -372,11 +373,11 @@ Partial Public Class frmViewer
                 ' as ReturnData.
                 Case RequestReturnCodes.Normal, RequestReturnCodes.MissingVariableValue ' Data open returned
                     DebugPrint(String.Format("frmViewer - tmpViewObj_RequestComplete ReturnData = {0}", ReturnData))
-                    OpenDataPathID = ReturnData
+                    If ReturnCode = RequestReturnCodes.Normal Then OpenDataPathID = ReturnData
 
                     ' An empty path ID means there is nothing to fetch, and the grid is left as it
                     ' is.
-                    If Len(OpenDataPathID) > 0 Then
+                    If ReturnCode = RequestReturnCodes.Normal AndAlso Len(OpenDataPathID) > 0 Then
                         DebugPrint(String.Format("frmViewer - tmpViewObj_RequestComplete GetRecords"))
                         ' Single-record mode is switched back to the grid before new records load.
                         If grdRow.Tag = "S" Then SetViewMode("M") 'Set MultiRow initially
