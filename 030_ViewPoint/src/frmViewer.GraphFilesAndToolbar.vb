@@ -352,7 +352,7 @@ L3:
         safeMsgBox(tmp1, MsgBoxStyle.Exclamation, My.Application.Info.Title, Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
 
         ' Goes on with the next section rather than leaving the function.
-        GoTo nextgraph
+        Resume nextgraph
     End Function
 
     Public ReadOnly Property SEQUELobject() As SEQUELobject Implements IGraphDataSource.SEQUELobject
@@ -394,7 +394,7 @@ L3:
         Dim XmlDoc As New Xml.XmlDocument()
 
         Try
-            Dim stringReader As New System.IO.StreamReader(New System.IO.MemoryStream(New System.Text.ASCIIEncoding().GetBytes(StyleXML)))
+            Dim stringReader As New System.IO.StreamReader(New System.IO.MemoryStream(New System.Text.UTF8Encoding().GetBytes(StyleXML)))
             XmlDoc.Load(stringReader)
 
             ' Node 0 is the Col0 header column, so grid column n pairs with node n.
