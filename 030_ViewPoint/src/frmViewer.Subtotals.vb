@@ -94,8 +94,11 @@ Partial Public Class frmViewer
                     Case MsgBoxResult.Yes
                         GetRecords(True, True, False)
                     Case MsgBoxResult.No, MsgBoxResult.Cancel
+                        processing = False
                         Exit Sub
                 End Select
+
+                processing = False
 
             End If
 
@@ -293,10 +296,20 @@ Partial Public Class frmViewer
             doQuickTotals()
 
         Catch ex As Exception
+            LockWindowUpdate(0)
+            CursorReset(False)
+
             msg = "Error in DoSubtotals"
             DebugPrint(msg)
             msg = ex.Message
             DebugPrint(msg)
+
+            ' An empty result has no rows to total, so it gets no message.
+            If grdView.RowCount > 1 Then
+                msg = "Subtotals could not be calculated. " & ex.Message
+                safeMsgBox(msg, vbExclamation + vbOKOnly, _
+                    "Subtotals", Nothing, Nothing, Enum_msgType.WarningMsg)
+            End If
 
         End Try
 
