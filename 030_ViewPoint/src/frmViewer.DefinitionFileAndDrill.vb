@@ -433,13 +433,12 @@ Partial Public Class frmViewer
                         lCol = CShort(.LeftCol)
                         If lCol <= 0 Then lCol = 0
                         rCol = CShort(.RightCol)
-                        ' The right column and bottom row fall back to the counts of grdView, not
-                        ' grdRow.
-                        If rCol <= 0 Then rCol = grdView.ColCount - 1
+                        ' The right column and bottom row fall back to the counts of grdRow.
+                        If rCol <= 0 Then rCol = grdRow.ColCount - 1
                         tRow = .TopRow 'included
                         If tRow < 0 Then tRow = 0
                         bRow = .BottomRow
-                        If bRow = -1 Then bRow = grdView.RowCount - 1
+                        If bRow = -1 Then bRow = grdRow.RowCount - 1
 
                     End With
                     For ll = tRow To bRow
