@@ -115,14 +115,24 @@ Partial Public Class frmViewer
         End With
         ' Formulas are left out of the export, and column widths are kept.
         grdView.ExportData(sExpFil, ExportFilter:=sgExportFlag.sgEXCLUDEFORMULAS Or sgExportFlag.sgENSURECOLWIDTHS)
-
+        ' A finished export goes on through ErrCleanup too, which shows nothing when there was no
+        ' error and then restores the replaced cells.
+ErrCleanup:
+        ' Errors numbered 32000 or higher get no message. Error 53 resumes at the statement after
+        ' the one that failed.
+        If Err.Number <> 0 And Err.Number < 32000 Then
+            Select Case Err.Number
+                Case 53 ' FILE_NOT_FOUND
+                    Resume Next
+            End Select
+            safeMsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, My.Application.Info.Title, Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
+        End If
 
         ' The restore pass runs only if some "n/a" cell was replaced. Its tag is cleared so a
         ' later export starts clean.
         If bAdded Then
             'remove the added zeros
             With grdView
-
                 For C = 1 To .ColCount - 1
                     For R = 1 To .RowCount - 1
                         If .Rows.At(R).Type = sgRowType.sgRowData Then
@@ -134,20 +144,6 @@ Partial Public Class frmViewer
                     Next
                 Next
             End With
-        End If
-
-        CursorReset(False)
-
-        Exit Sub
-ErrCleanup:
-        ' Errors numbered 32000 or higher get no message. Error 53 resumes at the statement after
-        ' the one that failed.
-        If Err.Number <> 0 And Err.Number < 32000 Then
-            Select Case Err.Number
-                Case 53 ' FILE_NOT_FOUND
-                    Resume Next
-            End Select
-            safeMsgBox(ErrorToString(Err.Number), MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, My.Application.Info.Title, Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
         End If
 
         CursorReset(False)
@@ -168,6 +164,7 @@ ErrCleanup:
         ' The view's default header and footer are set before the page dialog opens.
         PrintDlg.SetViewDefaultHeaderFooter(Me)
         tmpPage.ShowDialog()
+        tmpPage.Dispose()
 
     End Sub
 
@@ -442,17 +439,14 @@ ErrCleanup:
         ' When nothing is left to fetch, or RecordCnt is 0, only GaugeNeedsAll is set.
         If AllRecordsRetrieved = False AndAlso RecordCnt > 0 Then
 
+            If InvokeRequired Then
+                Invoke(New MethodInvoker(AddressOf GetRecordsFromDashboard))
+                Exit Sub
+            End If
 
             Try
 
                 Threading.Monitor.Enter(getLock)
-
-                If InvokeRequired Then
-                    ' InnerGetRecords runs on the UI thread while this thread holds getLock. Exit
-                    ' Sub still runs the Finally block, so the lock is released.
-                    Invoke(New GetRecordsDelegates(AddressOf InnerGetRecords), New Object() {True, False, False})
-                    Exit Sub
-                End If
 
                 InnerGetRecords(True, False, False)
 
