@@ -231,6 +231,8 @@ Partial Public Class frmViewer
                             retrievingRecords = True
                             galrinorLoadedByName = True
                         Else
+                            retrievingRecords = False
+                            grdView.RedrawEnabled = True
                             GoTo ExitRoutine
                         End If
                     End If
@@ -542,7 +544,7 @@ ExitRoutine:
         If UCase(Strings.Left(sLink, 10)) = "HYPERLINK(" Then
             Dim Z As Short = CShort(InStrRev(sLink, ",", -1, CompareMethod.Text))
             If Z < 11 Then
-                HyperlinkVal = StripQuotes(Mid(sLink, 11, Len(sLink) - 12))
+                HyperlinkVal = StripQuotes(Mid(sLink, 11, Len(sLink) - 11))
             Else
                 HyperlinkVal = StripQuotes(Mid(sLink, Z + 1, Len(sLink) - Z - 1))
             End If
