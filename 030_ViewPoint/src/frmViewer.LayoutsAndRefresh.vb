@@ -413,6 +413,7 @@ ErrHand2:
     Private Sub OptionFile()
         On Error GoTo OptionFileError
         Dim i As Short
+        Dim bInDialog As Boolean = False
         With tmpConnection.SEQUELdialog
             ' With CancelError set, cancelling ShowOpen raises an error. That jumps to the label
             ' at the end, so a cancel exits silently.
@@ -431,7 +432,9 @@ ErrHand2:
             ' The flags are combined by addition, so each added flag must not already be set in
             ' .flags.
             .flags = (.flags + SEQUELdialog.dlgFlags.dlgShowMember + SEQUELdialog.dlgFlags.dlgCheckMember)
+            bInDialog = True
             .ShowOpen()
+            bInDialog = False
             If Not ObjectExists(tmpConnection, .objName, .objLibrary, "*FILE") Then
                 safeMsgBox(.objName & " not found in library " & .objLibrary & "!", MsgBoxStyle.Exclamation, "File not found", Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
             Else
@@ -450,7 +453,12 @@ ErrHand2:
                 End If
             End If
         End With
+        Exit Sub
 OptionFileError:
+        If Not bInDialog Then
+            DebugPrint("frmViewer_OptionFile error: " & Err.Number & " " & Err.Description)
+            safeMsgBox("Option file error: " & Err.Description, MsgBoxStyle.Exclamation, "Option File", Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
+        End If
     End Sub
 
     ''' <summary>
@@ -735,7 +743,7 @@ ErrorHandler:
     Private Sub Reposition()
 
         Dim sResponse, sMsg, sMsgTitle, pMsg, Prompt, DefaultValue As String
-        Dim doRRN As Boolean, lRRN As Short
+        Dim doRRN As Boolean, lRRN As Long
 
 
         On Error GoTo ErrorHandler
@@ -819,7 +827,17 @@ ErrorHandler:
 ErrorHandler:
         DebugPrint("frmViewer_Reposition error: " & Err.Number & " " & Err.Description)
         sMsg = "Repositioning error. Try again?"
-        safeMsgBox(sMsg, MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Reposition Error", Nothing, Nothing, modCommon.Enum_msgType.StatusMsg)
+        If safeMsgBox(sMsg, MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Reposition Error", Nothing, Nothing, modCommon.Enum_msgType.StatusMsg) = MsgBoxResult.Yes Then
+            Reposition()
+        Else
+            'reset the object's position
+            If tmpViewObj.DataAccessPath = "Record number" Then
+                tmpViewObj.DataPosition(lRRN)
+            Else
+                tmpViewObj.DataPosition(Prompt)
+            End If
+            refreshData()
+        End If
 
     End Sub
 
