@@ -339,7 +339,7 @@ CancelErr:
 
         ' A blank title falls back to the system/library/name path.
         If Len(Trim(ViewTitle)) = 0 Then
-            If ViewPath = "/" Then
+            If ViewPath = "//" Then
                 ViewTitle = "Untitled View"
             Else
                 ViewTitle = ViewPath
