@@ -297,7 +297,7 @@ Partial Public Class frmViewer
                      SharpGridDataType = MidaVan.sgDataType.sgDate
                End Select
             Case .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_BINARY
-               If .ColumnDataLength > 8 Then
+               If .ColumnDataLength > 7 Then
                   SharpGridDataType = MidaVan.sgDataType.sgDouble
                Else
                   SharpGridDataType = MidaVan.sgDataType.sgSingle
@@ -413,6 +413,7 @@ Partial Public Class frmViewer
       ' After the modal dialog closes, the viewer is raised again above other windows.
       Me.BringToFront()
 
+      ObjectAttributes.Dispose()
       ObjectAttributes = Nothing
    End Sub
 
