@@ -117,7 +117,8 @@ Partial Friend Class frmViewerCfg
 			End If
 			' Scrolls to the first column after the frozen ones when one exists; with nothing
 			' frozen, scrolls to column 1.
-			If CShort(Val(cboFrozenCols.Text)) > 0 Then
+			iFrozen = CShort(Val(cboFrozenCols.Text))
+			If iFrozen > 0 Then
 				If iFrozen < .Columns.Count - 1 Then
 					.LeftCol = iFrozen + 1
 				End If
@@ -131,6 +132,7 @@ Partial Friend Class frmViewerCfg
 			myFrmViewer.ResizeRows()
 			.RedrawEnabled = True
 			.Redraw()
+			.ResumeLayout()
 		End With
 		GridPrinterSettings("Apply")
 	End Sub
@@ -338,7 +340,7 @@ Partial Friend Class frmViewerCfg
 				If .Parent IsNot Nothing Then
 					oMarker = m_ViewMarkers(oNode.Tag)
 					tvMarkers.SelectedNode = .Parent
-					tvMarkers.Nodes.RemoveAt(oNode.Index)
+					oNode.Remove()
 					With myFrmViewer.grdView
 						For iCond = 1 To .CellStyleConditions.Count
 							If oMarker.CondStyle = .CellStyleConditions(iCond).StyleName Then
