@@ -251,14 +251,14 @@ Partial Friend Class frmViewerCfg
                 k = nod.Tag
             Else
                 ' A new key ends with the clock's minutes and seconds. Adding the same condition
-                ' at 12:34:56 adds "3456" before validKey, so the duplicate test below only
-                ' matches when the whole key matches, including the time.
+                ' at 12:34:56 adds "3456" before validKey, so the duplicate test below compares
+                ' the field, operator and values instead of the key.
                 k = validKey(mCurField & Trim(cboCondOp.SelectedIndex + 2) & Trim(txtCondVal1.Text) & Trim(txtCondVal2.Text) & Format(Now, "mmss"))
             End If
 
             If sAction = "N" Then
                 For j As Short = 1 To m_ViewMarkers.Count
-                    If m_ViewMarkers(j).CondStyle = k Then
+                    If m_ViewMarkers(j).CondField = mCurField And m_ViewMarkers(j).CondOp = cboCondOp.SelectedIndex + 2 And Trim(m_ViewMarkers(j).CondVal1) = Trim(txtCondVal1.Text) And Trim(m_ViewMarkers(j).CondVal2) = Trim(txtCondVal2.Text) Then
                         MsgBox("You may not create a new data marker with the condition as an existing data marker.", MsgBoxStyle.Exclamation, "Please try again...")
                         Exit Sub
                     End If
