@@ -379,9 +379,13 @@ Partial Friend Class frmViewerCfg
                 lblForegroundColor.Visible = False
                 clrForeground.Visible = False
                 btnForeground.Visible = False
+                lblStyleFont.Visible = True
+                lblFontname.Visible = True
+                cmdFont.Visible = True
             Case "GridBackground"
                 lblBackgroundColor.Visible = True
                 clrBackground.Visible = True
+                btnBackground.Visible = True
                 lblForegroundColor.Visible = False
                 clrForeground.Visible = False
                 btnForeground.Visible = False
