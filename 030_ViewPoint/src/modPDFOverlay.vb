@@ -200,14 +200,15 @@ L0:
 
         With PDFStructure
             ParsePDFData(PDFStructure)
-            ' Empty values leave the control's current text in place instead of clearing it.
-            If .Title <> "" Then txtPDF0.Text = .Title
-            If .subject <> "" Then txtPDF1.Text = .subject
-            If .author <> "" Then txtPDF2.Text = .author
-            If .creator <> "" Then txtPDF3.Text = .creator
-            If .keywords <> "" Then txtPDF4.Text = .keywords
-            If .ownerpwd <> "" Then txtPDF5.Text = .ownerpwd
-            If .userpwd <> "" Then txtPDF6.Text = .userpwd
+            ' Text boxes take the parsed values, empty ones included; an empty page size leaves
+            ' the combo's current text in place.
+            txtPDF0.Text = .Title
+            txtPDF1.Text = .subject
+            txtPDF2.Text = .author
+            txtPDF3.Text = .creator
+            txtPDF4.Text = .keywords
+            txtPDF5.Text = .ownerpwd
+            txtPDF6.Text = .userpwd
             If .pagesize <> "" Then cboPagesize.Text = .pagesize
             lvwImages.Items.Clear()
             With PDFStructure
@@ -295,6 +296,7 @@ L0:
         End With
         Return True
 L0:
+        pPDFFlag = False
         Return False
     End Function
 
@@ -411,6 +413,8 @@ L0:
         End If
         i = InStr(1, xStr, "PAGESIZE('")
         If i > 0 Then
+            ' Past the 10-character keyword and the "*" that starts each stored size, as
+            ' BuildOverlayString writes them: PAGESIZE('*LETTER'), PAGESIZE('*KEEP').
             i = i + 11
             i1 = InStr(i, xStr, "')")
             xStr2 = Mid(imagedata, i, i1 - i)
