@@ -1061,8 +1061,8 @@ Module modRegistry
                 If arrResult(0) = "Maximized" Then
                     frm.WindowState = FormWindowState.Maximized
                     'Need to make sure that the form is not moved off the main screen
-                ElseIf ((15 * frm.Top > 15 * System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height) _
-                        Or (15 * frm.Left > 15 * System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width)) Then
+                ElseIf ((Val(arrResult(0)) > 15 * System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height) _
+                        Or (Val(arrResult(1)) > 15 * System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width)) Then
 
                     frm.WindowState = FormWindowState.Maximized
                 Else
@@ -1102,8 +1102,9 @@ Module modRegistry
                     ' value "b" is deleted afterwards.
                     TmpKey = Trim(Left(TmpKey, lc - 1) & Mid(TmpKey & " ", lc + 1))
                     SaveMRUlistNew("SOFTWARE\SEQUEL ViewPoint\" & sys, (TmpKey))
-                    Dim tKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\" & sys, True)
-                    tKey.DeleteValue(Temp)
+                    Using tKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\" & sys, True)
+                        tKey.DeleteValue(Temp)
+                    End Using
                     Exit For
                 End If
             Next
@@ -1355,8 +1356,8 @@ Module modRegistry
 
             End If
 
-        ElseIf (15 * frm.Top > 0) And _
-               (15 * frm.Left > 0) And _
+        ElseIf (15 * frm.Top >= 0) And _
+               (15 * frm.Left >= 0) And _
                (15 * frm.Height > 0) And _
                (15 * frm.Width > 0) Then
 
@@ -1832,7 +1833,7 @@ Module modRegistry
         Try
             objT = Registry.CurrentUser.OpenSubKey(RecentRegKey, True)
             If objT IsNot Nothing Then
-                MRU = CStr(Registry.CurrentUser.OpenSubKey(RecentRegKey, False).GetValue("MRUList"))
+                MRU = CStr(objT.GetValue("MRUList"))
                 If RecentQty = -1 Then RecentQty = GetRecentQty()
 
                 If RecentQty < Len(MRU) Then
@@ -1854,6 +1855,8 @@ Module modRegistry
         Catch ex As Exception
             DebugPrint("Error in TrimRecentListQty - " & RecentRegKey)
             DebugPrint(ex.Message)
+        Finally
+            If objT IsNot Nothing Then objT.Close()
         End Try
 
     End Sub
@@ -1919,7 +1922,7 @@ Module modRegistry
                         Next
 
 
-                        If lvi Is Nothing Then Exit Sub
+                        If lvi Is Nothing OrElse StrComp(lvi.Text, objNam, CompareMethod.Text) <> 0 Then Exit Sub
 
                         msg = "modRegistry: updateObjectLastUsed: getextendedobjectinfo " & objLib & "/" & objNam
                         DebugPrint(msg)
