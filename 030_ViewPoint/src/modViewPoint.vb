@@ -127,7 +127,7 @@ Public Module modViewPoint
                   SaveRecent(newSEQUELobject, 0, False)
                   ' An export failure ends here, before anything is copied or mailed.
                   If Not crxFrm.PCReportExport(sFile, newSEQUELobject.ASoutFileTypeStr) Then
-                     GoTo L1
+                     GoTo L2
                   End If
                   crxFrm = Nothing
                Case "2008"
@@ -138,7 +138,7 @@ Public Module modViewPoint
                   crxFrm.loadForm()
                   SaveRecent(newSEQUELobject, 0, False)
                   If Not crxFrm.PCReportExport(sFile, newSEQUELobject.ASoutFileTypeStr) Then
-                     GoTo L1
+                     GoTo L2
                   End If
                   crxFrm = Nothing
             End Select
@@ -151,6 +151,7 @@ Public Module modViewPoint
             ' True makes doEsendMail add the :/D suffix to each attachment entry.
             doEsendMail(newSEQUELobject, True)
             ' The local copy is not needed once it is on the IFS, and a failed delete is ignored.
+L2:
             Try
                System.IO.File.Delete(sFile)
             Catch ex As Exception
@@ -971,6 +972,7 @@ L2:
       If Len(obj.EmailFileName) > 0 Then
          ' EmailFileName holds one or more IFS paths separated by semicolons.
          arg = Split(obj.EmailFileName, ";")
+         ' safeUbound gives the element count, so one path gives 1.
          If safeUbound(arg) > 0 Then
             cmd &= " ATTLIST("
             For i = 0 To UBound(arg)
@@ -1123,7 +1125,7 @@ L2:
       res = ""
       strCaption = ctlRef.FindForm.Text
       If InStr(ctlValue, "\", CompareMethod.Binary) > 0 Then Mid(ctlValue, InStr(ctlValue, "\", CompareMethod.Binary)) = "/"
-      If InStr(ctlValue, "/", CompareMethod.Binary) = 0 And (Left(ctlValue, 1) <> "*" Or Left(ctlValue, 5) <> "ROWID" Or Left(ctlValue, 9) <> "ROWNUMBER") Then
+      If InStr(ctlValue, "/", CompareMethod.Binary) = 0 And (Left(ctlValue, 1) <> "*" And Left(ctlValue, 5) <> "ROWID" And Left(ctlValue, 9) <> "ROWNUMBER") Then
          ctlValue = "*LIBL/" & ctlValue
       End If
 
@@ -2372,7 +2374,7 @@ zz:
       Try
          newSEQUELobject.RunVPCommand(rtnCode, "OVRPRTF *PRTF HOLD(*YES) OVRSCOPE(*JOB)", 0)
          newSEQUELobject.RunVPCommand(rtnCode, command, 0)
-         newSEQUELobject.RunVPCommand(rtnCode, "DLTOVR FILE(QPJOBLOG) LVL(*JOB)", 0)
+         newSEQUELobject.RunVPCommand(rtnCode, "DLTOVR FILE(*PRTF) LVL(*JOB)", 0)
       Catch ex As Exception
          Dim logMsg As String = "modViewPoint_ShowRealJoblog error 1: " & ex.Message
          DebugPrint(logMsg)
@@ -2937,7 +2939,7 @@ zz:
       Dim CurrentVersionText As String
       Dim LastMajorVersion As String = My.Application.Info.Version.Major
       Dim newerVersion As String = Microsoft.Win32.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\SEQUEL ViewPoint\CurrentVersion", "ShowCase", "")
-      If newerVersion.Length > 0 Then
+      If Len(newerVersion) > 0 Then
          newerVersion = Replace(newerVersion, ".0", "")
          LastMajorVersion = CInt(newerVersion)
       End If
@@ -2994,8 +2996,6 @@ zz:
          Else
             lastVersion.Append(String.Format("Administrator: {0}{1}{2}", vbTab, "Not Installed", vbCrLf))
          End If
-
-         If desc.Length > 0 Then lastVersion.Append(vbCrLf & desc)
 
          My.Forms.frmAbout.txtDescription.Text = lastVersion.ToString
          My.Forms.frmAbout.ShowDialog(ActiveConnections.COMFormWindow)
