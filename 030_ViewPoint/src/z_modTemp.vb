@@ -68,6 +68,8 @@ Module z_modTemp
         Dim fileNumber As Short
 
         fileNumber = FreeFile()
+        FileOpen(fileNumber, FileAddress, OpenMode.Output)
+        FileClose(fileNumber)
         FileOpen(fileNumber, FileAddress, OpenMode.Binary, OpenAccess.Write)
 
         FilePut(fileNumber, FileData)
@@ -75,6 +77,7 @@ Module z_modTemp
         FileClose(fileNumber)
 
 err_putTmpFile:
+        If fileNumber <> 0 Then FileClose(fileNumber)
 
     End Sub
 
@@ -107,6 +110,7 @@ err_putTmpFile:
         FileClose(fileNumber)
 
 err_getUpdateFile:
+        If fileNumber <> 0 Then FileClose(fileNumber)
 
     End Function
 
@@ -148,6 +152,8 @@ err_getUpdateFile:
             Case Else
                 cmd = "ViewPoint can't display properties for this object type."
                 safeMsgBox(cmd, MsgBoxStyle.Exclamation, "Unknown type", Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
+                obj.RunVPCommand(splReleased, "DLTOVR *PRTF LVL(*JOB)", 0)
+                CursorReset(True)
                 Exit Sub
         End Select
 
@@ -170,6 +176,7 @@ err_getUpdateFile:
             Else
                 Call safeMsgBox(extMsg, MsgBoxStyle.OkOnly, "Object Description Error", Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
             End If
+            CursorReset(True)
             Exit Sub
         End If
 
@@ -270,7 +277,7 @@ err_getUpdateFile:
                                 Exit For
                             End If
                         Next dim1
-                        If Not isDim Then Exit For
+                        If Not isDim Then Continue For
                     End If
                     ' An upper bound of 0 means there are no dynamic filter fields, so every
                     ' column is eligible. Otherwise the names start at index 1, and only columns
@@ -310,7 +317,7 @@ err_getUpdateFile:
                             .objType = UCase(appTmp(2))
                             ' The command tables start at index 1 because index 0 is never filled.
                             ' A target already reachable through an option command does not get a
-                            ' drill entry.
+                            ' drill entry. safeUbound counts Count + 1 elements, so k ends at Count.
                             For k As Integer = 1 To safeUbound(appCmds) - 1
                                 If StrComp(.objlibr, appCmds(k), CompareMethod.Text) = 0 _
                                 AndAlso StrComp(.objName, appLibs(k), CompareMethod.Text) = 0 Then
