@@ -121,7 +121,7 @@ Module modPipes
         Dim bytesRead As Integer
         Dim arrReturn(1) As Byte
         Dim outBytes() As Byte
-        Dim sMsgLength As String = Format(Len(sMsg), "0000")
+        Dim sMsgLength As String = Format(Encoding.UTF8.GetByteCount(sMsg), "0000")
 
 
         outBytes = Encoding.UTF8.GetBytes(sMsgLength & sMsg)
