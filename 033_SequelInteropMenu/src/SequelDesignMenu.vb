@@ -174,8 +174,8 @@ Public Class SequelDesignMenu
             OnValidating(validatingEventArgs)
             ' When validation is cancelled, focus goes back to the last active child and Validated
             ' is not raised.
-            If validatingEventArgs.Cancel AndAlso ActiveControl IsNot Nothing Then
-                ActiveControl.Focus()
+            If validatingEventArgs.Cancel Then
+                If ActiveControl IsNot Nothing Then ActiveControl.Focus()
             Else
                 OnValidated(e)
             End If
@@ -299,7 +299,9 @@ Public Class SequelDesignMenu
         Try
 
             'Adds the tools to the mvarListOfTools
-            For Each currentMenuItems As ToolStripMenuItem In currentSplitButton.DropDownItems
+            For Each currentMenuItems As ToolStripItem In currentSplitButton.DropDownItems
+
+                If Not TypeOf currentMenuItems Is ToolStripMenuItem Then Continue For
 
                 'Add the new item to list of tools
                 AddHandler currentMenuItems.Click, AddressOf Me._ItemClick
@@ -308,8 +310,8 @@ Public Class SequelDesignMenu
             Next
 
         Catch ex As Exception
-            ' Unlike getMenuItems, one non-menu child here aborts the loop, so the children after
-            ' it are not registered.
+            ' Like getMenuItems, non-menu children are skipped here and the children after them
+            ' are still registered.
             MessageBox.Show("Error in getDropDownItems." & vbCrLf & ex.Message & vbCrLf)
         End Try
     End Sub
@@ -391,10 +393,11 @@ Public Class SequelDesignMenu
 
                         Dim currentMenuStrip As MenuStrip = CType(topLevelControls, MenuStrip)
 
-                        ' This assumes every top-level entry is a ToolStripMenuItem. Any other
-                        ' item type throws here, and the outer Catch ends parsing for all
-                        ' remaining controls.
-                        For Each topLevelMenu As ToolStripMenuItem In currentMenuStrip.Items
+                        ' Top-level entries that are not a ToolStripMenuItem are skipped, and
+                        ' parsing continues with the remaining entries and controls.
+                        For Each topLevelItem As ToolStripItem In currentMenuStrip.Items
+                            Dim topLevelMenu As ToolStripMenuItem = TryCast(topLevelItem, ToolStripMenuItem)
+                            If topLevelMenu Is Nothing Then Continue For
                             AddHandler topLevelMenu.DropDownOpened, AddressOf Me._BandOpened
                             getMenuItems(topLevelMenu)
                         Next
@@ -461,7 +464,13 @@ Public Class SequelDesignMenu
         ' UI thread.
         If objType <> "ToolStripSplitButton" OrElse Not DirectCast(sender, ToolStripSplitButton).DropDown.Visible Then
             'Set the name of the currently clicked item and raise the event in the foreground
-            BackgroundWorker1.RunWorkerAsync(sender.name)
+            If BackgroundWorker1.IsBusy Then
+                Dim extraWorker As New System.ComponentModel.BackgroundWorker()
+                AddHandler extraWorker.DoWork, AddressOf BackgroundWorker1_DoWork
+                extraWorker.RunWorkerAsync(sender.name)
+            Else
+                BackgroundWorker1.RunWorkerAsync(sender.name)
+            End If
         End If
     End Sub
 
