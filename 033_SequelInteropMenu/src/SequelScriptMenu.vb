@@ -326,11 +326,14 @@ Bm:
 
             Dim I As Object
             For Each I In CType(currentDropDownItems, System.Windows.Forms.ToolStripItemCollection)
-                ' Only items with children get a handler. Leaves here raise no ItemClick and get
-                ' no tool entry. A non-menu item throws and stops the rest of the loop.
+                ' Items with children raise BandOpen and are walked. Leaves here raise ItemClick but
+                ' get no tool entry. A non-menu item throws and stops the rest of the loop.
                 Dim CMI As System.Windows.Forms.ToolStripMenuItem = CType(I, System.Windows.Forms.ToolStripMenuItem)
                 If CMI.HasDropDownItems Then
                     AddHandler CMI.DropDownOpened, AddressOf _BandOpened
+                    getDropDownItems(CMI.DropDownItems)
+                Else
+                    AddHandler CMI.Click, AddressOf _ItemClick
                 End If
 
             Next
