@@ -70,12 +70,13 @@ Module modStaticFunctions
             End If
 
             If a.Length > 1 Then
-                ' Trim removes the space that follows the comma. Only the second entry is
-                ' compared, so with Shift also held a(1) is "Shift" and Control is not
-                ' recorded.
-                If Trim(a(1)) = "Control" Then
-                    tmpTool.ShortcutKeyControl = True
-                End If
+                ' Trim removes the space that follows the comma. Every modifier entry is
+                ' compared, so Control is recorded even when Shift is also held.
+                For i As Integer = 1 To a.Length - 1
+                    If Trim(a(i)) = "Control" Then
+                        tmpTool.ShortcutKeyControl = True
+                    End If
+                Next
             End If
 
             mvarListOfToolsWithShortcuts.Add(tmpTool)
