@@ -22,11 +22,13 @@ Module Common
                 ' is caught below.
                 Try
                     'Check the registry 1st - for a DWORD Value of 1
-                    Dim rm = CStr(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False).GetValue("RepositoryMode"))
-                    ' A missing or empty value means False; a DWORD 1 arrives as "1", which
-                    ' CBool turns into True.
-                    If rm Is Nothing Or rm = String.Empty Then rm = "False"
-                    _repoModeFlag = CBool(rm)
+                    Using key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False)
+                        Dim rm = CStr(key.GetValue("RepositoryMode"))
+                        ' A missing or empty value means False; a DWORD 1 arrives as "1", which
+                        ' CBool turns into True.
+                        If rm Is Nothing Or rm = String.Empty Then rm = "False"
+                        _repoModeFlag = CBool(rm)
+                    End Using
                 Catch ex As Exception
                     TraceLog.DebugPrint("ERROR: Repository Registry Key value, could not get RepositoryMode Flag", True, Nothing)
                 End Try
@@ -151,7 +153,7 @@ Module Common
         sheetName = sheetName.Replace("'", "''")
 
         'check if the name requires quoting...
-        Dim pattern = "[\s!@#$%^&*()+{}\|:;,\<\>\.]|'+"
+        Dim pattern = "[\s!@#$%^&*()+{}\|:;,\<\>\.\-]|'+"
         Dim rgx As Text.RegularExpressions.Regex = New Text.RegularExpressions.Regex(pattern)
         ' Any apostrophe matches the pattern, so "Bob's" always becomes "'Bob''s'".
         If rgx.IsMatch(sheetName) Then
