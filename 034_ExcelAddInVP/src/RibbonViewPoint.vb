@@ -125,6 +125,7 @@ Public Class RibbonViewPoint
                     Next
                     ViewDisplayHandler.RefreshViews(selectListToRefresh)
                 End If
+                formsViewSelRefresh.Dispose()
             End If
         End If
     End Sub
