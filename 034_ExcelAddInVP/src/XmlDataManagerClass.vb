@@ -250,10 +250,10 @@ Public Class XmlDataManagerClass
         SaveSheetNames()
     End Sub
     ''' <summary>
-    ''' Dictionary.Add throws ArgumentException if a sheet with this name is already recorded.
+    ''' An entry already recorded under this sheet name is replaced.
     ''' </summary>
     Public Sub WorksheetAdded(ws As Excel.Worksheet)
-        _savedSheetRanges.Add(ws.Name, ws.Range("A1"))
+        _savedSheetRanges(ws.Name) = ws.Range("A1")
     End Sub
     ''' <summary>
     ''' The A1 range is kept because a Range stays attached to its worksheet after a rename.
@@ -348,18 +348,18 @@ Public Class XmlDataManagerClass
         Next
     End Sub
     Public Function ReplaceMatches(ByVal inputString As String, ByVal oldStr As String, ByVal newStr As String) As String
-        ' Only matches the old name when it is preceded by ":", ">" or "=" and followed by "!",
+        ' Only matches the old name when it is preceded by ":", ">", "=" or "@" and followed by "!",
         ' ">" or "<". That covers element text such as "<sheetName>Sales</sheetName>" and
         ' references such as "=Sales!A1". It leaves "MySales" or "Sales2" untouched. The match is
         ' case-insensitive.
-        Dim formatStr As String = "(?<=[:>=])(?i)({0})(?=[!><])"
-        ' The name is escaped so that characters such as "." or "$" in a sheet name match
-        ' literally.
-        Dim pattern As String = String.Format(formatStr, Regex.Escape(oldStr))
+        Dim formatStr As String = "(?<=[:>=@])(?i)({0})(?=[!><])"
+        ' Both names are written as the XML text holds them ("&" as "&amp;"), and the old one is
+        ' escaped so that characters such as "." or "$" in a sheet name match literally.
+        Dim pattern As String = String.Format(formatStr, Regex.Escape(System.Security.SecurityElement.Escape(oldStr)))
         Dim reg As New Regex(pattern)
 
         Dim matchevaluater As MatchEvaluator = Function(match As Match)
-                                                   Return (newStr)
+                                                   Return System.Security.SecurityElement.Escape(newStr)
                                                End Function
 
         Return reg.Replace(inputString, matchevaluater)
@@ -374,7 +374,7 @@ Public Class XmlDataManagerClass
         For Each part As Microsoft.Office.Core.CustomXMLPart In existingXmlParts
             Dim viewDef As ViewDefinition = LoadViewDefXml(part)
 
-            AllViewDefs.Add(viewDef)
+            If viewDef IsNot Nothing Then AllViewDefs.Add(viewDef)
         Next
 
         Return True
@@ -404,8 +404,8 @@ Public Class XmlDataManagerClass
             viewDef.VariableNames = xpr.GetProperty("viewVariables")
             viewDef.VariableRanges = xpr.GetProperty("setVar")
             ' Numeric and Boolean fields rely on implicit string conversion, so an empty or
-            ' non-numeric element throws. The catch below then returns the view with only the
-            ' fields read so far.
+            ' non-numeric element throws. The catch below then returns Nothing and the view is
+            ' not loaded.
             viewDef.MaxNumberOfRecords = xpr.GetProperty("numOfRecords")
             viewDef.ReturnedDataRowCount = xpr.GetProperty("numOfRows") '# num of rows returned as per Retrieval Criteria grid along with their corresponding column values
             viewDef.ReturnedColumnCount = xpr.GetProperty("numOfColumns") '# num of columns returned as per Retrieval Criteria grid along with their corresponding values
@@ -467,6 +467,7 @@ Public Class XmlDataManagerClass
         Catch ex As Exception
             Dim trace As New StackTrace(ex, True)
             Dim lineNumber As String = If(trace.GetFrame(trace.FrameCount - 1).GetFileLineNumber = 0, "", " : Line " & trace.GetFrame(trace.FrameCount - 1).GetFileLineNumber.ToString)
+            Return Nothing
         End Try
 
         Return viewDef
@@ -578,10 +579,10 @@ Public Class XmlDataManagerClass
         viewXml.Append($"<system>{viewDef.System}</system>")
         viewXml.Append($"<library>{viewDef.Library}</library>")
         viewXml.Append($"<view>{viewDef.ViewName}</view>")
-        viewXml.Append($"<viewDesc>{viewDef.ViewDesc}</viewDesc>")
+        viewXml.Append($"<viewDesc>{System.Security.SecurityElement.Escape(viewDef.ViewDesc)}</viewDesc>")
         ' VariableList must not be Nothing here, because Count is read without a null check. "P"
-        ' is appended whenever the view has variables.
-        viewXml.Append($"<viewType>{viewDef.ViewType}{If(viewDef.VariableList.Count > 0, "P", "")}</viewType>")
+        ' is appended when the view has variables and the type does not already end in "P".
+        viewXml.Append($"<viewType>{viewDef.ViewType}{If(viewDef.VariableList.Count > 0 AndAlso Not viewDef.ViewType.EndsWith("P"), "P", "")}</viewType>")
         If RepoModeFlag Then
             viewXml.Append($"<repoName>{viewDef.RepoName}|{viewDef.RepoIndex}</repoName>")
             viewXml.Append($"<repoFilePath>{viewDef.RepoFilePath}</repoFilePath>")
@@ -597,14 +598,14 @@ Public Class XmlDataManagerClass
 
         viewXml.Append($"<headers>{viewDef.IncludeHeaderRow}</headers>")
         viewXml.Append($"<numOfRecords>{viewDef.MaxNumberOfRecords}</numOfRecords>")
-        viewXml.Append($"<range>{viewDef.RangeStart}</range>")
+        viewXml.Append($"<range>{System.Security.SecurityElement.Escape(viewDef.RangeStart)}</range>")
         viewXml.Append($"<numOfRows>{viewDef.ReturnedDataRowCount}</numOfRows>")
         viewXml.Append($"<numOfColumns>{viewDef.ReturnedColumnCount}</numOfColumns>")
         viewXml.Append($"<totalNoColinRange>{viewDef.RangeColumnCount}</totalNoColinRange>")
-        viewXml.Append($"<nameBox_Ref>{viewDef.RangeAddress}</nameBox_Ref>")
-        viewXml.Append($"<sheetName>{viewDef.SheetName}</sheetName>")
-        viewXml.Append($"<cellRefNameBox>{viewDef.RangeName}</cellRefNameBox>")
-        viewXml.Append($"<extendableAreaRange>{viewDef.DynamicColumnsRange}</extendableAreaRange>")
+        viewXml.Append($"<nameBox_Ref>{System.Security.SecurityElement.Escape(viewDef.RangeAddress)}</nameBox_Ref>")
+        viewXml.Append($"<sheetName>{System.Security.SecurityElement.Escape(viewDef.SheetName)}</sheetName>")
+        viewXml.Append($"<cellRefNameBox>{System.Security.SecurityElement.Escape(viewDef.RangeName)}</cellRefNameBox>")
+        viewXml.Append($"<extendableAreaRange>{System.Security.SecurityElement.Escape(viewDef.DynamicColumnsRange)}</extendableAreaRange>")
         ' extendableAreaCount is written for the stored XML but is never read back into the view.
         viewXml.Append($"<extendableAreaCount>{ExcelRangeFunctions.GetRangeColumnCount(viewDef.DynamicColumnsRange)}</extendableAreaCount>")
         viewXml.Append($"<viewLoadSeq>{viewDef.LoadSequence}</viewLoadSeq>")
@@ -623,14 +624,14 @@ Public Class XmlDataManagerClass
                 colRefRange &= $"{column.DataRangeName}@{column.DataRangeAddress}^"
             Next
         End If
-        viewXml.Append($"<colRefRange>{colRefRange}</colRefRange>")
+        viewXml.Append($"<colRefRange>{System.Security.SecurityElement.Escape(colRefRange)}</colRefRange>")
         Dim varNames = viewDef.VariableNames
         If viewDef.VariableList?.Count > 0 Then varNames = String.Join("^", viewDef.VariableList.Select(Function(v) v.Name))
         viewXml.Append($"<viewVariables>{varNames}</viewVariables>")
         ' Variables without a value address are left out, so setVar can list fewer names than
         ' viewVariables.
         Dim varRanges = String.Join("^", viewDef.VariableList.Where(Function(v) Not String.IsNullOrEmpty(v.ValueRangeAddress)).Select(Function(v) $"{v.Name}={v.ValueRangeAddress}"))
-        viewXml.Append($"<setVar>{varRanges}</setVar>")
+        viewXml.Append($"<setVar>{System.Security.SecurityElement.Escape(varRanges)}</setVar>")
 
         viewXml.Append($"</object>")
         viewXml.Append($"</sequel>")
