@@ -35,7 +35,7 @@ Public Class frmAddHostView
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         DebugPrint("User Canceled Add View Prompt")
-        Me.DialogResult = DialogResult.OK
+        Me.DialogResult = DialogResult.Cancel
         Me.Close()
     End Sub
 
@@ -56,9 +56,13 @@ Public Class frmAddHostView
                 Try
                     ViewDisplayHandler.RunSelectedObject(_viewDef)
                 Catch ex As Exception
+                    Cursor.Current = Cursors.Default
+                    DebugPrint("ERROR: Viewpoint was unable to run the view" & vbCrLf & ex.Message)
+                    ShowWarning("Viewpoint was unable to run the view." & vbCrLf & ex.Message)
+                    Exit Sub
                 End Try
-                ' Reached whether or not RunSelectedObject threw, so the cursor is always restored
-                ' and the dialog closes.
+                ' Reached only when RunSelectedObject does not throw (it catches and logs its own
+                ' failures), so the cursor is restored and the dialog closes.
                 Cursor.Current = Cursors.Default
                 DialogResult = DialogResult.OK
                 Me.Close()
@@ -162,7 +166,15 @@ Public Class frmAddHostView
             ' The text before the first "!", for example "Sheet1".
             _viewDef.SheetName = Split(_viewDef.RangeStart, "!")(0)
             ' Empty text means 0. Any other text goes through CInt.
-            _viewDef.MaxNumberOfRecords = If(txtRowCount.Text = "", 0, CInt(txtRowCount.Text))
+            Try
+                _viewDef.MaxNumberOfRecords = If(txtRowCount.Text = "", 0, CInt(txtRowCount.Text))
+            Catch ex As InvalidCastException
+                MessageBox.Show("You must enter a valid number of rows!")
+                Return False
+            Catch ex As OverflowException
+                MessageBox.Show("You must enter a valid number of rows!")
+                Return False
+            End Try
             _viewDef.IncludeHeaderRow = chkInclColumnHdrs.Checked
             Return True
         End If
