@@ -137,7 +137,7 @@ Public Class frmAddRepositoryView
         ' A new definition is made only when the repository or the "path/file" text differs from
         ' the last one, so settings left on _viewDef, such as those from the Columns dialog,
         ' survive a repeat validation of the same file.
-        If _viewDef Is Nothing OrElse _viewDef.RepoName <> cboRepository.Text Or _viewDef.RepoFilePath & "/" & _viewDef.RepoFileName <> txtObject.Text Then
+        If _viewDef Is Nothing OrElse _viewDef.RepoName <> cboRepository.Text OrElse _viewDef.RepoFilePath & "/" & _viewDef.RepoFileName <> txtObject.Text Then
             _viewDef = New XmlDataManagerClass.ViewDefinition
         End If
 
@@ -158,7 +158,12 @@ Public Class frmAddRepositoryView
         ' RangeAddress "=Sheet1!$B$2".
         _viewDef.SheetName = Split(_viewDef.RangeStart, "!")(0)
         ' An empty box counts as 0, the same as the form's default text.
-        _viewDef.MaxNumberOfRecords = If(txtRowCount.Text = "", 0, CInt(txtRowCount.Text))
+        Try
+            _viewDef.MaxNumberOfRecords = If(txtRowCount.Text = "", 0, CInt(txtRowCount.Text))
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+            MessageBox.Show("You must enter a valid number of rows!")
+            Return False
+        End Try
         _viewDef.IncludeHeaderRow = chkInclColumnHdrs.Checked
 
         TraceLog.DebugPrint("frmAddRepositoryView.ValidateSelections(): Validation OK", True, Nothing)
