@@ -47,7 +47,7 @@ Partial Class frmRepoChange
         Me.AcceptButton = Me.btnAccept
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(316, 49)
+        Me.ClientSize = New System.Drawing.Size(316, 89)
         Me.Controls.Add(Me.btnAccept)
         Me.Controls.Add(Me.cboRepoName)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
