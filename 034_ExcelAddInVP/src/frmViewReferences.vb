@@ -215,7 +215,7 @@ Public Class frmViewReferences
 
         If newValue Is Nothing Then
             Return
-        ElseIf newValue = "" Then
+        ElseIf CStr(newValue) = "" Then
             Return
         End If
 
@@ -223,17 +223,17 @@ Public Class frmViewReferences
 
         Select Case grdRefs.Columns(e.ColumnIndex).Name
             Case "colNumRows"
-                ' colNumRows is limited to 9 digits, so the largest typed value, 999999999, fits
-                ' in an Integer.
-                If CInt(newValue) <> viewDef.MaxNumberOfRecords Then
-                    viewDef.MaxNumberOfRecords = CInt(newValue)
-                End If
                 ' Only Yes goes on to the reload; No and Cancel return before it.
                 If MessageBox.Show(String.Format( _
                         "Changing the maximum number Of rows will refresh the View data{0}Do you wsih to continue?", vbCrLf), _
                         "Change Number of Rows", MessageBoxButtons.YesNoCancel) <> Windows.Forms.DialogResult.Yes Then
                     grdRefs.Rows.Item(e.RowIndex).Cells(e.ColumnIndex).Value = viewDef.MaxNumberOfRecords
                     Return
+                End If
+                ' colNumRows is limited to 9 digits, so the largest typed value, 999999999, fits
+                ' in an Integer.
+                If CInt(newValue) <> viewDef.MaxNumberOfRecords Then
+                    viewDef.MaxNumberOfRecords = CInt(newValue)
                 End If
                 okToReload = True
 
@@ -266,6 +266,7 @@ Public Class frmViewReferences
         If TypeOf e.Control Is TextBox AndAlso grdRefs.CurrentCell.OwningColumn.Name = "colNumRows" Then
             ' The editing TextBox is reused across cells, so the digit filter is attached only for
             ' colNumRows and detached for other columns.
+            RemoveHandler e.Control.KeyPress, AddressOf colNumRows_KeyPress
             AddHandler e.Control.KeyPress, AddressOf colNumRows_KeyPress
         Else
             RemoveHandler e.Control.KeyPress, AddressOf colNumRows_KeyPress
@@ -292,6 +293,7 @@ Public Class frmViewReferences
         Dim tempViewDef As XmlDataManagerClass.ViewDefinition = viewDef.Clone
         Dim dlg As New frmSelectColumns()
         Dim userAction As DialogResult = dlg.ShowDialog(Me, tempViewDef)
+        dlg.Dispose()
         If userAction = Windows.Forms.DialogResult.OK AndAlso _
            tempViewDef.SelectedColumnNames <> viewDef.SelectedColumnNames Then
             viewDef.SelectedColumnNames = tempViewDef.SelectedColumnNames
