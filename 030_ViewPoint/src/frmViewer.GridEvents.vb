@@ -110,6 +110,7 @@ Partial Public Class frmViewer    'Form implements IFrmViewer so contains need t
                         tmpStr2 = Mid(sCmd, 11, 10)
                         tmpStr3 = Mid(sCmd, 26, 26)
                         tmpStr4 = Mid(sCmd, 52, 4)
+                        fSplFile.DisplaySpoolFile(Trim(tmpStr & tmpStr3 & tmpStr2 & tmpStr4), False, frmSplFile.enumSpoolType.sqlDSPSPLF)
                         fSplFile = Nothing
                     Case "VPSHELL"
                         sCmd = Mid$(ReturnData, 9)
