@@ -268,7 +268,15 @@ Partial Public Class frmViewer
             ' The count takes every visible cell in the range outside subtotal rows, in every
             ' column. Only columns of the listed types add to the total. Cells there whose value
             ' does not convert to Decimal are still counted but not summed.
-            For colindex As Int32 = sgr.LeftCol To sgr.RightCol
+            Dim TmpColStart As Int32 = sgr.LeftCol
+            Dim TmpColEnd As Int32 = sgr.RightCol
+            If TmpColStart = -1 Then
+                TmpColStart = 1
+            End If
+            If TmpColEnd = -1 Then
+                TmpColEnd = grdView.ColCount - 1
+            End If
+            For colindex As Int32 = TmpColStart To TmpColEnd
                 If grdView.Columns(colindex).Width > 0 And grdView.Columns(colindex).Hidden = False Then
                     oCol = tmpViewObj.SEQUELcolumns(colindex)
                     Select Case oCol.ColumnType
