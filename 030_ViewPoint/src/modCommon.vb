@@ -950,10 +950,15 @@ ReadFile_Error:
                                 If fileInfo.datasourceinfo.prompt Or fileInfo.datasourceinfo.isJde Then
                                     If Not con.SwsRepository.PromptForDsCreds(fileInfo.datasourceinfo, New WindowWrapper(dashboardHwnd)) = True Then
                                         fileInfo = Nothing
+                                        repoFileInfo = Nothing
+                                        sysName = Nothing : libName = Nothing : objName = Nothing
                                     End If
                                 End If
                             End If
                         Catch ex As Exception
+                            repoFileInfo = Nothing
+                            sysName = Nothing : libName = Nothing : objName = Nothing
+                            strValue = "ERROR|" & ex.Message
                         End Try
                     End If
                 End If
@@ -1025,7 +1030,7 @@ ReadFile_Error:
         Dim OK As Boolean
 
         If Left(sName0, 1) = """" Then
-            For I = 2 To Len(sName0) - 2
+            For I = 2 To Len(sName0) - 1
                 OK = InStr("ABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789$#@._§ÆØÅÄÖ£¥ÃÕÑàÐ""", "" & Mid(sName0, I, 1)) > 0
                 If Not OK Then
                     Exit For
@@ -1072,7 +1077,7 @@ ReadFile_Error:
 
             s1 = s1 & V(I)
 
-            If I < UBound(V) - 1 Then
+            If I < UBound(V) Then
                 If Left(V(I + 1), 1) <> " " Then
                     If InStrLit(s1, Len(s1)) = 0 Then
                         s1 = s1 & " "
@@ -1192,8 +1197,9 @@ Out:
     Public Sub SaveDefaultDatabase(ByRef objServer As String)
 
         Try
-            Dim tmp As RegistryKey = Registry.CurrentUser.OpenSubKey(GALRINOR_KEY & "\General", True)
-            tmp.SetValue("DefaultDatabase", objServer)
+            Using tmp As RegistryKey = Registry.CurrentUser.OpenSubKey(GALRINOR_KEY & "\General", True)
+                tmp.SetValue("DefaultDatabase", objServer)
+            End Using
         Catch
             DebugPrint("SaveDefaultDatabase failed")
         End Try
@@ -1392,6 +1398,7 @@ returnback:
         If Right(strVal, 2) = "CR" Then
             strVal = Mid(strVal, 1, Len(strVal) - 2) & "-"
         End If
+        If Right(strVal, 1) = ")" And InStr(strVal, "(") > 0 Then strVal = Mid(strVal, 1, Len(strVal) - 1) & "-"
 
         X = Left(strVal, 1)
 
@@ -1409,11 +1416,12 @@ returnback:
             I = 1
         End If
 
-        Do While I < Len(strVal)
-            If InStr("0123456789" & D, Mid(strVal, I, 1)) = 0 Then
+        Do While I <= Len(strVal)
+            If InStr("0123456789" & D, Mid(strVal, I, 1)) = 0 And Not (Mid(strVal, I, 1) = "-" And (I = 1 Or I = Len(strVal))) Then
                 strVal = Left(strVal, I - 1) & Mid(strVal, I + 1)
+            Else
+                I = I + 1
             End If
-            I = I + 1
         Loop
 
         If Right(strVal, 1) = "-" Then
@@ -1429,6 +1437,8 @@ returnback:
 
     ' VB requires that keys to a collection be valid identifiers.
     ' Check for numeric, and prepend keys beginning with "_"
+    ' Whole numbers pass unchanged, so an Integer still reads by position (m_ViewMarkers(j) in
+    ' frmViewerCfg); other numeric text gets the "_" prefix.
 
     Public Function validKey(ByVal k As Object) As Object
         If IsNumeric(k) Then
@@ -1639,9 +1649,9 @@ returnback:
                     Case "'", """"
 
                         Do
-                            If Mid(strCMD, loc, 1) = strTemp And Mid(strCMD, loc + 1, 1) <> strTemp Then Exit Do
                             loc = loc + 1
-                            If loc = Len(strCMD) - 2 Then Exit Do
+                            If Mid(strCMD, loc, 1) = strTemp And Mid(strCMD, loc + 1, 1) <> strTemp Then Exit Do
+                            If loc >= Len(strCMD) - 2 Then Exit Do
                         Loop
 
                 End Select ' Select
