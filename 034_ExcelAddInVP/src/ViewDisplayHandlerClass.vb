@@ -81,6 +81,8 @@ Public Class ViewDisplayHandlerClass
             End If
 
         Catch ex As Exception
+            TraceLog.DebugPrint("Error in RunSelectedObject", True, ex)
+            Return False
         Finally
             ' This also runs on the early Return False paths, so LoadingData never stays True
             ' after a failed validation or load.
@@ -421,8 +423,11 @@ Public Class ViewDisplayHandlerClass
                             ElseIf sv.VariableType = SEQUELvariable.ValidVariableTypes.Expr Then
                                 sv.VariableValue = variableValue
                             Else
+                                variableValue = Convert.ToString(variableValue)
                                 'if not character then see if we need to enclose it in double quotes
-                                If variableValue.contains("""") Then
+                                If variableValue = "" Then
+                                    sv.VariableValue = ""
+                                ElseIf variableValue.contains("""") Then
                                     'if it contains double quotes then do not add more
                                     sv.VariableValue = variableValue
                                 ElseIf variableValue.contains("*") Then
@@ -802,10 +807,10 @@ Public Class ViewDisplayHandlerClass
         Select Case newColCount
             Case Is > curColCount
                 'Add column(s)
-                newDynRange = InsertCellColumns(oldRange, newColCount - curColCount)
+                newDynRange = InsertCellColumns(oldRange.Resize(newRowCount), newColCount - curColCount)
             Case Is < curColCount
                 'Remove column(s)
-                newDynRange = DeleteCellColumns(oldRange, curColCount - newColCount)
+                newDynRange = DeleteCellColumns(oldRange.Resize(newRowCount), curColCount - newColCount)
         End Select
 
     End Sub
@@ -907,7 +912,7 @@ Public Class ViewDisplayHandlerClass
 
         viewDef.SequelObject = Connections.ActiveConnection.SEQUELobjects.Add(viewDef.Library, viewDef.ViewName)
 
-        If viewDef Is Nothing Then
+        If viewDef.SequelObject Is Nothing Then
             Return False
         End If
 
