@@ -246,9 +246,10 @@ Bm:
                         Dim MI As System.Windows.Forms.ToolStripMenuItem
 
                         ' Top-level items only get BandOpen. A top-level leaf gets no click
-                        ' handler. A non-menu item here throws, which ends the whole walk with a
-                        ' message.
-                        For Each MI In CurrentMenu.Items
+                        ' handler. A non-menu item here is skipped.
+                        For Each TI As System.Windows.Forms.ToolStripItem In CurrentMenu.Items
+                            MI = TryCast(TI, System.Windows.Forms.ToolStripMenuItem)
+                            If MI Is Nothing Then Continue For
                             AddHandler MI.DropDownOpened, AddressOf _BandOpened
                             getMenuItems(MI)
                         Next
@@ -327,8 +328,9 @@ Bm:
             Dim I As Object
             For Each I In CType(currentDropDownItems, System.Windows.Forms.ToolStripItemCollection)
                 ' Items with children raise BandOpen and are walked. Leaves here raise ItemClick but
-                ' get no tool entry. A non-menu item throws and stops the rest of the loop.
-                Dim CMI As System.Windows.Forms.ToolStripMenuItem = CType(I, System.Windows.Forms.ToolStripMenuItem)
+                ' get no tool entry. A non-menu item is skipped.
+                Dim CMI As System.Windows.Forms.ToolStripMenuItem = TryCast(I, System.Windows.Forms.ToolStripMenuItem)
+                If CMI Is Nothing Then Continue For
                 If CMI.HasDropDownItems Then
                     AddHandler CMI.DropDownOpened, AddressOf _BandOpened
                     getDropDownItems(CMI.DropDownItems)
