@@ -46,7 +46,7 @@ Public Class RunViewProxy
     End Sub
 
     Private Sub ThreadPool_WaitCallback(ByVal state As Object)
-        ' A cancel that lands before the worker starts skips the run.
+        ' A cancel that lands before the worker starts skips the run, but still completes it.
         If (_result IsNot Nothing AndAlso Not _result.Canceled) Then
             Try
                 Utility.DebugPrint(String.Format("Run Statement: {0}", _result.View.sqlStmt))
@@ -57,7 +57,14 @@ Public Class RunViewProxy
                 Thread.ResetAbort()
                 _result.Complete()
                 _result.CurrentThread = Nothing
+            Catch ex As Exception
+                _result.AddErrorMessage(ex.Message)
+                _result.SetCompleteStatus(RunViewProxyResultStatus.Failed)
+                _result.Complete()
+                _result.CurrentThread = Nothing
             End Try
+        ElseIf _result IsNot Nothing Then
+            _result.Complete()
         End If
     End Sub
 
