@@ -22,6 +22,14 @@ Public Class RunViewProxyTests
     End Sub
 
     <Fact>
+    Public Sub ResultColumn_OfAnotherDatabase_WithBlankEditCode_IsANumber()
+        ' A view of a *LOCAL database, as its connected host reports it.
+        Dim view As SEQUELobject = HostAnswers.Wrap(New SEQUELobject() With {.ObjectType = SEQUELobject.ObjectTypeEnum.View},
+            New Dictionary(Of String, Func(Of Object(), Object)) From {{"get_DataBase", Function(a) "*LOCAL"}})
+        Assert.Equal(GetType(Double), New FormattedColumn(view, HostColumn(SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED, 9, 2, " ")).DataType)
+    End Sub
+
+    <Fact>
     Public Sub EndInvoke_OfAnotherRun_IsRefused()
         Dim other As IAsyncResult = Task.FromResult(0)
         Dim refused = Assert.Throws(Of ArgumentException)(Sub() RunViewProxy.EndInvoke(other))
