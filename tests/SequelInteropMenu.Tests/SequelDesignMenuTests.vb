@@ -39,6 +39,17 @@ Public Class SequelDesignMenuTests
     End Sub
 
     <Fact>
+    Public Sub SecondClickBeforeTheFirstIsHandedOnIsRaisedToo()
+        Dim names = ItemClicksAfter(Sub(menu)
+                                        Dim fileMenu = DirectCast(menu.Controls.OfType(Of MenuStrip)().Single().Items("mnuFile"), ToolStripMenuItem)
+                                        fileMenu.DropDownItems("miSave").PerformClick()
+                                        fileMenu.DropDownItems("miSave").PerformClick()
+                                        Thread.Sleep(500)
+                                    End Sub)
+        Assert.Equal({"miSave", "miSave"}, names)
+    End Sub
+
+    <Fact>
     Public Sub ShortcutKeyClicksItsToolUnlessItNeedsControlHeld()
         ' F3 (KeyAscii 19) belongs to Find Next, which needs no modifier.
         Assert.Equal({"miFindNext"}, ItemClicksAfter(Sub(menu) menu.CheckIfMenuShortcutKey(19)))
