@@ -19,7 +19,7 @@ Public Class MigrationTests
     ' A ShowCase workbook: two sheets of data with ShowCase's area names, and ScDataWorksheet listing two queries
     ' (C11 = count, from row 12: C name, D number) and their areas (S11 = count, from row 12: S query, T range,
     ' U field, V type, W area).
-    Private Function ShowCaseWorkbook() As String
+    Private Function ShowCaseWorkbook(Optional ByVal stockSheet As String = "Stock") As String
         Dim file As String = Path.Combine(folder, "Book.xlsm")
         Dim app As New Excel.ApplicationClass
         Dim book = app.Workbooks.Add()
@@ -28,7 +28,7 @@ Public Class MigrationTests
         sales.Range("A1:D4").Value = New Object(,) {{"Order", "Customer", "Amount", "Margin"}, {1001, "ACME", 250, 25}, {1002, "Globex", 120, 12}, {1003, "Initech", 75, 7}}
         sales.Range("C5").Formula = "=SUM(LinkedArea3)"
         Dim stock As Excel.Worksheet = book.Worksheets.Add(After:=sales)
-        stock.Name = "Stock"
+        stock.Name = stockSheet
         stock.Range("A1:B5").Value = New Object(,) {{"Item", "Price"}, {"Bolt", 1}, {"Nut", 2}, {"Gear", 30}, {"Belt", 12}}
         Dim data As Excel.Worksheet = book.Worksheets.Add(After:=stock)
         data.Name = "ScDataWorksheet"
@@ -38,7 +38,7 @@ Public Class MigrationTests
             {1, "=Sales!$C$1", "F3", 8, "HeadingArea3"}, {1, "=Sales!$A$2:$A$4", "F1", 4100, "LinkedArea1"},
             {1, "=Sales!$B$2:$B$4", "F2", 4100, "LinkedArea2"}, {1, "=Sales!$C$2:$C$4", "F3", 4100, "LinkedArea3"},
             {1, "=Sales!$D$2:$D$4", Nothing, 4160, "ExtendArea1"},
-            {2, "=Stock!$A$2:$A$5", "F1", 4100, "LinkedArea4"}, {2, "=Stock!$B$2:$B$5", "F3", 4098, "LinkedArea5"}}
+            {2, "=" & stockSheet & "!$A$2:$A$5", "F1", 4100, "LinkedArea4"}, {2, "=" & stockSheet & "!$B$2:$B$5", "F3", 4098, "LinkedArea5"}}
         data.Range("S11").Value = areas.GetLength(0)
         data.Range("T12:T20").NumberFormat = "@"
         data.Range("S12:W20").Value = areas
@@ -131,6 +131,29 @@ Public Class MigrationTests
                       "|ARCHIVE|VIEWS|STOCK|Stock items|False|4|3|2|=Stock!$A$2:$B$5|Stock||0|2||2"}, views.Select(fields))
         Assert.Matches("^LC_ORDERS_(\d{6})_A@=Sales!\$A\$2:\$A\$4/LC_ORDERS_\1_B@=Sales!\$B\$2:\$B\$4/LC_ORDERS_\1_C@=Sales!\$C\$2:\$C\$4/$", CStr(views(0).Element(ns + "colRefRange")))
         Assert.Matches("^NB_ORDERS_\d{6}$", CStr(views(0).Element(ns + "cellRefNameBox")))
+        app.Quit()
+    End Sub
+
+    ' The stock sheet's name holds B, the letter of the column that moves right for the view's missing Quantity.
+    <Fact>
+    Public Sub MovedColumnKeepsItsSheetName()
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Directory.CreateDirectory(folder)
+        Dim file As String = ShowCaseWorkbook("Bins")
+        For Each query In {"Orders.dbq", "Stock.dbq"}
+            Using key = Registry.CurrentUser.CreateSubKey(BreadCrumbs & query)
+                key.SetValue("HostName", "ARCHIVE")
+            End Using
+        Next
+        Try
+            Migrate(file, Sub(click) click())
+        Finally
+            Registry.CurrentUser.DeleteSubKeyTree(BreadCrumbs.TrimEnd("\"c))
+        End Try
+
+        Dim app As New Excel.ApplicationClass
+        Dim book = app.Workbooks.Open(file)
+        Assert.Equal("=Bins!$C$2:$C$5", CStr(book.Names.Cast(Of Excel.Name).Single(Function(n) n.Name Like "LC_STOCK_*_C").RefersTo))
         app.Quit()
     End Sub
 
