@@ -54,4 +54,52 @@ Public Class AddInTests
         Assert.Equal({"LC_ORDERS_120000_B", "LC_ORDERS_120000_C"}, read.OldDataRangeNames)
         Assert.Equal("REGION=Sheet1!$A$1", String.Join("^", read.VariableList.Select(Function(v) v.Name & "=" & v.ValueRangeAddress)))
     End Sub
+
+    <Fact>
+    Public Sub ViewOnASheetWithAnAmpersandSavedTwiceReadsBack()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "ExcelAddInVP.Tests.Ampersand.xlsx")
+        Dim excel As New Excel.ApplicationClass
+        Dim book = excel.Workbooks.Add()
+        CType(book.Worksheets(1), Excel.Worksheet).Name = "Sales & Costs"
+        book.Names.Add("NB_ORDERS_120000", "='Sales & Costs'!$B$2:$D$5")
+        ExcelHost.ExcelHost.StartAddIn(New ThisAddIn(excel))
+        Dim view As New XmlDataManagerClass.ViewDefinition With {
+            .System = "LOCALHOST", .Library = "SALESLIB", .ViewName = "ORDERS", .ViewDesc = "Orders & returns", .ViewType = "SQLVIEW",
+            .SheetName = "Sales & Costs", .RangeStart = "Sales & Costs!$B$2", .RangeName = "NB_ORDERS_120000", .RangeAddress = "=Sales & Costs!$B$2:$D$5"}
+        view.VariableList.Add(New XmlDataManagerClass.ViewDefinition.VariableInfo With {.Name = "REGION", .ValueRangeAddress = "Sales & Costs!$A$1"})
+
+        Common.XmlDataManager.SaveViewDefXml(view)
+        book.SaveAs(file)
+        book.Close()
+        book = excel.Workbooks.Open(file)
+        Common.XmlDataManager.UpdateViewDefXml(Common.XmlDataManager.AllViewDefs.Single())
+        book.Save()
+        book.Close()
+        excel.Workbooks.Open(file)
+
+        Dim read = Common.XmlDataManager.AllViewDefs.Single()
+        Assert.Equal({"Orders & returns", "SQLVIEWP", "Sales & Costs", "REGION=Sales & Costs!$A$1"},
+                     {read.ViewDesc, read.ViewType, read.SheetName, read.VariableList.Single().Name & "=" & read.VariableList.Single().ValueRangeAddress})
+    End Sub
+
+    <Fact>
+    Public Sub RenamingASheetToANameWithAnAmpersandKeepsItsView()
+        Dim excel As New Excel.ApplicationClass
+        Dim book = excel.Workbooks.Add()
+        book.Names.Add("NB_ORDERS_120000", "=Sheet1!$B$2:$D$5")
+        ExcelHost.ExcelHost.StartAddIn(New ThisAddIn(excel))
+        Dim view As New XmlDataManagerClass.ViewDefinition With {
+            .System = "LOCALHOST", .Library = "SALESLIB", .ViewName = "ORDERS", .ViewType = "SQLVIEW", .SheetName = "Sheet1",
+            .RangeStart = "Sheet1!$B$2", .RangeName = "NB_ORDERS_120000", .RangeAddress = "=Sheet1!$B$2:$D$5", .DynamicColumnsRange = "=Sheet1!$E$2:$F$5"}
+        Common.XmlDataManager.SaveViewDefXml(view)
+        Common.XmlDataManager.AllViewDefs.Add(view)
+
+        CType(book.Worksheets("Sheet1"), Excel.Worksheet).Name = "Sales & Costs"
+        Common.ViewpointReferencesDefined = True
+        Common.XmlDataManager.CheckForWorkbookChanges()
+        Common.ViewpointReferencesDefined = False
+
+        Assert.Equal("=Sales & Costs!$E$2:$F$5", Common.XmlDataManager.AllViewDefs.Single().DynamicColumnsRange)
+        Assert.Single(book.CustomXMLParts.SelectByNamespace("urn:viewpoint-refresh").Cast(Of Object))
+    End Sub
 End Class
