@@ -768,9 +768,9 @@ Public Class ViewDisplayHandlerClass
         ' Check the column count
         Select Case newColCount
             Case Is > oldColCount
-                copyFromRange = InsertCellColumns(oldRange, newColCount - oldColCount)
+                copyFromRange = InsertCellColumns(oldRange.Resize(newRowCount), newColCount - oldColCount)
             Case Is < oldColCount
-                copyFromRange = DeleteCellColumns(oldRange, oldColCount - newColCount)
+                copyFromRange = DeleteCellColumns(oldRange.Resize(newRowCount), oldColCount - newColCount)
         End Select
     End Sub
 
