@@ -179,7 +179,9 @@ Public Class SEQUELconnections
 		Try
 			' A missing key makes OpenSubKey return Nothing. The resulting exception is caught,
 			' and the mode reads as host.
-			sTemp = CStr(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False).GetValue("RepositoryMode"))
+			Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False)
+				sTemp = CStr(key.GetValue("RepositoryMode"))
+			End Using
 			If sTemp IsNot Nothing Then
 				rc = CBool(sTemp)
 				Return rc
