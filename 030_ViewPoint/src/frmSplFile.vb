@@ -1035,6 +1035,7 @@ ErrorHandler:
 		End If
 		
 		Me.BringToFront()
+		tmpfrm.Dispose()
 		tmpfrm = Nothing
 	End Sub
 	
