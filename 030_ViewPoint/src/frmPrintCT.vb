@@ -1113,6 +1113,7 @@ Errhandler:
             Me.BringToFront()
 
         End With
+        j.Dispose()
     End Sub
 
 
