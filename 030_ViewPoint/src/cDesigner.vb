@@ -822,6 +822,7 @@ Public Class cDesigner
         End Select
         frm.cmdPrint.Visible = False
         frm.ShowDialog(ActiveConnections.COMFormWindow)
+        frm.Dispose()
         ' The message goes to the designer window only when a handle is recorded, after the modal
         ' dialog has closed.
         If ActiveConnections.COMFormHwnd <> 0 Then
