@@ -508,6 +508,7 @@ viewpointlogerror:
             End With
 
             MyAtr.ShowDialog(Me)
+            MyAtr.Dispose()
         End If
     End Sub
 
