@@ -34,4 +34,31 @@ Public Class ViewerTests
 
         Assert.Equal("Count: 4" & Space(5) & "Tot: 10", viewer.StatusLabel2.Text)
     End Sub
+
+    ' Subtotals asked for before all records are in: each time, the user is asked to retrieve the rest first.
+    <Fact>
+    Public Sub Subtotals_AfterTheRetrievePromptWasCancelled_AskAgain()
+        viewer.tmpViewObj = New SEQUELobject()
+        viewer.tmpViewObj.Subtotals.GrandTotal = True
+        Dim prompts As Integer
+        ViewPoint.modCommon.appTaskVisible = True
+        Try
+            Using answer As New Windows.Forms.Timer With {.Interval = 100}
+                AddHandler answer.Tick, Sub()
+                                            For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.Text = "Subtotals").ToArray()
+                                                ' The retrieve prompt is the box with Yes, No and Cancel; it is cancelled.
+                                                If box.Controls.OfType(Of Button)().Count() = 3 Then prompts += 1
+                                                box.Close()
+                                            Next
+                                        End Sub
+                answer.Start()
+                For i As Integer = 1 To 2
+                    GetType(frmViewer).GetMethod("DoSubtotals", Inside).Invoke(viewer, {False})
+                Next
+            End Using
+        Finally
+            ViewPoint.modCommon.appTaskVisible = False
+        End Try
+        Assert.Equal(2, prompts)
+    End Sub
 End Class
