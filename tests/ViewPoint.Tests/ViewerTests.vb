@@ -61,4 +61,20 @@ Public Class ViewerTests
         End Try
         Assert.Equal(2, prompts)
     End Sub
+
+    ' A prompt declined on Reprompt completes the request with "Cancelled Prompt": no records are fetched for it.
+    <Fact>
+    Public Sub DeclinedReprompt_FetchesNoRecords()
+        Dim fetches As New List(Of String)
+        viewer.tmpViewObj = HostAnswers.Wrap(New SEQUELobject(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"GetRecord", Function(a)
+                              fetches.Add(CStr(a(0)))
+                              Return Nothing
+                          End Function}})
+        viewer.tmpViewObj.Subtotals.Loaded = True
+
+        viewer.tmpViewObj.RaiseRequestCompleteEvent(New Object() {RequestReturnCodes.MissingVariableValue, "Cancelled Prompt", 0})
+
+        Assert.Empty(fetches)
+    End Sub
 End Class
