@@ -39,7 +39,10 @@ Partial Friend Class frmExplorer
             End If
             CursorWait()
             CheckActiveConnection()
-            If ActiveConnection Is Nothing Then Exit Sub
+            If ActiveConnection Is Nothing Then
+                CursorReset(True)
+                Exit Sub
+            End If
 
             'Verify that the user has the startup SEQUEL authority
             '   must do this after creating database object because repository call uses
