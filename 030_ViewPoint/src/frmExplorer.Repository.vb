@@ -389,8 +389,8 @@ Partial Friend Class frmExplorer
 
             End If
             ColumnResizeRecentRepo()
-            bs = False
         End If
+        bs = False
     End Sub
 
     Private Sub lvwRecentrepo_ColumnWidthChanging(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ColumnWidthChangingEventArgs) Handles lvwRecentRepo.ColumnWidthChanging
