@@ -183,6 +183,9 @@ Partial Friend Class frmExplorer
             ' The node Name holds the full path. Removing the repository path leaves the relative
             ' folder, e.g. "/repo/rpt" with path "/repo" gives "/rpt", then "/rpt/Sales.xlsx".
             WMlevel = tvwRepo.SelectedNode.Name
+            If tvwRepo.SelectedNode.Parent Is Nothing Then
+                WMlevel = CStr(tvwRepo.SelectedNode.Tag)
+            End If
 
             LocalFileName = lvwObjectsRepo.SelectedItems(0).Text
             PartAfterLastItem = tvwRepo.SelectedNode.Text
