@@ -164,4 +164,34 @@ Public Class HostJobsTests
         Assert.Null(dialog.GetType().GetProperty("dftConnection").GetValue(dialog))
     End Sub
 
+    ' Without the right to change defaults (DftChgDft) the user still pastes into the default view library, here
+    ' SEQUEL selected in the tree with no library named: the paste opens its window (closed here, as no window
+    ' manager activates it to start).
+    <Fact>
+    Public Sub Paste_IntoTheDefaultViewLibraryWithoutDftChgDft_OpensThePasteWindow()
+        Dim pasteWindow As String = Nothing
+        Using explorer As Form = SignedOnExplorer(), answer As New Timer With {.Interval = 100}
+            Dim type As Type = explorer.GetType()
+            Dim connection As Object = type.GetProperty("ActiveConnection", Inside).GetValue(explorer)
+            type.GetProperty("ActiveConnection", Inside).SetValue(explorer, HostAnswers.Wrap(CType(connection, SEQUEL.Data.SEQUELconnection), New Dictionary(Of String, Func(Of Object(), Object)) From {
+                {"get_DftChgDft", Function(a) False}, {"get_DftViewCrtLib", Function(a) "SEQUEL"}}))
+            Dim tree As TreeView = CType(type.GetProperty("tvwAS400").GetValue(explorer), TreeView)
+            tree.SelectedNode = tree.Nodes.Add("@LOCALHOST", "LOCALHOST").Nodes.Add("SEQUEL")
+            type.GetField("LibraryNode", Inside).SetValue(explorer, tree.SelectedNode)
+            ViewPoint.modViewPoint.CutCopySystem = "LOCALHOST"
+            ViewPoint.modViewPoint.CutFlag = False
+            ViewPoint.modViewPoint.CutCopyFromList = {New ViewPoint.modViewPoint.explorerObject With {.objLib = "QGPL"}, New ViewPoint.modViewPoint.explorerObject With {.objName = "MYVIEW"}}
+            AddHandler answer.Tick, Sub()
+                                        Dim window As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Text = "Copying...")
+                                        If window Is Nothing Then Return
+                                        answer.Stop()
+                                        pasteWindow = window.Text
+                                        window.Close()
+                                    End Sub
+            answer.Start()
+            type.GetMethod("PasteSelectedObjects").Invoke(explorer, {""})
+        End Using
+        Assert.Equal("Copying...", pasteWindow)
+    End Sub
+
 End Class
