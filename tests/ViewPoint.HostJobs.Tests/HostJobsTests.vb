@@ -194,4 +194,25 @@ Public Class HostJobsTests
         Assert.Equal("Copying...", pasteWindow)
     End Sub
 
+    ' A cut into QTEMP is a copy followed by a delete of the source: when the host refuses the copy, the source stays.
+    <Fact>
+    Public Sub CutIntoQtemp_WhoseCopyTheHostRefuses_DeletesNoSource()
+        Dim commands As New List(Of String)
+        Dim connection As SEQUEL.Data.SEQUELconnection = HostAnswers.Wrap(New SEQUEL.Data.SEQUELconnection(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"get_SystemName", Function(a) "LOCALHOST"}, {"set_SystemName", Function(a) Nothing}, {"get_SEQUELVersion", Function(a) "11.09.999999"},
+            {"RunAS400Command", Function(a)
+                                    commands.Add(CStr(a(0)))
+                                    Return 1S
+                                End Function}})
+        ViewPoint.modViewPoint.CutFlag = True
+        ViewPoint.modViewPoint.CutCopyToLibrary = "QTEMP"
+        ViewPoint.modViewPoint.CutCopyFromList = {New ViewPoint.modViewPoint.explorerObject With {.objLib = "SEQUEL"}, New ViewPoint.modViewPoint.explorerObject With {.objName = "MYVIEW"}}
+        Using paste As Form = CType(Activator.CreateInstance(GetType(ViewPoint.ParseParameters).Assembly.GetType("ViewPoint.frmExplorerCutCopyPaste"), True), Form)
+            paste.GetType().GetField("CurObjNumber", Inside).SetValue(paste, 1S)
+            paste.GetType().GetProperty("PasteConnection").SetValue(paste, connection)
+            paste.GetType().GetMethod("DoPaste").Invoke(paste, Nothing)
+        End Using
+        Assert.Equal({"CRTDUPSQL"}, commands.Select(Function(c) c.Split(" "c)(0)))
+    End Sub
+
 End Class
