@@ -1344,8 +1344,8 @@ Module modRegistry
 
             If RestoreMaximized Then
                 strResult = "Maximized"
-            ElseIf (15 * frm.RestoreBounds.Top > 0) And _
-                   (15 * frm.RestoreBounds.Left > 0) And _
+            ElseIf (15 * frm.RestoreBounds.Top >= 0) And _
+                   (15 * frm.RestoreBounds.Left >= 0) And _
                    (15 * frm.RestoreBounds.Height > 0) And _
                    (15 * frm.RestoreBounds.Width > 0) Then
 
