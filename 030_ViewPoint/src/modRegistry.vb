@@ -417,7 +417,9 @@ Module modRegistry
 
         strResult = ""
         Try
-            strResult = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\" & SystemName, False).GetValue("MRUList")
+            Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\" & SystemName, False)
+                strResult = key.GetValue("MRUList")
+            End Using
         Catch ex As Exception
             DebugPrint("modRegistry_GetMRUlist failed")
         End Try
@@ -615,7 +617,9 @@ Module modRegistry
         sTemp = ""
         srtResult = 20
         Try
-            sTemp = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False).GetValue("RecentQty")
+            Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\SEQUEL ViewPoint\General", False)
+                sTemp = key.GetValue("RecentQty")
+            End Using
             If sTemp = Nothing Or sTemp = "0" Then
                 srtResult = 20
             Else
@@ -1436,7 +1440,9 @@ Module modRegistry
     Public Sub SaveMRUlistNew(repoKey As String, MRUlist As String)
 
         Try
-            Microsoft.Win32.Registry.CurrentUser.OpenSubKey(repoKey, True).SetValue("MRUList", MRUlist)
+            Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(repoKey, True)
+                key.SetValue("MRUList", MRUlist)
+            End Using
         Catch ex As Exception
             DebugPrint("modRegistry_saveMRUlistRepo failed")
         End Try
