@@ -1212,12 +1212,12 @@ APIErrorHandler:
         ' check if first char is a """
         If Left(sName0, 1) = """" Then
             ' if yes then loop through until string not long enough or illegal chr
-            For iPos = 2 To Len(sName0) - 2
+            For iPos = 2 To Len(sName0) - 1
 
                 ' check if a legal chr
                 bLegalChr = InStr("ABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789$#@._§ÆØÅÄÖ£¥ÃÕÑÐ""", Mid(sName0, iPos, 1)) > 0
-                ' Only positions 2 through Len - 2 are checked. When nothing is checked, as with a
-                ' quoted two-character name, bLegalChr stays False and the quotes are kept.
+                ' Every character inside the quotes is checked. When nothing is checked, as with an
+                ' empty quoted name, bLegalChr stays False and the quotes are kept.
                 If Not bLegalChr Then Exit For
 
             Next iPos
@@ -1267,9 +1267,9 @@ APIErrorHandler:
             ' chr(255) is used as a field separator which sometimes needs to be removed
             ' to build a search criteria.
 
-            If i < UBound(strTmp) - 1 Then
-                ' No separator space is considered between the last two pieces. A space is added
-                ' only when the next piece does not start with one and InStrLit returns 0.
+            If i < UBound(strTmp) Then
+                ' A space is added only when the next piece does not start with one and InStrLit
+                ' returns 0.
                 If Left(CStr(strTmp(i + 1)), 1) <> " " Then
                     ' check if in a string, if not then add a space else leave as is
                     If InStrLit(strWork, Len(strWork)) = 0 Then
@@ -1575,6 +1575,7 @@ APIErrorHandler:
         If Right(strVal, 2) = "CR" Then
             strVal = Mid(strVal, 1, Len(strVal) - 2) & "-"
         End If
+        If Right(strVal, 1) = ")" And InStr(strVal, "(") > 0 Then strVal = Mid(strVal, 1, Len(strVal) - 1) & "-"
 
         Select Case Left(strVal, 1)
             Case "-" ' check if starts off with a - if so then check if decimals at beg
@@ -1589,14 +1590,14 @@ APIErrorHandler:
                 iPos = 1 ' sets counter to first character
         End Select
 
-        ' The last character is never checked, which is how a trailing "-" survives to be moved to
-        ' the front. After a removal the next character is skipped.
-        While iPos < Len(strVal)
+        ' A "-" that starts or ends what is left is kept; a trailing one is moved to the front.
+        While iPos <= Len(strVal)
             ' second check if just a dec or thous sep remove and center data shuld be the response
-            If InStr("0123456789" & i, Mid(strVal, iPos, 1)) = 0 Then
+            If InStr("0123456789" & i, Mid(strVal, iPos, 1)) = 0 And Not (Mid(strVal, iPos, 1) = "-" And (iPos = 1 Or iPos = Len(strVal))) Then
                 strVal = Left(strVal, iPos - 1) & Mid(strVal, iPos + 1)
+            Else
+                iPos = iPos + 1
             End If
-            iPos = iPos + 1
         End While
         If Right(strVal, 1) = "-" Then
             strVal = "-" & Mid(strVal, 1, Len(strVal) - 1)
