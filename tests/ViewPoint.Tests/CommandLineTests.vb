@@ -65,6 +65,13 @@ Public Class CommandLineTests
     End Sub
 
     <Fact>
+    Public Sub SetvarQuotedValueKeepsItsParenthesis()
+        Parse("/S:SYS1 /SETVAR((&NOTE 'X)')(REGION 'EAST'))")
+        Assert.Equal({"&NOTE", "&REGION"}, modCommon.arrPassedVars.Skip(1))
+        Assert.Equal({"X)", "EAST"}, modCommon.arrpassedVals.Skip(1))
+    End Sub
+
+    <Fact>
     Public Sub GalrinorFileNameRunsTheFileAsItsSwitchLine()
         Dim galrinor As String = Path.Combine(folder, "Sales.galrinor")
         File.WriteAllLines(galrinor, {"[Data]", "View=SYS1/SALESLIB/SALESVIEW", "Title=Sales", "NbrRcds=25", "[Variables]", "CUST=100", "[Function]", "Option=VIEW"})
