@@ -59,6 +59,7 @@ Partial Public Class frmCrystal2
         '            to accommodate various types of Alpha, Numeric
         '            and Date fields which can be put into the DBF.
         FileOpen(iFilenum, mfilename, OpenMode.Binary, OpenAccess.Default, OpenShare.Default, -1)
+        Try
 
         'the next section calculates the length of each data record and the 
         'number of fields that are in the report. The length of the data is
@@ -221,7 +222,9 @@ Partial Public Class frmCrystal2
         ' 13 marks the end of the field descriptors. It is the extra byte counted in the header
         ' length.
         FilePut(iFilenum, CByte(13))
-        FileClose(iFilenum)
+        Finally
+            FileClose(iFilenum)
+        End Try
         slqCol = Nothing
 
         '*** finished with the dbf
