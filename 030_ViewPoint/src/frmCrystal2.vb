@@ -531,11 +531,11 @@ Err_miSaveW:
             sExportXLS = "8"
 
             '---- Get Values from the Registry
-            sExportHTML = My.Computer.Registry.CurrentUser.GetValue("SOFTWARE\SEQUEL ViewPoint\" & ascobject.ObjectSystem & "\CRExportHTML", sExportHTML)
+            sExportHTML = CStr(If(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\SEQUEL ViewPoint\" & ascobject.ObjectSystem, "CRExportHTML", sExportHTML), sExportHTML))
             ' The defaults "4" and "8" can be overridden per host system in the current user's
             ' registry. "4" selects HTML 4.0 and anything else HTML 3.2. "8" selects full Excel
             ' and anything else data-only Excel.
-            sExportXLS = My.Computer.Registry.CurrentUser.GetValue("SOFTWARE\SEQUEL ViewPoint\" & ascobject.ObjectSystem & "\CRExportXLS", sExportXLS)
+            sExportXLS = CStr(If(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\SEQUEL ViewPoint\" & ascobject.ObjectSystem, "CRExportXLS", sExportXLS), sExportXLS))
 
             '---- Add nl to filename
             sFile = Replace(sFile, "/", "\") & ""
