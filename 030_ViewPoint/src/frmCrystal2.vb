@@ -1205,6 +1205,7 @@ Err_handler:
                 Catch ex As Exception
                     modViewPoint.DebugPrint("frmCrystal2_SetToDftPrinter find default error: " & ex.Message)
                     ' If the printer list cannot be read, the report keeps its saved printer.
+                    modViewPoint.WherePop()
                     Exit Sub
                 Finally
                     query = Nothing
