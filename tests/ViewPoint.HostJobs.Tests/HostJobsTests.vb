@@ -4,7 +4,7 @@ Imports Microsoft.Win32
 ' 030's host and repository jobs over the stand-ins: the /RSP switch's messages on the listener's keyed data
 ' queue (the host refuses the product's authorization, VPTINIT, so its connect ends there), the
 ' repository login that the explorer's repository mode starts with, and, on a connection as after its sign-on,
-' the explorer's map template item and its SEQUEL Defaults dialog.
+' the explorer's map template item and its SEQUEL Defaults dialog, the email dialog and the library list.
 Public Class HostJobsTests
     Implements IDisposable
 
@@ -118,6 +118,89 @@ Public Class HostJobsTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         SEQUEL.Data.VPConnector.Connections = Nothing
+    End Sub
+
+    ' LOCALHOST's connection as the email dialog's job-log send sees it: each host command it runs is kept.
+    Private Shared Function CommandsKept(commands As List(Of String)) As SEQUEL.Data.SEQUELconnection
+        Dim connection As SEQUEL.Data.SEQUELconnection = HostAnswers.Wrap(New SEQUEL.Data.SEQUELconnection(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"get_SystemName", Function(a) "LOCALHOST"}, {"set_SystemName", Function(a) Nothing}, {"get_UserID", Function(a) "VPUSER"},
+            {"get_JobNumber", Function(a) "123456"}, {"get_EmailLibrary", Function(a) "ESEND"}, {"GetSpecialValues", Function(a) ""},
+            {"RunAS400Command", Function(a)
+                                    commands.Add(CStr(a(0)))
+                                    Return CShort(0)
+                                End Function}})
+        SEQUEL.Data.VPConnector.Connections = HostAnswers.Wrap(New SEQUEL.Data.SEQUELconnections(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"Add", Function(a) connection}})
+        Return connection
+    End Function
+
+    <Fact>
+    Public Sub EmailJoblog_SendsTheMessageAsTyped_AndLeavesItsBoxAsTyped()
+        ' The job log mailed with a message that holds braces and a quote.
+        Dim commands As New List(Of String)
+        Dim type As Type = GetType(ViewPoint.ParseParameters).Assembly.GetType("ViewPoint.frmASSend")
+        Using send As Form = CType(Activator.CreateInstance(type, True), Form)
+            type.GetField("formMode").SetValue(send, [Enum].Parse(type.GetField("formMode").FieldType, "JobLog"))
+            type.GetField("ActiveConnection").SetValue(send, CommandsKept(commands))
+            Dim message As Control = send.Controls.Find("txtMsg", True).Single()
+            message.Text = "Totals {by region} aren't final"
+
+            type.GetMethod("emailJoblog").Invoke(send, Nothing)
+
+            Assert.Equal("Totals {by region} aren't final", message.Text)
+        End Using
+        Assert.Contains(commands, Function(c) c.StartsWith("ESEND/ESNDFILE ") AndAlso c.Contains("MSG('Totals {by region} aren''t final ')"))
+    End Sub
+
+    <Fact>
+    Public Sub EmailDialog_ShowsTheStoredFormatAfterABlankOne_AndTheStoredNameWithOneExtension()
+        ' A view last sent as SALES.PDF in Adobe PDF, whose format list holds a blank entry before that format.
+        Dim view As SEQUEL.Data.SEQUELobject = HostAnswers.Wrap(New SEQUEL.Data.SEQUELobject(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"get_ObjectReturnType", Function(a) SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View}, {"get_ObjectType", Function(a) SEQUEL.Data.SEQUELobject.ObjectTypeEnum.View},
+            {"get_ObjectName", Function(a) "SALES"}, {"get_ASoutFileName", Function(a) "SALES.PDF"}, {"get_ASoutFileTypeStr", Function(a) "*PDF"},
+            {"get_GetPCFormatDesc", Function(a) New String() {"Rich text (*.rtf)", "", "Adobe PDF (*.pdf)"}},
+            {"get_GetPCFormatNames", Function(a) New String() {"*RTF", "", "*PDF"}}, {"get_EmailAddress", Function(a) "anna@mail.example"},
+            {"get_EmailCC", Function(a) ""}, {"get_EmailBCC", Function(a) ""}, {"get_EmailSubject", Function(a) "Sales"}, {"get_EmailMessage", Function(a) ""}})
+        Dim type As Type = GetType(ViewPoint.ParseParameters).Assembly.GetType("ViewPoint.frmASSend")
+        Using send As Form = CType(Activator.CreateInstance(type, True), Form)
+            type.GetField("tmpViewObj").SetValue(send, view)
+            GetType(Form).GetMethod("OnLoad", Inside).Invoke(send, {EventArgs.Empty})
+
+            Assert.Equal("Adobe PDF (*.pdf)", send.Controls.Find("cboFileType", True).Single().Text)
+            Assert.Equal("SALES.PDF", send.Controls.Find("txtFileName", True).Single().Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LibraryList_ShownAgain_AddsTheSelectedLibrary()
+        ' The same dialog closed and shown again, as the explorer's Edit Library List shows it.
+        Dim connection As SEQUEL.Data.SEQUELconnection = HostAnswers.Wrap(New SEQUEL.Data.SEQUELconnection(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"get_SystemName", Function(a) "LOCALHOST"}, {"get_DftAllowCmd", Function(a) True}, {"GetLibraries", Function(a) Nothing}})
+        Dim type As Type = GetType(ViewPoint.ParseParameters).Assembly.GetType("ViewPoint.frmLibl")
+        Dim added As String() = Nothing
+        Using libl As Form = CType(Activator.CreateInstance(type, True), Form), answer As New Timer With {.Interval = 100}
+            Dim shown As Integer
+            AddHandler answer.Tick, Sub()
+                                        If Not libl.Visible Then Return
+                                        shown += 1
+                                        If shown = 2 Then
+                                            ' MYLIB picked in the list of all libraries, then the user list's Add button.
+                                            Dim all As ListBox = CType(libl.Controls.Find("_lstLibl_3", True).Single(), ListBox)
+                                            all.Items.Add("MYLIB")
+                                            all.SelectedIndex = 0
+                                            GetType(Control).GetMethod("OnLeave", Inside).Invoke(all, {EventArgs.Empty})
+                                            CType(libl.Controls.Find("_btnAdd_2", True).Single(), Button).PerformClick()
+                                            added = CType(libl.Controls.Find("_lstLibl_2", True).Single(), ListBox).Items.Cast(Of String)().ToArray()
+                                        End If
+                                        CType(libl.Controls.Find("btnCancel", True).Single(), Button).PerformClick()
+                                    End Sub
+            answer.Start()
+            For i As Integer = 1 To 2
+                type.GetProperty("ActiveConnection").SetValue(libl, connection)
+                type.GetMethod("ShowLibl").Invoke(libl, Nothing)
+            Next
+        End Using
+        Assert.Equal({"MYLIB"}, added)
     End Sub
 
     <Fact>
