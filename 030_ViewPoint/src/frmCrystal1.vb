@@ -1286,6 +1286,7 @@ PCReportPrint_ERR:
 
         Me.BringToFront() 'doesn't work
         Me.BringToFront() '<<<YES I know for some reason you must call it twice
+        attr.Dispose()
         attr = Nothing
     End Sub
 
