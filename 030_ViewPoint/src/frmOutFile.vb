@@ -109,6 +109,9 @@ Friend Class frmOutFile
 
 PROC_ERR:
         CursorReset(False)
+        If Err.Number <> 0 Then
+            safeMsgBox(Err.Description, MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, Me.Text, Nothing, Nothing, modCommon.Enum_msgType.ErrorMsg)
+        End If
     End Sub
     Private Sub btnSchedule_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnSchedule.Click
         If ValidateAllNames() Then ScheduleIt(Me, tmpViewObj, True, False)
