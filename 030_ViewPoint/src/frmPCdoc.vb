@@ -265,8 +265,8 @@ Friend Class frmPCdoc
             ' Recorded before Run, so it is kept even if the run fails.
             SaveRecent(tmpViewObj, 0, False)
 
-            ' From here errors are ignored. A failing Run still saves the last type and folder,
-            ' then falls through to ErrorPtr.
+            ' From here errors are only noted. A failing Run still saves the last type and folder,
+            ' then falls through to ErrorPtr, which reports it.
             On Error Resume Next
             tmpViewObj.Run(0, False)
 
@@ -286,6 +286,7 @@ Friend Class frmPCdoc
 ' Reached on success and on error alike, so the form closes either way.
 ErrorPtr:
         CursorReset(False)
+        If Err.Number <> 0 Then ShowErrorMessage(Err.Description, tmpViewObj.ObjectSystem, Me, False)
         Close()
         MyBase.Dispose()
 
