@@ -325,7 +325,7 @@ ErrorPtr:
         ' entry.
         If cboJobD.Items.Count = 0 Then
             cboJobD.Items.Insert(0, "*USRPRF")
-            If cboJobD.SelectedIndex = -1 Then cboJobD.SelectedIndex = 0
+            If cboJobD.SelectedIndex = -1 AndAlso cboJobD.Text = "" Then cboJobD.SelectedIndex = 0
             CursorWait()
             GettingObjectsFlag = True
             ' UPGRADE_WARNING: Couldn't resolve default property of object tmpConnection.GetAS400objects(). Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
@@ -336,7 +336,7 @@ ErrorPtr:
                 Sleep(1)
                 System.Windows.Forms.Application.DoEvents()
             Loop
-            If cboJobD.Items.Count = 0 Then
+            If cboJobD.Items.Count = 1 Then
                 cboJobD.Items.Add("<No Data Returned>")
             End If
         End If

@@ -124,7 +124,7 @@ Friend Class frmScriptRun
     Private Sub cboJobD_DropDown(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboJobD.DropDown
         If cboJobD.Items.Count = 0 Then
             cboJobD.Items.Insert(0, "*USRPRF")
-            If cboJobD.SelectedIndex = -1 Then
+            If cboJobD.SelectedIndex = -1 AndAlso cboJobD.Text = "" Then
                 cboJobD.SelectedIndex = 0
             End If
 
@@ -304,7 +304,7 @@ err_cmdBrowse_1:
             End Select
         Else
             CursorReset(True)
-            If cboJobD.Items.Count = 0 Then
+            If cboJobD.Items.Count = 1 Then
                 cboJobD.Items.Add("<No Data Returned>")
             End If
         End If
