@@ -861,7 +861,7 @@ Public Class SEQUELconnections
 		End Select
 
 		rc = WritePrivateProfileString("Function", "QuietMode", outStr, newGalrinorFile)
-		rc = WritePrivateProfileString("", "", "", "")
+		rc = WritePrivateProfileString(vbNullString, vbNullString, vbNullString, newGalrinorFile)
 
 		Return True
 
@@ -946,7 +946,7 @@ CreateShortcut_Err:
 			rc = WritePrivateProfileString("Function", "Option", "VIEW", tempFileName)
 			rc = WritePrivateProfileString("Function", "QuietMode", "N", tempFileName)
 			rc = WritePrivateProfileString("Function", "Logging", "N", tempFileName)
-			rc = WritePrivateProfileString("", "", "", "")
+			rc = WritePrivateProfileString(vbNullString, vbNullString, vbNullString, tempFileName)
 			Return tempFileName
 
 		Catch ex As Exception

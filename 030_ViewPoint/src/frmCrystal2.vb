@@ -379,7 +379,7 @@ Partial Public Class frmCrystal2
         CreateGALRINOR(strGalrinorFile, bSaveVariableValues)
 
         'remove the end of task section
-        ret = WritePrivateProfileString(0, 0, 0, 0)
+        ret = WritePrivateProfileString(vbNullString, vbNullString, vbNullString, vbNullString)
 
         DeleteFile(sf.FileName)
         Rename(strGalrinorFile, sf.FileName)

@@ -360,7 +360,7 @@ Partial Public Class frmPrintCT
         CreateGALRINOR(tempFile, V_Includevars)
         ' Calling WritePrivateProfileString with all arguments null flushes cached profile writes,
         ' so the file is complete before it is moved.
-        i = modViewPoint.WritePrivateProfileString(0, 0, 0, 0)
+        i = modViewPoint.WritePrivateProfileString(vbNullString, vbNullString, vbNullString, vbNullString)
         '*****end of assembly of layout******
 
         'move the temporary file to the location the user chose

@@ -1282,7 +1282,7 @@ ErrorControl:
 		
         ' Calling WritePrivateProfileString with all-null arguments flushes the cached profile
         ' writes to disk before the file is renamed.
-        tmpCr = WritePrivateProfileString(0, 0, 0, 0)
+        tmpCr = WritePrivateProfileString(vbNullString, vbNullString, vbNullString, vbNullString)
 		
 		'delete existing same name galrinor file if on folder dest path
         My.Computer.FileSystem.DeleteFile(tmppath & galrinorDest)
