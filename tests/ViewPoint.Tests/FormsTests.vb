@@ -23,4 +23,24 @@ Public Class FormsTests
             Assert.True(styles.Contains("Heading") AndAlso styles.Contains("Frozen"))
         End Using
     End Sub
+
+    Private Shared Function NewForm(name As String) As Form
+        Return CType(Activator.CreateInstance(GetType(ParseParameters).Assembly.GetType(name), True), Form)
+    End Function
+
+    Private Shared Sub Raise(target As Object, handler As String, args As EventArgs)
+        target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
+    End Sub
+
+    ' File > Page Setup: a margin box that the user clears and leaves counts as no margin.
+    <Fact>
+    Public Sub PageSetupTakesAClearedMarginBox()
+        Using form As Form = NewForm("ViewPoint.frmPage")
+            Dim page As Object = form
+            Raise(form, "OnLoad", EventArgs.Empty)
+            page.txtBMarg.Text = ""
+            Raise(page.txtBMarg, "OnLostFocus", EventArgs.Empty)
+            Assert.Equal("", page.txtBMarg.Text)
+        End Using
+    End Sub
 End Class
