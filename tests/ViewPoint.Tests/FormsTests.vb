@@ -43,4 +43,28 @@ Public Class FormsTests
             Assert.Equal("", page.txtBMarg.Text)
         End Using
     End Sub
+
+    ' Output to a remote table: the database list's query fails (no host connection), the list says so
+    ' instead of looping for ever.
+    <Fact>
+    Public Sub RemoteTableDatabaseListEndsWhenItsQueryFails()
+        Using form As Form = NewForm("ViewPoint.frmOutTable"), closer As New Windows.Forms.Timer With {.Interval = 100}
+            Dim table As Object = form
+            table.tmpViewObj = New SEQUEL.Data.SEQUELobject()
+            AddHandler closer.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Text = "Remote table").ToList().ForEach(Sub(box) box.Close())
+            closer.Start()
+            ' A list that never ends would hold the test for ever: it is stopped after 20 s.
+            Dim test As Thread = Thread.CurrentThread
+            Using watchdog As New Threading.Timer(Sub() test.Abort(), Nothing, 20000, Timeout.Infinite)
+                Try
+                    Raise(table.cboDatabase, "OnDropDown", EventArgs.Empty)
+                    watchdog.Change(Timeout.Infinite, Timeout.Infinite)
+                Catch ex As Exception When test.ThreadState.HasFlag(Threading.ThreadState.AbortRequested)
+                    Thread.ResetAbort()
+                    Throw New Xunit.Sdk.XunitException("the database list does not end")
+                End Try
+            End Using
+            Assert.Equal({"<No Databases>"}, CType(table.cboDatabase.Items, ComboBox.ObjectCollection).Cast(Of String)())
+        End Using
+    End Sub
 End Class
