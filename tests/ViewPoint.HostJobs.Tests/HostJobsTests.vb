@@ -87,6 +87,28 @@ Public Class HostJobsTests
         End Try
     End Sub
 
+    ' Scheduling a job on the host (IBM scheduling): weekdays chosen in place of a stored begin of month replace it.
+    <Fact>
+    Public Sub ScheduleOk_SavesWeekdaysOverAStoredBeginOfMonth()
+        Dim view As SEQUEL.Data.SEQUELobject = HostAnswers.Wrap(New SEQUEL.Data.SEQUELobject(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"get_sqlStmt", Function(a) ""}})
+        view.SchedDay(SEQUEL.Data.SEQUELobject.ScheduleDay.SchFirst) = True
+        Using form As Form = CType(Activator.CreateInstance(GetType(ViewPoint.ParseParameters).Assembly.GetType("ViewPoint.frmSchedule"), True), Form),
+              closer As New Timer With {.Interval = 100}
+            ' Mono validates every box as a form closes, also the Robot tab's job name (empty here): its prompt is closed.
+            AddHandler closer.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Text = "ViewPoint Scheduling").ToList().ForEach(Sub(box) box.Close())
+            closer.Start()
+            Dim schedule As Object = form
+            schedule.tmpViewObject = view
+            form.Show()
+            schedule._optFrequency_1.Checked = True
+            schedule._chkDay_1.Checked = True
+            schedule.btnOK.PerformClick()
+        End Using
+        Assert.False(view.SchedDay(SEQUEL.Data.SEQUELobject.ScheduleDay.SchFirst))
+        Assert.True(view.SchedDay(SEQUEL.Data.SEQUELobject.ScheduleDay.SchMon))
+    End Sub
+
     Private Const Inside As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
 
     ' LOCALHOST's connection as after its sign-on, behind the licence check: the data layer's connections hand it
