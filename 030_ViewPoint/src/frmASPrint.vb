@@ -89,7 +89,7 @@ Friend Class frmASPrint
         If cboJobD.Items.Count = 0 Then
             StatusLabel1.Text = "Acquiring name list..."
             cboJobD.Items.Insert(0, "*USRPRF")
-            If cboJobD.SelectedIndex = -1 Then cboJobD.SelectedIndex = 0
+            If cboJobD.SelectedIndex = -1 AndAlso cboJobD.Text = "" Then cboJobD.SelectedIndex = 0
             CursorWait()
             tmpConnection.GetAS400objects("*AllUSR", "*ALL", "*JOBD", "", 0)
         End If
@@ -105,11 +105,11 @@ Friend Class frmASPrint
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 
         ' Enter runs the Leave validation. Below 21 characters, keys are screened by CheckNameChr
-        ' unless the key is "/" or the text already holds a quote. At 21 or more, every key is
-        ' refused with a beep.
+        ' unless the key is "/" or the text already holds a quote. At 21 or more, every key but
+        ' Backspace is refused with a beep.
         If KeyAscii = 13 Then
             cboJobD_Leave(cboJobD, New System.EventArgs())
-        ElseIf Len(cboJobD.Text) < 21 Then
+        ElseIf Len(cboJobD.Text) < 21 OrElse KeyAscii = 8 Then
             If Chr(KeyAscii) <> "/" Then
                 If InStr(cboJobD.Text, """") = 0 Then CheckNameChr(KeyAscii)
             End If
@@ -134,7 +134,7 @@ Friend Class frmASPrint
         If cboOutQ.Items.Count = 0 Then
             StatusLabel1.Text = "Acquiring name list..."
             cboOutQ.Items.Insert(0, "*JOB")
-            If cboOutQ.SelectedIndex = -1 Then cboOutQ.SelectedIndex = 0
+            If cboOutQ.SelectedIndex = -1 AndAlso cboOutQ.Text = "" Then cboOutQ.SelectedIndex = 0
             CursorWait()
             tmpConnection.GetAS400objects("*ALLUSR", "*ALL", "*OUTQ", "", 0)
         End If
@@ -146,7 +146,7 @@ Friend Class frmASPrint
         ' bypass CheckNameChr.
         If KeyAscii = 13 Then
             cboOutQ_Leave(cboOutQ, New System.EventArgs())
-        ElseIf Len(cboOutQ.Text) < 21 Then
+        ElseIf Len(cboOutQ.Text) < 21 OrElse KeyAscii = 8 Then
             If Chr(KeyAscii) <> "/" Then
                 If InStr(cboOutQ.Text, """") = 0 Then CheckNameChr(KeyAscii)
             End If
