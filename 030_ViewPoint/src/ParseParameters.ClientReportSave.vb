@@ -359,7 +359,7 @@ Partial Public Module ParseParameters
                     WritePrivateProfileString("Function", "QuietMode", "N", tempFile)
                     WritePrivateProfileString("Function", "Logging", "N", tempFile)
 
-                    WritePrivateProfileString("", "", "", "")
+                    WritePrivateProfileString(vbNullString, vbNullString, vbNullString, tempFile)
 
                     ' The target folders must exist before the copy.
                     ValidateGalrinorPath(tmpObj.SEQUELconnection, newRepoPath)

@@ -364,7 +364,7 @@ Public Class frmCrystal1
 
         ' A call with all arguments null flushes the cached profile writes, so the temp file is
         ' complete on disk before the rename.
-        rc = WritePrivateProfileString(0, 0, 0, 0)
+        rc = WritePrivateProfileString(vbNullString, vbNullString, vbNullString, vbNullString)
         DeleteFile(f.FileName)
         Rename(vDataDir, f.FileName)
         CursorReset(False)

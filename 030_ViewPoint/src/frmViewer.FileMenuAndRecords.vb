@@ -272,7 +272,7 @@ select_save_WDEF_file:
 
         ' Passing all nulls asks Windows to flush its cached profile writes. This runs before the
         ' temp file is moved.
-        F = WritePrivateProfileString(0, 0, 0, 0)
+        F = WritePrivateProfileString(vbNullString, vbNullString, vbNullString, vbNullString)
 
         ' The definition is built in a temp file first and moved over the target with overwrite.
         ' The chosen file is replaced only once CreateGALRINOR has finished.
