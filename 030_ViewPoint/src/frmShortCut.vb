@@ -302,9 +302,9 @@ ErrorHandler:
                             txtPCFile.Text = x
                             x = "Function"
                             tempString = "FileType"
-                            ' The combo position is used directly as an index into arrFormatName,
-                            ' so the combo items and the array must stay in the same order.
-                            FirstPart = arrFormatName(cboPCFileType.SelectedIndex)
+                            ' The combo text is looked up in the description array, since the format
+                            ' lists skip blank entries and the combo index need not match the array.
+                            FirstPart = arrFormatName(Array.IndexOf(arrFormatDesc, cboPCFileType.Text))
                             i = WritePrivateProfileString(x, tempString, FirstPart, File)
                             tempString = "Function"
                             x = "MaxRecords"
@@ -331,7 +331,7 @@ ErrorHandler:
                             FirstPart = txtEmailText.Text
                             i = WritePrivateProfileString(tempString, x, FirstPart, File)
                             txtEmailText.Text = FirstPart
-                            typ = arrFormatName(cboEmailType.SelectedIndex)
+                            typ = arrFormatName(Array.IndexOf(arrFormatDesc, cboEmailType.Text))
                             ' Dashboards and scripts get an extension added to the attachment
                             ' name; other objects store the name as typed.
                             If Not tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.dashboard And Not tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Script Then
