@@ -168,10 +168,7 @@ Public Class frmAddHostView
             ' Empty text means 0. Any other text goes through CInt.
             Try
                 _viewDef.MaxNumberOfRecords = If(txtRowCount.Text = "", 0, CInt(txtRowCount.Text))
-            Catch ex As InvalidCastException
-                MessageBox.Show("You must enter a valid number of rows!")
-                Return False
-            Catch ex As OverflowException
+            Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
                 MessageBox.Show("You must enter a valid number of rows!")
                 Return False
             End Try
