@@ -258,7 +258,7 @@ Friend Class frmPCdoc
             arrayOfNames = CType(tmpViewObj.GetPCFormatNames.Clone, String())
             arrayOfDesc = CType(tmpViewObj.GetPCFormatDesc.Clone, String())
             ' The format is stored by its name, not the description shown in the combo.
-            tmpViewObj.ASoutFileTypeStr = arrayOfNames(FormatArrayIndex(arrayOfDesc))
+            tmpViewObj.ASoutFileTypeStr = arrayOfNames(Array.IndexOf(arrayOfDesc, cboPCFmt.Text))
             tmpViewObj.ObjectAction = SEQUELobject.ObjectActionEnum.ASOutDoc
             tmpViewObj.ASoutReplaceRecords = True
 
@@ -275,7 +275,7 @@ Friend Class frmPCdoc
             Else
                 lastKeyType = "SaveAsTypeRptAS400"
             End If
-            SaveLastSaveAsType(lastKeyType, arrayOfDesc(FormatArrayIndex(arrayOfDesc)))
+            SaveLastSaveAsType(lastKeyType, cboPCFmt.Text)
 
             ' This stores the existing directory found by getIFSpath, not the typed path.
             saveLastIFSfolder(tmpViewObj.ObjectSystem, returnPath)
@@ -534,18 +534,6 @@ errPtr:
             If StrComp(GetTypeExt(cboPCFmt.Items(i).ToString), type, CompareMethod.Text) = 0 Then cboPCFmt.SelectedIndex = i
         Next
     End Sub
-
-    Private Function FormatArrayIndex(ByVal arrayOfDesc() As String) As Integer
-        Dim i As Integer
-        Dim n As Integer = -1
-        For i = 0 To UBound(arrayOfDesc)
-            If Len(Trim(arrayOfDesc(i))) > 0 Then
-                n = n + 1
-                If n = cboPCFmt.SelectedIndex Then Return i
-            End If
-        Next
-        Return cboPCFmt.SelectedIndex
-    End Function
 
     Private ReadOnly Property IScheduleForm_chkSchedule() As CheckBox Implements IScheduleForm.chkSchedule
         Get
