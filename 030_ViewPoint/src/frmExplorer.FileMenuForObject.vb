@@ -28,7 +28,7 @@ Partial Friend Class frmExplorer
         UpdateMenuItem("miOpen", fbDesignAllowed, True)
 
         ' mnuEnabled feeds only miCreateShortcut, in every case. It is False only in
-        ' modeSEQUELOpen.
+        ' repository mode.
         mnuEnabled = True
         If (ActiveConnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.repository) Then
             mnuEnabled = False

@@ -140,7 +140,7 @@ Partial Friend Class frmExplorer
         With frmExplorerCutCopyPaste
             .FormFunction = 3
             If ActiveConnections.Mode = SEQUELconnections.enum_mode.host Then
-                ' In Design mode the target is the selected library, so LibraryNode must be set
+                ' In host mode the target is the selected library, so LibraryNode must be set
                 ' here.
                 If LibraryNode Is Nothing Then
                     CursorReset(True)

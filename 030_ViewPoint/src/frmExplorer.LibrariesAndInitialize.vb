@@ -467,7 +467,7 @@ MyCustomLibLoader:
       LoadConfiguredSystems()
       CheckMapTemplate()
 
-      ' AS400 mode shows the library explorer; any other mode shows the repository panels instead.
+      ' Host mode shows the library explorer; any other mode shows the repository panels instead.
       If ActiveConnections.Mode = enum_mode.host Then
         pnlRepo.Visible = False
         splitRepo.Visible = False
@@ -530,7 +530,7 @@ MyCustomLibLoader:
 
   ''' <summary>
   ''' Everything is disabled first, then updateFileMenuForObject sets states for the selected
-  ''' object's type; with no selection all stay disabled. The type comes from column 1 in AS400 mode
+  ''' object's type; with no selection all stay disabled. The type comes from column 1 in host mode
   ''' and from the file extension otherwise.
   ''' </summary>
   Sub DisableToolbarOptions()
@@ -738,7 +738,7 @@ MyCustomLibLoader:
       cboRecentHost.SelectedIndex = 0
     End If
 
-    ' With a single system in AS400 mode it connects at once; nodTmp is that system's placeholder
+    ' With a single system in host mode it connects at once; nodTmp is that system's placeholder
     ' child, so its Parent is the system node.
     If (existingSystems.Count = 1) And (ActiveConnections.Mode = enum_mode.host) Then
       CloseSplashScreen()

@@ -33,7 +33,7 @@ Partial Friend Class frmExplorer
 #Region "Insert Code"
     Public Sub newSEQUELclientreport()
 
-        ' Enterprise mode skips selection validation. Other modes abort if the popup selection is
+        ' Repository mode skips selection validation. Other modes abort if the popup selection is
         ' not valid.
         If LastBand = "PopupMenu" AndAlso Not ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
             If Not ValidateObjectSelection() Then
@@ -77,8 +77,8 @@ Partial Friend Class frmExplorer
 
             If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
 
-                ' In DOS mode the selected repository file name is passed on. Every other mode
-                ' passes "new.vptreport" instead.
+                ' In repository mode the selected repository file name is passed on. Every other
+                ' mode passes "new.vptreport" instead.
                 mView = CreateSEQUELObject(existingSystems(selExistingSystem), cboLibrary.Text, _SelObjName, Nothing, _SelObjRepoName, _SelObjRepoFilePath, _SelObjRepoFileName)
 
             Else
@@ -693,7 +693,7 @@ ErrorHandler:
         MyTemplateWizard = New clsTemplateWizard()
         With MyTemplateWizard
             .SequelConnection = ActiveConnection
-            ' In enterprise mode templates are browsed from the repository folder "/_Templates".
+            ' In repository mode templates are browsed from the repository folder "/_Templates".
             If .SequelConnection.SEQUELconnections.Mode = SEQUELconnections.enum_mode.repository Then
                 .SequelConnection.SwsRepository.CurrentFolder = "/_Templates"
             End If

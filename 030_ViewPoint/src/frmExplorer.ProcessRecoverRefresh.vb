@@ -463,7 +463,7 @@ Jmped:
     End Sub
 
     ''' <summary>
-    ''' Host listing when ActiveConnections reports NOT_CONNECTED, repository listing otherwise.
+    ''' Host listing in host mode, repository listing otherwise.
     ''' </summary>
     Public Function RefreshList(Optional ByVal _lib As String = "") As Boolean
         If ActiveConnections.Mode = SEQUELconnections.enum_mode.host Then

@@ -158,7 +158,7 @@ Partial Friend Class frmExplorer
     End Sub
 
     Private Sub SaveTemplate(ByRef tmpobj As SEQUELobject, hwnd As Integer)
-        ' Only direct mode saves to a host library. Every other mode saves to the repository.
+        ' Only host mode saves to a host library. Every other mode saves to the repository.
         If tmpobj.SEQUELconnection.SEQUELconnections.Mode = SEQUEL.Data.SEQUELconnections.enum_mode.host Then
             SaveTemplateToHost(tmpobj, hwnd)
         Else

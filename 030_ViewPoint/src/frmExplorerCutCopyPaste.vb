@@ -298,8 +298,8 @@ Friend Class frmExplorerCutCopyPaste
 
         Dim skipObject As Boolean
 
-        ' In IFS mode the target name comes from CreateUniqueName instead of the source name, and
-        ' the file path comes from the IFS dialog.
+        ' In repository mode the target name comes from CreateUniqueName instead of the source name,
+        ' and the file path comes from the IFS dialog.
         If ActiveConnections.Mode = SEQUELconnections.enum_mode.repository Then
             newObjName = PasteConnection.CreateUniqueName(objName, newLib, 1)
             newFilePath = PasteConnection.SEQUELdialogIFS.FilePath & "/" & PasteConnection.SEQUELdialogIFS.FileName

@@ -45,7 +45,7 @@ Partial Public Class frmViewer
         End If
         Dim NullVar123 As Short
         NullVar123 = WritePrivateProfileString("Data" & tmpobject, "View", tmpViewObj.ObjectSystem & "/" & tmpObjLibrary & "/" & tmpObjectName, strFile)
-        ' The repository file is recorded only in local mode.
+        ' The repository file is recorded only in repository mode.
         If (ActiveConnections.Mode = SEQUELconnections.enum_mode.repository) Then
             Dim NullVar124 As Short
             NullVar124 = WritePrivateProfileString("Data" & tmpobject, "RepositoryFile", ascobject.RepositoryFileGalrinor, strFile)
