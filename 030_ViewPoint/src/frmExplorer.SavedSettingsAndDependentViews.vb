@@ -310,7 +310,7 @@ checkReturn:
                     LastBand = "PopupMenu"
 
                     Select Case newObjecttype
-                        ' Logical files and stored procedures are accepted but start nothing.
+                        ' Unknown objects and applications are accepted but start nothing.
                         Case SEQUELobject.ObjectTypeEnum.Unknown
                             'do nothing
                         Case SEQUELobject.ObjectTypeEnum.Application
@@ -480,7 +480,7 @@ viewpointlogerror:
 
         CheckActiveConnection()
         If ActiveConnection Is Nothing Then Exit Sub
-        ' Stored procedures use the shared cSQLapp property view, which is created on first use
+        ' Applications use the shared cSQLapp property view, which is created on first use
         ' and then reused.
         If tmpObject.ObjectType = SEQUELobject.ObjectTypeEnum.Application Then
             If objSQLapp Is Nothing Then

@@ -335,7 +335,7 @@ Partial Public Class frmViewer
                                 If grpnm <> "SQLSCRIPTP" And grpnm <> "SQLSCRVP" Then
                                     tmps = "'" & tmps & "'"
                                 End If
-                            ' Column types below Generic_Text are numeric and are passed
+                            ' Column types below COLUMN_CHAR are numeric and are passed
                             ' unformatted.
                             Case Is < SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR
                                 tmps = unformatNumericVal(tmps)

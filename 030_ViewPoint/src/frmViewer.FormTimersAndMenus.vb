@@ -543,8 +543,8 @@ Partial Public Class frmViewer
             ViewTitle = "" 'Reset this so when re-run will get the new title.
             refreshData()
         Else
-            ' Declining the prompt completes the request as CancelPrompt, which
-            ' InnerRequestComplete handles in the OpenData branch.
+            ' Declining the prompt completes the request as MissingVariableValue, which
+            ' InnerRequestComplete handles in the branch for Normal.
             tmpViewObj.RaiseRequestCompleteEvent(New Object() {RequestReturnCodes.MissingVariableValue, "Cancelled Prompt", 0})
         End If
 

@@ -145,7 +145,7 @@ Partial Public Class frmViewer
 
 
         'sometimes the grid will be laid out with rows two or more transactions high.
-        'we need the SelectionMode to be something other than sgCellSelect
+        'we need the SelectionMode to be something other than sgSelectionCell
         'which is good anyway since myGrid only allows one cell at a time
         'to be selected, and then only from row select.
         grdView.SelectionMode = MidaVan.sgSelectionMode.sgRowsHighlight
@@ -571,7 +571,7 @@ OptionFileError:
                     'need to check the style for right justified numerics or 4 character time fields
                     'alphanumerics with significant blanks on the right end, like bldgs 1, 1A, 1B,
                     'must not be trimmed
-                    'the previous code compared the column style textalignment to sgAlignTopRight
+                    'the previous code compared the column style textalignment to sgRightTop
                     'which includes amounts and dates.  Not my intention, I just want to catch
                     'the right aligned numerics, not the numeric dates, since they were flagged
                     'by the datatype.

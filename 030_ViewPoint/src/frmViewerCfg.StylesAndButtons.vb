@@ -67,7 +67,7 @@ Partial Friend Class frmViewerCfg
 
             If .GroupByBoxVisible Then chkGroupByVisible.CheckState = System.Windows.Forms.CheckState.Checked
             txtGroupByText.Text = .GroupByBoxText
-            ' The hide-group-column checkbox mirrors BkgPictureAlignment being sgAlignedInGrid.
+            ' The hide-group-column checkbox mirrors BkgPictureAlignment being sgAlignTile.
             If CType(.BkgPictureAlignment, MidaVan.sgPicAlignment) = MidaVan.sgPicAlignment.sgAlignTile Then
                 chkHideGroupCol.CheckState = System.Windows.Forms.CheckState.Checked
             Else
