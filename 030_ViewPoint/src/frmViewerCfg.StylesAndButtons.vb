@@ -48,7 +48,7 @@ Partial Friend Class frmViewerCfg
             ' This counts the merged columns, and the count, not a column position, becomes the
             ' merge text. With none, it shows 1 and the box is unchecked.
             For iCol As Short = 1 To myFrmViewer.grdView.Columns.Count - 1
-                If CType(CType(myFrmViewer.grdView.Columns(iCol), MidaVan.IsgColumn).MergeCells, MidaVan.sgCellMerge) = MidaVan.sgCellMerge.sgCMMerge Then iMerge = iMerge + 1
+                If myFrmViewer.grdView.Columns(iCol).MergeCells = MidaVan.sgCellMerge.sgCMMerge Then iMerge = iMerge + 1
             Next iCol
             If iMerge > 0 Then
                 cboMergeCells.Text = CType(iMerge, String)
@@ -68,7 +68,7 @@ Partial Friend Class frmViewerCfg
             If .GroupByBoxVisible Then chkGroupByVisible.CheckState = System.Windows.Forms.CheckState.Checked
             txtGroupByText.Text = .GroupByBoxText
             ' The hide-group-column checkbox mirrors BkgPictureAlignment being sgAlignTile.
-            If CType(.BkgPictureAlignment, MidaVan.sgPicAlignment) = MidaVan.sgPicAlignment.sgAlignTile Then
+            If .BkgPictureAlignment = MidaVan.sgPicAlignment.sgAlignTile Then
                 chkHideGroupCol.CheckState = System.Windows.Forms.CheckState.Checked
             Else
                 chkHideGroupCol.CheckState = System.Windows.Forms.CheckState.Unchecked
