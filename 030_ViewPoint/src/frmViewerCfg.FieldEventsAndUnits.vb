@@ -306,18 +306,14 @@ Partial Friend Class frmViewerCfg
         If VB.Right(sInch, 1) = VB.Chr(34) Then
             sInch = VB.Left(sInch, Len(sInch) - 1)
         End If
-        Dim retData As Single = Val(sInch) * TwipsPerInchX
-
-        Return retData
+        Return Val(sInch) * TwipsPerInchX
     End Function
     Private Function InchToTwipY(ByVal sInch As String) As Single
         If sInch = "" Then sInch = "0"
         If VB.Right(sInch, 1) = VB.Chr(34) Then
             sInch = VB.Left(sInch, Len(sInch) - 1)
         End If
-        Dim retData As Single = Val(sInch) * TwipsPerInchX
-
-        Return retData
+        Return Val(sInch) * TwipsPerInchX
     End Function
 
     ''' <summary>
@@ -358,15 +354,11 @@ Partial Friend Class frmViewerCfg
     ''' 0.50".
     ''' </summary>
     Private Function TwipToInchX(ByVal sglTwipCount As Single) As String
-        Dim retData As String = FormatNumber((sglTwipCount / TwipsPerInchX), 2) & VB.Chr(34)
-
-        Return retData
+        Return FormatNumber((sglTwipCount / TwipsPerInchX), 2) & VB.Chr(34)
     End Function
 
     Private Function TwipToInchY(ByVal sglTwipCount As Single) As String
-        Dim retData As String = FormatNumber((sglTwipCount / TwipsPerInchY), 2) & VB.Chr(34)
-
-        Return retData
+        Return FormatNumber((sglTwipCount / TwipsPerInchY), 2) & VB.Chr(34)
     End Function
 
     ''' <summary>
@@ -374,9 +366,7 @@ Partial Friend Class frmViewerCfg
     ''' gives 0.50".
     ''' </summary>
     Private Function PixelToInchY(ByVal pix As Integer) As String
-        Dim retDat As String = FormatNumber((pix / PixelsPerInchX), 2) & VB.Chr(34)
-
-        Return retDat
+        Return FormatNumber((pix / PixelsPerInchX), 2) & VB.Chr(34)
     End Function
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
