@@ -43,12 +43,10 @@ Partial Public Class frmViewer
             tmpObjLibrary = tmpViewObj.ObjectLibrary
             tmpObjectName = tmpViewObj.ObjectName
         End If
-        Dim NullVar123 As Short
-        NullVar123 = WritePrivateProfileString("Data" & tmpobject, "View", tmpViewObj.ObjectSystem & "/" & tmpObjLibrary & "/" & tmpObjectName, strFile)
+        WritePrivateProfileString("Data" & tmpobject, "View", tmpViewObj.ObjectSystem & "/" & tmpObjLibrary & "/" & tmpObjectName, strFile)
         ' The repository file is recorded only in repository mode.
         If (ActiveConnections.Mode = SEQUELconnections.enum_mode.repository) Then
-            Dim NullVar124 As Short
-            NullVar124 = WritePrivateProfileString("Data" & tmpobject, "RepositoryFile", ascobject.RepositoryFileGalrinor, strFile)
+            WritePrivateProfileString("Data" & tmpobject, "RepositoryFile", ascobject.RepositoryFileGalrinor, strFile)
         End If
         If (Me.WindowState = FormWindowState.Maximized) Then
             tmpLoc = "0,0,0,0"
@@ -64,46 +62,36 @@ Partial Public Class frmViewer
         If (mvarHideDataViewInDashboard) Then
             tmpLoc = HiddenDataViewPosition
         End If
-        Dim NullVar125 As Short
-        NullVar125 = WritePrivateProfileString("Data" & tmpobject, "Location", tmpLoc, strFile)
+        WritePrivateProfileString("Data" & tmpobject, "Location", tmpLoc, strFile)
         If (Me.inClassicDashboard) Then
             Me.tmpClassicDashboard.saveWindowOrder(Me.Handle.ToInt32, "Data" & tmpobject, strFile, True)
         End If
         If (Len(Me.Sorting) > 0) Then
-            Dim NullVar126 As Short
-            NullVar126 = WritePrivateProfileString("Data" & tmpobject, "Sort", Me.Sorting, strFile)
+            WritePrivateProfileString("Data" & tmpobject, "Sort", Me.Sorting, strFile)
         End If
         If (Me.autoRefreshRate > 0) Then
             tmpLoc = CStr(Me.autoRefreshRate)
-            Dim NullVar127 As Short
-            NullVar127 = WritePrivateProfileString("Data" & tmpobject, "RefreshRate", tmpLoc, strFile)
+            WritePrivateProfileString("Data" & tmpobject, "RefreshRate", tmpLoc, strFile)
         End If
 
         ' "N" is written only when the form is visible and not hidden in the dashboard.
         If (Me.Visible And Not mvarHideDataViewInDashboard) Then
-            Dim NullVar128 As Short
-            NullVar128 = WritePrivateProfileString("Data" & tmpobject, "Hidden", "N", strFile)
+            WritePrivateProfileString("Data" & tmpobject, "Hidden", "N", strFile)
         Else
-            Dim NullVar129 As Short
-            NullVar129 = WritePrivateProfileString("Data" & tmpobject, "Hidden", "Y", strFile)
+            WritePrivateProfileString("Data" & tmpobject, "Hidden", "Y", strFile)
         End If
         If (Me.ToolbarShown) Then
-            Dim NullVar130 As Short
-            NullVar130 = WritePrivateProfileString("Data" & tmpobject, "ShowToolbar", "Y", strFile)
+            WritePrivateProfileString("Data" & tmpobject, "ShowToolbar", "Y", strFile)
         Else
-            Dim NullVar131 As Short
-            NullVar131 = WritePrivateProfileString("Data" & tmpobject, "ShowToolbar", "N", strFile)
+            WritePrivateProfileString("Data" & tmpobject, "ShowToolbar", "N", strFile)
         End If
         If Me.BorderShown Then
-            Dim NullVar132 As Short
-            NullVar132 = WritePrivateProfileString("Data" & tmpobject, "ShowBorder", "Y", strFile)
+            WritePrivateProfileString("Data" & tmpobject, "ShowBorder", "Y", strFile)
         Else
-            Dim NullVar133 As Short
-            NullVar133 = WritePrivateProfileString("Data" & tmpobject, "ShowBorder", "N", strFile)
+            WritePrivateProfileString("Data" & tmpobject, "ShowBorder", "N", strFile)
         End If
 
-        Dim NullVar134 As Short
-        NullVar134 = WritePrivateProfileString("Function" & tmpobject, "Option", "VIEW", strFile)
+        WritePrivateProfileString("Function" & tmpobject, "Option", "VIEW", strFile)
         sql1 = ""
         ' msgLevel 0, 1 and 2 are saved as "N", "1" and "2", and any other level as "Y".
         Select Case msgLevel
@@ -116,8 +104,7 @@ Partial Public Class frmViewer
             Case Else
                 sql1 = "Y"
         End Select
-        Dim NullVar135 As Short
-        NullVar135 = WritePrivateProfileString("Function" & tmpobject, "QuietMode", sql1, strFile)
+        WritePrivateProfileString("Function" & tmpobject, "QuietMode", sql1, strFile)
         For i_Renamed = 0 To GraphCnt - 1 Step 1
 
             tmpGrapher = GraphList(i_Renamed)
@@ -144,18 +131,15 @@ Partial Public Class frmViewer
                     End If
                     tmpLoc = tmpLoc & tmpGrapher.Graph1.OverlayExtraData(k)
                 Next k
-                Dim NullVar136 As Short
-                NullVar136 = WritePrivateProfileString(tmpName, "OverlayData", tmpLoc, strFile)
+                WritePrivateProfileString(tmpName, "OverlayData", tmpLoc, strFile)
             End If
             tmpLoc = tmpGrapher.Graph1.ExtraData
-            Dim NullVar137 As Short
-            NullVar137 = WritePrivateProfileString(tmpName, "ExtraData", tmpLoc, strFile)
+            WritePrivateProfileString(tmpName, "ExtraData", tmpLoc, strFile)
 
             ' A checked item converts to -1 in Visual Basic, so Abs stores 1 for checked and 0 for
             ' unchecked.
             tmpLoc = CStr(System.Math.Abs(CInt(tmpGrapher.miSeriesRow.Checked)))
-            Dim NullVar138 As Short
-            NullVar138 = WritePrivateProfileString(tmpName, "RowOrder", tmpLoc, strFile)
+            WritePrivateProfileString(tmpName, "RowOrder", tmpLoc, strFile)
 
             ' Save the Graph Location
             If Me.WindowState = FormWindowState.Maximized Then
@@ -165,15 +149,13 @@ Partial Public Class frmViewer
             Else
                 tmpLoc = 15 * tmpGrapher.Left & "," & 15 * tmpGrapher.Top & "," & 15 * tmpGrapher.Width & "," & 15 * tmpGrapher.Height
             End If
-            Dim NullVar139 As Short
-            NullVar139 = WritePrivateProfileString(tmpName, "Location", tmpLoc, strFile)
+            WritePrivateProfileString(tmpName, "Location", tmpLoc, strFile)
             If (Me.inClassicDashboard) Then
                 Me.tmpClassicDashboard.saveWindowOrder(tmpGrapher.Handle.ToInt32, tmpName, strFile, True)
             End If
             ' Save the Selection Info
             tmpLoc = tmpGrapher.DataSourceRangeString
-            Dim NullVar140 As Short
-            NullVar140 = WritePrivateProfileString(tmpName, "Selection", tmpLoc, strFile)
+            WritePrivateProfileString(tmpName, "Selection", tmpLoc, strFile)
 
             ' save option for use saved legends and labels
             If tmpGrapher.useSavedLegends Then
@@ -181,43 +163,35 @@ Partial Public Class frmViewer
             Else
                 tmpLoc = "N"
             End If
-            Dim NullVar141 As Short
-            NullVar141 = WritePrivateProfileString(tmpName, "UseSavedLegends", tmpLoc, strFile)
+            WritePrivateProfileString(tmpName, "UseSavedLegends", tmpLoc, strFile)
             If tmpGrapher.useSavedLabels Then
                 tmpLoc = "Y"
             Else
                 tmpLoc = "N"
             End If
-            Dim NullVar142 As Short
-            NullVar142 = WritePrivateProfileString(tmpName, "UseSavedLabels", tmpLoc, strFile)
+            WritePrivateProfileString(tmpName, "UseSavedLabels", tmpLoc, strFile)
             If tmpGrapher.useSavedTitle Then
                 tmpLoc = "Y"
             Else
                 tmpLoc = "N"
             End If
-            Dim NullVar143 As Short
-            NullVar143 = WritePrivateProfileString(tmpName, "UseSavedTitle", tmpLoc, strFile)
+            WritePrivateProfileString(tmpName, "UseSavedTitle", tmpLoc, strFile)
             ' This key is written only for a pie graph with the option set. Otherwise any existing
             ' value is left in the file.
             If tmpGrapher.PieLabelWithLegend And tmpGrapher.Graph1.GraphType = GraphsLib.GraphTypeConstants.gphPie3D Then
                 tmpLoc = "Y"
-                Dim NullVar144 As Short
-                NullVar144 = WritePrivateProfileString(tmpName, "PieLabelWithLegend", tmpLoc, strFile)
+                WritePrivateProfileString(tmpName, "PieLabelWithLegend", tmpLoc, strFile)
             End If
 
             If (tmpGrapher.ToolbarShown) Then
-                Dim NullVar145 As Short
-                NullVar145 = WritePrivateProfileString(tmpName, "ShowToolbar", "Y", strFile)
+                WritePrivateProfileString(tmpName, "ShowToolbar", "Y", strFile)
             Else
-                Dim NullVar146 As Short
-                NullVar146 = WritePrivateProfileString(tmpName, "ShowToolbar", "N", strFile)
+                WritePrivateProfileString(tmpName, "ShowToolbar", "N", strFile)
             End If
             If (tmpGrapher.BorderShown) Then
-                Dim NullVar147 As Short
-                NullVar147 = WritePrivateProfileString(tmpName, "ShowBorder", "Y", strFile)
+                WritePrivateProfileString(tmpName, "ShowBorder", "Y", strFile)
             Else
-                Dim NullVar148 As Short
-                NullVar148 = WritePrivateProfileString(tmpName, "ShowBorder", "N", strFile)
+                WritePrivateProfileString(tmpName, "ShowBorder", "N", strFile)
             End If
         Next i_Renamed
 
@@ -230,10 +204,9 @@ Partial Public Class frmViewer
                 If VB.Left(sql1 & " ", 1) = Chr(34) Or VB.Left(sql1 & " ", 1) = "'" Then
                     sql1 = Chr(34) & sql1 & Chr(34)
                 End If
-                Dim NullVar149 As Short
                 ' The key drops the first character of the variable name, so "&REGION" is saved as
                 ' "REGION".
-                NullVar149 = WritePrivateProfileString("Variables" & tmpobject, Mid(tmpVar.VariableName, 2), sql1, strFile)
+                WritePrivateProfileString("Variables" & tmpobject, Mid(tmpVar.VariableName, 2), sql1, strFile)
             Next tmpVar
         End If
     End Sub
