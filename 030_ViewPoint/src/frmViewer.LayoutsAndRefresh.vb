@@ -488,6 +488,14 @@ OptionFileError:
 
 
     ''' <summary>
+    ''' The first rows of a newly opened view go into the grid one at a time, as they arrive.
+    ''' </summary>
+    Private Sub ProcessHeadings(ByRef ViewRecord As String, ByRef resetRecordCount As Boolean)
+        Dim oneRecord() As String = {Nothing, ViewRecord}
+        ProcessRecords(oneRecord, 1, resetRecordCount)
+    End Sub
+
+    ''' <summary>
     ''' upon retreival, process the data into the grid
     ''' </summary>
     ''' <param name="ViewRecords">array of records to be displayed</param>
@@ -503,14 +511,6 @@ OptionFileError:
     ''' text as UNICODE.  This is done to all strings immediately
     ''' upon receipt form the host.
     ''' </remarks>
-    ''' <summary>
-    ''' The first rows of a newly opened view go into the grid one at a time, as they arrive.
-    ''' </summary>
-    Private Sub ProcessHeadings(ByRef ViewRecord As String, ByRef resetRecordCount As Boolean)
-        Dim oneRecord() As String = {Nothing, ViewRecord}
-        ProcessRecords(oneRecord, 1, resetRecordCount)
-    End Sub
-
     Private Sub ProcessRecords(ByRef ViewRecords() As String, ByVal iRecs As Short, Optional ByRef resetRecordCount As Boolean = False)
 
 
