@@ -124,40 +124,40 @@ LoadProperties_Err:
 
                 ' -- Load
                 ListItem = lvwRecent.Items.Add(tokens(1))
-                ListItem.ImageIndex = 3
+                ListItem.ImageIndex = imgIcons.icosequelview
                 ' -- Full path name used for sharing saved views
                 ListItem.SubItems.Add(tokens(2))
                 Select Case tokens(2)
                     Case "SQLVIEW", "SQLVIEWP", "SQLVIEWM", "SQLVIEWMP"
-                        ListItem.ImageIndex = 3
+                        ListItem.ImageIndex = imgIcons.icosequelview
 
                     Case "SQLTBLV", "SQLTBLVP"
-                        ListItem.ImageIndex = 9
+                        ListItem.ImageIndex = imgIcons.icosequeltable
 
                     Case "SQLTBLC", "SQLTBLCP"
-                        ListItem.ImageIndex = 14
+                        ListItem.ImageIndex = imgIcons.icosequelpctable
 
                     Case "SQLRPT", "SQLRPTP"
-                        ListItem.ImageIndex = 8
+                        ListItem.ImageIndex = imgIcons.icosequelreport
 
                     Case "SQLRPTC"
-                        ListItem.ImageIndex = 10
+                        ListItem.ImageIndex = imgIcons.icosequelpcreport
 
                     Case "SQLSCRIPT", "SQLSCRIPTP"
-                        ListItem.ImageIndex = 7
+                        ListItem.ImageIndex = imgIcons.icosequelscript
 
                     Case "SQLSCRV", "SQLSCRVP"
-                        ListItem.ImageIndex = 18
+                        ListItem.ImageIndex = imgIcons.icosequelscriptview
 
                     Case "SQLAPP"
-                        ListItem.ImageIndex = 11
+                        ListItem.ImageIndex = imgIcons.icoSEQUELapp
 
                     Case "SQLDASH"
-                        ListItem.ImageIndex = 17
+                        ListItem.ImageIndex = imgIcons.icosequeldashboard
 
                     ' Unknown types get the same icon as views.
                     Case Else
-                        ListItem.ImageIndex = 3
+                        ListItem.ImageIndex = imgIcons.icosequelview
                 End Select
 
                 ' Added in version 3.1
@@ -202,39 +202,39 @@ LoadProperties_Err:
 
                 ' -- Load
                 item = lvwRecentRepo.Items.Add(tokens(1))
-                item.ImageIndex = 3
+                item.ImageIndex = imgIcons.icosequelview
                 ' -- Full path name used for sharing saved views
                 item.SubItems.Add(tokens(2))
                 Select Case tokens(2)
                     Case "SQLVIEW", "SQLVIEWP", "SQLVIEWM", "SQLVIEWMP"
-                        item.ImageIndex = 3
+                        item.ImageIndex = imgIcons.icosequelview
 
                     Case "SQLTBLV", "SQLTBLVP"
-                        item.ImageIndex = 9
+                        item.ImageIndex = imgIcons.icosequeltable
 
                     Case "SQLTBLC", "SQLTBLCP"
-                        item.ImageIndex = 14
+                        item.ImageIndex = imgIcons.icosequelpctable
 
                     Case "SQLRPT", "SQLRPTP"
-                        item.ImageIndex = 8
+                        item.ImageIndex = imgIcons.icosequelreport
 
                     Case "SQLRPTC"
-                        item.ImageIndex = 10
+                        item.ImageIndex = imgIcons.icosequelpcreport
 
                     Case "SQLSCRIPT", "SQLSCRIPTP"
-                        item.ImageIndex = 7
+                        item.ImageIndex = imgIcons.icosequelscript
 
                     Case "SQLSCRV", "SQLSCRVP"
-                        item.ImageIndex = 18
+                        item.ImageIndex = imgIcons.icosequelscriptview
 
                     Case "SQLAPP"
-                        item.ImageIndex = 11
+                        item.ImageIndex = imgIcons.icoSEQUELapp
 
                     Case "SQLDASH"
-                        item.ImageIndex = 17
+                        item.ImageIndex = imgIcons.icosequeldashboard
 
                     Case Else
-                        item.ImageIndex = 3
+                        item.ImageIndex = imgIcons.icosequelview
                 End Select
 
                 ' Added in version 3.1

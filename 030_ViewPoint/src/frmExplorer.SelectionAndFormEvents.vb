@@ -241,23 +241,23 @@ Partial Friend Class frmExplorer
             Dim item As ListViewItem = lvwObjects.Items.Add(objectName)
             Select Case ObjectSubtype
                 Case "SQLTBLV", "SQLTBLVP"
-                    item.ImageIndex = 9
+                    item.ImageIndex = imgIcons.icosequeltable
                 Case "SQLTBLC", "SQLTBLCP"
-                    item.ImageIndex = 14
+                    item.ImageIndex = imgIcons.icosequelpctable
                 Case "SQLRPT", "SQLRPTP"
-                    item.ImageIndex = 8
+                    item.ImageIndex = imgIcons.icosequelreport
                 Case "SQLRPTC"
-                    item.ImageIndex = 10
+                    item.ImageIndex = imgIcons.icosequelpcreport
                 Case "SQLSCRIPT", "SQLSCRIPTP"
-                    item.ImageIndex = 7
+                    item.ImageIndex = imgIcons.icosequelscript
                 Case "SQLSCRV", "SQLSCRVP"
-                    item.ImageIndex = 18
+                    item.ImageIndex = imgIcons.icosequelscriptview
                 Case "SQLAPP"
-                    item.ImageIndex = 11
+                    item.ImageIndex = imgIcons.icoSEQUELapp
                 Case "SQLDASH"
-                    item.ImageIndex = 17
+                    item.ImageIndex = imgIcons.icosequeldashboard
                 Case Else
-                    item.ImageIndex = 3
+                    item.ImageIndex = imgIcons.icosequelview
             End Select
             item.SubItems.Add(ObjectSubtype)
             item.SubItems.Add(ObjectText)
@@ -283,11 +283,11 @@ Partial Friend Class frmExplorer
         For idx = 1 To ObjectCount
             Object_Renamed = Me.lvwObjects.Items.Add(ObjectNames(idx))
             ' A *FILE object keeps the default image and shows its type, while any other type gets
-            ' image 3 and shows its subtype.
+            ' the view icon and shows its subtype.
             If ObjectTypes(idx) = "*FILE" Then
                 Object_Renamed.SubItems.Add("*FILE")
             Else
-                Object_Renamed.ImageIndex = 3
+                Object_Renamed.ImageIndex = imgIcons.icosequelview
                 Object_Renamed.SubItems.Add(ObjectSubtypes(idx))
             End If
             Object_Renamed.SubItems.Add(ObjectTexts(idx))

@@ -548,24 +548,24 @@ err_import:
                     With lvwNewItem
                         Select Case objSubtype
                             Case "SQLVIEW", "SQLVIEWP", "SQLVIEWM", "SQLVIEWMP"
-                                .ImageIndex = 3
+                                .ImageIndex = frmExplorer.imgIcons.icosequelview
                             Case "SQLTBLV", "SQLTBLVP"
-                                .ImageIndex = 9
+                                .ImageIndex = frmExplorer.imgIcons.icosequeltable
                             Case "SQLTBLC", "SQLTBLCP"
-                                .ImageIndex = 14
+                                .ImageIndex = frmExplorer.imgIcons.icosequelpctable
                             Case "SQLRPT"
-                                .ImageIndex = 8
+                                .ImageIndex = frmExplorer.imgIcons.icosequelreport
                             Case "SQLRPTC"
-                                .ImageIndex = 10
+                                .ImageIndex = frmExplorer.imgIcons.icosequelpcreport
                             Case "SQLSCRIPT", "SQLSCRIPTP", "SQLSCRV", "SQLSCRVP"
-                                .ImageIndex = 7
+                                .ImageIndex = frmExplorer.imgIcons.icosequelscript
                             Case "SQLAPP"
-                                .ImageIndex = 11
+                                .ImageIndex = frmExplorer.imgIcons.icoSEQUELapp
                             Case "SQLDASH"
-                                .ImageIndex = 17
+                                .ImageIndex = frmExplorer.imgIcons.icosequeldashboard
                             ' Unknown subtypes share the view icon.
                             Case Else
-                                .ImageIndex = 3
+                                .ImageIndex = frmExplorer.imgIcons.icosequelview
                         End Select
 
                         ' A fresh row has only its text cell, so it gets subtype, text and blank
