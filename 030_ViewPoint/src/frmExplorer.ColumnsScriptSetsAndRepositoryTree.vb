@@ -662,7 +662,7 @@ Partial Friend Class frmExplorer
                     If Not fol.leaf Then
                         Dim nod As TreeNode = selNode.Nodes.Add(fol.id, fol.text)
                         nod.Tag = fol.id
-                        nod.ImageIndex = 0
+                        nod.ImageIndex = imgIcons.icoclosedfolder
                         nod.SelectedImageIndex = nod.ImageIndex
                         nod.Nodes.Add(New TreeNode("..."))
                     End If

@@ -433,7 +433,7 @@ User_Cancelled: CursorReset(False)
 
                     If Not alreadyFound Then
                         libnode = SystemNode.Nodes.Add(libraryList(i))
-                        libnode.ImageIndex = 0
+                        libnode.ImageIndex = imgIcons.icoclosedfolder
                         ' Case-insensitive match, so "qgpl" in cboLibrary selects QGPL.
                         If StrComp(libraryList(i), cboLibrary.Text, CompareMethod.Text) = 0 Then
                             LibraryNode = libnode

@@ -56,9 +56,9 @@ Partial Friend Class frmExplorer
                     libNode = tvwAS400.Nodes.Find("@" & sys, True)(0).Nodes.Add(libl_array(i))
                     libNode.Name = sys & libl_array(i)
                     If StrComp(libl_array(i), libName, CompareMethod.Text) <> 0 Then
-                        libNode.ImageIndex = 0
+                        libNode.ImageIndex = imgIcons.icoclosedfolder
                     Else
-                        libNode.ImageIndex = 1
+                        libNode.ImageIndex = imgIcons.icoopenfolder
                         libFound = True
                         tvwAS400.SelectedNode = libNode
                     End If
@@ -69,7 +69,7 @@ Partial Friend Class frmExplorer
                     If libName <> "" Then
                         libNode = tvwAS400.Nodes.Find("@" & sys, True)(0).Nodes.Add(libName)
                         libNode.Name = sys & libName
-                        libNode.ImageIndex = 1
+                        libNode.ImageIndex = imgIcons.icoopenfolder
                         tvwAS400.SelectedNode = libNode
                     End If
                 End If
@@ -252,7 +252,7 @@ Partial Friend Class frmExplorer
                     ' Node text is matched case-sensitively, so a node whose text differs only in
                     ' case keeps its old icon.
                     If StrComp(.Text, sysName, CompareMethod.Binary) = 0 Then
-                        aSysNode.ImageIndex = 2
+                        aSysNode.ImageIndex = imgIcons.icoas400enabled
                         aSysNode.SelectedImageIndex = aSysNode.ImageIndex
                         Exit For
                     End If

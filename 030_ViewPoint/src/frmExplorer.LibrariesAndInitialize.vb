@@ -350,14 +350,14 @@ MyCustomLibLoader:
       ' highlighted library folder) and exit
     ElseIf sLib = LastLibraryName Then
 
-      ' Reloading the same library only clears the object list and turns arrowed library icons (1)
-      ' back to the plain icon (0).
+      ' Reloading the same library only clears the object list and turns arrowed library icons
+      ' (icoopenfolder) back to the plain icon (icoclosedfolder).
       lvwObjects.Items.Clear()
 
       ' reset the library icon (removing the arrow)
       For Each nodTmp In tvwAS400.Nodes
-        If nodTmp.ImageIndex = 1 Then
-          nodTmp.ImageIndex = 0
+        If nodTmp.ImageIndex = imgIcons.icoopenfolder Then
+          nodTmp.ImageIndex = imgIcons.icoclosedfolder
         End If
       Next
 
@@ -717,9 +717,9 @@ MyCustomLibLoader:
         nodTmp.Tag = GetLastLibl(sLastLib)
       End If
       If Not IsSystemActive(sLastLib) Then
-        nodTmp.ImageIndex = 5
+        nodTmp.ImageIndex = imgIcons.icoas400disabled
       Else
-        nodTmp.ImageIndex = 2
+        nodTmp.ImageIndex = imgIcons.icoas400enabled
       End If
       nodTmp.SelectedImageIndex = nodTmp.ImageIndex
       ' Each system gets an animated "Connecting to" child so it shows an expand button before any

@@ -447,12 +447,12 @@ viewpointlogerror:
 
         'set the image to unselected
         lvwObjects.Items.Clear()
-        ' Only second-level nodes, the libraries under each system, are reset. Image 1 goes back
-        ' to 0, and the selected image is kept the same.
+        ' Only second-level nodes, the libraries under each system, are reset. icoopenfolder goes
+        ' back to icoclosedfolder, and the selected image is kept the same.
         For Each tmpnode In tvwAS400.Nodes
             For Each MyLib As TreeNode In tmpnode.Nodes
-                If MyLib.ImageIndex = 1 Then
-                    MyLib.ImageIndex = 0
+                If MyLib.ImageIndex = imgIcons.icoopenfolder Then
+                    MyLib.ImageIndex = imgIcons.icoclosedfolder
                 End If
                 MyLib.SelectedImageIndex = MyLib.ImageIndex
             Next MyLib
@@ -462,10 +462,10 @@ viewpointlogerror:
 
     Public Sub showAbout()
         Dim tmpConnection As SEQUELconnection = Nothing
-        ' A connection is made only when the system node shows image 2. Otherwise About receives
-        ' Nothing.
+        ' A connection is made only when the system node shows icoas400enabled. Otherwise About
+        ' receives Nothing.
         If Not SystemNode Is Nothing Then
-            If SystemNode.ImageIndex = 2 Then
+            If SystemNode.ImageIndex = imgIcons.icoas400enabled Then
                 tmpConnection = ConnectTo400(SystemNode.Text)
             Else
                 tmpConnection = Nothing

@@ -135,7 +135,7 @@ Partial Friend Class frmExplorer
             CursorReset(False)
             Exit Sub
         Else
-            LibraryNode.ImageIndex = 1
+            LibraryNode.ImageIndex = imgIcons.icoopenfolder
             ' SelectedImageIndex is kept equal to ImageIndex so the node shows the same icon
             ' whether selected or not.
             LibraryNode.SelectedImageIndex = LibraryNode.ImageIndex
@@ -233,7 +233,7 @@ Partial Friend Class frmExplorer
             CursorReset(False)
             Exit Sub
         Else
-            LibNode.ImageIndex = 1
+            LibNode.ImageIndex = imgIcons.icoopenfolder
             LibNode.SelectedImageIndex = LibNode.ImageIndex
         End If
         CheckActiveConnection()
