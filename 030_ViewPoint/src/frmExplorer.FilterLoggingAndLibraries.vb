@@ -57,7 +57,7 @@ Partial Friend Class frmExplorer
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         ' A space clears the selected text before FormatObjectName decides whether to keep the
         ' key.
-        If KeyAscii = 32 Then txtView.SelectedText = ""
+        If KeyAscii = Keys.Space Then txtView.SelectedText = ""
         ' UPGRADE_WARNING: txtView.Text has a new behavior. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="2EED02CB-5C0E-4DC1-AE94-4FAA3A30F51A"'
         FormatObjectName(txtView, KeyAscii)
         ' Marks the filter as edited so the next Leave turns the text into a filter.
@@ -65,7 +65,7 @@ Partial Friend Class frmExplorer
         eventArgs.KeyChar = Chr(KeyAscii)
         ' FormatObjectName sets the key to zero to reject it, so the character is swallowed.
         If KeyAscii = 0 Then eventArgs.Handled = True
-        If KeyAscii = 13 Then RefreshList("")
+        If KeyAscii = Keys.Return Then RefreshList("")
     End Sub
 
     Private Function addTabs(ByRef cnt As Short) As String
@@ -499,12 +499,12 @@ User_Cancelled: CursorReset(False)
     End Sub
     Private Sub cboLibrary_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles cboLibrary.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
-        If KeyAscii = 32 Then cboLibrary.SelectedText = ""
+        If KeyAscii = Keys.Space Then cboLibrary.SelectedText = ""
         ' UPGRADE_WARNING: cboLibrary.Text has a new behavior. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="2EED02CB-5C0E-4DC1-AE94-4FAA3A30F51A"'
         FormatObjectName(cboLibrary, KeyAscii)
         e.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then e.Handled = True
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             RefreshList("")
             lvwObjects.Focus()
         End If
