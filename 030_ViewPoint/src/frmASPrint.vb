@@ -107,9 +107,9 @@ Friend Class frmASPrint
         ' Enter runs the Leave validation. Below 21 characters, keys are screened by CheckNameChr
         ' unless the key is "/" or the text already holds a quote. At 21 or more, every key but
         ' Backspace is refused with a beep.
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             cboJobD_Leave(cboJobD, New System.EventArgs())
-        ElseIf Len(cboJobD.Text) < 21 OrElse KeyAscii = 8 Then
+        ElseIf Len(cboJobD.Text) < 21 OrElse KeyAscii = Keys.Back Then
             If Chr(KeyAscii) <> "/" Then
                 If InStr(cboJobD.Text, """") = 0 Then CheckNameChr(KeyAscii)
             End If
@@ -144,9 +144,9 @@ Friend Class frmASPrint
 
         ' Same key rules as the job description box: 21-character limit, "/" and quoted text
         ' bypass CheckNameChr.
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             cboOutQ_Leave(cboOutQ, New System.EventArgs())
-        ElseIf Len(cboOutQ.Text) < 21 OrElse KeyAscii = 8 Then
+        ElseIf Len(cboOutQ.Text) < 21 OrElse KeyAscii = Keys.Back Then
             If Chr(KeyAscii) <> "/" Then
                 If InStr(cboOutQ.Text, """") = 0 Then CheckNameChr(KeyAscii)
             End If

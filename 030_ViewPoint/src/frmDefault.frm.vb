@@ -486,7 +486,7 @@ Partial Friend Class frmDefault
 
         ' Backspace on a special value starting with * clears all of it instead of leaving part of
         ' a keyword.
-        If KeyAscii = 8 Then
+        If KeyAscii = Keys.Back Then
             If Strings.Left(cboExecute(Index).Text & " ", 1) = "*" Then
                 cboExecute(Index).Text = ""
             End If
@@ -753,7 +753,7 @@ Browse:
     ''' copies), so only digits and Backspace are taken.
     ''' </summary>
     Private Sub txtPrint_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
-        If Not Char.IsDigit(eventArgs.KeyChar) AndAlso eventArgs.KeyChar <> ChrW(8) Then eventArgs.Handled = True
+        If Not Char.IsDigit(eventArgs.KeyChar) AndAlso eventArgs.KeyChar <> ControlChars.Back Then eventArgs.Handled = True
     End Sub
 
     ''' <summary>

@@ -175,7 +175,7 @@ PROC_ERR:
         ' Enter (13) is treated like leaving the field, so the value is validated at once. A
         ' KeyAscii of 0 swallows the keystroke.
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             cboFileName_Leave(cboFileName, New System.EventArgs())
         Else
             FormatObjectName(cboFileName, KeyAscii)
@@ -239,7 +239,7 @@ PROC_ERR:
 
     Private Sub cboFmtName_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cboFmtName.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             cboFmtName_Leave(cboFmtName, New System.EventArgs())
         Else
             FormatObjectName(cboFmtName, KeyAscii)
@@ -307,13 +307,13 @@ PROC_ERR:
     Private Sub cboJobD_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cboJobD.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             cboJobD_Leave(cboJobD, New System.EventArgs())
         Else
             ' A qualified name is at most 21 characters: a 10-character library, "/" and a
             ' 10-character name. The slash, and any text holding a quote, skip the character
             ' check.
-            If Len(cboJobD.Text) < 21 OrElse KeyAscii = 8 Then
+            If Len(cboJobD.Text) < 21 OrElse KeyAscii = Keys.Back Then
                 If CStr(Chr(KeyAscii)) <> "/" AndAlso InStr(cboJobD.Text, """") = 0 Then CheckNameChr(KeyAscii)
             Else
                 Beep()
@@ -386,7 +386,7 @@ PROC_ERR:
 
     Private Sub cboMaxRecords_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cboMaxRecords.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        If KeyAscii = 8 Then
+        If KeyAscii = Keys.Back Then
             ' Backspace on "*ALL" clears the whole entry. The appended space keeps Left valid when
             ' the text is empty.
             If Strings.Left(cboMaxRecords.Text & " ", 1) = "*" Then cboMaxRecords.Text = ""
@@ -440,7 +440,7 @@ PROC_ERR:
 
     Private Sub cboMbrName_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cboMbrName.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             cboMbrName_Leave(cboMbrName, New System.EventArgs())
         Else
             FormatObjectName(cboMbrName, KeyAscii)
@@ -483,7 +483,7 @@ PROC_ERR:
 
     Private Sub cboVlib_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cboVlib.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             cboVlib_Leave(cboVlib, New System.EventArgs())
         Else
             CheckNameChr(KeyAscii)

@@ -345,11 +345,11 @@ ErrorPtr:
 
 	Private Sub cboJobD_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cboJobD.KeyPress
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-		If KeyAscii = 13 Then
+		If KeyAscii = Keys.Return Then
 			cboJobD_Leave(cboJobD, New System.EventArgs())
 		Else
             ' At 21 characters or more, every key except Enter and Backspace is refused with a beep.
-            If Len(cboJobD.Text) >= 21 AndAlso KeyAscii <> 8 Then
+            If Len(cboJobD.Text) >= 21 AndAlso KeyAscii <> Keys.Back Then
                 Call Beep()
                 KeyAscii = 0
             Else

@@ -95,13 +95,13 @@ Friend Class frmReport
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 		
 		' Enter validates the name at once, the same way leaving the box does.
-		If KeyAscii = 13 Then
+		If KeyAscii = Keys.Return Then
 			cboJobD_Leave(cboJobD, New System.EventArgs())
 		Else
 			
 			' Names are capped at 21 characters. A slash, or any text already holding a double
 			' quote, skips the character check.
-			If Len(cboJobD.Text()) < 21 OrElse KeyAscii = 8 Then
+			If Len(cboJobD.Text()) < 21 OrElse KeyAscii = Keys.Back Then
 				If Chr(KeyAscii) <> "/" Then
 					If InStr(cboJobD.Text, Chr(34)) = 0 Then
 						Call CheckNameChr(KeyAscii)
@@ -150,11 +150,11 @@ Friend Class frmReport
 	Private Sub cboOutQ_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cboOutQ.KeyPress
 		
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-		If KeyAscii = 13 Then
+		If KeyAscii = Keys.Return Then
 			cboOutQ_Leave(cboOutQ, New System.EventArgs())
 		Else
 			
-			If Len(cboOutQ.Text()) < 21 OrElse KeyAscii = 8 Then
+			If Len(cboOutQ.Text()) < 21 OrElse KeyAscii = Keys.Back Then
 				If Chr(KeyAscii) <> "/" Then
 					If InStr(cboOutQ.Text, Chr(34)) = 0 Then
 						Call CheckNameChr(KeyAscii)

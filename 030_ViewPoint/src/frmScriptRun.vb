@@ -137,9 +137,9 @@ Friend Class frmScriptRun
 
     Private Sub cboJobD_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cboJobD.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
-        If KeyAscii = 13 Then
+        If KeyAscii = Keys.Return Then
             cboJobD_Leave(cboJobD, New System.EventArgs())
-        ElseIf Len(cboJobD.Text) > 20 AndAlso KeyAscii <> 8 Then '21 chars is the max allowed
+        ElseIf Len(cboJobD.Text) > 20 AndAlso KeyAscii <> Keys.Back Then '21 chars is the max allowed
             Beep()
             KeyAscii = 0
         ElseIf Chr(KeyAscii) <> "/" Then

@@ -563,7 +563,7 @@ APIMakeDirectory_Error:
 
                     If InStr(2, tmpCtl.Text, """") Then
 
-                        If selStart >= InStr(2, tmpCtl.Text, """") And tmpKeyAscii <> 8 Then
+                        If selStart >= InStr(2, tmpCtl.Text, """") And tmpKeyAscii <> Keys.Back Then
                             tmpKeyAscii = 0
                         End If
 
@@ -572,7 +572,7 @@ APIMakeDirectory_Error:
                         End If
                     Else
 
-                        If iStart = 11 And Not tmpKeyAscii = 34 And Not tmpKeyAscii = 8 Then
+                        If iStart = 11 And Not tmpKeyAscii = 34 And Not tmpKeyAscii = Keys.Back Then
                             tmpKeyAscii = 0
                         End If
 
