@@ -156,9 +156,9 @@ Public Class frmGrapher
         End If
         mvarPieLabelWithLegend = (iStyle = 2)
         If iStyle = 1 Then
-            Graph1.GraphStyle = 4
+            Graph1.GraphStyle = GraphsLib.PieGraphStyleConstants.graphPercentLabels
         Else
-            Graph1.GraphStyle = 0
+            Graph1.GraphStyle = GraphsLib.PieGraphStyleConstants.graphDefault
         End If
         SetLabels()
         Graph1.DrawMode = GraphsLib.DrawModeConstants.gphDraw
@@ -1127,7 +1127,7 @@ ErrorHandler:
                         If PieLabelWithLegend Then
                             Graph1.LabelText = mvarGraphData(0, 0, rnum)
                         Else
-                            If Not Graph1.GraphStyle = 4 Then
+                            If Not Graph1.GraphStyle = GraphsLib.PieGraphStyleConstants.graphPercentLabels Then
                                 Graph1.LabelText = mvarGraphData(0, GraphDataColCount, rnum)
                             End If
                         End If
@@ -1308,7 +1308,7 @@ ErrorHandler:
 
 #Region "ViewPoint 5 interface"
     Public Sub ShowProperties()
-        Graph1.PropertyPages = 2
+        Graph1.PropertyPages = GraphsLib.PropertyPagesConstants.graphDisplayNow
     End Sub
 
     ''' <summary>
@@ -1319,7 +1319,7 @@ ErrorHandler:
     Public Function GetProperties() As System.Collections.Generic.Dictionary(Of String, String)
         Dim tmpGraphFile As String = System.IO.Path.GetTempPath & Guid.NewGuid.ToString & ".GSP"
         Graph1.GraphFile = tmpGraphFile
-        Graph1.DrawMode = 10
+        Graph1.DrawMode = GraphsLib.DrawModeConstants.gphSaveGraph
         Dim sfr As System.IO.StreamReader = My.Computer.FileSystem.OpenTextFileReader(tmpGraphFile)
         sfr.ReadLine()        ' ignore first line
         Dim dProps As New System.Collections.Generic.Dictionary(Of String, String)

@@ -200,7 +200,7 @@ Partial Public Class frmPrintCT
             End If
 
             tmpG.Graph1.GraphName = galrinorGraphName 'change graph name to new file format
-            tmpG.Graph1.DrawMode = 10
+            tmpG.Graph1.DrawMode = GraphsLib.DrawModeConstants.gphSaveGraph
             If tmpG.Graph1.OverlayGraph > 0 Then
                 tmpLoc = ""
                 ' Overlay values for points 1 to NumPoints are joined with "~".
@@ -522,7 +522,7 @@ prtFileSaveErr:
                     tmpG.showGraph()
                     tmpG.Graph1.MousePointer = 0
                 End If
-                .DrawMode = 9
+                .DrawMode = GraphsLib.DrawModeConstants.gphReadProperties
                 .RandomData = 0
 
                 'see if we should use the legend's saved information
