@@ -104,7 +104,7 @@ Partial Friend Class frmOptions
 		' You can also use the Styles collection
 		
 		LayoutString = grdView.Styles("Heading").GetDefinition
-		With CType(grdView.Styles("Frozen"), MidaVan.IsgStyle)
+		With grdView.Styles("Frozen")
 			.SetDefinition(LayoutString)
 			.BackColor = grdView.Styles("Heading").BackColor
 			.BackColor2 = grdView.Styles("Heading").BackColor2
@@ -151,23 +151,23 @@ Partial Friend Class frmOptions
                 With .Item("Year") 'Set the column formats and Width for all columns
                     .DataType = MidaVan.sgDataType.sgDouble
 
-                    CType(.Style, MidaVan.IsgStyle).TextAlignment = MidaVan.sgAlignment.sgCenterCenter
+                    .Style.TextAlignment = MidaVan.sgAlignment.sgCenterCenter
                     .Width = UpgradeSupport.TextWidth(Me, "YearXXX")
                 End With
                 With .Item("Qtr")
                     .DataType = MidaVan.sgDataType.sgDouble
 
-                    CType(.Style, MidaVan.IsgStyle).TextAlignment = MidaVan.sgAlignment.sgCenterCenter
+                    .Style.TextAlignment = MidaVan.sgAlignment.sgCenterCenter
                     .Width = UpgradeSupport.TextWidth(Me, "QtrXXX")
                 End With
                 With .Item("Customer")
                     .DataType = MidaVan.sgDataType.sgString
-                    CType(.Style, MidaVan.IsgStyle).TextAlignment = MidaVan.sgAlignment.sgLeft
+                    .Style.TextAlignment = MidaVan.sgAlignment.sgLeft
                     .Width = UpgradeSupport.TextWidth(Me, New String("X"c, 22))
                 End With
                 With .Item("Sales")
                     .DataType = MidaVan.sgDataType.sgCurrency
-                    CType(.Style, MidaVan.IsgStyle).TextAlignment = MidaVan.sgAlignment.sgCenterCenter
+                    .Style.TextAlignment = MidaVan.sgAlignment.sgCenterCenter
                     .Width = UpgradeSupport.TextWidth(Me, "SalesXXXXXXXX")
                 End With
             End With

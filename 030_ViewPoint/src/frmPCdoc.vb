@@ -300,7 +300,7 @@ ErrorPtr:
                 CursorResetAll()
                 ' The first 21 characters of returnData are dropped; only the rest is shown.
                 Dim temp As String = Mid(returnData, 22)
-                safeMsgBox(CStr(temp), MsgBoxStyle.Information, My.Application.Info.Title, Nothing, Nothing, Enum_msgType.StatusMsg)
+                safeMsgBox(temp, MsgBoxStyle.Information, My.Application.Info.Title, Nothing, Nothing, Enum_msgType.StatusMsg)
                 ' Only success closes the form; on failure it stays open for correction.
                 Close()
 

@@ -140,7 +140,7 @@ Friend Class frmPCsave
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
         If keyData = Keys.F1 Then
-            Dim strHelp As String = Me.HelpProvider1.GetHelpKeyword(If(Me.ActiveControl IsNot Nothing, Me.ActiveControl, CType(Me, Control)))
+            Dim strHelp As String = Me.HelpProvider1.GetHelpKeyword(If(Me.ActiveControl IsNot Nothing, Me.ActiveControl, Me))
             If strHelp Is Nothing OrElse strHelp.Trim.Length = 0 Then
                 strHelp = Me.HelpProvider1.GetHelpKeyword(Me)
             End If
