@@ -830,7 +830,7 @@ ErrorHandler:
                 ' Forms, dashboards, scripts and tabbed objects keep the view option. PC print, PC
                 ' file and e-mail stay enabled only for dashboards and scripts; all other options
                 ' are disabled.
-                If tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Dashboard Or tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.dashboard Or tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Script Or tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.script Then 'form
+                If tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.Dashboard Or tmpViewObj.ObjectReturnType = SEQUEL.Data.SEQUELobject.ObjectTypeEnum.script Then 'form
                     optSwitch(SWITCH_V_VIEW).Checked = True
                     For i = 1 To 6
                         Select Case i
