@@ -136,8 +136,7 @@ Public Module modDesignCommon
 
 	Public Function safeLeft(ByVal strVal As String, ByVal Length As Integer) As String
 		' Pads with spaces to exactly Length: safeLeft("AB", 4) gives "AB  ".
-		Dim sResult As String = Left(strVal & Space(Length), Length)
-		Return sResult
+		Return Left(strVal & Space(Length), Length)
 	End Function
 
 	Public Function safeMid(ByVal strVal As String, ByVal Start As Integer, Optional ByVal Length As Integer = 0) As String
@@ -157,8 +156,7 @@ Public Module modDesignCommon
 		If Len(strVal) < Length Then
 			Length = Len(strVal)
 		End If
-		Dim sResult As String = Right(strVal, Length)
-		Return sResult
+		Return Right(strVal, Length)
 	End Function
 
 	Public Sub WriteStringToDisk(sXML As String, Optional ByVal sName As String = "VPTest", Optional ByVal sSuffix As String = "Dev")
