@@ -1495,9 +1495,9 @@ returnback:
             SendMessage(lvw.Handle, LVM_SETCOLUMN, i, newval)
         Next
 
-        Dim iffy As IntPtr
-        iffy = SendMessage(lvw.Handle, LVM_GETHEADER, 0, 0)
-        SendMessage(iffy, HDM_SETIMAGELIST, 0, img.Handle.ToInt32)
+        Dim hHeader As IntPtr
+        hHeader = SendMessage(lvw.Handle, LVM_GETHEADER, 0, 0)
+        SendMessage(hHeader, HDM_SETIMAGELIST, 0, img.Handle.ToInt32)
         Dim sInfo As LVITEM
         For i = 0 To lvw.Columns.Count - 1
             sInfo.Mask = 17
