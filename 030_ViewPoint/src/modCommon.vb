@@ -1473,7 +1473,7 @@ returnback:
             ' the image on the right side of the text!
             Select Case lvw.Columns(i).TextAlign
                 Case HorizontalAlignment.Left
-                    newval.fmt = FORMAT_MESSAGE_FROM_SYSTEM
+                    newval.fmt = &H1000
                 Case HorizontalAlignment.Right
                     newval.fmt = 1
                 Case HorizontalAlignment.Center
