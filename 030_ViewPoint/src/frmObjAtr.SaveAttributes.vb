@@ -45,7 +45,7 @@ Partial Friend Class frmObjAtr
 		Dim bfoundDesignerViewObj, bReportDetailChanged As Boolean
 		Dim sTableName, sTableLibrary As String
 		' An embedded view always maps to QTEMP/SQLEXEC, and RunUsingSQL is set in both modes.
-		If chkEmbeddedView(3).CheckState = 1 Then
+		If chkEmbeddedView(3).CheckState = CheckState.Checked Then
 			sTableName = "SQLEXEC"
 			sTableLibrary = "QTEMP"
 			atrViewObj.RunUsingSQL = True
@@ -147,12 +147,12 @@ Partial Friend Class frmObjAtr
 				End If
 				' Only checked (1) and unchecked (0) are compared, so an indeterminate box changes
 				' nothing.
-				If (.ReportHoldOnOutQueue = True And chkHold.CheckState = 0) Or (.ReportHoldOnOutQueue = False And chkHold.CheckState = 1) Then
-					.ReportHoldOnOutQueue = (chkHold.CheckState = 1)
+				If (.ReportHoldOnOutQueue = True And chkHold.CheckState = CheckState.Unchecked) Or (.ReportHoldOnOutQueue = False And chkHold.CheckState = CheckState.Checked) Then
+					.ReportHoldOnOutQueue = (chkHold.CheckState = CheckState.Checked)
 					bReportDetailChanged = True
 				End If
-				If (.ReportSaveAfterPrint = True And chkSave.CheckState = 0) Or (.ReportSaveAfterPrint = False And chkSave.CheckState = 1) Then
-					.ReportSaveAfterPrint = (chkSave.CheckState = 1)
+				If (.ReportSaveAfterPrint = True And chkSave.CheckState = CheckState.Unchecked) Or (.ReportSaveAfterPrint = False And chkSave.CheckState = CheckState.Checked) Then
+					.ReportSaveAfterPrint = (chkSave.CheckState = CheckState.Checked)
 					bReportDetailChanged = True
 				End If
 				' The designer is flagged only when it shows this same report.
@@ -183,12 +183,12 @@ Partial Friend Class frmObjAtr
 					sCommand = sCommand & "CPI(16.7) "
 				End If
 				sCommand = sCommand & "COPIES(" & txtCopies.Text & ") "
-				If chkHold.CheckState = 1 Then
+				If chkHold.CheckState = CheckState.Checked Then
 					sCommand = sCommand & "HOLD(*YES) "
 				Else
 					sCommand = sCommand & "HOLD(*NO) "
 				End If
-				If chkSave.CheckState = 1 Then
+				If chkSave.CheckState = CheckState.Checked Then
 					sCommand = sCommand & "SAVE(*YES) "
 				Else
 					sCommand = sCommand & "SAVE(*NO) "
@@ -310,7 +310,7 @@ Partial Friend Class frmObjAtr
 		Dim sTableText As String
 
 		sTableText = VB.Trim(txtText(2).Text)
-		If chkEmbeddedView(2).CheckState = 1 Then
+		If chkEmbeddedView(2).CheckState = CheckState.Checked Then
 			sTableName = "SQLEXEC"
 			sTableLibrary = "QTEMP"
 		Else

@@ -182,7 +182,7 @@ localerr:
 		If Index = 0 Then
 			' CheckState 0 is Unchecked. Re-checking after a refusal fires this handler again, but
 			' it does not prompt because the box is checked.
-			If chkJoinOpt(0).CheckState = 0 Then
+			If chkJoinOpt(0).CheckState = System.Windows.Forms.CheckState.Unchecked Then
 				Dim myMsg As String
 				Dim myResp As MsgBoxResult
 

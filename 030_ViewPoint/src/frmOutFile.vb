@@ -68,7 +68,7 @@ Friend Class frmOutFile
         ' CheckState 1 means checked. The existing file is deleted with DLTF before any attribute
         ' is applied or the run starts, so the run recreates it using the new-file attributes. If
         ' the delete fails, the run is abandoned and the job log is shown.
-        If chkReplaceExisting.CheckState = 1 Then ' you are replacing the existing file.
+        If chkReplaceExisting.CheckState = CheckState.Checked Then ' you are replacing the existing file.
             newFile = cboVlib.Text & "/" & cboFileName.Text
             If tmpConnection.RunAS400Command("DLTF " & newFile, False) <> 0 Then
                 CursorReset(False)
@@ -514,7 +514,7 @@ PROC_ERR:
     ''' the existing-file options.
     ''' </summary>
     Private Sub chkReplaceExisting_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkReplaceExisting.CheckStateChanged
-        If chkReplaceExisting.CheckState = 1 Then
+        If chkReplaceExisting.CheckState = CheckState.Checked Then
             EnableFileAttributes(True)
             fraResultOptions.Visible = False
             fraAttributes.Visible = True
@@ -527,7 +527,7 @@ PROC_ERR:
     Private Sub chkSchedule_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkSchedule.CheckStateChanged
         ' This reacts only to the user's own click. A schedule always runs in batch, so batch is
         ' selected.
-        If ActiveControl Is chkSchedule Then If chkSchedule.CheckState = 1 Then optRun(0).Checked = True
+        If ActiveControl Is chkSchedule Then If chkSchedule.CheckState = CheckState.Checked Then optRun(0).Checked = True
     End Sub
 
     Private Sub cmdBrowse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
@@ -661,7 +661,7 @@ PROC_ERR:
             ' Abs(CInt(True)) = Abs(-1) = 1, which is Checked. The box is shown only when a
             ' schedule date is already set.
             chkSchedule.CheckState = System.Math.Abs(CInt(tmpViewObj.SchedDate <> "*CURRENT"))
-            If chkSchedule.CheckState = 1 Then
+            If chkSchedule.CheckState = CheckState.Checked Then
                 chkSchedule.Enabled = True
                 chkSchedule.Visible = True
             End If
@@ -760,7 +760,7 @@ PROC_ERR:
 
 
                     chkSchedule.Tag = chkSchedule.CheckState
-                    chkSchedule.CheckState = 0
+                    chkSchedule.CheckState = CheckState.Unchecked
             End Select
         End If
 
@@ -918,7 +918,7 @@ PROC_ERR:
         fraAttributes.Visible = Not CreateFile
         ' The replace tick is cleared only when the box is about to reappear, so an old tick does
         ' not carry over to a different existing file.
-        If CreateFile AndAlso Not chkReplaceExisting.Visible Then chkReplaceExisting.CheckState = 0
+        If CreateFile AndAlso Not chkReplaceExisting.Visible Then chkReplaceExisting.CheckState = CheckState.Unchecked
         chkReplaceExisting.Visible = CreateFile
 
 

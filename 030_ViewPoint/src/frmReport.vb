@@ -188,7 +188,7 @@ Friend Class frmReport
         ' The output queue is locked only while schedule settings are checked, unless the object
         ' runs through SQL with a statement longer than 290 characters. VB's Or evaluates both
         ' sides, so tmpViewObj is always read here.
-        cboOutQ.Enabled = chkSchedule.CheckState <> 1 Or (tmpViewObj.RunUsingSQL = True And Len(tmpViewObj.sqlStmt) > 290)
+        cboOutQ.Enabled = chkSchedule.CheckState <> CheckState.Checked Or (tmpViewObj.RunUsingSQL = True And Len(tmpViewObj.sqlStmt) > 290)
 
     End Sub
 
@@ -211,7 +211,7 @@ Friend Class frmReport
             ' A VB True is -1, so Abs turns it into 1, which is CheckState.Checked.
             chkSchedule.CheckState = Abs(CInt(tmpViewObj.SchedDate <> "*CURRENT"))
 
-            If chkSchedule.CheckState = 1 Then
+            If chkSchedule.CheckState = CheckState.Checked Then
 
                 chkSchedule.Enabled = True
                 chkSchedule.Visible = True
