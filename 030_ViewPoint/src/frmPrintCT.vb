@@ -520,7 +520,7 @@ prtFileSaveErr:
                 ' waiting on its delayed show.
                 If ExportExists = 0 AndAlso Not tmrShowMe.Enabled Then
                     tmpG.showGraph()
-                    tmpG.Graph1.MousePointer = 0
+                    tmpG.Graph1.MousePointer = GraphsLib.MousePointerConstants.graphArrow
                 End If
                 .DrawMode = GraphsLib.DrawModeConstants.gphReadProperties
                 .RandomData = 0
@@ -1926,7 +1926,7 @@ Sendto_Err:
 
             If Not tmrShowMe.Enabled Then
                 Graph.showGraph()
-                Graph.Graph1.MousePointer = 0
+                Graph.Graph1.MousePointer = GraphsLib.MousePointerConstants.graphArrow
             End If
 
             If inDashboard Then tmpDashboard.updateDashboardSize(False)
