@@ -344,7 +344,7 @@ ResetCursor:
         frm.ShowDialog(New WindowWrapper(CallingWindowHandle))
         If frm.DashboardAction <> "" Then ReturnAction = frm.DashboardAction
         frm = Nothing
-        If Not CallingWindowHandle = Nothing Then SendMessage(CallingWindowHandle, &H86, -1, 0)
+        If Not CallingWindowHandle = Nothing Then SendMessage(CallingWindowHandle, WM_NCACTIVATE, -1, 0)
     End Sub
 
     Public Sub EmbedDisplayedSequelObject(ByRef Window As Form, HostControlHandle As Integer, SaveVariableValues As Boolean, Optional Key As String = "", Optional order As Integer = 0, Optional loadOrder As Integer = 0)

@@ -516,7 +516,7 @@ Public Class cDashboard
         shortCutForm = Nothing
         If tmpHwnd Then
             'when we show a window, and the parent is a Native window, we need activate the parent for mouse focus
-            modViewPoint.SendMessage(tmpHwnd, &H86, -1, 0)
+            modViewPoint.SendMessage(tmpHwnd, WM_NCACTIVATE, -1, 0)
         End If
     End Sub
     Private Sub loadGALRINOR(ByVal galrinorName As String)

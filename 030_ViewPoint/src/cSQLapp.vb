@@ -81,7 +81,7 @@ Public Class cSQLapp
             Case "sqlAppDisplayAbout"
                 frmAbout.txtDescription.Text = LibraryName
                 Call frmAbout.ShowDialog(ActiveConnections.COMFormWindow)
-                If ActiveConnections.COMFormHwnd <> 0 Then Call SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0&)
+                If ActiveConnections.COMFormHwnd <> 0 Then Call SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0&)
             Case "sqlAppShowErrorMessage"
                 Call ShowErrorMessage(LibraryName, myConnection.SystemName)
             Case "SHOWHELP"

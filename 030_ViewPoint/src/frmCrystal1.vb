@@ -1280,7 +1280,7 @@ PCReportPrint_ERR:
         Else
             attr.ShowDialog(New WindowWrapper(CType(tmpCOMhWnd, IntPtr)))
             If tmpCOMhWnd <> 0 Then
-                Call SendMessage(tmpCOMhWnd, 134, -1, 0)
+                Call SendMessage(tmpCOMhWnd, WM_NCACTIVATE, -1, 0)
             End If
         End If
 

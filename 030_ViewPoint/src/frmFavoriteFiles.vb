@@ -84,7 +84,7 @@ errorHandler:
         Me.Text = "Favorite Files on " & ActiveConnection.SystemName
         ' Blocks until the dialog closes, so True is returned only after the user is done.
         Me.ShowDialog(modDesignCommon.ActiveConnections.COMFormWindow)
-        If modDesignCommon.ActiveConnections.COMFormHwnd <> 0 Then SendMessage(modDesignCommon.ActiveConnections.COMFormHwnd, 134, -1, 0)
+        If modDesignCommon.ActiveConnections.COMFormHwnd <> 0 Then SendMessage(modDesignCommon.ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
         Return True
 
 errorHandler:     

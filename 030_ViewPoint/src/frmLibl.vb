@@ -114,7 +114,7 @@ Friend Class frmLibl
 
         Me.ShowDialog(ActiveConnections.COMFormWindow)
         If ActiveConnections.COMFormHwnd <> 0 Then
-            SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0)
+            SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
         End If
 
         ActiveConnection = Nothing

@@ -1105,9 +1105,9 @@ Errhandler:
             Else
                 .ShowDialog(New WindowWrapper(tmpCOMhWnd))
                 If tmpCOMhWnd Then
-                    ' &H86 is WM_NCACTIVATE. A wParam of -1 (true) redraws the caller's title bar
+                    ' WM_NCACTIVATE with a wParam of -1 (true) redraws the caller's title bar
                     ' as active after the modal dialog closes.
-                    modViewPoint.SendMessage(tmpCOMhWnd, &H86, -1, 0&)
+                    modViewPoint.SendMessage(tmpCOMhWnd, WM_NCACTIVATE, -1, 0&)
                 End If
             End If
             Me.BringToFront()

@@ -729,7 +729,7 @@ ErrorHandler:
                 .ShowDialog(ActiveConnections.COMFormWindow)
 			End With
 			If ActiveConnections.COMFormHwnd Then
-				Call SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0)
+				Call SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
 			End If
             If Len(gsFileType) > 0 Then
                 For i = 0 To cboPCFileType.Items.Count - 1

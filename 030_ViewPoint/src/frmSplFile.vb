@@ -1030,7 +1030,7 @@ ErrorHandler:
 			tmpfrm.ShowDialog(New WindowWrapper(New IntPtr(tmpCOMhWnd)))
 			
 			If tmpCOMhWnd <> 0 Then
-				SendMessage(tmpCOMhWnd, 134, -1, 0)
+				SendMessage(tmpCOMhWnd, WM_NCACTIVATE, -1, 0)
 			End If
 		End If
 		
@@ -1549,7 +1549,7 @@ Err_Renamed:
         FileDlg_Renamed.ShowDialog(ActiveConnections.COMFormWindow)
 
         If ActiveConnections.COMFormHwnd Then
-            SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0)
+            SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
         End If
 
 

@@ -71,7 +71,7 @@ Public Module modViewPoint
                ' A COM host's window is sent this message after every modal dialog in this module;
                ' keep the pair together when adding a dialog. A nonzero handle reads as True.
                If ActiveConnections.COMFormHwnd Then
-                  SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+                  SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
                End If
                ' Setting a My.Forms instance to Nothing disposes it, so the next email starts with
                ' a new dialog rather than the last object and cancelled flag.
@@ -101,7 +101,7 @@ Public Module modViewPoint
                My.Forms.frmASSend.formMode = ViewPoint.frmASSend.emailModes.SEQUELobject
                My.Forms.frmASSend.ShowDialog(ActiveConnections.COMFormWindow)
                If ActiveConnections.COMFormHwnd Then
-                  SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+                  SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
                End If
                ' A cancelled dialog jumps to the end, so no file is made and LastCrystalType is
                ' not recorded.
@@ -167,7 +167,7 @@ L2:
                My.Forms.frmASSend.formMode = ViewPoint.frmASSend.emailModes.SEQUELobject
                My.Forms.frmASSend.ShowDialog(ActiveConnections.COMFormWindow)
                If ActiveConnections.COMFormHwnd Then
-                  SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+                  SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
                End If
                My.Forms.frmASSend = Nothing
             End If
@@ -212,7 +212,7 @@ L1:
                My.Forms.frmPCdoc.bShortCut = False
                My.Forms.frmPCdoc.ShowDialog(ActiveConnections.COMFormWindow)
                If ActiveConnections.COMFormHwnd Then
-                  SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+                  SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
                End If
             End If
          Case Else
@@ -275,7 +275,7 @@ L1:
                My.Forms.frmOutTable.tmpViewObj = newSEQUELobject
                My.Forms.frmOutTable.ShowDialog(ActiveConnections.COMFormWindow)
                If ActiveConnections.COMFormHwnd Then
-                  SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+                  SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
                End If
             End If
          Case Else
@@ -325,7 +325,7 @@ L1:
                My.Forms.frmOutFile.tmpViewObj = newSEQUELobject
                My.Forms.frmOutFile.ShowDialog(ActiveConnections.COMFormWindow)
                If ActiveConnections.COMFormHwnd Then
-                  SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+                  SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
                End If
             End If
          Case Else
@@ -356,13 +356,13 @@ L1:
                   My.Forms.frmReport.tmpViewObj = newSEQUELobject
                   My.Forms.frmReport.ShowDialog(ActiveConnections.COMFormWindow)
                   If ActiveConnections.COMFormHwnd Then
-                     SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+                     SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
                   End If
                Else
                   My.Forms.frmASPrint.tmpViewObj = newSEQUELobject
                   My.Forms.frmASPrint.ShowDialog(ActiveConnections.COMFormWindow)
                   If ActiveConnections.COMFormHwnd Then
-                     SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+                     SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
                   End If
                End If
             End If
@@ -843,7 +843,7 @@ L2:
             Else
                NewFrmSUrun.ShowDialog(ActiveConnections.COMFormWindow)
                If ActiveConnections.COMFormHwnd Then
-                  SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+                  SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
                End If
             End If
          ' Only the legacy dashboard path adds the dashboard to the recent list.
@@ -1821,12 +1821,12 @@ L4:
 
          If .ShowDialog(ActiveConnections.COMFormWindow) <> DialogResult.OK Then
             If ActiveConnections.COMFormHwnd Then
-               SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+               SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
             End If
             promptPCsave = False
          Else
             If ActiveConnections.COMFormHwnd Then
-               SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+               SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
             End If
 
             saveObject.PCFileName = Trim(.FileName)
@@ -3000,7 +3000,7 @@ zz:
          My.Forms.frmAbout.txtDescription.Text = lastVersion.ToString
          My.Forms.frmAbout.ShowDialog(ActiveConnections.COMFormWindow)
          If ActiveConnections.COMFormHwnd Then
-            SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+            SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
          End If
 
       Catch ex As Exception
