@@ -1092,8 +1092,7 @@ CreateShortcut_Err:
 		' fld1 is to become the right qualifier, fld2 will be new left qualifier
 		Dim fld1 As String = m.Groups("fld1").Value
 		Dim fld2 As String = m.Groups("fld2").Value
-		Dim strNew As String = fld2 & "." & fld1
-		Return strNew
+		Return fld2 & "." & fld1
 	End Function
 
 	Public WriteOnly Property CommandLine As String
