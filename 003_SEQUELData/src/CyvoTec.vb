@@ -37,7 +37,7 @@ Friend Module CyvoTec
         Dim i As Integer
         Dim s As String
 
-        s = New String(Microsoft.VisualBasic.Chr(0), 261)
+        s = New String(ControlChars.NullChar, 261)
         i = GetSystemDirectoryA(s, Len(s))
         s = Microsoft.VisualBasic.Left(s, i)
         GetSystemDirectory = s

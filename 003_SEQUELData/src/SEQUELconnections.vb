@@ -284,7 +284,7 @@ Public Class SEQUELconnections
 							' When no length is reported, the position of the first null is used.
 							' Either way the length is taken to include the terminator, so "SYSA"
 							' plus a null gives 5, cut to 4 characters.
-							sysNameLen = InStr(sysName, Chr(0))
+							sysNameLen = InStr(sysName, ControlChars.NullChar)
 						End If
 						mvarDefaultSystem = Left$(sysName, sysNameLen - 1)
 						DebugPrint(String.Format("SEQUELconnections_DefaultSystem: CA API = [{0}]", mvarDefaultSystem))
@@ -620,7 +620,7 @@ Public Class SEQUELconnections
 			retLen = GetTempFileName(vpPath, sPrefix, 0, bufTempFileName.Value)
 
 			If retLen Then
-				CreateTempFile = Left(bufTempFileName.Value, InStr(bufTempFileName.Value, Chr(0)) - 1)
+				CreateTempFile = Left(bufTempFileName.Value, InStr(bufTempFileName.Value, ControlChars.NullChar) - 1)
 
 				Select Case sPrefix
 					Case "DBF", "RPT"

@@ -427,8 +427,8 @@ ErrorHandler:
                 PgmRet = .PgmReturn
 
                 ' The 9-character value at position 8 is taken only when its first character is
-                ' above Chr(0). Otherwise the previous value is kept.
-                If Mid(PgmRet, 8, 1) > Chr(0) Then mvarMrkValue = Mid(PgmRet, 8, 9)
+                ' above the null character. Otherwise the previous value is kept.
+                If Mid(PgmRet, 8, 1) > ControlChars.NullChar Then mvarMrkValue = Mid(PgmRet, 8, 9)
 
                 PgmParm = .GetPgmParm(80)
 

@@ -179,7 +179,7 @@ Partial Public Class SEQUELobject
             If mvarObjectName = Nothing Then
                 If value = "*CREATE" Then value = ""
                 Me.mvarObjectName = Trim(value)
-                If Not Left(Me.mvarObjectName, 1) = Chr(34) Then Me.mvarObjectName = UCase(Me.mvarObjectName)
+                If Not Left(Me.mvarObjectName, 1) = ControlChars.Quote Then Me.mvarObjectName = UCase(Me.mvarObjectName)
                 ' ValidateObject runs when the last of name, library and system is supplied,
                 ' whichever of the three setters that is.
                 If Not Me.mvarObjectName = Nothing And Not Me.mvarObjectLibrary = Nothing And Not Me.mvarObjectSystem = Nothing Then Me.ValidateObject()
@@ -207,7 +207,7 @@ Partial Public Class SEQUELobject
         Set(ByVal value As String)
             If Me.mvarObjectLibrary = "" Then
                 Me.mvarObjectLibrary = Trim(value)
-                If Not Left(Me.mvarObjectLibrary, 1) = Chr(34) Then Me.mvarObjectLibrary = UCase(Me.mvarObjectLibrary)
+                If Not Left(Me.mvarObjectLibrary, 1) = ControlChars.Quote Then Me.mvarObjectLibrary = UCase(Me.mvarObjectLibrary)
                 If Not Me.mvarObjectName = "" And Not Me.mvarObjectLibrary = "" And Not Me.mvarObjectSystem = "" Then Me.ValidateObject()
             End If
         End Set

@@ -261,7 +261,7 @@ Partial Friend Class frmDialog
             ' A read-only object blocks only a reselect of the same name and library. Choosing a
             ' different name or library is allowed.
             If StrComp(mvarDialog.objName, txtFileName.Text, CompareMethod.Text) = 0 And StrComp(mvarDialog.objLibrary, txtSaveIn.Text, CompareMethod.Text) = 0 Then
-                msgText = "This object is read-only." & Chr(13) & Chr(10) & "(" & objLib & "/" & txtFileName.Text & ")"
+                msgText = "This object is read-only." & ControlChars.CrLf & "(" & objLib & "/" & txtFileName.Text & ")"
                 response = safeMsgBox(msgText, MsgBoxStyle.Exclamation, Me.Text, Nothing, Nothing, modCommon.Enum_msgType.WarningMsg)
                 Exit Sub
             End If
@@ -288,11 +288,11 @@ Partial Friend Class frmDialog
             ' selection.
             If formMode = SEQUELdialog.enum_dspMode.dlgSave Then
                 If checkObjExists(txtFileName.Text, objType2, cboMember.Text, False) = True Then
-                    msgText = txtFileName.Text & " already exists in library " & objLib & "." & Chr(13) & "Are you sure you want to replace it?"
+                    msgText = txtFileName.Text & " already exists in library " & objLib & "." & ControlChars.Cr & "Are you sure you want to replace it?"
                     response = safeMsgBox(msgText, MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel + MsgBoxStyle.DefaultButton2, Me.Text, Nothing, Nothing, modCommon.Enum_msgType.WarningMsg)
                     If response = MsgBoxResult.No Or response = MsgBoxResult.Cancel Then Exit Sub
                     If StrComp(cboPublicAut.Text, "*SAME", CompareMethod.Text) <> 0 Then
-                        msgText = "ViewPoint is unable to change the *PUBLIC authority of an existing object." & Chr(13) & Chr(10) & "Do you want to continue?"
+                        msgText = "ViewPoint is unable to change the *PUBLIC authority of an existing object." & ControlChars.CrLf & "Do you want to continue?"
                         msgTitle = ""
                         response = safeMsgBox(msgText, MsgBoxStyle.Information + MsgBoxStyle.YesNoCancel + MsgBoxStyle.DefaultButton2, msgTitle, Nothing, Nothing, modCommon.Enum_msgType.WarningMsg)
                         If response = MsgBoxResult.No Or response = MsgBoxResult.Cancel Then Exit Sub

@@ -643,7 +643,7 @@ L0:
 
         'added 1-1-3 to tell leftmost() not to remove chr(12) which is needed
         'to keep linenumber count accurate.
-        stmt = Replace(stmt, vbCrLf, vbCrLf & Chr(12))
+        stmt = Replace(stmt, vbCrLf, vbCrLf & ControlChars.FormFeed)
 
         stmt = modCommon.ClearQuotedStrings(stmt, "", False, True)
 

@@ -209,8 +209,8 @@ APIErrorHandler:
         ' now walk the string, replacing the contents of strings and parens with spaces
 
         ' line feeds and carriage returns may interfere with recognizing SQL keywords
-        sql = Replace(sql, Chr(10), " ") 'Get rid of Line Feeds
-        sql = Replace(sql, Chr(13), " ") 'Get rid of Carriage Returns
+        sql = Replace(sql, ControlChars.Lf, " ") 'Get rid of Line Feeds
+        sql = Replace(sql, ControlChars.Cr, " ") 'Get rid of Carriage Returns
 
         ' Every replacement above and every fill below swaps one character for one character, so
         ' the result is always as long as the input. CompressExpression depends on this to edit
@@ -226,7 +226,7 @@ APIErrorHandler:
                     Do
                         iEndingPosition = iEndingPosition + 1
                         NextChar = Mid(sql, iEndingPosition, 2)
-                    Loop Until NextChar = "*/" Or NextChar = Chr(12) Or iEndingPosition = iSQLLen - 1
+                    Loop Until NextChar = "*/" Or NextChar = ControlChars.FormFeed Or iEndingPosition = iSQLLen - 1
                     If NextChar = "*/" Then
                         iPosition = iPosition + 2
                         Mid(sql, iPosition, (iEndingPosition - iPosition)) = StrDup((iEndingPosition - iPosition), FillChr)
@@ -240,7 +240,7 @@ APIErrorHandler:
                 Do
                     iEndingPosition = iEndingPosition + 1
                     NextChar = Mid(sql, iEndingPosition, 1)
-                Loop Until NextChar = "}" Or NextChar = Chr(12) Or iEndingPosition = iSQLLen
+                Loop Until NextChar = "}" Or NextChar = ControlChars.FormFeed Or iEndingPosition = iSQLLen
                 If NextChar = "}" Then
                     iPosition = iPosition + 1
                     Mid(sql, iPosition, (iEndingPosition - iPosition)) = StrDup((iEndingPosition - iPosition), FillChr)
@@ -261,7 +261,7 @@ APIErrorHandler:
                     If NextChar = ")" Then
                         iCloseParens = iCloseParens - 1
                     End If
-                Loop Until (iCloseParens = 0) Or NextChar = Chr(12) Or iEndingPosition = iSQLLen
+                Loop Until (iCloseParens = 0) Or NextChar = ControlChars.FormFeed Or iEndingPosition = iSQLLen
                 If NextChar = ")" Then
                     iPosition = iPosition + 1
                     Mid(sql, iPosition, (iEndingPosition - iPosition)) = StrDup((iEndingPosition - iPosition), FillChr)
@@ -284,7 +284,7 @@ APIErrorHandler:
                         iEndingPosition = iEndingPosition + 2
                         NextChar = Mid(sql, iEndingPosition, 1)
                     Loop
-                Loop Until (NextChar = CurrentChar) Or NextChar = Chr(12) Or iEndingPosition = iSQLLen Or NextChar = vbNullString
+                Loop Until (NextChar = CurrentChar) Or NextChar = ControlChars.FormFeed Or iEndingPosition = iSQLLen Or NextChar = vbNullString
                 If (NextChar = CurrentChar) Then
                     iPosition = iPosition + 1
                     Mid(sql, iPosition, (iEndingPosition - iPosition)) = StrDup((iEndingPosition - iPosition), FillChr)
@@ -327,15 +327,15 @@ APIErrorHandler:
 
         ' A line break followed by a tab is removed entirely, so a continuation line is glued to
         ' the previous line.
-        sTempExp = Replace(sTempExp, vbCrLf & Chr(9), "")
+        sTempExp = Replace(sTempExp, vbCrLf & ControlChars.Tab, "")
 
         sTempExp = Replace(sTempExp, vbCrLf, " ")
 
         ' Under ParseLocal tabs are deleted. Otherwise each tab becomes one space.
         If modParser.ParseLocal Then
-            sTempExp = Replace(sTempExp, Chr(9), "")
+            sTempExp = Replace(sTempExp, ControlChars.Tab, "")
         Else
-            sTempExp = Replace(sTempExp, Chr(9), " ")
+            sTempExp = Replace(sTempExp, ControlChars.Tab, " ")
         End If
 
         sTempExp = Replace(sTempExp, vbCr, " ")
@@ -519,7 +519,7 @@ APIErrorHandler:
         'CAN NOT END WITH A SPACE OR PERIOD
         'TOO MANY PERIOD'S OR ILLEGAL CHAR'S IN FILENAME.
         InvalidChars = Right(Name, 1) : If (InvalidChars = " ") Or (InvalidChars = ".") Then Exit Function
-        InvalidChars = "" & Chr(34) & "/\:|<>*?"
+        InvalidChars = "" & ControlChars.Quote & "/\:|<>*?"
         For Displacement = 0 To 31 : InvalidChars = InvalidChars & Chr(Displacement) : Next Displacement
         For Displacement = 1 To Len(Name)
             If InStr(1, InvalidChars, Mid(Name, Displacement, 1)) > 0 Then
@@ -1294,7 +1294,7 @@ APIErrorHandler:
 
         ' first take care of all top carriage returns
         Do
-            intCRpos = InStr(NewSQL, Chr(13))
+            intCRpos = InStr(NewSQL, ControlChars.Cr)
             ' check if <cr> is first char used by date warnings script
             If intCRpos > 0 Then
                 ' The run length counts the CR plus every following character below space,
@@ -1320,7 +1320,7 @@ APIErrorHandler:
 
         ' next change all tabs to spaces
         Do
-            intTabLoc = InStr(NewSQL, Chr(9))
+            intTabLoc = InStr(NewSQL, ControlChars.Tab)
             If intTabLoc > 0 Then
                 Mid(NewSQL, intTabLoc, 1) = " "
             End If

@@ -155,7 +155,7 @@ Imports SEQUEL.Common.Utilities
              columnQualifier.Equals(from.Correlation, StringComparison.CurrentCultureIgnoreCase) Then
                 ' A correlation, when present, wins over the file name.
                 If from.Correlation.Length > 0 Then columnQualifier = from.Correlation
-                If columnQualifier.StartsWith(ChrW(34)) Then
+                If columnQualifier.StartsWith(ControlChars.Quote) Then
                     ' A quoted file name is replaced by the file's 1-based position in the FROM
                     ' list. Example: a quoted third file with no correlation gives "3". A column
                     ' whose file matches no entry keeps ColumnFile unchanged.

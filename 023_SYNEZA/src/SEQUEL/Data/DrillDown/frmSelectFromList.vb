@@ -206,10 +206,10 @@ Friend Class frmSelectFromList
 
         For i = 0 To lstMultiselect.Items.Count - 1
             If lstMultiselect.GetItemChecked(i) Then 'store field if checked
-                ' Chr(13) goes only between names, never before the first. Example: checked A and
-                ' C with an empty start give "A" & Chr(13) & "C".
+                ' ControlChars.Cr goes only between names, never before the first. Example: checked
+                ' A and C with an empty start give "A" & ControlChars.Cr & "C".
                 If Len(selectedObject) > 0 Then
-                    selectedObject = selectedObject & Chr(13)
+                    selectedObject = selectedObject & ControlChars.Cr
                 End If
                 selectedObject = selectedObject & lstMultiselect.Items(i).ToString()
             End If
