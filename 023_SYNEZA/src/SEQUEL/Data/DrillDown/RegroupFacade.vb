@@ -1010,15 +1010,11 @@ Public Class RegroupFacade
 				With tmpViewObj.SEQUELcolumns(Cnt, True)
 					tmpColHdg = .ColumnValue
 					tmpHaving = tmpHaving & tmpColHdg
-					If .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE _
-					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE _
-					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE Then
+					If .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE Then
 						tmpColHdg = DataTypeFacade.SetValidDate(tmpViewObj, tmpColHdg)
 					End If
 					If .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_CHAR _
 					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_VCHAR _
-					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE _
-					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE _
 					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_DATE _
 					 OrElse .ColumnType = SEQUELcolumn.ColumnDataTypes.COLUMN_OPEN Then
 						tmpColHdg = String.Format("'{0}'", Utility.FixQuotes(tmpColHdg))
