@@ -588,7 +588,7 @@ Partial Friend Class ClsFormatSQL
         On Error Resume Next
 
         'Format Where or Having clause.
-        Dim Errl As Integer
+        Dim searchCondition As Integer
         Dim lblStr As String
         Dim Z As Short
         Dim arrCnt As Integer
@@ -610,8 +610,8 @@ Partial Friend Class ClsFormatSQL
         addToElArr(currClauseText, dummy, dummy2, dummy3)
         'Now get the filter label
         curErrorOffset += Len(currClauseText) - stat - 1
-        Errl = parser.Find(".search_condition", 2)
-        lblStr = fmtWhereHavingR(Errl, True)
+        searchCondition = parser.Find(".search_condition", 2)
+        lblStr = fmtWhereHavingR(searchCondition, True)
 
 
         '3. Create the filter array
