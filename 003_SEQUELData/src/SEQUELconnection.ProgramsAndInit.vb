@@ -34,8 +34,6 @@ Partial Public Class SEQUELconnection
         ReDim myAS400Parms(AS400Parms.Length)
         For x = 0 To AS400Parms.Length - 1
             ReDim Preserve myAS400Parms(x)(ParmLengths(x))
-            Dim ReDimenet As Object()
-            ReDim ReDimenet(ParmLengths(x))
             ' Pad with spaces, then cut to exactly the declared length. "ABC" with length 5 is
             ' sent as "ABC  ".
             ConvertToEBCDICBytes(Strings.Left(AS400Parms(x) & Strings.Space(ParmLengths(x)), ParmLengths(x)),
