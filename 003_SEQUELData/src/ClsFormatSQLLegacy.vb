@@ -423,7 +423,7 @@ Partial Friend Class ClsFormatSQL
 					For curelem = grpStrt To grpEnd
 						If curelem > clauseArr(curClause).GroupEnd(i) Then Exit For
 						' A subquery element cuts the group short at the element before it.
-						If Left(CStr(strArr(curelem)) & Space(2), 1) = Chr(1) Then
+						If Left(strArr(curelem) & Space(2), 1) = Chr(1) Then
 							clauseArr(curClause).GroupEnd(i) = CShort(curelem - 1)
 						Else
 							lineStr = lineStr & strArr(curelem)

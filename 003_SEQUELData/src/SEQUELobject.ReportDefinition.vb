@@ -76,8 +76,8 @@ ReadParms:
             ' Definition layout: bytes 0-49 text, 50-52 copies, 53-56 hold, 57-60 save, 61 onward
             ' base object. For example, Val("002") gives 2 copies.
             mvarRptCopies = Val(.ConvertEBCDICarray(byData, 50, 3))
-            mvarRptHoldOnOutQueue = (CStr(.ConvertEBCDICarray(byData, 53, 4)) = "*YES")
-            mvarRptSaveAfterPrint = (CStr(.ConvertEBCDICarray(byData, 57, 4)) = "*YES")
+            mvarRptHoldOnOutQueue = (.ConvertEBCDICarray(byData, 53, 4) = "*YES")
+            mvarRptSaveAfterPrint = (.ConvertEBCDICarray(byData, 57, 4) = "*YES")
             Dim iLen As Short
             ' This is the trimmed length of bytes 61-254 plus 62. The later checks against 163 and
             ' 164 tell how far the non-blank tail reaches. For example, a trimmed length of 101
@@ -118,7 +118,7 @@ ReadParms:
             If iLen < 164 Then
                 DataBase = "*SEQUEL"
             Else
-                DataBase = CStr(.ConvertEBCDICarray(byData, 163, 18))
+                DataBase = .ConvertEBCDICarray(byData, 163, 18)
             End If
 
             ' Script view base objects do not get SQL built here.
