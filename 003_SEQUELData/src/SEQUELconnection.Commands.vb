@@ -208,7 +208,7 @@ DQReadError:
     ''' </summary>
     Public Function CheckAS400Cmd(ByRef sCmd As String) As String
         Dim lprogramHandle As Long
-        Dim lParmLen As Long, lRetParmLen As Long, osRetVal As String
+        Dim lParmLen As Long, lRetParmLen As Long
         Dim byteParm1() As Byte, byteParm2() As Byte
         Dim byteParm2Len(4) As Byte, byteRetParm2(20) As Byte, byteParm2Len2(4) As Byte
         Dim byteParm2Len3(8) As Byte, byteRet2Parm1(4) As Byte, byteRet2Parm1Len(4) As Byte
@@ -328,8 +328,7 @@ DQReadError:
         ' Bytes 4 to 7 of the error structure give the length available. The message ID starts at
         ' offset 8.
         If lRetParmLen > 0 Then
-            osRetVal = ConvertEBCDICarray(byteRet2Parm2, 8, 7)
-            CheckAS400Cmd = osRetVal
+            CheckAS400Cmd = ConvertEBCDICarray(byteRet2Parm2, 8, 7)
         Else
             CheckAS400Cmd = ""
         End If

@@ -109,7 +109,6 @@ Friend Partial Class clsFormatSequel
         Dim CurrentLineNum As Short
         Dim CurrentLen As Short
         Dim currLine As String
-        Dim outStr As String
 
         CurrentLineNum = lineNum
 
@@ -121,9 +120,7 @@ Friend Partial Class clsFormatSequel
         CurrentLen = CShort(CyvoTec.SendMessage(aTextBox.Handle.ToInt32, EM_GETLINE, CurrentLineNum, currLine))
         ' SendMessage returns the number of characters copied. Left keeps those and drops the rest
         ' of the 2048-character buffer, so a count of 0 gives an empty string.
-        outStr = Left(currLine, CurrentLen)
-
-        getTextBoxLine = outStr
+        getTextBoxLine = Left(currLine, CurrentLen)
     End Function
 
     Function ReplaceNullVariables(ByRef sql As String, ByRef sqVars As SEQUELvariables) As String Implements IFormatSql.ReplaceNullVariables

@@ -852,7 +852,6 @@ loadIFSlistErr:
     End Function
     Private Function formatSize(ByVal sSize As String) As String
         Dim ivalue As Long
-        Dim ivalueStr As String
 
         If lenb(sSize) = 0 Then
             Exit Function
@@ -864,9 +863,7 @@ loadIFSlistErr:
 
         If ivalue < 1 Then ivalue = 1
 
-        ivalueStr = Format(ivalue, "#,###,###,##0 KB")
-
-        formatSize = ivalueStr
+        formatSize = Format(ivalue, "#,###,###,##0 KB")
 
     End Function
 

@@ -616,7 +616,7 @@ Public Class FormattedColumn
         ' The field order comes from the job date format. Only the width of each part comes from
         ' the Windows short date pattern.
         Dim sShortDateFormat As String = _parentView.SEQUELconnection.JobDateFmtA
-        Dim sFormat As String, iRet As Integer, sDay As String, sYear As String, sMonth As String
+        Dim iRet As Integer, sDay As String, sYear As String, sMonth As String
         Dim sSep As String = GetSeperator()
 
         Dim sShortDate As String = Space(80)
@@ -628,8 +628,7 @@ Public Class FormattedColumn
         sYear = GetYear(sShortDate)
         sMonth = GetMonth(sShortDate)
         sDay = GetDay(sShortDate)
-        sFormat = GetDateMask(sShortDateFormat, sSep, sYear, sMonth, sDay)
-        Return sFormat
+        Return GetDateMask(sShortDateFormat, sSep, sYear, sMonth, sDay)
     End Function
 
     ''' <summary>
