@@ -35,7 +35,7 @@ Friend Class ConfigurationToViewPointGaugeTranslator
     ''' </summary>
     Public Sub Translate(ByVal fromConfiguration As GaugeConfiguration, ByVal toGauge As ViewPointGauge) Implements ITranslator(Of GaugeConfiguration, ViewPointGauge).Translate
         If toGauge.InvokeRequired Then
-            toGauge.Invoke(New translateDelgate(AddressOf InnerTranslate), fromConfiguration, toGauge)
+            toGauge.Invoke(New translateDelegate(AddressOf InnerTranslate), fromConfiguration, toGauge)
         Else
             InnerTranslate(fromConfiguration, toGauge)
         End If
@@ -306,5 +306,5 @@ Friend Class ConfigurationToViewPointGaugeTranslator
     ''' <summary>
     ''' Its signature matches InnerTranslate so that Invoke can pass both arguments through.
     ''' </summary>
-    Private Delegate Sub translateDelgate(ByVal fromConfiguration As GaugeConfiguration, ByVal toGauge As ViewPointGauge)
+    Private Delegate Sub translateDelegate(ByVal fromConfiguration As GaugeConfiguration, ByVal toGauge As ViewPointGauge)
 End Class

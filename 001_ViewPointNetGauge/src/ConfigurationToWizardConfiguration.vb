@@ -119,12 +119,12 @@ Friend Class ConfigurationToWizardConfiguration
     ''' no type.
     ''' </summary>
     Private Shared Sub SplitKeyAndType(ByVal key As String, ByRef Value As String, ByRef type As String)
-        Dim KeySegements As String() = key.Split(":")
-        If KeySegements.Length = 3 Then
-            Value = String.Format(Globalization.CultureInfo.CurrentCulture, "{0}:{1}", KeySegements(0), KeySegements(1))
-            type = KeySegements(2)
-        ElseIf KeySegements.Length = 2 AndAlso KeySegements(0) = My.Resources.AutoSelectValue Then
-            Value = KeySegements(0)
+        Dim KeySegments As String() = key.Split(":")
+        If KeySegments.Length = 3 Then
+            Value = String.Format(Globalization.CultureInfo.CurrentCulture, "{0}:{1}", KeySegments(0), KeySegments(1))
+            type = KeySegments(2)
+        ElseIf KeySegments.Length = 2 AndAlso KeySegments(0) = My.Resources.AutoSelectValue Then
+            Value = KeySegments(0)
             type = Nothing
         Else
             Value = key
@@ -140,10 +140,10 @@ Friend Class ConfigurationToWizardConfiguration
     ''' Only images that are not resources are registered. An image whose location is already listed
     ''' is not added twice.
     ''' </summary>
-    Private Sub SetupCustomImageProperties(ByRef fromParamter As IGaugeConfiguration, ByRef configuration As WizardConfiguration)
+    Private Sub SetupCustomImageProperties(ByRef fromParameter As IGaugeConfiguration, ByRef configuration As WizardConfiguration)
 
-        If Not String.IsNullOrEmpty(fromParamter.PropertyString) Then
-            _customImageAdaptor.StringToClass(fromParamter.PropertyString, configuration.CustomImagesDouble)
+        If Not String.IsNullOrEmpty(fromParameter.PropertyString) Then
+            _customImageAdaptor.StringToClass(fromParameter.PropertyString, configuration.CustomImagesDouble)
             Dim imageList As CustomImageList = CustomImageList.GetObject
 
             For Each item As ICustomImageFileItem In configuration.CustomImagesDouble

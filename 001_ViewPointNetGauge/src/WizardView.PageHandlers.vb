@@ -562,14 +562,14 @@ Partial Friend Class WizardView
     End Sub
 
     Public Sub ShowCustomLabels()
-        SetCustomLabelVisiblitiy(True)
+        SetCustomLabelVisibility(True)
     End Sub
 
     Public Sub HideCustomLabels()
-        SetCustomLabelVisiblitiy(False)
+        SetCustomLabelVisibility(False)
     End Sub
 
-    Private Sub SetCustomLabelVisiblitiy(ByVal isVisible As Boolean)
+    Private Sub SetCustomLabelVisibility(ByVal isVisible As Boolean)
 
         ShowLabels.Enabled = isVisible
 
