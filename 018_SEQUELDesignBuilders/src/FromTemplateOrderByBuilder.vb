@@ -131,7 +131,7 @@ Public Class FromTemplateOrderByBuilder : Implements IViewOrderByBuilder
         Dim selectInfo As ISelectClauseInformation
 
         If grpSelectInfo Is Nothing Then
-            grpSelectInfo = CreateFieldFromOrderyBy(orderByField, viewInfo)
+            grpSelectInfo = CreateFieldFromOrderBy(orderByField, viewInfo)
         End If
 
         selectInfo = ClauseFactory.GetSelectClauseInformation(viewInfo.TemplateView)
@@ -153,7 +153,7 @@ Public Class FromTemplateOrderByBuilder : Implements IViewOrderByBuilder
     ''' <param name="orderByField">Order by information to use to create it.</param>
     ''' <param name="viewInfo">View information object.</param>
     ''' <returns>New select clause object.</returns>
-    Private Function CreateFieldFromOrderyBy(ByVal orderByField As IOrderByClauseInformation, ByVal viewInfo As IViewInformation) As ISelectClauseInformation
+    Private Function CreateFieldFromOrderBy(ByVal orderByField As IOrderByClauseInformation, ByVal viewInfo As IViewInformation) As ISelectClauseInformation
         ' This writes the resolved file back onto orderByField itself. That same object is
         ' then added to the ORDER BY list, so it keeps the resolved file.
         If String.IsNullOrEmpty(orderByField.FileName) Then
