@@ -41,18 +41,18 @@ Public Class ObjectNameProvider
     End Sub
 
     Private Sub OnKeyPress(ByVal eventSender As Object, ByVal e As KeyPressEventArgs)
-        ' KeyChar is passed ByRef, so a rejected key comes back as Chr(0) and is then marked
+        ' KeyChar is passed ByRef, so a rejected key comes back as NullChar and is then marked
         ' handled to keep it out of the text box.
         FormatObjectName(e.KeyChar)
-        If e.KeyChar = Chr(0) Then
+        If e.KeyChar = ControlChars.NullChar Then
             e.Handled = True
         End If
     End Sub
 
     Private Sub FormatObjectName()
-        ' Chr(0) means no pending key, so the text-change path formats the text without cutting
+        ' NullChar means no pending key, so the text-change path formats the text without cutting
         ' the selection.
-        Dim keyPressedDummyValue As Char = Chr(0)
+        Dim keyPressedDummyValue As Char = ControlChars.NullChar
         FormatObjectName(keyPressedDummyValue)
     End Sub
 
@@ -96,7 +96,7 @@ Public Class ObjectNameProvider
         End If
 
         'Remove selected text
-        If Not keyPressed = Chr(0) Then
+        If Not keyPressed = ControlChars.NullChar Then
             Dim tmpFirstPart As String
             ' The selection is cut because the pending key will replace it. For example, "ABCD"
             ' with the selection starting at 1 for 2 characters becomes "A" & "D" = "AD".
@@ -131,18 +131,18 @@ Public Class ObjectNameProvider
             If _control.SelectionStart >= checkText.IndexOf(""""c, 1) Then
                 ' the cursor lies to the right of the second quotation mark,
                 ' remove any subsequent quote characters.
-                keyPressed = Chr(0)
+                keyPressed = ControlChars.NullChar
             End If
             If keyPressed = """"c Then
                 'Remove subsequent quote characters.
-                keyPressed = Chr(0)     'Don't add quote, does not accept text after final quote
+                keyPressed = ControlChars.NullChar     'Don't add quote, does not accept text after final quote
                 Return maxLength
             End If
         Else
             ' there is only one quote, which is the one at the start.
             If tmpSelStart = 11 AndAlso Not keyPressed = """"c Then
                 ' quote is selected, if it wasn't a quote character then remove it.
-                keyPressed = Chr(0)
+                keyPressed = ControlChars.NullChar
             End If
             If keyPressed = """"c Then
                 ' A typed closing quote drops everything after the caret, because checkText is
@@ -161,14 +161,14 @@ Public Class ObjectNameProvider
             If _control.SelectionStart = 0 Then
                 maxLength = 12  'Is first character, add it and increase length of string
             Else
-                keyPressed = Chr(0)             'Don't add quote, does not accept text after first quote
+                keyPressed = ControlChars.NullChar             'Don't add quote, does not accept text after first quote
             End If
         End If
 
         ' Text that is already too long is cut and the key is refused.
         If checkText.Length > maxLength Then
             checkText = checkText.Substring(0, maxLength)
-            keyPressed = Chr(0)
+            keyPressed = ControlChars.NullChar
         End If
 
         checkText = checkText.ToUpper(My.Application.Culture)
@@ -183,7 +183,7 @@ Public Class ObjectNameProvider
         keyPressed = Char.ToUpper(keyPressed, My.Application.Culture)
         If Not Utilities.Utility.IsValidNameCharacter(keyPressed) Then
             ' is not a valid character to be added to the string.
-            keyPressed = Chr(0)
+            keyPressed = ControlChars.NullChar
         End If
         Return maxLength
     End Function
