@@ -387,9 +387,8 @@ namespace AxMidaVan
                     throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("CtlFont", System.Windows.Forms.AxHost.ActiveXInvokeKind.PropertyGet);
                 }
                 // The control's font crosses COM as an stdole.IFontDisp, so it goes through the
-                // AxHost font helpers in both directions. The getter casts the helper's result to
-                // System.Drawing.Font.
-                return ((System.Drawing.Font)(GetFontFromIFont(this.ocx.Font)));
+                // AxHost font helpers in both directions.
+                return GetFontFromIFont(this.ocx.Font);
             }
             set {
                 if ((this.ocx == null))
