@@ -29,7 +29,7 @@ namespace AxGraphsLib
         public virtual void HotHit(ref short hitSet, ref short hitPoint)
         {
             _DGraphEvents_HotHitEvent _dGraphEvents_HotHitEvent = new _DGraphEvents_HotHitEvent(hitSet, hitPoint);
-            this.parent.RaiseOnHotHit((object)this.parent, _dGraphEvents_HotHitEvent);
+            this.parent.RaiseOnHotHit(this.parent, _dGraphEvents_HotHitEvent);
             hitSet = _dGraphEvents_HotHitEvent.hitSet;
             hitPoint = _dGraphEvents_HotHitEvent.hitPoint;
         }
@@ -40,7 +40,7 @@ namespace AxGraphsLib
         public virtual void SDKHit(ref short hitRegion)
         {
             _DGraphEvents_SDKHitEvent _dGraphEvents_SDKHitEvent = new _DGraphEvents_SDKHitEvent(hitRegion);
-            this.parent.RaiseOnSDKHit((object)this.parent, _dGraphEvents_SDKHitEvent);
+            this.parent.RaiseOnSDKHit(this.parent, _dGraphEvents_SDKHitEvent);
             hitRegion = _dGraphEvents_SDKHitEvent.hitRegion;
         }
 
@@ -51,7 +51,7 @@ namespace AxGraphsLib
         public virtual void SDKPaint()
         {
             EventArgs e = new EventArgs();
-            this.parent.RaiseOnSDKPaintEvent((object)this.parent, e);
+            this.parent.RaiseOnSDKPaintEvent(this.parent, e);
         }
 
         public virtual void SDKPress(ref short pressStatus, ref double pressX, ref double pressY, ref double pressDataX, ref double pressDataY)
@@ -59,7 +59,7 @@ namespace AxGraphsLib
             // Every ref argument is copied into the event object first, so a handler sees the
             // control's values and can change any of them before they are written back.
             _DGraphEvents_SDKPressEvent _dGraphEvents_SDKPressEvent = new _DGraphEvents_SDKPressEvent(pressStatus, pressX, pressY, pressDataX, pressDataY);
-            this.parent.RaiseOnSDKPress((object)this.parent, _dGraphEvents_SDKPressEvent);
+            this.parent.RaiseOnSDKPress(this.parent, _dGraphEvents_SDKPressEvent);
             // Write-back happens only after RaiseOnSDKPress returns, so the last handler to run
             // decides each value the control receives.
             pressStatus = _dGraphEvents_SDKPressEvent.pressStatus;
@@ -72,7 +72,7 @@ namespace AxGraphsLib
         public virtual void SDKTrack(ref double trackX, ref double trackY, ref double trackDataX, ref double trackDataY)
         {
             _DGraphEvents_SDKTrackEvent _dGraphEvents_SDKTrackEvent = new _DGraphEvents_SDKTrackEvent(trackX, trackY, trackDataX, trackDataY);
-            this.parent.RaiseOnSDKTrack((object)this.parent, _dGraphEvents_SDKTrackEvent);
+            this.parent.RaiseOnSDKTrack(this.parent, _dGraphEvents_SDKTrackEvent);
             trackX = _dGraphEvents_SDKTrackEvent.trackX;
             trackY = _dGraphEvents_SDKTrackEvent.trackY;
             trackDataX = _dGraphEvents_SDKTrackEvent.trackDataX;
@@ -86,14 +86,14 @@ namespace AxGraphsLib
         public virtual void ToolHit(ref short toolNum)
         {
             _DGraphEvents_ToolHitEvent _dGraphEvents_ToolHitEvent = new _DGraphEvents_ToolHitEvent(toolNum);
-            this.parent.RaiseOnToolHit((object)this.parent, _dGraphEvents_ToolHitEvent);
+            this.parent.RaiseOnToolHit(this.parent, _dGraphEvents_ToolHitEvent);
             toolNum = _dGraphEvents_ToolHitEvent.toolNum;
         }
 
         public virtual void PropertiesSet()
         {
             EventArgs e = new EventArgs();
-            this.parent.RaiseOnPropertiesSet((object)this.parent, e);
+            this.parent.RaiseOnPropertiesSet(this.parent, e);
         }
 
         public virtual void HotTrack(ref double trackX, ref double trackY, ref double trackDataX, ref double trackDataY, ref short hitSet, ref short hitPoint)
@@ -101,7 +101,7 @@ namespace AxGraphsLib
             // All six ref values travel through one event object; each is copied back below, so a
             // handler may adjust the tracked position and the hit indices together.
             _DGraphEvents_HotTrackEvent _dGraphEvents_HotTrackEvent = new _DGraphEvents_HotTrackEvent(trackX, trackY, trackDataX, trackDataY, hitSet, hitPoint);
-            this.parent.RaiseOnHotTrack((object)this.parent, _dGraphEvents_HotTrackEvent);
+            this.parent.RaiseOnHotTrack(this.parent, _dGraphEvents_HotTrackEvent);
             trackX = _dGraphEvents_HotTrackEvent.trackX;
             trackY = _dGraphEvents_HotTrackEvent.trackY;
             trackDataX = _dGraphEvents_HotTrackEvent.trackDataX;
@@ -113,13 +113,13 @@ namespace AxGraphsLib
         public virtual void Click()
         {
             EventArgs e = new EventArgs();
-            this.parent.RaiseOnClickEvent((object)this.parent, e);
+            this.parent.RaiseOnClickEvent(this.parent, e);
         }
 
         public virtual void DblClick()
         {
             EventArgs e = new EventArgs();
-            this.parent.RaiseOnDblClick((object)this.parent, e);
+            this.parent.RaiseOnDblClick(this.parent, e);
         }
 
         /// <summary>
@@ -129,7 +129,7 @@ namespace AxGraphsLib
         public virtual void KeyDown(ref short keyCode, short shift)
         {
             _DGraphEvents_KeyDownEvent _dGraphEvents_KeyDownEvent = new _DGraphEvents_KeyDownEvent(keyCode, shift);
-            this.parent.RaiseOnKeyDownEvent((object)this.parent, _dGraphEvents_KeyDownEvent);
+            this.parent.RaiseOnKeyDownEvent(this.parent, _dGraphEvents_KeyDownEvent);
             keyCode = _dGraphEvents_KeyDownEvent.keyCode;
         }
 
@@ -140,7 +140,7 @@ namespace AxGraphsLib
         public virtual void KeyPress(ref short keyAscii)
         {
             _DGraphEvents_KeyPressEvent _dGraphEvents_KeyPressEvent = new _DGraphEvents_KeyPressEvent(keyAscii);
-            this.parent.RaiseOnKeyPressEvent((object)this.parent, _dGraphEvents_KeyPressEvent);
+            this.parent.RaiseOnKeyPressEvent(this.parent, _dGraphEvents_KeyPressEvent);
             keyAscii = _dGraphEvents_KeyPressEvent.keyAscii;
         }
 
@@ -151,7 +151,7 @@ namespace AxGraphsLib
         public virtual void KeyUp(ref short keyCode, short shift)
         {
             _DGraphEvents_KeyUpEvent _dGraphEvents_KeyUpEvent = new _DGraphEvents_KeyUpEvent(keyCode, shift);
-            this.parent.RaiseOnKeyUpEvent((object)this.parent, _dGraphEvents_KeyUpEvent);
+            this.parent.RaiseOnKeyUpEvent(this.parent, _dGraphEvents_KeyUpEvent);
             keyCode = _dGraphEvents_KeyUpEvent.keyCode;
         }
 
@@ -162,19 +162,19 @@ namespace AxGraphsLib
         public virtual void MouseDown(short button, short shift, int x, int y)
         {
             _DGraphEvents_MouseDownEvent e = new _DGraphEvents_MouseDownEvent(button, shift, x, y);
-            this.parent.RaiseOnMouseDownEvent((object)this.parent, e);
+            this.parent.RaiseOnMouseDownEvent(this.parent, e);
         }
 
         public virtual void MouseMove(short button, short shift, int x, int y)
         {
             _DGraphEvents_MouseMoveEvent e = new _DGraphEvents_MouseMoveEvent(button, shift, x, y);
-            this.parent.RaiseOnMouseMoveEvent((object)this.parent, e);
+            this.parent.RaiseOnMouseMoveEvent(this.parent, e);
         }
 
         public virtual void MouseUp(short button, short shift, int x, int y)
         {
             _DGraphEvents_MouseUpEvent e = new _DGraphEvents_MouseUpEvent(button, shift, x, y);
-            this.parent.RaiseOnMouseUpEvent((object)this.parent, e);
+            this.parent.RaiseOnMouseUpEvent(this.parent, e);
         }
     }
 
