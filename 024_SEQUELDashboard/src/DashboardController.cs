@@ -3283,10 +3283,8 @@ namespace SEQUEL.Dashboard
 
         internal System.Drawing.Size GetDashboardSize()
         {
-            System.Drawing.Size size;
             // Returned in saved units, the same as the form size written to Location.
-            size = new Size(System.Convert.ToInt32(_frmDesign.Width / _twipsPerPixelX) , System.Convert.ToInt32(_frmDesign.Height / _twipsPerPixelX));
-            return size;
+            return new Size(System.Convert.ToInt32(_frmDesign.Width / _twipsPerPixelX) , System.Convert.ToInt32(_frmDesign.Height / _twipsPerPixelX));
         }
 
         internal int GetControlOrder(Control control)
