@@ -682,12 +682,12 @@ namespace SEQUEL.Dashboard
 
         internal short ChartGetSeriesOrder(Form form)
         {
-            string String = "";
+            string seriesOrder = "";
             if (SequelObjectGetPropertyEvent != null)
             {
-                SequelObjectGetPropertyEvent(form, "SeriesOrder", ref String);
+                SequelObjectGetPropertyEvent(form, "SeriesOrder", ref seriesOrder);
             }
-            return short.Parse(String);
+            return short.Parse(seriesOrder);
         }
 
         internal void ChartSetSeriesOrder(Form form, short seriesOrder)
