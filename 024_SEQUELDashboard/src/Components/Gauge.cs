@@ -149,13 +149,9 @@ namespace SEQUEL.Dashboard.Components
 
         internal void GetGaugeValues()
         {
-            string val = "";
-            string valF = "";
-            string valA = "";
-
-            Value_Requested(ValueRequestedKeyType.MainValue, _UiComponent.MainValueKey, val);
-            Value_Requested(ValueRequestedKeyType.MinValue, _UiComponent.MinValueKey, valF);
-            Value_Requested(ValueRequestedKeyType.MaxValue, _UiComponent.MaxValueKey, valA);
+            Value_Requested(ValueRequestedKeyType.MainValue, _UiComponent.MainValueKey, "");
+            Value_Requested(ValueRequestedKeyType.MinValue, _UiComponent.MinValueKey, "");
+            Value_Requested(ValueRequestedKeyType.MaxValue, _UiComponent.MaxValueKey, "");
         }
 
         private void Component_Enter(object sender, EventArgs e)
