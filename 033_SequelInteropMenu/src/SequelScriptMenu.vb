@@ -290,7 +290,7 @@ Bm:
             Dim CB As ClsBand = AddBand(currentMenuItem, mvarBands)
 
             Dim I As System.Windows.Forms.ToolStripItem
-            For Each I In CType(currentMenuItem.DropDownItems(), System.Windows.Forms.ToolStripItemCollection)
+            For Each I In currentMenuItem.DropDownItems()
                 Try
 
 
@@ -326,7 +326,7 @@ Bm:
         Try
 
             Dim I As Object
-            For Each I In CType(currentDropDownItems, System.Windows.Forms.ToolStripItemCollection)
+            For Each I In currentDropDownItems
                 ' Items with children raise BandOpen and are walked. Leaves here raise ItemClick but
                 ' get no tool entry. A non-menu item is skipped.
                 Dim CMI As System.Windows.Forms.ToolStripMenuItem = TryCast(I, System.Windows.Forms.ToolStripMenuItem)
