@@ -12,7 +12,7 @@ Friend Class frmJobStatus
 
     Private Sub cmdEndJob_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdEndJob.Click
 
-        Select Case MsgBox("You are about to end job QZRCSRVS/QUSER/" + ConnectionList(curJob).job + " on " + ConnectionList(curJob).system + "." + Chr(13) + Chr(10) + Chr(13) + Chr(10) + "Would you like to keep a copy of the job log after the job is ended?", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Exclamation, "End ViewPoint Job")
+        Select Case MsgBox("You are about to end job QZRCSRVS/QUSER/" + ConnectionList(curJob).job + " on " + ConnectionList(curJob).system + "." + ControlChars.CrLf + ControlChars.CrLf + "Would you like to keep a copy of the job log after the job is ended?", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Exclamation, "End ViewPoint Job")
             ' Cancel leaves the job running and the dialog open.
             Case MsgBoxResult.Cancel
                 Exit Sub 'do nothing, cancel

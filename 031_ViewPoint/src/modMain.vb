@@ -86,7 +86,7 @@ Module modMain
     ' When this window is found, it forces it to the foreground (see ForceForegroundWindow() )
     Public Function EnumThreadWndProc(ByVal hWnd As IntPtr, ByVal lParam As IntPtr) As Boolean
         Dim cc As Short
-        Dim ClassName As String = New String(Chr(0), 201)
+        Dim ClassName As String = New String(ControlChars.NullChar, 201)
         'get the window classname
         cc = GetClassName(hWnd, ClassName, 200)
         ' is this a Htmlhelp window?
