@@ -126,7 +126,7 @@ Public Class frmVariables
             Exit Sub
         End If
 
-        If MessageBox.Show(String.Format("You are about to remove the variable ranges defined for {0}", selectedViewDef.ViewName) + Chr(13) + Chr(10) + " Do you wish to continue?", "Confirm Variable removal", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = System.Windows.Forms.DialogResult.Yes Then
+        If MessageBox.Show(String.Format("You are about to remove the variable ranges defined for {0}", selectedViewDef.ViewName) + ControlChars.CrLf + " Do you wish to continue?", "Confirm Variable removal", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = System.Windows.Forms.DialogResult.Yes Then
             For Each var As ViewDefinition.VariableInfo In selectedViewDef.VariableList
 
                 ' Only the stored links are cleared; the cell format and highlight set when
