@@ -92,14 +92,14 @@ Public Class frmMain
             Dim command As String
             If rbuttonAuto.Checked Then
                 'This will be the "sc create" command used to create the Windows Service
-                command = "create " + textboxServiceName.Text + " start= auto binPath= " + Chr(34) + installPath + "\bin\GALRINOR_C_Listener.exe" + Chr(34) + " DisplayName= " + textboxServiceName.Text
+                command = "create " + textboxServiceName.Text + " start= auto binPath= " + ControlChars.Quote + installPath + "\bin\GALRINOR_C_Listener.exe" + ControlChars.Quote + " DisplayName= " + textboxServiceName.Text
                 If textboxTEST.Visible And Not textboxTEST.Text = "" Then
                     ' This on will be a temp overide while in production
                     command = "create " + textboxServiceName.Text + " start= auto binPath= " + textboxTEST.Text + " DisplayName= " + textboxServiceName.Text
                 End If
             Else
                 'This will be the "sc create" command used to create the Windows Service
-                command = "create " + textboxServiceName.Text + " binPath= " + Chr(34) + installPath + "\bin\GALRINOR_C_Listener.exe" + Chr(34) + " DisplayName= " + textboxServiceName.Text
+                command = "create " + textboxServiceName.Text + " binPath= " + ControlChars.Quote + installPath + "\bin\GALRINOR_C_Listener.exe" + ControlChars.Quote + " DisplayName= " + textboxServiceName.Text
                 If textboxTEST.Visible And Not textboxTEST.Text = "" Then
                     ' This on will be a temp overide while in production
                     command = "create " + textboxServiceName.Text + " binPath= " + textboxTEST.Text + " DisplayName= " + textboxServiceName.Text
@@ -114,7 +114,7 @@ Public Class frmMain
             End If
 
             'This will be the "sc description" command used to create the Windows Service description
-            command = "description " + textboxServiceName.Text + " " + Chr(34) + textboxSerDesc.Text + Chr(34)
+            command = "description " + textboxServiceName.Text + " " + ControlChars.Quote + textboxSerDesc.Text + ControlChars.Quote
             response = processCommand(command)
             If Not response.Contains("ChangeServiceConfig2 SUCCESS") Then
                 'error changing the Winodws service description
