@@ -705,8 +705,8 @@ Public Class MainFrm
 
     Public Function createXML() As Boolean
         Dim xml As String
-        xml = "<?xml version=" & Chr(34) & "1.0" & Chr(34) & " encoding=" & Chr(34) & "utf-8" & Chr(34) & " ?>" & _
-              "<sequel xmlns=" & Chr(34) & "urn:viewpoint-refresh" & Chr(34) & ">" & _
+        xml = "<?xml version=" & ControlChars.Quote & "1.0" & ControlChars.Quote & " encoding=" & ControlChars.Quote & "utf-8" & ControlChars.Quote & " ?>" & _
+              "<sequel xmlns=" & ControlChars.Quote & "urn:viewpoint-refresh" & ControlChars.Quote & ">" & _
               "<object><migration></migration>" & _
               "<system>" & g_system & "</system>" & _
               "<library>" & g_lib & "</library>" & _
