@@ -72,7 +72,7 @@ Module modMain
 
                 Dim m_ThreadCount As Integer
                 For m_ThreadCount = 0 To Process.GetCurrentProcess.Threads.Count - 1
-                    EnumThreadWindows(Process.GetCurrentProcess.Threads.Item(m_ThreadCount).Id, New EnumThreadWndProcDelegate(AddressOf EnumThreadWndProc), CType(0, IntPtr))
+                    EnumThreadWindows(Process.GetCurrentProcess.Threads.Item(m_ThreadCount).Id, New EnumThreadWndProcDelegate(AddressOf EnumThreadWndProc), IntPtr.Zero)
                 Next m_ThreadCount
                 i = i + 1
             Loop Until i > 100
