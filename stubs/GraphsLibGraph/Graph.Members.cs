@@ -255,7 +255,7 @@ namespace GraphsLib
         short _DGraph.RangeMin { get { return (short)Get("RangeMin"); } set { Set("RangeMin", value); } }
         SmartLabelsConstants _DGraph.SmartLabels { get { return (SmartLabelsConstants)Get("SmartLabels"); } set { Set("SmartLabels", value); } }
         MissingDataConstants _DGraph.MissingData { get { return (MissingDataConstants)Get("MissingData"); } set { Set("MissingData", value); } }
-        object _DGraph.ISVDataSource { get { return (object)Get("ISVDataSource"); } set { Set("ISVDataSource", value); } }
+        object _DGraph.ISVDataSource { get { return Get("ISVDataSource"); } set { Set("ISVDataSource", value); } }
         string _DGraph.LabelXDateInc { get { return (string)Get("LabelXDateInc"); } set { Set("LabelXDateInc", value); } }
         string _DGraph.LabelXDateStart { get { return (string)Get("LabelXDateStart"); } set { Set("LabelXDateStart", value); } }
         LabelXTypeConstants _DGraph.LabelXType { get { return (LabelXTypeConstants)Get("LabelXType"); } set { Set("LabelXType", value); } }

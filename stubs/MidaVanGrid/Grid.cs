@@ -1043,7 +1043,7 @@ namespace MidaVanGrid
             Func<string, object, XElement> prop = (n, v) => new XElement("Prop", new XAttribute("name", n), new XAttribute("value", Convert.ToString(v, CultureInfo.InvariantCulture)));
             Dictionary<string, object> all = new Dictionary<string, object>(props) { ["HeadingRowCount"] = HeadingRowCount };
             XElement layout = new XElement("Layout",
-                all.OrderBy(kv => kv.Key, StringComparer.Ordinal).Select(kv => prop(kv.Key, kv.Value is Enum ? (object)Convert.ToInt32(kv.Value) : kv.Value)),
+                all.OrderBy(kv => kv.Key, StringComparer.Ordinal).Select(kv => prop(kv.Key, kv.Value is Enum ? Convert.ToInt32(kv.Value) : kv.Value)),
                 styles.Write(),
                 new XElement("Columns", columns.Select(c => c.Write())),
                 groups.Write(),
