@@ -130,7 +130,7 @@ namespace cwbx
         {
             Host.cwbNL_ConvertCodePages(from, to, source.Length, 0, source, new byte[1], out _, out _, out int required, 0);
             var target = new byte[required];
-            Host.Check(Host.cwbNL_ConvertCodePages(from, to, source.Length, required, source, target, out _, out _, out required, Host.ErrorHandle), "Convert");
+            Host.Check(Host.cwbNL_ConvertCodePages(from, to, source.Length, required, source, target, out _, out _, out _, Host.ErrorHandle), "Convert");
             return target;
         }
 
