@@ -747,7 +747,7 @@ Public Class cDesigner
         frmDefault.ShowDialog(ActiveConnections.COMFormWindow)
         ' The message is sent only when a designer window handle is recorded.
         If ActiveConnections.COMFormHwnd <> 0 Then
-            SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0&)
+            SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0&)
         End If
     End Sub
     Private Sub InnerEditLibraryList(ByRef eventCon As SEQUELconnection)
@@ -826,7 +826,7 @@ Public Class cDesigner
         ' The message goes to the designer window only when a handle is recorded, after the modal
         ' dialog has closed.
         If ActiveConnections.COMFormHwnd <> 0 Then
-            SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0&)
+            SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0&)
         End If
         ' A change to the view attributes makes the object run using SQL.
         If changeFlagViewAttr Then
@@ -922,7 +922,7 @@ Public Class cDesigner
                 frmOptions.SystemName = newSEQUELobject.SEQUELconnection.SystemName
                 frmOptions.ShowDialog(ActiveConnections.COMFormWindow)
                 If ActiveConnections.COMFormHwnd <> 0 Then
-                    SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0&)
+                    SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0&)
                 End If
                 ActiveConnections.COMFormHwnd = 0
                 ' Tells the designer the options dialog is closed; this runs only after

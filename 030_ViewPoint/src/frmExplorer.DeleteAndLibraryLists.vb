@@ -66,7 +66,7 @@ Partial Friend Class frmExplorer
                             frmExplorerCutCopyPaste.FormFunction = 1
                             frmExplorerCutCopyPaste.PasteConnection = ActiveConnection
                             frmExplorerCutCopyPaste.ShowDialog(ActiveConnections.COMFormWindow)
-                            If ActiveConnections.COMFormHwnd <> 0 Then SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0)
+                            If ActiveConnections.COMFormHwnd <> 0 Then SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
                             txtView.Text = ""
                         Else
                             For Each i In lvwObjects.Items
@@ -242,7 +242,7 @@ Partial Friend Class frmExplorer
                         frmExplorerCutCopyPaste.FormFunction = 1
                         frmExplorerCutCopyPaste.PasteConnection = ActiveConnection
                         frmExplorerCutCopyPaste.ShowDialog(ActiveConnections.COMFormWindow)
-                        If ActiveConnections.COMFormHwnd <> 0 Then SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0)
+                        If ActiveConnections.COMFormHwnd <> 0 Then SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
                         txtView.Text = ""
                     End If
                     ' Cleared whatever the answer, so no recent item stays queued.

@@ -183,7 +183,7 @@ Partial Friend Class frmExplorer
             .viewOnly = viewOnly
             .ShowDialog(ActiveConnections.COMFormWindow)
             ' The message is only sent when a COM form window handle is known, i.e. non-zero.
-            If ActiveConnections.COMFormHwnd <> 0 Then SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0)
+            If ActiveConnections.COMFormHwnd <> 0 Then SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
         End With
         Exit Sub
 User_Cancelled: CursorReset(False)

@@ -103,7 +103,7 @@ Partial Friend Class frmExplorer
         f.MaxSize = 24
         f.ShowDialog(ActiveConnections.COMFormWindow)
         If ActiveConnections.COMFormHwnd <> 0 Then
-            SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+            SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
         End If
         Dim fontChoice As Font = f.Font
         Dim oldFont As Font = lvwObjects.Font
@@ -332,7 +332,7 @@ Partial Friend Class frmExplorer
             If Len(objName) > 0 Then
                 frmShortCut.ShowDialog(ActiveConnections.COMFormWindow)
                 If ActiveConnections.COMFormHwnd <> 0 Then
-                    SendMessage(ActiveConnections.COMFormHwnd, &H86, -1, 0)
+                    SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
                 End If
             Else
                 safeMsgBox("You must select a SEQUEL object first before trying to create a shortcut.", MsgBoxStyle.Exclamation, "", Nothing, Nothing, Enum_msgType.ErrorMsg)

@@ -418,7 +418,7 @@ Partial Friend Class frmExplorer
 
         ' The message is sent only when a COM host window handle is set; zero means there is none.
         If ActiveConnections.COMFormHwnd <> 0 Then
-            SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0)
+            SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
         End If
 
     End Sub

@@ -525,7 +525,7 @@ viewpointlogerror:
             frmDefault.ShowDialog(ActiveConnections.COMFormWindow)
             'call ResetMDIChildZOrder so that the child wnd order is OK
             If ActiveConnections.COMFormHwnd Then
-                Call SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0)
+                Call SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
             End If
         End If
     End Sub

@@ -417,7 +417,7 @@ Partial Friend Class frmExplorer
         frmExplorerCutCopyPaste.ShowDialog(ActiveConnections.COMFormWindow)
         ' The message is sent only when a COM host window handle exists.
         If ActiveConnections.COMFormHwnd <> 0 Then
-            SendMessage(ActiveConnections.COMFormHwnd, 134, -1, 0)
+            SendMessage(ActiveConnections.COMFormHwnd, WM_NCACTIVATE, -1, 0)
         End If
 
         'set the treeview to the destination back.

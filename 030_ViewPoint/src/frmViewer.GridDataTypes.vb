@@ -405,9 +405,9 @@ Partial Public Class frmViewer
          ' this form.
          ObjectAttributes.ShowDialog(New WindowWrapper(New IntPtr(tmpCOMhWnd)))
          If tmpCOMhWnd <> 0 Then
-            ' &H86 is WM_NCACTIVATE. A wParam of -1 (true) redraws the host window's title bar as
+            ' A wParam of -1 (true) redraws the host window's title bar as
             ' active once the modal dialog has closed.
-            SendMessage(tmpCOMhWnd, &H86, -1, 0)
+            SendMessage(tmpCOMhWnd, WM_NCACTIVATE, -1, 0)
          End If
       End If
       ' After the modal dialog closes, the viewer is raised again above other windows.
