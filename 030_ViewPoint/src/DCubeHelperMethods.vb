@@ -272,14 +272,14 @@ err_Change:
                     If Len(.ColumnEditWord) > 0 Then
                         SwitchString = Trim(Replace(.ColumnEditWord, " ", "#"))
                         SwitchString = Replace(SwitchString, "&", " ")
-                        If Left(SwitchString, 1) = "'" Or Left(SwitchString, 1) = Chr(34) Then
+                        If Left(SwitchString, 1) = "'" Or Left(SwitchString, 1) = ControlChars.Quote Then
                             If Len(SwitchString) >= 2 Then
                                 SwitchString = Mid(SwitchString, 2)
                             Else
                                 SwitchString = ""
                             End If
                         End If
-                        If Right(SwitchString, 1) = "'" Or Right(SwitchString, 1) = Chr(34) Then
+                        If Right(SwitchString, 1) = "'" Or Right(SwitchString, 1) = ControlChars.Quote Then
                             If Len(SwitchString) >= 2 Then
                                 SwitchString = Left(SwitchString, Len(SwitchString) - 1)
                             End If
@@ -936,7 +936,7 @@ reqdFieldNotFound:
                         t = .ColumnDisplayName
                     End If
                     f.Caption = t
-                    t = "f.Caption = " + Chr(34) + t + Chr(34)
+                    t = "f.Caption = " + ControlChars.Quote + t + ControlChars.Quote
                     DebugPrint(t)
 
                     ' A number format is set only for numeric fields, and only when the generated
@@ -944,7 +944,7 @@ reqdFieldNotFound:
                     If f.DataType = DynamiCubeLib.DataTypeConstants.ctNumber Then
                         Dcfmt = DCubeDataFormat(ascobject, localDataColumn)
                         If Len(Dcfmt) > 0 Then
-                            t = "f.NumberFormat = " + Chr(34) + Dcfmt + Chr(34)
+                            t = "f.NumberFormat = " + ControlChars.Quote + Dcfmt + ControlChars.Quote
                             DebugPrint(t)
                             f.NumberFormat = Dcfmt
                         End If
@@ -1173,7 +1173,7 @@ reqdFieldNotFound:
                     ' The tab-joined values must stay in DFldAttr order, because they are split
                     ' and read back by that index. A tab inside a caption or number format would
                     ' shift every later value.
-                    newCubeDef = .Name + Chr(9) + .VarName + Chr(9) + CStr(.AggregateFunc) + Chr(9) + CStr(.Calculated) + Chr(9) + .Caption + Chr(9) + CStr(.DataType) + Chr(9) + CStr(.DisplayAs) + Chr(9) + CStr(.GroupFooterVisible) + Chr(9) + .NumberFormat + Chr(9) + CStr(.RankOn) + Chr(9) + CStr(.RankStyle) + Chr(9) + CStr(.SortType) + Chr(9) + CStr(.Visible)
+                    newCubeDef = .Name + ControlChars.Tab + .VarName + ControlChars.Tab + CStr(.AggregateFunc) + ControlChars.Tab + CStr(.Calculated) + ControlChars.Tab + .Caption + ControlChars.Tab + CStr(.DataType) + ControlChars.Tab + CStr(.DisplayAs) + ControlChars.Tab + CStr(.GroupFooterVisible) + ControlChars.Tab + .NumberFormat + ControlChars.Tab + CStr(.RankOn) + ControlChars.Tab + CStr(.RankStyle) + ControlChars.Tab + CStr(.SortType) + ControlChars.Tab + CStr(.Visible)
                     sCurrentCubeDef(A) = newCubeDef
                 End With
             Next
@@ -1207,7 +1207,7 @@ reqdFieldNotFound:
             DebugPrint("UpdateCubeWithCurrentView: add the data fields.")
 
             For D = 0 To UBound(sCurrentCubeDef)
-                sColSave = Split(sCurrentCubeDef(D), Chr(9), , CompareMethod.Binary)
+                sColSave = Split(sCurrentCubeDef(D), ControlChars.Tab, , CompareMethod.Binary)
                 If CBool(sColSave(DFldAttr.Calculated)) = False Then
                     sf = m_cube.DataFields.Add(sColSave(DFldAttr.Name), sColSave(DFldAttr.VarName), DynamiCubeLib.OrientationConstants.orData)
                     UpdateCubeWithDataField(sf, sColSave)
@@ -1219,7 +1219,7 @@ reqdFieldNotFound:
             ' Calculated fields are re-added in a second pass, so they always follow every plain
             ' data field in the rebuilt order.
             For D = 0 To UBound(sCurrentCubeDef)
-                sColSave = Split(sCurrentCubeDef(D), Chr(9), , CompareMethod.Binary)
+                sColSave = Split(sCurrentCubeDef(D), ControlChars.Tab, , CompareMethod.Binary)
                 If CBool(sColSave(DFldAttr.Calculated)) = True Then
                     sf = m_cube.DataFields.Add(sColSave(DFldAttr.Name), sColSave(DFldAttr.VarName), DynamiCubeLib.OrientationConstants.orData)
                     UpdateCubeWithDataField(sf, sColSave)

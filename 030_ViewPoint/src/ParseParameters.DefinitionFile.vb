@@ -462,7 +462,7 @@ Partial Public Module ParseParameters
         Dim sValue As String
         ' The buffer starts as all nulls, so an unset variable yields "" after the cut at the
         ' first null.
-        sValue = New String(ChrW(0), 255)
+        sValue = New String(ControlChars.NullChar, 255)
         Call GetEnvironmentVariable(sName, sValue, Len(sValue))
         If InStr(1, sValue, vbNullChar) > 0 Then
             sValue = Left$(sValue, InStr(1, sValue, vbNullChar) - 1)

@@ -438,7 +438,7 @@ Partial Public Module ParseParameters
                     ' Quotes are removed before splitting on commas. The fields are server,
                     ' profile, password and environment, with role as an optional fifth field that
                     ' defaults to empty.
-                    Dim vb() As String = Split(Trim(strParVal.Replace(ChrW(34), String.Empty)), ",")
+                    Dim vb() As String = Split(Trim(strParVal.Replace(ControlChars.Quote, String.Empty)), ",")
                     e_server = vb(0)
                     JDE_profile = vb(1)
                     JDE_password = vb(2)

@@ -84,7 +84,7 @@ Partial Public Module ParseParameters
 
         ' The "A" API writes ANSI characters into this preallocated buffer of MAX_PATH nulls.
         ' Longer paths do not fit.
-        sTmp = New String(Chr(0), MAX_PATH)
+        sTmp = New String(ControlChars.NullChar, MAX_PATH)
 
         lRetVal = GetLongPathName(ShortPath, sTmp, MAX_PATH)
         sBuffer = sTmp
@@ -101,7 +101,7 @@ Partial Public Module ParseParameters
         Dim lRetVal As Integer
         Dim sTmp As String
         sTmp = ""
-        sTmp = New String(Chr(0), MAX_PATH)
+        sTmp = New String(ControlChars.NullChar, MAX_PATH)
 
         lRetVal = GetShortPathName(LongPath, sTmp, MAX_PATH)
         sBuffer = sTmp

@@ -248,7 +248,7 @@ Public Class SequelDashboard
                 End If
                 For Each tmpVariable As SEQUELvariable In objectView.SEQUELvariables
                     If StrComp(tmpVariable.PromptText, "*NOPROMPT", CompareMethod.Text) = 0 Then Continue For
-                    txtPrompt = "Do you want to save the variable values with the Dashboard?" & Chr(13) & Chr(10) &
+                    txtPrompt = "Do you want to save the variable values with the Dashboard?" & ControlChars.Cr & ControlChars.Lf &
                                 "Selecting no will prompt the user when the Dashboard is opened."
                     txtTitle = "Run Time Variables"
                     ret = MessageBox.Show(New WindowWrapper(_dashboardController.DashboardWindowHandle), txtPrompt, txtTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question)

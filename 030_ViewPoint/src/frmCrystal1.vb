@@ -285,8 +285,8 @@ Public Class frmCrystal1
                 ' GetPrivateProfileString strips one pair of enclosing quotes when reading, so a
                 ' value that begins with a quote is wrapped in double quotes to come back
                 ' unchanged.
-                If Strings.Left(t & " ", 1) = "" & Chr(34) Or Strings.Left(t & " ", 1) = "'" Then
-                    t = Chr(34) & t & Chr(34)
+                If Strings.Left(t & " ", 1) = "" & ControlChars.Quote Or Strings.Left(t & " ", 1) = "'" Then
+                    t = ControlChars.Quote & t & ControlChars.Quote
                 End If
                 ' The key drops the first character of the variable name.
                 WritePrivateProfileString("Variables" & vSubDir, Mid(thisVar.VariableName, 2), t, strFile)

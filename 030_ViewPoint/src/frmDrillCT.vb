@@ -509,7 +509,7 @@ ErrHandler:
 ErrorHandler:
 
         ' The error is logged with the full layout string and is not raised.
-        Call DebugPrint("frmDrillCT_LayoutLoadGeneric error: " & Err.Number & " " & Err.Description & VB.Chr(13) & sLayoutString)
+        Call DebugPrint("frmDrillCT_LayoutLoadGeneric error: " & Err.Number & " " & Err.Description & VB.ControlChars.Cr & sLayoutString)
 
     End Sub
 

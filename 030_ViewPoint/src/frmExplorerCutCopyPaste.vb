@@ -896,7 +896,7 @@ SkipObject:
 
     Private Sub txtCopy_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
         With eventArgs
-            ' Typed characters are upper-cased as they arrive, and Chr(0) is swallowed.
+            ' Typed characters are upper-cased as they arrive, and the null character is swallowed.
             Dim KeyAscii As Short = Asc(.KeyChar)
             KeyAscii = Asc(UCase(Chr(KeyAscii)))
             .KeyChar = Chr(KeyAscii)

@@ -42,7 +42,7 @@ Friend Class frmPage
 	''' </summary>
 	Private Function InchToTwip(ByVal sInch As String) As Single
 		
-        If Strings.Right(sInch, 1) = Chr(34) Then
+        If Strings.Right(sInch, 1) = ControlChars.Quote Then
             sInch = Strings.Left(sInch, Len(sInch) - 1)
         End If
         If IsNumeric(sInch) Then
@@ -206,7 +206,7 @@ Friend Class frmPage
     ''' InchToTwip accepts the mark back.
     ''' </summary>
     Private Function TwipToInch(ByVal sglTwipCount As Single) As String
-        TwipToInch = FormatNumber(sglTwipCount / 1440, 2) & Chr(34)
+        TwipToInch = FormatNumber(sglTwipCount / 1440, 2) & ControlChars.Quote
     End Function
 
     Private Sub BtnCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnCancel.Click

@@ -876,7 +876,7 @@ ViewerErr:
                 sTo = Space(2000)
                 FileGet(ff, sTo)
                 FileClose(ff)
-                lTmp = InStr(1, sTo, Chr(0)) - 1
+                lTmp = InStr(1, sTo, ControlChars.NullChar) - 1
                 If lTmp > -1 Then
                     sCmdLine = String.Format("{0}{1}{2}", sCmdLine, SafeCmdText(.EmailMessage), SafeCmdText(RTrim(Strings.Left(sTo, lTmp))))
                 Else

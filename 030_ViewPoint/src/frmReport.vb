@@ -103,7 +103,7 @@ Friend Class frmReport
 			' quote, skips the character check.
 			If Len(cboJobD.Text()) < 21 OrElse KeyAscii = Keys.Back Then
 				If Chr(KeyAscii) <> "/" Then
-					If InStr(cboJobD.Text, Chr(34)) = 0 Then
+					If InStr(cboJobD.Text, ControlChars.Quote) = 0 Then
 						Call CheckNameChr(KeyAscii)
 					End If
 				End If
@@ -156,7 +156,7 @@ Friend Class frmReport
 			
 			If Len(cboOutQ.Text()) < 21 OrElse KeyAscii = Keys.Back Then
 				If Chr(KeyAscii) <> "/" Then
-					If InStr(cboOutQ.Text, Chr(34)) = 0 Then
+					If InStr(cboOutQ.Text, ControlChars.Quote) = 0 Then
 						Call CheckNameChr(KeyAscii)
 					End If
 				End If

@@ -143,7 +143,7 @@ Friend Class frmScriptRun
             Beep()
             KeyAscii = 0
         ElseIf Chr(KeyAscii) <> "/" Then
-            If InStr(cboJobD.Text, Chr(34)) = 0 Then
+            If InStr(cboJobD.Text, ControlChars.Quote) = 0 Then
                 CheckNameChr(KeyAscii)
             End If
         End If

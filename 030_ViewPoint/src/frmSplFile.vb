@@ -80,7 +80,7 @@ Partial Public Class frmSplFile
             For mtmpID = 1 To UBound(strReport)
 
                 'Do we have a NewPage Symbol?
-                If strReport(mtmpID) = Chr(12) Then
+                If strReport(mtmpID) = ControlChars.FormFeed Then
                     intIndex = intIndex + 1
 
                     'Update the status so the user knows the Append process is still working
@@ -271,8 +271,8 @@ ErrorHandler:
                         DebugPrint("frmSplFile_getSomeRecords: " & tstats)
                         Application.DoEvents()
                     End If
-                    strReport(recCount) = Chr(12)
-					PrintLine(tempFileNum, Chr(12) & "")
+                    strReport(recCount) = ControlChars.FormFeed
+					PrintLine(tempFileNum, ControlChars.FormFeed & "")
 					System.Windows.Forms.Application.DoEvents()
 				End If
 				' The DoEvents calls above can let the form close and clear tmpViewObj. This stops
@@ -351,7 +351,7 @@ ErrorHandler:
 
             For intIndex = 1 To UBound(strReport)
                 'Do we have a NewPage Symbol?
-                If strReport(intIndex) = Chr(12) Then
+                If strReport(intIndex) = ControlChars.FormFeed Then
                     'Yep ... start a new page
                     .NewPage()
                     startPage = startPage + 1
@@ -509,7 +509,7 @@ ErrorHandler:
 
                     strLine = LineInput(tmpReadFile)
 
-                    If strLine = Chr(12) Then
+                    If strLine = ControlChars.FormFeed Then
                         Print(tmpWriteFile, "\page ")
 
                         rtbSpool.Text = vbNullString
@@ -535,7 +535,7 @@ ErrorHandler:
 
                     ' Plain text drops the form-feed page markers. Any fType other than "rtf" or
                     ' "txt" leaves the output file empty.
-                    If Not strLine = Chr(12) Then
+                    If Not strLine = ControlChars.FormFeed Then
                         PrintLine(tmpWriteFile, strLine)
                     End If
 

@@ -201,8 +201,8 @@ Partial Public Class frmViewer
                 sql1 = tmpVar.VariableValue
                 ' A value starting with a double or single quote is wrapped in double quotes. The
                 ' appended space keeps the test valid when the value is empty.
-                If VB.Left(sql1 & " ", 1) = Chr(34) Or VB.Left(sql1 & " ", 1) = "'" Then
-                    sql1 = Chr(34) & sql1 & Chr(34)
+                If VB.Left(sql1 & " ", 1) = ControlChars.Quote Or VB.Left(sql1 & " ", 1) = "'" Then
+                    sql1 = ControlChars.Quote & sql1 & ControlChars.Quote
                 End If
                 ' The key drops the first character of the variable name, so "&REGION" is saved as
                 ' "REGION".

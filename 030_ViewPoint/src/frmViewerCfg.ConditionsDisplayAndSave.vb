@@ -336,8 +336,8 @@ Partial Friend Class frmViewerCfg
         Dim szText As String
         ' CR and LF each become a space, and the loop then collapses runs of spaces. "Net" &
         ' vbCrLf & "Sales" becomes "Net Sales".
-        szText = Replace(sText, Chr(13), " ")
-        szText = Replace(szText, Chr(10), " ")
+        szText = Replace(sText, ControlChars.Cr, " ")
+        szText = Replace(szText, ControlChars.Lf, " ")
         Do While InStr(szText, "  ") > 0
             szText = Replace(szText, "  ", " ")
         Loop

@@ -303,14 +303,14 @@ Partial Friend Class frmViewerCfg
     ''' </summary>
     Private Function InchToTwipX(ByVal sInch As String) As Single
         If sInch = "" Then sInch = "0"
-        If VB.Right(sInch, 1) = VB.Chr(34) Then
+        If VB.Right(sInch, 1) = VB.ControlChars.Quote Then
             sInch = VB.Left(sInch, Len(sInch) - 1)
         End If
         Return Val(sInch) * TwipsPerInchX
     End Function
     Private Function InchToTwipY(ByVal sInch As String) As Single
         If sInch = "" Then sInch = "0"
-        If VB.Right(sInch, 1) = VB.Chr(34) Then
+        If VB.Right(sInch, 1) = VB.ControlChars.Quote Then
             sInch = VB.Left(sInch, Len(sInch) - 1)
         End If
         Return Val(sInch) * TwipsPerInchX
@@ -354,11 +354,11 @@ Partial Friend Class frmViewerCfg
     ''' 0.50".
     ''' </summary>
     Private Function TwipToInchX(ByVal sglTwipCount As Single) As String
-        Return FormatNumber((sglTwipCount / TwipsPerInchX), 2) & VB.Chr(34)
+        Return FormatNumber((sglTwipCount / TwipsPerInchX), 2) & VB.ControlChars.Quote
     End Function
 
     Private Function TwipToInchY(ByVal sglTwipCount As Single) As String
-        Return FormatNumber((sglTwipCount / TwipsPerInchY), 2) & VB.Chr(34)
+        Return FormatNumber((sglTwipCount / TwipsPerInchY), 2) & VB.ControlChars.Quote
     End Function
 
     ''' <summary>
@@ -366,7 +366,7 @@ Partial Friend Class frmViewerCfg
     ''' gives 0.50".
     ''' </summary>
     Private Function PixelToInchY(ByVal pix As Integer) As String
-        Return FormatNumber((pix / PixelsPerInchX), 2) & VB.Chr(34)
+        Return FormatNumber((pix / PixelsPerInchX), 2) & VB.ControlChars.Quote
     End Function
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
 

@@ -1017,7 +1017,7 @@ ReadFile_Error:
         If System.Drawing.Printing.PrinterSettings.InstalledPrinters.Count > 0 Then
             PrinterIsInstalled = True
         Else
-            Call safeMsgBox("No default printer installed." & Chr(13) & Chr(10) & "To install and select a default printer, select the Settings / Printers command in the Start menu, and then double-click on the Add Printer icon.", MsgBoxStyle.Exclamation, "Printer Error", , , Enum_msgType.WarningMsg)
+            Call safeMsgBox("No default printer installed." & ControlChars.Cr & ControlChars.Lf & "To install and select a default printer, select the Settings / Printers command in the Start menu, and then double-click on the Add Printer icon.", MsgBoxStyle.Exclamation, "Printer Error", , , Enum_msgType.WarningMsg)
             PrinterIsInstalled = False
         End If
 

@@ -497,8 +497,8 @@ ErrorHandler:
 
 		' For a quoted request lPtr is the closing quote. Otherwise the whole request is the file
 		' to run and there are no parameters.
-		If Left(sRequest, 1) = Chr(34) Then
-			lPtr = InStr(2, sRequest, Chr(34))
+		If Left(sRequest, 1) = ControlChars.Quote Then
+			lPtr = InStr(2, sRequest, ControlChars.Quote)
 		Else
 			lPtr = Len(sRequest)
 		End If
@@ -506,13 +506,13 @@ ErrorHandler:
 		''strip quotes
 		sVerb = Mid(sRequest, 1, lPtr)
 		' Each pass drops the first and last character. This assumes the quotes are paired.
-		While Left(sVerb, 1) = Chr(34)
+		While Left(sVerb, 1) = ControlChars.Quote
 			sVerb = Mid(sVerb, 2, Len(sVerb) - 2)
 		End While
 
 		''get the paramters & file name
 		sFileName = Mid(sRequest, lPtr + 1)
-		While Left(sFileName, 1) = Chr(34)
+		While Left(sFileName, 1) = ControlChars.Quote
 			sFileName = Mid(sFileName, 2, Len(sFileName) - 2)
 		End While
 

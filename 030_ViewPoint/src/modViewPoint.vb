@@ -1049,7 +1049,7 @@ L2:
       Dim Ret As Integer
 
       'Set up buffer area for API function call return
-      Buffer = StrDup(261, Chr(0))
+      Buffer = StrDup(261, ControlChars.NullChar)
 
       'Call the function
       Ret = GetSystemDirectoryA(Buffer, Len(Buffer))
@@ -1330,7 +1330,7 @@ L2:
          ' Everything below uses ActiveConnections, so startup ends here with a message when it is
          ' missing.
          If ActiveConnections Is Nothing Then
-            n = "ViewPoint has detected an incompatible DLL object. You should restart your computer." & Chr(13) & _
+            n = "ViewPoint has detected an incompatible DLL object. You should restart your computer." & ControlChars.Cr & _
             "If this does not resolve the issue then reinstall ViewPoint."
             s = "Incompatible DLL"
             safeMsgBox(n, MsgBoxStyle.Critical, s, Nothing, Nothing, Enum_msgType.ErrorMsg)

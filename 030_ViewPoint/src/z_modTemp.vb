@@ -97,7 +97,7 @@ err_putTmpFile:
         Do While EOF(fileNumber) = 0
 
             workData = LineInput(fileNumber)
-            getUpdateFile = getUpdateFile & workData & Chr(13) & Chr(10)
+            getUpdateFile = getUpdateFile & workData & ControlChars.Cr & ControlChars.Lf
 
             ' The check runs after a line is added, so the result can pass 1024 characters by up
             ' to one line. Every line ends with CR LF, whatever line ending the file used.
