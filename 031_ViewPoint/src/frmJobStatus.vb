@@ -74,7 +74,7 @@ Friend Class frmJobStatus
         End If
 
         _lblStatus_4.Text = translateStatus(sJobInfo.ActiveSts)
-        _lblStatus_5.Text = modStatus.fmtMicroseconds(sJobInfo.ProcTime)
+        _lblStatus_5.Text = modStatus.fmtMilliseconds(sJobInfo.ProcTime)
         _lblStatus_6.Text = sJobInfo.AuxIO
 
         ' The value is in tenths of a percent: 123 shows as "12.3%", and 5 shows as "00.5%".

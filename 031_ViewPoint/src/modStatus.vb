@@ -507,15 +507,15 @@ cannotCheckOBJ:
 
         End If
     End Function
-    Function fmtMicroseconds(ByVal microseconds As Double) As String
+    Function fmtMilliseconds(ByVal milliseconds As Double) As String
 
         Dim hh As Long
         Dim nn As Long
         Dim ss As Long
-        Dim ms As Long
+        Dim tenths As Long
         Dim tt As Double
 
-        tt = microseconds
+        tt = milliseconds
         ' Units are milliseconds, 3,600,000 per hour. Example: 3723456 gives "1:02:03.4", the last
         ' digit being tenths.
         hh = Fix(tt / 3600000)
@@ -523,9 +523,9 @@ cannotCheckOBJ:
         nn = Fix(tt / 60000)
         tt = tt - (nn * 60000)
         ss = Fix(tt / 1000)
-        ms = Fix((tt - (ss * 1000)) / 100)
-        fmtMicroseconds = CStr(hh) & ":" & Format(nn, "00") _
-            & ":" & Format(ss, "00") & "." & Format(ms, "0")
+        tenths = Fix((tt - (ss * 1000)) / 100)
+        fmtMilliseconds = CStr(hh) & ":" & Format(nn, "00") _
+            & ":" & Format(ss, "00") & "." & Format(tenths, "0")
 
     End Function
 
