@@ -507,7 +507,7 @@ namespace MsSqlJobExec.Smo10
 					return JobStatus.Idle;
 
 				case JobExecutionStatus.Suspended:
-					return JobStatus.Idle;
+					return JobStatus.Suspended;
 
 				case JobExecutionStatus.WaitingForStepToFinish:
 					return JobStatus.WaitingForStepToFinish;

@@ -52,6 +52,18 @@ namespace MsSqlJobExecSmo10.Tests
             Assert.Equal(file, Path.GetFileName(api.GetType().Assembly.Location), StringComparer.OrdinalIgnoreCase);
         }
 
+        // The server's run status maps to the JobStatus of the same name.
+        [Theory]
+        [InlineData(10, "Suspended", JobStatus.Suspended)]
+        public void CurrentRunStatusMapsToTheSameJobStatus(int version, string status, JobStatus expected)
+        {
+            var api = (IExecMsSqlJobCommand)Call("MsSqlJobExec.AssemblyChooser", "Load",
+                new JobCommand { SqlServerVersion = version });
+            var map = api.GetType().GetMethod("GetCurrentJobStatus", BindingFlags.Static | BindingFlags.NonPublic);
+
+            Assert.Equal(expected, map.Invoke(null, new[] { Enum.Parse(map.GetParameters()[0].ParameterType, status) }));
+        }
+
         [Theory]
         [InlineData(11, "MsSqlJobExec.Smo11.DLL")]
         [InlineData(12, "MsSqlJobExec.Smo.DLL")]
