@@ -413,7 +413,7 @@ namespace MsSqlJobExec.Dmo
                 case SQLDMO.SQLDMO_JOBEXECUTION_STATUS.SQLDMOJobExecution_WaitingForWorkerThread:
                     return JobStatus.WaitingForWorkerThread;
                 case SQLDMO.SQLDMO_JOBEXECUTION_STATUS.SQLDMOJobExecution_BetweenRetries:
-                    return JobStatus.Suspended;
+                    return JobStatus.BetweenRetries;
                 case SQLDMO.SQLDMO_JOBEXECUTION_STATUS.SQLDMOJobExecution_Idle:
                     return JobStatus.Idle;
                 case SQLDMO.SQLDMO_JOBEXECUTION_STATUS.SQLDMOJobExecution_Suspended:

@@ -54,6 +54,7 @@ namespace MsSqlJobExecSmo10.Tests
 
         // The server's run status maps to the JobStatus of the same name.
         [Theory]
+        [InlineData(8, "SQLDMOJobExecution_BetweenRetries", JobStatus.BetweenRetries)]
         [InlineData(10, "Suspended", JobStatus.Suspended)]
         public void CurrentRunStatusMapsToTheSameJobStatus(int version, string status, JobStatus expected)
         {
