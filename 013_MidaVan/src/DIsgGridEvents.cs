@@ -214,12 +214,12 @@ namespace MidaVan {
         [System.Runtime.InteropServices.DispIdAttribute(63)]
         void PageEnd(int PageNumber);
         /// <summary>
-        /// DispIds 64 and 65 are listed out of order. Binding is by DISPID, so the order here is
-        /// harmless.
+        /// The cell editor's mouse events, numbered down before up as the stock MouseDown and
+        /// MouseUp above.
         /// </summary>
-        [System.Runtime.InteropServices.DispIdAttribute(65)]
-        void MouseDownEdit(short Button, short Shift, [System.Runtime.InteropServices.ComAliasNameAttribute("stdole.OLE_XPOS_PIXELS")] int X, [System.Runtime.InteropServices.ComAliasNameAttribute("stdole.OLE_YPOS_PIXELS")] int Y);
         [System.Runtime.InteropServices.DispIdAttribute(64)]
+        void MouseDownEdit(short Button, short Shift, [System.Runtime.InteropServices.ComAliasNameAttribute("stdole.OLE_XPOS_PIXELS")] int X, [System.Runtime.InteropServices.ComAliasNameAttribute("stdole.OLE_YPOS_PIXELS")] int Y);
+        [System.Runtime.InteropServices.DispIdAttribute(65)]
         void MouseUpEdit(short Button, short Shift, [System.Runtime.InteropServices.ComAliasNameAttribute("stdole.OLE_XPOS_PIXELS")] int X, [System.Runtime.InteropServices.ComAliasNameAttribute("stdole.OLE_YPOS_PIXELS")] int Y);
         [System.Runtime.InteropServices.DispIdAttribute(66)]
         void MouseClickEdit();
