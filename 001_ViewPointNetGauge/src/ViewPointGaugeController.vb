@@ -449,12 +449,12 @@ Friend Class ViewPointGaugeController
     End Sub
 
     ''' <summary>
-    ''' Same precedence as the maximum, with one difference. A Nothing key is not treated as
-    ''' auto-select here, so the pushed value decides the minimum.
+    ''' Same precedence as the maximum: an auto-select key, or no key at all, resets the scale
+    ''' and ignores the pushed value.
     ''' </summary>
     Private Sub SetupMinValueValid(ByVal newValue As String)
         Dim minValueKey As String = _control.Configuration.MinValueKey
-        If minValueKey IsNot Nothing AndAlso minValueKey.Equals(Resources.AutoSelectValue, StringComparison.InvariantCultureIgnoreCase) Then
+        If minValueKey Is Nothing OrElse minValueKey.Equals(Resources.AutoSelectValue, StringComparison.InvariantCultureIgnoreCase) Then
             'This configuration demands an autoselect of the property, ignore the pushed value for this situation.
             SetupNonnumericMinValue(Resources.AutoSelectValue)
         Else

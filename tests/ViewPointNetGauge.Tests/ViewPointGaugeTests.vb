@@ -247,6 +247,18 @@ Public Class ViewPointGaugeTests
     End Sub
 
     <Fact>
+    Public Sub PushedMinimumWithoutAMinimumKeyLeavesTheScaleAuto()
+        Using gauge As New ViewPointGauge()
+            gauge.MinValue = "10"
+            gauge.MaxValue = "250"
+
+            Dim radial As RadialGauge = gauge.Controls.OfType(Of RadialGauge)().Single()
+            Assert.Equal(0.0, radial.MainScale.Min)
+            Assert.Equal(100.0, radial.MainScale.Max)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ValueResultForTheMainKeyMovesTheGauge()
         Using gauge As New ViewPointGauge()
             gauge.MainValueKey = "Sheet/1/2:1|2|1|2:Sum"
