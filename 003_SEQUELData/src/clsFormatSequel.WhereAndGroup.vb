@@ -83,7 +83,8 @@ Partial Friend Class clsFormatSequel
                                                 exp += 1
                                                 ' A comparison side that is not a field reference
                                                 ' ends the whole scan, not just this predicate.
-                                                ' Predicates other than comparisons end it too.
+                                                ' Predicates other than comparisons end it too,
+                                                ' and so does a subquery side.
                                                 If Not isExpFieldRef(l, Left(exp), Right(exp)) Then
                                                     exitfor = True
                                                 End If
@@ -96,7 +97,7 @@ Partial Friend Class clsFormatSequel
                                             l = parser.GetNextSibling(l)
                                         End If
                                     Loop
-                                    If exitfor Then
+                                    If exitfor Or exp < 2 Then
                                         Exit Do
                                     End If
                                 Else
