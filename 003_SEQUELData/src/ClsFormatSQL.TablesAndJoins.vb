@@ -734,6 +734,8 @@ Partial Friend Class ClsFormatSQL
                                 commaRef = parser.GetNextSibling(commaRef)
 
                             End While
+                            'A side that is no expression (a subquery), stop looking for joins
+                            If fldCnt < 2 Then Exit Do
                         Else
                             'Not a comparison, stop looking for joins
                             Exit Do
