@@ -82,14 +82,16 @@ Public Class RunViewProxy
 
     ''' <summary>
     ''' On success ReturnData is the open data path ID that GetRecords reads from, and
-    ''' GetRecords finishes the run itself. On every other code, ReturnData is taken as the
-    ''' error text.
+    ''' GetRecords finishes the run itself; a success with no ID finishes it here. On every
+    ''' other code, ReturnData is taken as the error text.
     ''' </summary>
     Private Sub OnRequestComplete(ByRef ReturnCode As Data.RequestReturnCodes, ByRef ReturnData As String, ByRef EventTarget As Integer)
         Select Case ReturnCode
             Case Data.RequestReturnCodes.Normal
                 If (ReturnData.Length > 0) Then
                     GetRecords(ReturnData)
+                Else
+                    FinishRun()
                 End If
                 _result.SetCompleteStatus(RunViewProxyResultStatus.Success)
             Case Data.RequestReturnCodes.NoRecordsAvailable

@@ -29,6 +29,30 @@ Public Class RunViewProxyTests
         Assert.Equal(GetType(Double), New FormattedColumn(view, HostColumn(SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED, 9, 2, " ")).DataType)
     End Sub
 
+    ' A view whose run the host answers at once with this return code and data; reading its rows
+    ' gives the host's answer to GetRecord.
+    Private Shared Function AnsweredView(code As RequestReturnCodes, data As String, answered As Threading.ManualResetEvent, getRecord As Func(Of Object(), Object)) As SEQUELobject
+        Dim view As New SEQUELobject()
+        Return HostAnswers.Wrap(view, New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"Run", Function(a)
+                        view.RaiseRequestCompleteEvent(New Object() {code, data, 0})
+                        answered.Set()
+                        Return True
+                    End Function},
+            {"get_sqlStmt", Function(a) "SELECT * FROM SALES"},
+            {"GetRecord", getRecord}})
+    End Function
+
+    <Fact>
+    Public Sub ViewRunThatSucceedsWithNoData_Ends()
+        Using answered As New Threading.ManualResetEvent(False), proxy As New RunViewProxy()
+            Dim run = CType(proxy.BeginInvoke(AnsweredView(RequestReturnCodes.Normal, "", answered, Nothing), Nothing, Nothing), RunViewProxyResults)
+            Assert.True(run.AsyncWaitHandle.WaitOne(5000))
+            Assert.Equal("", run.ErrorMessage)
+            Assert.Equal(RunViewProxyResultStatus.Success, run.CompleteStatus)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub EndInvoke_OfAnotherRun_IsRefused()
         Dim other As IAsyncResult = Task.FromResult(0)
