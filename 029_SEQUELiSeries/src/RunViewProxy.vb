@@ -88,12 +88,13 @@ Public Class RunViewProxy
     Private Sub OnRequestComplete(ByRef ReturnCode As Data.RequestReturnCodes, ByRef ReturnData As String, ByRef EventTarget As Integer)
         Select Case ReturnCode
             Case Data.RequestReturnCodes.Normal
+                ' Set first, so a failure while GetRecords reads stays and the run completes with it.
+                _result.SetCompleteStatus(RunViewProxyResultStatus.Success)
                 If (ReturnData.Length > 0) Then
                     GetRecords(ReturnData)
                 Else
                     FinishRun()
                 End If
-                _result.SetCompleteStatus(RunViewProxyResultStatus.Success)
             Case Data.RequestReturnCodes.NoRecordsAvailable
                 _result.SetCompleteStatus(RunViewProxyResultStatus.NoRecords)
                 FinishRun()

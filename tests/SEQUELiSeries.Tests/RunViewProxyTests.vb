@@ -29,27 +29,37 @@ Public Class RunViewProxyTests
         Assert.Equal(GetType(Double), New FormattedColumn(view, HostColumn(SEQUELcolumn.ColumnDataTypes.COLUMN_PACKED, 9, 2, " ")).DataType)
     End Sub
 
-    ' A view whose run the host answers at once with this return code and data; reading its rows
-    ' gives the host's answer to GetRecord.
-    Private Shared Function AnsweredView(code As RequestReturnCodes, data As String, answered As Threading.ManualResetEvent, getRecord As Func(Of Object(), Object)) As SEQUELobject
-        Dim view As New SEQUELobject()
+    ' A view of no system whose run the host answers at once with this return code and data.
+    Private Shared Function AnsweredView(code As RequestReturnCodes, data As String, answered As Threading.ManualResetEvent) As SEQUELobject
+        Dim view As New SEQUELobject() With {.ObjectType = SEQUELobject.ObjectTypeEnum.View}
         Return HostAnswers.Wrap(view, New Dictionary(Of String, Func(Of Object(), Object)) From {
             {"Run", Function(a)
                         view.RaiseRequestCompleteEvent(New Object() {code, data, 0})
                         answered.Set()
                         Return True
                     End Function},
-            {"get_sqlStmt", Function(a) "SELECT * FROM SALES"},
-            {"GetRecord", getRecord}})
+            {"get_sqlStmt", Function(a) "SELECT * FROM SALES"}})
     End Function
 
     <Fact>
     Public Sub ViewRunThatSucceedsWithNoData_Ends()
         Using answered As New Threading.ManualResetEvent(False), proxy As New RunViewProxy()
-            Dim run = CType(proxy.BeginInvoke(AnsweredView(RequestReturnCodes.Normal, "", answered, Nothing), Nothing, Nothing), RunViewProxyResults)
+            Dim run = CType(proxy.BeginInvoke(AnsweredView(RequestReturnCodes.Normal, "", answered), Nothing, Nothing), RunViewProxyResults)
             Assert.True(run.AsyncWaitHandle.WaitOne(5000))
             Assert.Equal("", run.ErrorMessage)
             Assert.Equal(RunViewProxyResultStatus.Success, run.CompleteStatus)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ViewRunWhoseRowsCannotBeRead_EndsFailed()
+        Using answered As New Threading.ManualResetEvent(False), proxy As New RunViewProxy()
+            ' Its open data path 1 cannot be read: the view has no system.
+            Dim run = CType(proxy.BeginInvoke(AnsweredView(RequestReturnCodes.Normal, "1", answered), Nothing, Nothing), RunViewProxyResults)
+            ' Set once the run's completion has been handled in full.
+            Assert.True(answered.WaitOne(5000))
+            Assert.Equal(RunViewProxyResultStatus.Failed, run.CompleteStatus)
+            Assert.StartsWith("An error occurred: ", run.ErrorMessage)
         End Using
     End Sub
 
