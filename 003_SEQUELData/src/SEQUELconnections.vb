@@ -958,11 +958,11 @@ CreateShortcut_Err:
 	''' <summary>
 	''' validates the IFS path and creates any missing folders
 	''' </summary>
+	''' <param name="sConnect">the connection to the system whose IFS holds the path</param>
 	''' <param name="newGalrinorFile"></param>
-	Private Sub ValidateGalrinorPath(newGalrinorFile As String)
+	Private Sub ValidateGalrinorPath(ByRef sConnect As SEQUELconnection, newGalrinorFile As String)
 		Dim vptpath As String = ""
 		Dim isUnixPath As Boolean = False
-		Dim sConnect As SEQUELconnection
 		Try
 			If newGalrinorFile.Contains("/") Then isUnixPath = True
 			If isUnixPath Then
