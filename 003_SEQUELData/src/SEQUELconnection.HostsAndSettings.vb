@@ -246,10 +246,13 @@ Partial Public Class SEQUELconnection
             If rc <> 0 Then
                 VPConnector.DebugPrint(String.Format("SEQUELconnection_CallPgm after cwbRc_CallPgm: rc={0}", rc), True)
             End If
-            ' rc then holds the recovery result, so when ConnectRecovery returns 0 the success
-            ' branch below runs without another cwbRC_CallPgm.
+            ' rc then holds the recovery result. Its retry reruns the program on aDataParm and
+            ' aReturn, so the request is put there first and the reply is read back from there.
             If rc = 4019 Then
+                ConvertToEBCDICBytes(PgmParm, aDataParm, 0)
                 rc = ConnectRecovery("")
+                Array.Copy(aDataParm, XlateIn, 256)
+                Array.Copy(aReturn, argv, 19)
             End If
 
             If rc <> 0 Then
