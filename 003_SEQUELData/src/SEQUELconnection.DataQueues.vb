@@ -503,13 +503,15 @@ Partial Public Class SEQUELconnection
             System.Windows.Forms.Application.DoEvents()
         End While
 
-        PgmParm = sStmt
-        CallPgm("Missing")
-
         Try
-            System.Threading.Monitor.Exit(_callPrmLock)
-        Catch exc As System.Exception
-            System.Windows.Forms.MessageBox.Show("Error exiting thread in: getVariablesList")
+            PgmParm = sStmt
+            CallPgm("Missing")
+        Finally
+            Try
+                System.Threading.Monitor.Exit(_callPrmLock)
+            Catch exc As System.Exception
+                System.Windows.Forms.MessageBox.Show("Error exiting thread in: getVariablesList")
+            End Try
         End Try
 
 
