@@ -77,7 +77,7 @@ Partial Public Class frmSplFile
 
             rtbSpool.Text = vbNullString
 
-            For mtmpID = 1 To UBound(strReport)
+            For mtmpID = batchStart To UBound(strReport)
 
                 'Do we have a NewPage Symbol?
                 If strReport(mtmpID) = ControlChars.FormFeed Then
@@ -235,7 +235,11 @@ ErrorHandler:
 				FileOpen(tempFileNum, tempFileName, OpenMode.Output)
 			Else
 				FileOpen(tempFileNum, tempFileName, OpenMode.Append)
+				' The page end that closed the last batch is this batch's first page break.
+				recCount = UBound(strReport)
+				strReport(recCount) = ControlChars.FormFeed
 			End If
+			batchStart = recCount + 1
 			
 			
 			' A String value is a report line. A non-string value that Val reads as 6 marks a page
@@ -244,9 +248,9 @@ ErrorHandler:
 			While VarType(I) = VariantType.String Or RecordEOPVal(CStr(I)) = 6
 				
                 recCount = recCount + 1
-                ' recCount restarts at 0 on every call, so ReDim Preserve cuts strReport down to
-                ' the current batch. Element 0 is never filled. Earlier batches survive only in
-                ' the file at tempFileName.
+                ' A later call goes on after the earlier batches, so strReport holds every
+                ' retrieved line and batchStart marks this batch's first one. Element 0 is never
+                ' filled.
                 ReDim Preserve strReport(recCount)
                
 				If VarType(I) = VariantType.String Then
@@ -257,9 +261,9 @@ ErrorHandler:
                    
 					TotPages = TotPages + 1
 					' TotPages starts at 1, so with maxPages = 50 the loop stops at the 50th
-					' page-end record, after 50 pages. That page-end record is consumed but is not
-					' stored or written, and the next call starts counting from 1 again. GetAll
-					' ignores the limit.
+					' page-end record, after 50 pages. That page-end record is consumed here and
+					' stored by the next call, which starts counting from 1 again. GetAll ignores
+					' the limit.
 					If Not GetAll And TotPages > maxPages Then
                         UpdateStatus("")
                         getSomeRecords = False
@@ -563,6 +567,7 @@ ErrorHandler:
     Dim FormLength As Short
     Dim tempFileName As String = ""
     Dim getSomeRecordsDoneOnceFlag As Boolean
+    Dim batchStart As Integer
     Dim DoneOnceFlag As Boolean
 
     Dim spoolType As enumSpoolType

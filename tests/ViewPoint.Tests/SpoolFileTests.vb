@@ -1,0 +1,32 @@
+Imports SEQUEL.Data
+
+' The report window (frmSplFile) over a spooled file as the host hands it out: lines and page ends, a batch of
+' pages at a time.
+Public Class SpoolFileTests
+    Private Const Inside As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
+
+    ' Paged past the first batch, then a font chosen: the preview is laid out again with every page retrieved.
+    <Fact>
+    Public Sub FontChange_AfterPagingPastTheFirstBatch_KeepsEveryPage()
+        Dim records As New Queue(Of Object)({"page 1", RequestReturnCodes.EndOfPage, "page 2", RequestReturnCodes.EndOfPage, "page 3", RequestReturnCodes.EndOfFile})
+        Using report As New frmSplFile(), closer As New Windows.Forms.Timer With {.Interval = 100}
+            report.tmpViewObj = HostAnswers.Wrap(New SEQUELobject(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+                {"GetRecord", Function(a) records.Dequeue()},
+                {"get_ReportPageCount", Function(a) 3S},
+                {"get_ReportFormOverflow", Function(a) 60S},
+                {"get_SEQUELconnection", Function(a) New SEQUELconnection()}})
+            ' One page a batch.
+            GetType(frmSplFile).GetField("maxPages", Inside).SetValue(report, CShort(1))
+            report.DisplaySpoolFile("", False, frmSplFile.enumSpoolType.sqlReport)
+            GetType(frmSplFile).GetMethod("PageNext", Inside).Invoke(report, Nothing)
+            Assert.Equal(2, report.vspSpool.PageCount)
+
+            ' The font dialog is closed as it opens.
+            AddHandler closer.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Text = "Font").ToList().ForEach(Sub(box) box.Close())
+            closer.Start()
+            GetType(frmSplFile).GetMethod("FontChange", Inside).Invoke(report, Nothing)
+
+            Assert.Equal(2, report.vspSpool.PageCount)
+        End Using
+    End Sub
+End Class
