@@ -238,6 +238,7 @@ ErrorHandler:
 				' The page end that closed the last batch is this batch's first page break.
 				recCount = UBound(strReport)
 				strReport(recCount) = ControlChars.FormFeed
+				PrintLine(tempFileNum, ControlChars.FormFeed & "")
 			End If
 			batchStart = recCount + 1
 			
@@ -262,8 +263,8 @@ ErrorHandler:
 					TotPages = TotPages + 1
 					' TotPages starts at 1, so with maxPages = 50 the loop stops at the 50th
 					' page-end record, after 50 pages. That page-end record is consumed here and
-					' stored by the next call, which starts counting from 1 again. GetAll ignores
-					' the limit.
+					' stored and written by the next call, which starts counting from 1 again.
+					' GetAll ignores the limit.
 					If Not GetAll And TotPages > maxPages Then
                         UpdateStatus("")
                         getSomeRecords = False

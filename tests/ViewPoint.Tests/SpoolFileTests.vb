@@ -29,4 +29,28 @@ Public Class SpoolFileTests
             Assert.Equal(2, report.vspSpool.PageCount)
         End Using
     End Sub
+
+    ' Saved as RTF after a second batch: the page end between the batches is kept as a page break.
+    <Fact>
+    Public Sub SaveAsRtf_AfterASecondBatch_BreaksThePageBetweenThem()
+        Dim records As New Queue(Of Object)({"page 1", RequestReturnCodes.EndOfPage, "page 2", RequestReturnCodes.EndOfFile})
+        Dim saved As String = Path.GetTempFileName()
+        Try
+            Using report As New frmSplFile()
+                report.tmpViewObj = HostAnswers.Wrap(New SEQUELobject(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+                    {"GetRecord", Function(a) records.Dequeue()},
+                    {"get_ReportPageCount", Function(a) 2S},
+                    {"get_ReportFormOverflow", Function(a) 60S},
+                    {"get_SEQUELconnection", Function(a) New SEQUELconnection()}})
+                GetType(frmSplFile).GetField("maxPages", Inside).SetValue(report, CShort(1))
+                report.DisplaySpoolFile("", False, frmSplFile.enumSpoolType.sqlReport)
+                GetType(frmSplFile).GetMethod("PageNext", Inside).Invoke(report, Nothing)
+
+                GetType(frmSplFile).GetMethod("SavePreview", Inside).Invoke(report, {saved, "rtf"})
+            End Using
+            Assert.Matches("page 1\\par\r?\n\\page page 2\\par", File.ReadAllText(saved))
+        Finally
+            File.Delete(saved)
+        End Try
+    End Sub
 End Class
