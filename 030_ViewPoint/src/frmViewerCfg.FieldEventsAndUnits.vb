@@ -127,7 +127,7 @@ Partial Friend Class frmViewerCfg
         End If
 
         Dim PgHF1 As Single = PageHeaderFooterHeight("PageFooter", txtRptFooter.Text)
-        If PgHF1 > Val(RptFooterHt) Then
+        If PgHF1 > Val(RptFooterHt) * PixelsPerInchY Then
             txtRptFooterHt.Text = PixelToInchY(CInt(PgHF1))
         End If
     End Sub

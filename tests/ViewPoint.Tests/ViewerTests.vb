@@ -77,4 +77,17 @@ Public Class ViewerTests
 
         Assert.Empty(fetches)
     End Sub
+
+    ' Viewer settings: footer text that fits the footer height (one inch) leaves the height as it is.
+    <Fact>
+    Public Sub FooterTextThatFits_KeepsTheFooterHeight()
+        viewer.grdView.Styles.Add("PageFooter")
+        Using settings As Form = CType(Activator.CreateInstance(GetType(frmViewer).Assembly.GetType("ViewPoint.frmViewerCfg"), True), Form)
+            Dim cfg As Object = settings
+            cfg.myFrmViewer = viewer
+            cfg.txtRptFooterHt.Text = "1.00"""
+            cfg.txtRptFooter.Text = "Page footer"
+            Assert.Equal("1.00""", cfg.txtRptFooterHt.Text)
+        End Using
+    End Sub
 End Class
