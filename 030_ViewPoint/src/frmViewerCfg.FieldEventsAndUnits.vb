@@ -143,7 +143,7 @@ Partial Friend Class frmViewerCfg
         End If
 
         Dim PgHF2 As Single = PageHeaderFooterHeight("PageHeader", txtRptHeader.Text)
-        If PgHF2 > InchToTwipY(RptHeaderHt) Then
+        If PgHF2 > Val(RptHeaderHt) * PixelsPerInchY Then
             txtRptHeaderHt.Text = PixelToInchY(CInt(PgHF2))
         End If
     End Sub

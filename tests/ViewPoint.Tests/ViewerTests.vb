@@ -90,4 +90,17 @@ Public Class ViewerTests
             Assert.Equal("1.00""", cfg.txtRptFooterHt.Text)
         End Using
     End Sub
+
+    ' Viewer settings: header text taller than the header height (0.05 inch) grows the height.
+    <Fact>
+    Public Sub HeaderTextTallerThanTheHeader_GrowsTheHeaderHeight()
+        viewer.grdView.Styles.Add("PageHeader")
+        Using settings As Form = CType(Activator.CreateInstance(GetType(frmViewer).Assembly.GetType("ViewPoint.frmViewerCfg"), True), Form)
+            Dim cfg As Object = settings
+            cfg.myFrmViewer = viewer
+            cfg.txtRptHeaderHt.Text = "0.05"""
+            cfg.txtRptHeader.Text = "Page header"
+            Assert.True(Val(cfg.txtRptHeaderHt.Text) > 0.05, cfg.txtRptHeaderHt.Text)
+        End Using
+    End Sub
 End Class
