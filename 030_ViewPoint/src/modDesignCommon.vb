@@ -590,7 +590,7 @@ ErrorHandler:
     End Function
 
     Public Sub SaveLastLibrary(ByVal SystemName As String, ByVal LibraryName As String)
-        RegistrySettings.SaveDefaultSystem(SystemName)
+        RegUtil.SetSystemSetting(SystemName, "LastLibrary", LibraryName)
     End Sub
 
     Public Function LoWord(ByRef lParam As Int32) As Int32
