@@ -141,6 +141,8 @@ Partial Friend Class frmDialog
 
             DebugPrint($"   InnerGotLibrary before ResetLoadingObjects: {LibraryName} {EventTarget}", True)
             ResetLoadingObjects()
+            ' The request is answered, so LoadLibraries sends the same pattern again next time.
+            currLib = ""
 
             ' If no library arrived at all, object list type 2 is loaded with no library instead.
             If lvwSaveIn.Items.Count > 0 Then

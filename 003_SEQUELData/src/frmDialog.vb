@@ -541,7 +541,8 @@ Partial Friend Class frmDialog
                         preparedLibrary = "%"
                     End If
 
-                    ' The same pattern as the last request is not sent again.
+                    ' The same pattern as a request still being answered is not sent again.
+                    ' The reply's end clears currLib, so a later load of it asks again.
                     If preparedLibrary = currLib Then
                         Exit Sub
                     End If
