@@ -497,7 +497,9 @@ Partial Friend Class frmDialog
             ElseIf Microsoft.VisualBasic.Left(LibraryListName & Space(10), 10) = "*FAVORITES" Then
                 If getUserFavorites Then
                     ' A user with no favorites rows leaves the array empty, UBound is -1, and
-                    ' nothing is listed.
+                    ' nothing is listed. The list was cleared above, so no library counts as
+                    ' listed yet.
+                    currLib = ""
                     For i = 0 To UBound(userFavorites)
                         ' Rows come ordered by FILELB, so duplicates are adjacent and each library
                         ' is listed once.
