@@ -406,7 +406,8 @@ Friend Class frmdialogIFS
             selectedObject = True
             mvarDialogIFS.FilePath = FullIFSpath
             mvarDialogIFS.FileName = txtFileName.Text
-            mvarDialogIFS.FilterIndex = cboPCFmt.SelectedIndex
+            ' FilterIndex is 1-based, as loadPCformat reads it on the way in.
+            mvarDialogIFS.FilterIndex = cboPCFmt.SelectedIndex + 1
 
             mvarDialogIFS.FileDescription = txtFileDescription.Text
 

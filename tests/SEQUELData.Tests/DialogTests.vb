@@ -30,4 +30,24 @@ Public Class DialogTests
         Assert.Equal(requests(0), requests(1))
     End Sub
 
+    <Fact>
+    Public Sub IfsDialog_ReturnsTheChosenFileTypeAsOneBasedFilterIndex()
+        Dim connection As SEQUELconnection = HostAnswers.Wrap(New SEQUELconnection(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"RunAS400Command", Function(a) CShort(1)}})
+        Dim dialog As New SEQUELdialogIFS() With {.Mode = SEQUELdialog.enum_dspMode.dlgSave}
+        Dim formType As Type = GetType(SEQUELobject).Assembly.GetType("SEQUEL.Data.frmdialogIFS")
+        Using form As IDisposable = CType(Activator.CreateInstance(formType), IDisposable)
+            formType.GetField("mvarDialogIFS", Hidden).SetValue(form, dialog)
+            formType.GetProperty("tmpConnection", Hidden).SetValue(form, connection)
+            formType.GetField("FullIFSpath", Hidden).SetValue(form, "/home")
+            Dim types As System.Windows.Forms.ComboBox = CType(formType.GetProperty("cboPCFmt", Hidden Or BindingFlags.Public).GetValue(form), System.Windows.Forms.ComboBox)
+            types.Items.AddRange({"Text (*.txt)", "CSV (*.csv)"})
+            types.SelectedIndex = 1
+            CType(formType.GetProperty("txtFileName", Hidden Or BindingFlags.Public).GetValue(form), System.Windows.Forms.TextBox).Text = "sales.csv"
+            Assert.True(CBool(formType.GetMethod("objectSelected", Hidden).Invoke(form, Nothing)))
+        End Using
+        ' The caller gives FilterIndex 1-based and reads it back the same way.
+        Assert.Equal(2, dialog.FilterIndex)
+    End Sub
+
 End Class
