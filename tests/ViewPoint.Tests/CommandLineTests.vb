@@ -89,9 +89,14 @@ Public Class CommandLineTests
         File.WriteAllLines(galrinor, {"[Data]", "View=SYS1/SALESLIB/SALESVIEW", "[Function]", "Option=VIEW", "QuietMode=N"})
         modCommon.appTaskVisible = True
         modCommon.msgLevel = 3
-
-        Parse("/G:" & galrinor.Replace("/", "\"))
-        Assert.Equal(0S, modCommon.msgLevel)
+        Try
+            Parse("/G:" & galrinor.Replace("/", "\"))
+            Assert.Equal(0S, modCommon.msgLevel)
+        Finally
+            ' Later tests expect the quiet defaults, with no message box shown.
+            modCommon.appTaskVisible = False
+            modCommon.msgLevel = 0
+        End Try
     End Sub
 
     <Fact>
