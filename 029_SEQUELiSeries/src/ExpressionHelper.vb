@@ -81,7 +81,7 @@ Public Class ExpressionHelper
 
     Private Shared Sub CheckReferencesUnqualified(ByVal queryInfo As IQueryInformation, ByVal fromClause As IList(Of IFromClauseInformation), ByVal reference As ISelectClauseInformation, ByVal viewFormatter As IViewFormatAdaptor)
         '1. Check to see if table is in current FROM clause
-        Dim columnReference As String = viewFormatter.GetUnresolvedFieldFile(reference.FileName)
+        Dim columnReference As String = viewFormatter.GetUnresolvedFieldFile(reference.FieldName)
         Dim desiredTable As String = columnReference
         Dim table As IFromClauseInformation
         For Each table In fromClause

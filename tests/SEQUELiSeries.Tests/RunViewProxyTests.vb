@@ -71,3 +71,46 @@ Public Class RunViewProxyTests
     End Sub
 
 End Class
+
+' How a view built from a template keeps its FROM list: the template's tables that a condition refers to
+' join the query's list once.
+Public Class ViewFromListTests
+
+    ' A view formatter as the template's parser answers it: each call named gets its answer.
+    Private Class FormatterAnswers
+        Inherits Runtime.Remoting.Proxies.RealProxy
+
+        Private ReadOnly answers As Dictionary(Of String, Func(Of Object(), Object))
+
+        Public Sub New(answers As Dictionary(Of String, Func(Of Object(), Object)))
+            MyBase.New(GetType(IViewFormatAdaptor))
+            Me.answers = answers
+        End Sub
+
+        Public Overrides Function Invoke(msg As Runtime.Remoting.Messaging.IMessage) As Runtime.Remoting.Messaging.IMessage
+            Dim c = CType(msg, Runtime.Remoting.Messaging.IMethodCallMessage)
+            Return New Runtime.Remoting.Messaging.ReturnMessage(answers(c.MethodName)(c.Args), Nothing, 0, c.LogicalCallContext, c)
+        End Function
+    End Class
+
+    Private Shared Function Table(file As String) As IFromClauseInformation
+        Return New FromClauseInformationSEQUEL() With {.Library = "QGPL", .File = file, .Correlation = ""}
+    End Function
+
+    <Fact>
+    Public Sub ConditionOnAnUnqualifiedColumn_AddsTheTemplateTableThatHasIt()
+        ' The template QGPL/ORDERS, QGPL/CUST; the condition's CITY is a field of CUST.
+        Dim templateFrom As New List(Of IFromClauseInformation) From {Table("ORDERS"), Table("CUST")}
+        Dim formatter = CType(New FormatterAnswers(New Dictionary(Of String, Func(Of Object(), Object)) From {
+            {"GetColumnReferences", Function(a) New List(Of ISelectClauseInformation) From {New SelectClauseInformationSEQUEL() With {.FieldName = "CITY", .FileName = ""}}},
+            {"GetFromClause", Function(a) templateFrom},
+            {"GetUnresolvedFieldFile", Function(a) If(CStr(a(0)) = "CITY", "CUST", "")}}).GetTransparentProxy(), IViewFormatAdaptor)
+        Dim query As New QueryInformation()
+        query.FromClause.Add(templateFrom(0))
+
+        Call New ExpressionHelper().CheckReferences(New WhereClauseInformation() With {.WhereText = "CITY = 'LEEDS'"}, query, formatter)
+
+        Assert.Equal({"ORDERS", "CUST"}, query.FromClause.Select(Function(f) f.File))
+    End Sub
+
+End Class
