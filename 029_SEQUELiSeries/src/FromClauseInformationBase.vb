@@ -104,15 +104,16 @@ Public MustInherit Class FromClauseInformationBase
 
     ''' <summary>
     ''' Two entries are equal when File, Library and Correlation match, ignoring case under the
-    ''' current culture. Member, Format, Number, Include and JoinClause are not compared, so the
-    ''' same file joined twice needs distinct correlations to count as different.
+    ''' current culture. A correlation never set counts as empty, as ToString takes it. Member,
+    ''' Format, Number, Include and JoinClause are not compared, so the same file joined twice
+    ''' needs distinct correlations to count as different.
     ''' </summary>
     Public Overloads Overrides Function Equals(ByVal obj As Object) As Boolean Implements IFromClauseInformation.Equals
         Dim fromClause = TryCast(obj, IFromClauseInformation)
         If (fromClause IsNot Nothing) Then
             If fromClause.File.Equals(Me.File, StringComparison.CurrentCultureIgnoreCase) AndAlso _
                 fromClause.Library.Equals(Me.Library, StringComparison.CurrentCultureIgnoreCase) AndAlso _
-                fromClause.Correlation.Equals(Me.Correlation, StringComparison.CurrentCultureIgnoreCase) Then
+                String.Equals(If(fromClause.Correlation, ""), If(Me.Correlation, ""), StringComparison.CurrentCultureIgnoreCase) Then
                 Return True
             Else
                 Return False

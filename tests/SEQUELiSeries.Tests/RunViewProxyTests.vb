@@ -113,4 +113,12 @@ Public Class ViewFromListTests
         Assert.Equal({"ORDERS", "CUST"}, query.FromClause.Select(Function(f) f.File))
     End Sub
 
+    <Fact>
+    Public Sub TableWithNoCorrelation_IsFoundInAFromList()
+        Dim listed As IFromClauseInformation = Table("ORDERS")
+        ' As made without a correlation, which ToString writes as none.
+        Dim asked As New FromClauseInformationSEQUEL() With {.Library = "QGPL", .File = "ORDERS"}
+        Assert.Equal(0, New List(Of IFromClauseInformation) From {listed}.IndexOf(asked))
+    End Sub
+
 End Class
