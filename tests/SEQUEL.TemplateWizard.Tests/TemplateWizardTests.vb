@@ -211,4 +211,25 @@ Public Class TemplateWizardTests
         Assert.Equal("SELECT CUSNO, AMT FROM QGPL/CUST WHERE (AMT>0) AND(CUSNO>100 AND NAME='SMITH') ORDER BY AMT DESC",
                      wizard.NewSequelObject.sqlStmt)
     End Sub
+
+    <Theory>
+    <InlineData("&NM")>
+    <InlineData("&AB1")>
+    Public Sub FilterValueDropdown_ShowsAVariableNameAsAVariable(name As String)
+        Start()
+        Find(Of Button)(Page(), "cmdAllRight").PerformClick()
+        Click("cmdNext")
+        Dim filters = Find(Of DataGridView)(Page(), "grdFilter")
+        filters.CurrentCell = Row(filters, "Name").Cells("TestValue")
+        filters.CurrentCell.Value = name
+        ' .NET's grid edits the cell with the column's ctlFilterTestValue; Mono's uses its own text box, so it is made here.
+        Dim editor As New ctlFilterTestValue() With {.EditingControlDataGridView = filters}
+
+        ' As a click on the value's drop-down arrow opens it.
+        GetType(ctlFilterTestValue).GetMethod("ShowDropDownControl", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(editor, Nothing)
+
+        Assert.Equal("Variable", Find(Of ComboBox)(editor.TestValuePopup, "cboValueType").Text)
+        Assert.Equal(name, Find(Of TextBox)(editor.TestValuePopup, "txtVarName").Text)
+        editor.toolDrop.Close()
+    End Sub
 End Class

@@ -106,7 +106,7 @@ Public Class ctlFilterTestValueDropdown
             'test if it is a column (fieldname or displayname)
             ColName = val
             Return view_field.enum_valueType.Column
-        ElseIf Regex.Match(val, "^&[A-Z\$\@#][A-Z0-9\$\@#\._]{1}[A-Z\$\@#][A-Z0-9\$\@#\._]{0,7}$", RegexOptions.IgnoreCase).Success Then
+        ElseIf Regex.Match(val, "^&[A-Z\$\@#][A-Z0-9\$\@#\._]{0,9}$", RegexOptions.IgnoreCase).Success Then
             'variable
             VarName = val
             VarPrompt = Field.Filter.VariablePrompt(0)
