@@ -643,7 +643,7 @@ Module modData
 
         'return variable if appropriate
         'This is currently crude.  It follows the variable rule for IBM i.
-        If System.Text.RegularExpressions.Regex.Match(val, "^&[A-Z\$\@#][A-Z0-9\$\@#\._]{1}[A-Z\$\@#][A-Z0-9\$\@#\._]{0,7}$", Text.RegularExpressions.RegexOptions.IgnoreCase).Success Then
+        If System.Text.RegularExpressions.Regex.Match(val, "^&[A-Z\$\@#][A-Z0-9\$\@#\._]{0,9}$", Text.RegularExpressions.RegexOptions.IgnoreCase).Success Then
             Return view_field.enum_valueType.Variable
         End If
 
