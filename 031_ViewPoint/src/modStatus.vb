@@ -249,9 +249,11 @@ Module modStatus
 
         Cursor.Current = Cursors.WaitCursor    'Set cursor to hour glass
 
-        ' Closed first because ADO will not open a connection object that is already open.
+        ' Closed first because ADO will not open a connection object that is already open. The
+        ' system is forgotten with it, so a failed open below is not taken for it later.
         If cn.State = ObjectStateEnum.adStateOpen Then
             cn.Close()
+            ConnectedSystem = ""
         End If
         cn.Open("Provider=IBMDA400;Data Source=" & sysName & ";")
 

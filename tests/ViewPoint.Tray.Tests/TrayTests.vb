@@ -99,6 +99,33 @@ Public Class TrayTests
         Assert.Equal(0, tray.ExitCode)
     End Sub
 
+    <Fact>
+    Public Sub SystemLeftForAnotherThatFailsToOpen_IsOpenedAgain()
+        ' Systems as the tray finds them in the registry: TRAYSYSA has a product library, TRAYSYSB none.
+        Dim systems As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("SOFTWARE\SEQUEL ViewPoint")
+        systems.CreateSubKey("TRAYSYSA").SetValue("ProductLibrary", "SEQUELU")
+        systems.DeleteSubKeyTree("TRAYSYSB", False)
+        Dim opened As New List(Of Boolean)
+        RunOnFormsThread(Sub()
+                             ' The user cancels the message that TRAYSYSB has no product library.
+                             Dim cancel As New System.Windows.Forms.Timer With {.Interval = 100}
+                             AddHandler cancel.Tick, Sub()
+                                                         For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                                             f.DialogResult = DialogResult.Cancel
+                                                         Next
+                                                     End Sub
+                             cancel.Start()
+                             For Each system As String In {"TRAYSYSA", "TRAYSYSB", "TRAYSYSA"}
+                                 opened.Add(modStatus.OpenSystem(system))
+                             Next
+                             cancel.Dispose()
+                         End Sub)
+        systems.DeleteSubKeyTree("TRAYSYSA", False)
+
+        Assert.Equal({True, False, True}, opened)
+        Assert.Equal("Provider=IBMDA400;Data Source=TRAYSYSA;", modStatus.cn.ConnectionString)
+    End Sub
+
     Private Shared Function MakeTray() As frmTray
         Dim tray As frmTray = Nothing
         RunOnFormsThread(Sub() tray = New frmTray())
