@@ -446,12 +446,13 @@ Err_miSaveW:
                             Try
                                 ' Names are matched without regard to case. The value is quoted
                                 ' with single quotes for *SEQUEL syntax on a database other than
-                                ' *LOCALSYS, and with double quotes otherwise.
+                                ' *LOCALSYS, and with double quotes otherwise; a quote of that kind in
+                                ' the value is doubled, so the value stays one string.
                                 If StrComp(.VariableName, crxVar.Name, CompareMethod.Text) = 0 Then
                                     If ascobject.Syntax = "*SEQUEL" And ascobject.DataBase <> "*LOCALSYS" Then
-                                        crxVar.Text = "'" & .VariableValue & "'"
+                                        crxVar.Text = "'" & Replace(.VariableValue, "'", "''") & "'"
                                     Else
-                                        crxVar.Text = """" & .VariableValue & """"
+                                        crxVar.Text = """" & Replace(.VariableValue, """", """""") & """"
                                     End If
                                 End If
                             Catch ex As Exception

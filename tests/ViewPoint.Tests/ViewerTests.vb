@@ -103,4 +103,40 @@ Public Class ViewerTests
             Assert.True(Val(cfg.txtRptHeaderHt.Text) > 0.05, cfg.txtRptHeaderHt.Text)
         End Using
     End Sub
+
+    ' Client report: a variable value holding the quote its formula text is written in reaches the formula field of
+    ' its name as one string (the quote is doubled), in single quotes on *SEQUEL and in double quotes on *LOCALSYS.
+    <Theory>
+    <InlineData("*SEQUEL", "O'Brien", "'O''Brien'")>
+    <InlineData("*LOCALSYS", "12"" pipe", """12"""" pipe""")>
+    Public Sub ReportVariableWithItsQuote_ReachesItsFormulaAsOneString(database As String, value As String, formula As String)
+        Dim defFile As String = Path.GetTempFileName()
+        Dim dataFile As String = Path.GetTempFileName()
+        Try
+            File.WriteAllText(defFile, "<Report><Formula Name=""CUSTOMER""></Formula></Report>")
+            File.WriteAllText(dataFile, "data")
+            Dim real As New SEQUELobject() With {.SEQUELvariables = New SEQUELvariables()}
+            GetType(SEQUELvariables).GetProperty("SEQUELObject", Inside).SetValue(real.SEQUELvariables, real)
+            real.SEQUELvariables.Add("CUSTOMER", SEQUELvariable.ValidVariableTypes.Qstring, "20", "", "", "", "", "", "").VariableValue = value
+            Using report As New frmCrystal2()
+                report.ascobject = HostAnswers.Wrap(real, New Dictionary(Of String, Func(Of Object(), Object)) From {
+                    {"get_Syntax", Function(a) "*SEQUEL"},
+                    {"get_DataBase", Function(a) database},
+                    {"get_ReportDefFile", Function(a) defFile},
+                    {"get_ReportDataFile", Function(a) dataFile},
+                    {"LoadClientReportDef", Function(a) 2},
+                    {"LoadClientReportdata", Function(a)
+                                                 real.RaiseRequestCompleteEvent(New Object() {RequestReturnCodes.Normal, "", 0})
+                                                 Return Nothing
+                                             End Function}})
+
+                report.PCReportDisplay()
+
+                Assert.Equal(formula, report.crxReport.DataDefinition.FormulaFields.First().Text)
+            End Using
+        Finally
+            File.Delete(defFile)
+            File.Delete(dataFile)
+        End Try
+    End Sub
 End Class
