@@ -420,7 +420,7 @@ Partial Friend Class frmExplorer
         ElseIf tabExplorer.SelectedIndex = 1 Then
             If lvwRecentRepo.SelectedItems.Count > 0 And lvwRecentRepo.SelectedItems.Count < 51 Then
                 For Each itm As ListViewItem In lvwRecentRepo.SelectedItems()
-                    galrinor = CurrentRepository.GetGalrinorInfo(lvwRecentRepo.SelectedItems(0).Tag, itm.Text)
+                    galrinor = CurrentRepository.GetGalrinorInfo(itm.Tag, itm.Text)
                     If galrinor.lib IsNot Nothing Then
                         sParam = IIf(sParam = "", ":" & galrinor.lib & "/" & galrinor.obj, sParam & ":" & galrinor.lib & "/" & galrinor.obj)
                     End If
