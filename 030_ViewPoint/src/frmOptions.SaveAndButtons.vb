@@ -378,8 +378,8 @@ localerr:
         ' Added 5/18/04 to prevent KeepAlive being set to "nothing"
         Try
             ' With keep-alive disabled, 0 is saved rather than the typed number.
-            Dim KeepAliveVal As Integer = CInt(txtKeepAlive.Text)
-            If Not chkKeepAlive.Checked Then KeepAliveVal = 0 'disable view keep alive if set to blank
+            Dim KeepAliveVal As Integer = 0 'disable view keep alive if set to blank
+            If chkKeepAlive.Checked Then KeepAliveVal = CInt(txtKeepAlive.Text)
             'don't save value if it hasn't changed!
             If txtKeepAlive.Tag <> KeepAliveVal Then SaveKeepAlive(KeepAliveVal)
         Catch ex As Exception
