@@ -389,6 +389,8 @@ Partial Public Module ParseParameters
                 'nothing, since it goes to the viewer unless these switches are given to tweak it
                 temp = Space(10)
                 SelectOutput = GetPrivateProfileString("Data", "Hidden", "", temp, 10, galrinorFile)
+                ' Hidden=Y, as the viewer saves a data view it did not show, opens it hidden (/H).
+                If SelectOutput > 0 AndAlso UCase(Left(temp, 1)) = "Y" Then tmpParVar = "/H"
 
             Case "PC_FILE"
                 ' First the hidden (/h) switch, if selected

@@ -81,6 +81,16 @@ Public Class CommandLineTests
         Assert.Equal("DisplaySEQUELobject|SYS1|SALESLIB|SALESVIEW|0025|Sales|||True", Parse(galrinor.Replace("/", "\")))
     End Sub
 
+    <Theory>
+    <InlineData("Y", " /V:SYS1/SALESLIB/SALESVIEW /H /Q:N  ")>
+    <InlineData("N", " /V:SYS1/SALESLIB/SALESVIEW  /Q:N  ")>
+    Public Sub GalrinorFileOfAHiddenViewAddsTheHiddenSwitch(hidden As String, expected As String)
+        ' The viewer saves Hidden=Y for a data view it did not show, Hidden=N for one it showed.
+        Dim galrinor As String = Path.Combine(folder, "Sales.galrinor")
+        File.WriteAllLines(galrinor, {"[Data]", "View=SYS1/SALESLIB/SALESVIEW", "Hidden=" & hidden, "[Function]", "Option=VIEW"})
+        Assert.Equal(expected, ParseParameters.GetGALRINORSwitches(galrinor))
+    End Sub
+
     <Fact>
     Public Sub GalrinorFileAfterGSwitchKeepsItsQuietMode()
         ' What follows the file's name on the line comes after the file's switches, so it must not
