@@ -563,11 +563,12 @@ IsDiff_Err:
                                 If StrComp(thisVar.VariableName, ffd.FormulaFieldName, CompareMethod.Text) = 0 Then
                                     ' The value is written as a formula string literal: single
                                     ' quotes for *SEQUEL syntax against a database other than
-                                    ' *LOCALSYS, and double quotes otherwise.
+                                    ' *LOCALSYS, and double quotes otherwise; a quote of that
+                                    ' kind in the value is doubled, so the value stays one string.
                                     If ascobject.Syntax = "*SEQUEL" And ascobject.DataBase <> "*LOCALSYS" Then
-                                        ffd.Text = "'" & thisVar.VariableValue & "'"
+                                        ffd.Text = "'" & Replace(thisVar.VariableValue, "'", "''") & "'"
                                     Else
-                                        ffd.Text = """" & thisVar.VariableValue & """"
+                                        ffd.Text = """" & Replace(thisVar.VariableValue, """", """""") & """"
                                     End If
                                 End If
                             Catch ex As Exception
