@@ -566,7 +566,7 @@ IsDiff_Err:
                                     ' *LOCALSYS, and double quotes otherwise; a quote of that
                                     ' kind in the value is doubled, so the value stays one string.
                                     If ascobject.Syntax = "*SEQUEL" And ascobject.DataBase <> "*LOCALSYS" Then
-                                        ffd.Text = "'" & Replace(thisVar.VariableValue, "'", "''") & "'"
+                                        ffd.Text = "'" & z_FixQuotes(thisVar.VariableValue) & "'"
                                     Else
                                         ffd.Text = """" & Replace(thisVar.VariableValue, """", """""") & """"
                                     End If

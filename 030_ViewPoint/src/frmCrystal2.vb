@@ -450,7 +450,7 @@ Err_miSaveW:
                                 ' the value is doubled, so the value stays one string.
                                 If StrComp(.VariableName, crxVar.Name, CompareMethod.Text) = 0 Then
                                     If ascobject.Syntax = "*SEQUEL" And ascobject.DataBase <> "*LOCALSYS" Then
-                                        crxVar.Text = "'" & Replace(.VariableValue, "'", "''") & "'"
+                                        crxVar.Text = "'" & z_FixQuotes(.VariableValue) & "'"
                                     Else
                                         crxVar.Text = """" & Replace(.VariableValue, """", """""") & """"
                                     End If
