@@ -1184,6 +1184,7 @@ Errhandler:
             GraphLoc = modViewPoint.GetPrivateProfileString("Data" & VPTobjN, "Hidden", "", ViewOption, 10, galrinorFileName)
             If GraphLoc > 0 Then
                 If UCase(Strings.Left(ViewOption, 1)) = "Y" Then
+                    ViewOption = Space(30)
                     GraphLoc = modViewPoint.GetPrivateProfileString("Dashboard", "Location", "", ViewOption, 30, galrinorFileName)
                     If GraphLoc > 0 Then
                         Me.HideDataView = False
