@@ -775,6 +775,8 @@ ErrorHandler:
 ErrorHandler: 
 		vspSpool.ZoomMode = VSPrinter8Lib.ZoomModeSettings.zmWholePage
 		vspSpool.Zoom = 100
+		SetupZoomMenu()
+		mnuEmail.Enabled = tmpViewObj.SEQUELconnection.AllowEsend
 	End Sub
 	
 	Private Sub frmSplFile_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load

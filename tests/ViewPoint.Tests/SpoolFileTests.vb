@@ -1,3 +1,4 @@
+Imports Microsoft.Win32
 Imports SEQUEL.Data
 
 ' The report window (frmSplFile) over a spooled file as the host hands it out: lines and page ends, a batch of
@@ -51,6 +52,31 @@ Public Class SpoolFileTests
             Assert.Matches("page 1\\par\r?\n\\page page 2\\par", File.ReadAllText(saved))
         Finally
             File.Delete(saved)
+        End Try
+    End Sub
+
+    ' First display with no zoom saved: whole page, and e-mail stays off when the connection forbids it.
+    <Fact>
+    Public Sub FirstDisplayWithNoSavedZoom_SetsUpTheZoomMenuAndTheEmailPermission()
+        Dim general As RegistryKey = Registry.CurrentUser.CreateSubKey("SOFTWARE\SEQUEL ViewPoint\General")
+        Dim saved = {"ReportZoom", "ReportZoomMode"}.ToDictionary(Function(name) name, Function(name) general.GetValue(name))
+        Try
+            For Each name In saved.Keys
+                general.DeleteValue(name, False)
+            Next
+            Using report As New frmSplFile()
+                report.tmpViewObj = HostAnswers.Wrap(New SEQUELobject(), New Dictionary(Of String, Func(Of Object(), Object)) From {
+                    {"get_SEQUELconnection", Function(a) New SEQUELconnection()}})
+                Dim menu = Function(name As String) CType(GetType(frmSplFile).GetProperty(name, Inside).GetValue(report), ToolStripMenuItem)
+                menu("mnuEmail").Enabled = True
+                GetType(frmSplFile).GetMethod("FormActivate", Inside).Invoke(report, Nothing)
+                Assert.True(menu("miWholePage").Checked)
+                Assert.False(menu("mnuEmail").Enabled)
+            End Using
+        Finally
+            For Each pair In saved.Where(Function(p) p.Value IsNot Nothing)
+                general.SetValue(pair.Key, pair.Value)
+            Next
         End Try
     End Sub
 End Class
